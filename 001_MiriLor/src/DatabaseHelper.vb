@@ -1,0 +1,811 @@
+Partial Friend Module DatabaseHelper
+
+    ''' <summary>
+    ''' Loads every setting from row 0 of one settings table into Config at service start. Columns
+    ''' read outside a Try are required. Each later column, or group of columns, has its own Try:
+    ''' when the read or conversion fails, defaults are assigned and written back, so the next start
+    ''' reads stored values. Some defaults also trigger one-off checks that run only on that first
+    ''' start.
+    ''' </summary>
+    Public Sub LoadSettings()
+        Dim eventLog As New ActivityLogger
+        Dim log As New ActivityLogger.LogEntry
+
+        ' EntryDate is set here and set again just before the entry is written, so the written
+        ' time is the write time, not the start of the method.
+        log.EntryDate = Now
+        ' The same procedure name id is used for the error and detail entries further down, so all
+        ' entries from this method share one procedure name.
+        log.ProcedureName = StringLookup.GetString(1624670448)
+        Try
+            ' Success is logged at INFORMATIONAL. A failure of this read is handled by the Catch
+            ' below.
+            CachedTables = CType(Config.ReadConfiguration(), SetupDataSet)
+            log.EntryDate = Now
+            log.Level = MiriLor.LogLevel.INFORMATIONAL
+            log.Message = StringLookup.GetString(1624670438)
+            eventLog.WriteEntry(log)
+        Catch
+            ' The second read and Terminate run only when the application directory is writable.
+            ' Otherwise execution goes on with the value CachedTables already holds.
+            If DiagnosticsHelper.IsApplicationDirectoryWritable() Then
+                CachedTables = CType(Config.ReadConfiguration(), SetupDataSet)
+                log.EntryDate = Now
+                log.Level = MiriLor.LogLevel.EVENTS
+                log.Message = StringLookup.GetString(1624670403)
+                eventLog.WriteEntry(log)
+                ' Terminate is called after the EVENTS entry is written, so the entry is recorded
+                ' first.
+                OrderArchive.Terminate(0)
+            End If
+        End Try
+        ' The columns from here through Text12 are read without a Try. A missing row, a missing
+        ' column or a value that cannot be converted throws out of LoadSettings, and none of the
+        ' defaults below are applied.
+        Config.ConfigurationDate = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737647)))
+        Config.ServerName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737629)))
+        Config.DatabaseName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737586)))
+        Config.InstanceName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737558)))
+        Config.CompanyKey = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737543)))
+        Config.LoginName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737780)))
+        Config.EncryptedPassword = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737767)))
+        Config.Text1 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737738)))
+        Config.Text2 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737383)))
+        Config.Text3 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737364)))
+        Config.Text4 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737337)))
+        Config.Number1 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737319)))
+        Config.MaximumLogEntries = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737288)))
+        ' Values below 700 become 1500, for example 500 becomes 1500 while 700 is kept. The
+        ' corrected value is only held in memory and is not saved back.
+        If Config.MaximumLogEntries < 700 Then Config.MaximumLogEntries = 1500
+        Config.Flag1 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737514)))
+        Config.Text5 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737502)))
+        Config.Text6 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737484)))
+        Config.Text7 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737469)))
+        Config.Text8 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737453)))
+        Config.Text9 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737436)))
+        Config.Text10 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737410)))
+        Config.Text11 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737149)))
+        Config.Text12 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737722)))
+        ' These three columns form one group. If any of them fails, all three are reset to
+        ' defaults and saved together, which overwrites values that were read without error.
+        Try
+            Config.Text13 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737702)))
+            Config.Flag2 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737687)))
+            Config.Text14 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737669)))
+        Catch
+            Config.Text13 = String.Empty
+            Config.Flag2 = True
+            Config.Text14 = StringLookup.GetString(1624737384)
+            ' Text12 comes from the required block above, so the saved group keeps the stored
+            ' Text12 alongside the new defaults.
+            Config.SaveGroup1(Config.Text12, Config.Text13, Config.Flag2, Config.Text14)
+        End Try
+        Try
+            Config.Text15 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737132)))
+        Catch
+            ' This default is not saved on its own. It reaches storage only through SaveGroup2
+            ' when the Flag3 column is also missing.
+            Config.Text15 = StringLookup.GetString(1624737116)
+        End Try
+        ' A missing Flag3 also resets Flag4 and Text16 and saves a large group that includes
+        ' Text15 and values from the required block.
+        Try
+            Config.Flag3 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737097)))
+        Catch
+            Config.Flag3 = False
+            ' Flag4 and Text16 are read again further down, which replaces these values whenever
+            ' those columns exist.
+            Config.Flag4 = True
+            Config.Text16 = String.Empty
+            ' Text17 is read only further down, so this call passes whatever Config.Text17 holds
+            ' at this point.
+            Config.SaveGroup2(Config.Flag1, Config.Text5, Config.Text6, Config.Text7, Config.Text8, Config.Text9, Config.Text10, Config.Text11, Config.Text15, Config.Flag3, Config.Flag4, Config.Text16, Config.Text17)
+        End Try
+        ' The stored password is expected in encrypted form. If decryption throws, the stored
+        ' value is treated as plain text.
+        Try
+            Password = DecryptValue(Config.EncryptedPassword)
+        Catch
+            ' The value is encrypted before SaveCredentials runs, so only the encrypted form is
+            ' written back, together with the instance, company key and login read above.
+            Config.EncryptedPassword = EncryptValue(Config.EncryptedPassword)
+            Config.SaveCredentials(Config.InstanceName, Config.CompanyKey, Config.LoginName, Config.EncryptedPassword)
+            ' This decryption is outside a Try. If it fails on the newly encrypted value, the
+            ' exception leaves LoadSettings.
+            Password = DecryptValue(Config.EncryptedPassword)
+        End Try
+        Try
+            Config.Text18 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737086)))
+        Catch
+            Config.Text18 = StringLookup.GetString(1624737068)
+            Config.SaveText18(Config.Text18)
+        End Try
+        Try
+            Config.Text19 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737051)))
+        Catch
+            Config.Text19 = StringLookup.GetString(1624737036)
+            Config.SaveText19(Config.Text19)
+        End Try
+        Try
+            Config.Flag5 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737267)))
+        Catch
+            Config.Flag5 = False
+            Config.SaveFlag5(Config.Flag5)
+        End Try
+        Try
+            Config.Flag6 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737249)))
+        Catch
+            Config.Flag6 = False
+            Config.SaveFlag6(Config.Flag6)
+        End Try
+        Try
+            Config.Text20 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737238)))
+            Config.Text21 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737201)))
+            Config.Text22 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737177)))
+            Config.Text23 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737162)))
+            Config.Flag7 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737157)))
+            Config.Flag8 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736874)))
+            Config.Flag9 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736861)))
+        Catch
+            Config.Text20 = StringLookup.GetString(1624737217)
+            Config.Text21 = StringLookup.GetString(1624737184)
+            Config.Text22 = String.Empty
+            Config.Text23 = String.Empty
+            Config.Flag7 = False
+            Config.Flag8 = False
+            Config.Flag9 = False
+            Config.SaveGroup3(Config.Text20, Config.Text21, Config.Text22, Config.Text23, Config.Flag7, Config.Flag8, Config.Flag9)
+        End Try
+        Try
+            Config.Text24 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736839)))
+        Catch
+            Config.Text24 = StringLookup.GetString(1624736810)
+            Config.SaveText24(Config.Text24)
+        End Try
+        Try
+            Config.Flag10 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736611)))
+        Catch
+            Config.Flag10 = False
+            Config.SaveFlag10(Config.Flag10)
+        End Try
+        Try
+            Config.Flag11 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736802)))
+        Catch
+            Config.Flag11 = False
+            Config.SaveFlag11(Config.Flag11)
+        End Try
+        Try
+            Config.DetailedLogging = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736788)))
+        Catch
+            Config.DetailedLogging = False
+            Config.SaveDetailedLogging(Config.DetailedLogging)
+        End Try
+        Try
+            Config.Flag13 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737019)))
+        Catch
+            Config.Flag13 = False
+            Config.SaveFlag13(Config.Flag13)
+        End Try
+        Try
+            Config.Flag4 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737000)))
+        Catch
+            Config.Flag4 = True
+            Config.SaveFlag4(Config.Flag4)
+        End Try
+        Try
+            Config.Flag14 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736985)))
+        Catch
+            Config.Flag14 = True
+            Config.SaveFlag14(Config.Flag14)
+        End Try
+        Try
+            Config.Text25 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736972)))
+        Catch
+            Config.Text25 = StringLookup.GetString(1624736944)
+            Config.SaveText25(Config.Text25)
+        End Try
+        Try
+            Config.Flag15 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736940)))
+        Catch
+            Config.Flag15 = True
+            Config.SaveFlag15(Config.Flag15)
+        End Try
+        Try
+            Config.Text26 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736912)))
+        Catch
+            Config.Text26 = StringLookup.GetString(1624736902)
+            Config.SaveText26(Config.Text26)
+        End Try
+        Try
+            Config.Flag16 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736626)))
+        Catch
+            Config.Flag16 = False
+            Config.SaveFlag16(Config.Flag16)
+            ' CheckSchemaVersion runs only on a start where the Flag16 column cannot be read,
+            ' normally once, because the saved default makes later reads succeed.
+            CheckSchemaVersion()
+        End Try
+        Try
+            Config.Text16 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736599)))
+        Catch
+            Config.Text16 = String.Empty
+            Config.SaveText16(Config.Text16)
+        End Try
+        Try
+            Config.Text17 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736697)))
+        Catch
+            Config.Text17 = String.Empty
+            Config.SaveText17(Config.Text17)
+        End Try
+        Try
+            Config.Flag17 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736572)))
+            Config.Text27 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736551)))
+            Config.Text28 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736759)))
+        Catch
+            Config.Flag17 = False
+            Config.Text27 = StringLookup.GetString(1624736526)
+            Config.Text28 = StringLookup.GetString(1624736733)
+            Config.SaveGroup4(Config.Flag17, Config.Text27, Config.Text28)
+        End Try
+        Try
+            Config.Flag18 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736687)))
+        Catch
+            Config.Flag18 = False
+            Config.SaveFlag18(Config.Flag18)
+            ' These database access checks run only when the Flag18 column cannot be read. Once
+            ' the default is saved, later starts skip them.
+            OrderSyncService.CheckDatabaseAccess()
+            OrderSyncJob.CanConnectToDatabase()
+            CustomerSync.CanConnectToDatabase()
+            OrderSyncModule2.CanConnectToDatabase()
+            eventLog.VerifyDatabase()
+            PaymentProcessor.TestDatabaseConnection()
+        End Try
+        Try
+            Config.Flag19 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736668)))
+        Catch
+            Config.Flag19 = False
+            Config.SaveFlag19(Config.Flag19)
+        End Try
+        Try
+            Config.Text29 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736640)))
+        Catch
+            Config.Text29 = StringLookup.GetString(1624736371)
+            Config.SaveText29(Config.Text29)
+        End Try
+        Try
+            Config.Text30 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736367)))
+        Catch
+            ' This uses the same string id as the Text24 default, so both settings start with the
+            ' same value.
+            Config.Text30 = StringLookup.GetString(1624736810)
+            Config.SaveText30(Config.Text30)
+        End Try
+        Try
+            ' The stored value is cast to the LogLevel enum. A missing or unconvertible value
+            ' falls back to EVENTS.
+            Config.LogLevel = CType(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736337)), MiriLor.LogLevel)
+        Catch
+            Config.LogLevel = MiriLor.LogLevel.EVENTS
+            Config.SaveLogLevel(Config.LogLevel)
+            ' VerifyDatabase runs again here, only on the start that adds the LogLevel column
+            ' value.
+            eventLog.VerifyDatabase()
+        End Try
+        Try
+            Config.Flag20 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736312)))
+        Catch
+            Config.Flag20 = True
+            Config.SaveFlag20(Config.Flag20)
+        End Try
+        Try
+            Config.Flag21 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736301)))
+            Config.Text31 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736276)))
+        Catch
+            Config.Flag21 = False
+            Config.Text31 = StringLookup.GetString(1624736506)
+            Config.SaveGroup5(Config.Flag21, Config.Text31)
+        End Try
+        Try
+            Config.Flag22 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736481)))
+            Config.Text32 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736457)))
+        Catch
+            Config.Flag22 = False
+            Config.Text32 = StringLookup.GetString(1624736444)
+            Config.SaveGroup6(Config.Flag22, Config.Text32)
+        End Try
+        Try
+            Config.Text33 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736408)))
+        Catch
+            Config.Text33 = String.Empty
+            Config.SaveText33(Config.Text33)
+        End Try
+        Try
+            Config.Flag23 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736396)))
+        Catch
+            Config.Flag23 = False
+            Config.SaveFlag23(Config.Flag23)
+        End Try
+        Try
+            Config.Flag24 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736106)))
+            Config.Text34 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736095)))
+        Catch
+            Config.Flag24 = False
+            Config.Text34 = StringLookup.GetString(1624736065)
+            Config.SaveGroup7(Config.Flag24, Config.Text34)
+        End Try
+        Try
+            Config.Flag25 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736049)))
+            Config.Text35 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736030)))
+        Catch
+            Config.Flag25 = False
+            Config.Text35 = String.Empty
+            Config.SaveGroup8(Config.Flag25, Config.Text35)
+        End Try
+        Try
+            Config.Flag26 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736001)))
+        Catch
+            Config.Flag26 = True
+            Config.SaveFlag26(Config.Flag26)
+        End Try
+        Try
+            Config.Flag27 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736235)))
+        Catch
+            Config.Flag27 = False
+            Config.SaveFlag27(Config.Flag27)
+        End Try
+        Try
+            Config.Text36 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736217)))
+        Catch
+            Config.Text36 = String.Empty
+            Config.SaveText36(Config.Text36)
+        End Try
+        Try
+            Config.Flag28 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736205)))
+        Catch
+            Config.Flag28 = False
+            Config.SaveFlag28(Config.Flag28)
+        End Try
+        Try
+            Config.Flag29 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736181)))
+        Catch
+            Config.Flag29 = False
+            Config.SaveFlag29(Config.Flag29)
+        End Try
+        Try
+            Config.Flag30 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736158)))
+        Catch
+            Config.Flag30 = True
+            Config.SaveFlag30(Config.Flag30)
+        End Try
+        Try
+            Config.Flag31 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736130)))
+        Catch
+            Config.Flag31 = True
+            Config.SaveFlag31(Config.Flag31)
+        End Try
+        Try
+            Config.Flag32 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735858)))
+        Catch
+            Config.Flag32 = True
+            Config.SaveFlag32(Config.Flag32)
+        End Try
+        Try
+            Config.Flag33 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735842)))
+        Catch
+            Config.Flag33 = False
+            Config.SaveFlag33(Config.Flag33)
+        End Try
+        Try
+            Config.Text37 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735828)))
+            Config.Text38 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735784)))
+        Catch
+            Config.Text37 = StringLookup.GetString(1624735813)
+            Config.Text38 = StringLookup.GetString(1624735769)
+            Config.SaveGroup9(Config.Text37, Config.Text38)
+        End Try
+        Try
+            Config.Number2 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735756)))
+        Catch
+            Config.Number2 = 6
+            ' The default is saved as a Short, while Config.Number2 holds it as an Integer.
+            Config.SaveNumber2(CShort(Config.Number2))
+        End Try
+        Try
+            Config.Flag34 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735984)))
+            Config.Text39 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735975)))
+        Catch
+            Config.Flag34 = False
+            Config.Text39 = StringLookup.GetString(1624735947)
+            Config.SaveGroup10(Config.Flag34, Config.Text39)
+        End Try
+        Try
+            Config.Text40 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735940)))
+        Catch
+            Config.Text40 = StringLookup.GetString(1624735925)
+            Config.SaveText40(Config.Text40)
+        End Try
+        Try
+            Config.Flag35 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735917)))
+        Catch
+            Config.Flag35 = False
+            Config.SaveFlag35(Config.Flag35)
+        End Try
+        Try
+            Config.Text41 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735882)))
+        Catch
+            Config.Text41 = StringLookup.GetString(1624751995)
+            Config.SaveText41(Config.Text41)
+        End Try
+        Try
+            Config.Flag36 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751982)))
+            Config.Flag37 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751953)))
+            Config.Text42 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751923)))
+        Catch
+            Config.Flag36 = False
+            Config.Flag37 = False
+            Config.Text42 = StringLookup.GetString(1624751902)
+            Config.SaveGroup11(Config.Flag36, Config.Flag37, Config.Text42)
+        End Try
+        Try
+            Config.Flag38 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751893)))
+        Catch
+            Config.Flag38 = False
+            Config.SaveFlag38(Config.Flag38)
+        End Try
+        Try
+            Config.Flag39 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752120)))
+        Catch
+            Config.Flag39 = False
+            Config.SaveFlag39(Config.Flag39)
+        End Try
+        Try
+            Config.Flag40 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752098)))
+        Catch
+            Config.Flag40 = False
+            Config.SaveFlag40(Config.Flag40)
+        End Try
+        Try
+            Config.Flag41 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752079)))
+        Catch
+            Config.Flag41 = False
+            Config.SaveFlag41(Config.Flag41)
+        End Try
+        Try
+            Config.Text43 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752042)))
+        Catch
+            Config.Text43 = String.Empty
+            Config.SaveText43(Config.Text43)
+        End Try
+        Try
+            Config.Flag42 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752029)))
+        Catch
+            Config.Flag42 = False
+            Config.SaveFlag42(Config.Flag42)
+        End Try
+        Try
+            Config.Flag43 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752005)))
+            Config.Text44 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751724)))
+        Catch
+            Config.Flag43 = False
+            Config.Text44 = String.Empty
+            Config.SaveGroup12(Config.Flag43, Config.Text44)
+            ' These two checks run only when the Flag43 group is missing. The same checks also run
+            ' just below whenever the matching flag is not set, so on such a start they can run
+            ' twice.
+            CustomerSyncJob.IsDatabaseReachable()
+            OrderSyncModule.CanConnectToDatabase()
+        End Try
+        ' When IsSyncFlagSet returns False, IsDatabaseReachable runs on every start, not only on
+        ' the first one.
+        If Not CustomerSyncJob.IsSyncFlagSet() Then
+            CustomerSyncJob.IsDatabaseReachable()
+        End If
+        If Not OrderSyncModule.IsFlagSet() Then
+            OrderSyncModule.CanConnectToDatabase()
+        End If
+        Try
+            Config.Flag44 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751699)))
+            Config.Text45 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751685)))
+            Config.Text46 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751644)))
+        Catch
+            Config.Flag44 = False
+            ' Text45 and Text46 get the same default string id.
+            Config.Text45 = StringLookup.GetString(1624751648)
+            Config.Text46 = StringLookup.GetString(1624751648)
+            Config.SaveGroup13(Config.Flag44, Config.Text45, Config.Text46)
+        End Try
+        Try
+            Config.Flag45 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751621)))
+            Config.Text47 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751849)))
+        Catch
+            Config.Flag45 = False
+            Config.Text47 = String.Empty
+            Config.SaveGroup14(Config.Flag45, Config.Text47)
+        End Try
+        Try
+            Config.Flag46 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751827)))
+        Catch
+            Config.Flag46 = False
+            Config.SaveFlag46(Config.Flag46)
+        End Try
+        Try
+            Config.Flag47 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751812)))
+        Catch
+            Config.Flag47 = False
+            Config.SaveFlag47(Config.Flag47)
+        End Try
+        Try
+            Config.Number3 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751790)))
+        Catch
+            Config.Number3 = 20
+            Config.SaveNumber3(Config.Number3)
+        End Try
+        Try
+            Config.Date1 = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751766)))
+        Catch
+            ' The default date is parsed from a string with CDate, which uses the current culture,
+            ' so how the string is read depends on the machine's regional settings.
+            Config.Date1 = CDate(StringLookup.GetString(1624751480))
+            Config.SaveDate1(Config.Date1)
+        End Try
+        Try
+            Config.Flag48 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751465)))
+            Config.Text48 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751445)))
+        Catch
+            Config.Flag48 = False
+            Config.Text48 = String.Empty
+            Config.SaveGroup15(Config.Flag48, Config.Text48)
+        End Try
+        Try
+            Config.Flag49 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751421)))
+        Catch
+            Config.Flag49 = False
+            Config.SaveFlag49(Config.Flag49)
+        End Try
+        Try
+            Config.Text49 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751387)))
+        Catch
+            Config.Text49 = StringLookup.GetString(1624751370)
+            Config.SaveText49(Config.Text49)
+        End Try
+        Try
+            Config.Date2 = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751601)))
+        Catch
+            ' This uses the same string id and culture-dependent CDate parse as the Date1 default.
+            Config.Date2 = CDate(StringLookup.GetString(1624751480))
+            Config.SaveDate2(Config.Date2)
+        End Try
+        Try
+            Config.Flag50 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751571)))
+        Catch
+            Config.Flag50 = False
+            Config.SaveFlag50(Config.Flag50)
+        End Try
+        Try
+            Config.Flag51 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751551)))
+            Config.Text50 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751519)))
+        Catch
+            Config.Flag51 = False
+            Config.Text50 = String.Empty
+            Config.SaveGroup16(Config.Flag51, Config.Text50)
+        End Try
+        Try
+            Config.Flag52 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751230)))
+            Config.Text51 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751205)))
+        Catch
+            Config.Flag52 = False
+            Config.Text51 = String.Empty
+            Config.SaveGroup17(Config.Flag52, Config.Text51)
+        End Try
+        Try
+            Config.Flag53 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751171)))
+            Config.Text52 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751151)))
+        Catch
+            Config.Flag53 = False
+            Config.Text52 = String.Empty
+            Config.SaveGroup18(Config.Flag53, Config.Text52)
+        End Try
+        Try
+            Config.Flag54 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751114)))
+        Catch
+            Config.Flag54 = False
+            Config.SaveFlag54(Config.Flag54)
+        End Try
+        Try
+            Config.Flag55 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751350)))
+            Config.Flag56 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751315)))
+            Config.Flag57 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751294)))
+        Catch
+            Config.Flag55 = False
+            Config.Flag56 = False
+            Config.Flag57 = False
+            Config.SaveGroup19(Config.Flag55, Config.Flag56, Config.Flag57)
+            If Config.Flag55 Then
+                Call New SubscriberSyncService().TestConnection()
+            End If
+        End Try
+        Try
+            Config.Flag58 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751257)))
+        Catch
+            Config.Flag58 = False
+            Config.SaveFlag58(Config.Flag58)
+            OrderSyncJob2.TestConnection()
+        End Try
+        Try
+            Config.Flag59 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751239)))
+            Config.Text53 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750953)))
+            Config.Flag60 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750940)))
+            Config.Text54 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750917)))
+        Catch
+            Config.Flag59 = False
+            Config.Text53 = String.Empty
+            Config.Flag60 = False
+            Config.Text54 = String.Empty
+            Config.SaveGroup20(Config.Text53, Config.Flag59, Config.Text54, Config.Flag60)
+        End Try
+        Try
+            ' Takes the code of the first PayCodeTable row. An empty table or any failure leaves
+            ' DefaultCode as Nothing, so users of DefaultCode have to allow for Nothing.
+            DefaultCode = CachedTables.PayCodeTable(0).Code
+        Catch
+            DefaultCode = Nothing
+        End Try
+        ' These steps run only after every setting has a value, because they use the loaded
+        ' server, database and company key.
+        PermissionGranter.Grant()
+        LogConnectionAvailable = eventLog.TestConnection()
+        ' ConnectionString is assigned here, before QueryRawValue runs on the next line.
+        ConnectionString = Config.BuildConnectionString(Config.ServerName, Config.DatabaseName)
+        CompanyCode = QueryRawValue(Config.CompanyKey)
+        Dim session As New SessionContext()
+        Dim sessionOptions As New SessionContext.SessionOptions()
+        CurrentUserName = session.GetCurrentUser().GetName()
+        VersionPrefix = GetVersionPrefix()
+        ' Both operands are Boolean, so And gives the same result as AndAlso here. An ERRORS entry
+        ' is written when both Flag34 and Flag2 are True.
+        If Config.Flag34 And Config.Flag2 Then
+            Dim errorLog As New ActivityLogger
+            Dim errorEntry As New ActivityLogger.LogEntry
+            errorEntry.EntryDate = Now
+            errorEntry.Level = MiriLor.LogLevel.ERRORS
+            errorEntry.ProcedureName = StringLookup.GetString(1624670448)
+            errorEntry.Message = StringLookup.GetString(1624670370)
+            errorLog.WriteEntry(errorEntry)
+        End If
+        ' One entry object is reused for every setting. Only Message changes between writes, and
+        ' EntryDate stays the time set once below.
+        If Config.DetailedLogging Then
+            Dim settingLog As New ActivityLogger
+            Dim settingEntry As New ActivityLogger.LogEntry
+            settingEntry.EntryDate = Now
+            settingEntry.Level = MiriLor.LogLevel.DEBUGGING
+            settingEntry.ProcedureName = StringLookup.GetString(1624670448)
+            ' The configuration date is written in the current culture's short date format.
+            settingEntry.Message = StringLookup.GetString(1624686439) & Config.ConfigurationDate.ToShortDateString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686400) & Config.ServerName
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686377) & Config.DatabaseName
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686358) & Config.InstanceName
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686578) & Config.CompanyKey
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686558) & Config.LoginName
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686532) & Config.EncryptedPassword
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686502) & Config.Text1
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686477) & Config.Text2
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686185) & Config.Text4
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686146) & Config.Number1.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686133) & Config.MaximumLogEntries.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686103) & Config.Flag1.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686326) & Config.Text5
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686291) & Config.Text6
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686271) & Config.Text7
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686234) & Config.Text8
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686208) & Config.Text9
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685933) & Config.Text10
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685899) & Config.Text11
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685873) & Config.Text12
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685854) & Config.Text13
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686074) & Config.Flag2.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686055) & Config.Text14
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624686017) & Config.Text15
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685996) & Config.Flag3.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685960) & Config.Text18
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685685) & Config.Text19
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685653) & Config.Flag5.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685622) & Config.Flag6.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685586) & Config.Text20.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685816) & Config.Text21.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685798) & Config.Text22.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685774) & Config.Text23.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685748) & Config.Flag7.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685713) & Config.Flag8.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685431) & Config.Flag9.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685397) & Config.Text24.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685364) & Config.Flag11.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685322) & Config.DetailedLogging.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685557) & Config.Flag13.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685526) & Config.Flag4.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685491) & Config.Flag14.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685458) & Config.Text25
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685170) & Config.Flag15.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685138) & Config.Text26.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685116) & Config.Flag16.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685081) & Config.Flag10.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685305) & Config.Text16.ToString()
+            settingLog.WriteEntry(settingEntry)
+            settingEntry.Message = StringLookup.GetString(1624685266) & Config.Text17.ToString()
+            settingLog.WriteEntry(settingEntry)
+            ' CompanyCode comes from QueryRawValue above, so this line runs after the database
+            ' query.
+            settingEntry.Message = StringLookup.GetString(1624685244) & CompanyCode.ToString()
+            settingLog.WriteEntry(settingEntry)
+        End If
+        ' With Flag41 set, CachedItems is loaded from the repository when the configuration file
+        ' exists and is cleared otherwise.
+        If Config.Flag41 Then
+            Dim loyaltyRepository As New LoyaltyRepository
+            If ConfigFileExists() Then
+                CachedItems = CType(loyaltyRepository.LoadDataSet(), CacheItem)
+            Else
+                CachedItems.Clear()
+            End If
+        End If
+        ' The refresh runs only when Flag42 is set, either from storage or from its False default.
+        If Config.Flag42 Then
+            Call New CustomerLookup().Refresh()
+        End If
+        ' The exit handler is registered only after all settings loaded without an exception
+        ' reaching this point.
+        ApplicationExit.Register()
+
+    End Sub
+
+End Module

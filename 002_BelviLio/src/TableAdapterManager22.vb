@@ -1,0 +1,2 @@
+Partial Class TableAdapterManager22
+End Class
