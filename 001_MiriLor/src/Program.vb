@@ -1,0 +1,5 @@
+Module Program
+    Sub Main()
+        OrderWatchService.RunService()
+    End Sub
+End Module

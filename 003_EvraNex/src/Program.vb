@@ -1,0 +1,5 @@
+Module Program
+    Sub Main()
+        MaintenanceService.RunService()
+    End Sub
+End Module
