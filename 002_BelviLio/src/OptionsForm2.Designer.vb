@@ -25,43 +25,43 @@ Partial Class OptionsForm2
         Me.components = New System.ComponentModel.Container()
         Me.TermsCombo = New System.Windows.Forms.ComboBox()
         Me.BranchSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.BranchDataSet = New Global.TaxCodeDataSet()
+        Me.BranchDataSet = New Global.BelviLio.TaxCodeDataSet()
         Me.TermsLabel = New System.Windows.Forms.Label()
         Me.RateCombo = New System.Windows.Forms.ComboBox()
         Me.ContactSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.ContactDataSet = New Global.CurrencyDataSet()
+        Me.ContactDataSet = New Global.BelviLio.CurrencyDataSet()
         Me.RateLabel = New System.Windows.Forms.Label()
         Me.ProviderCombo = New System.Windows.Forms.ComboBox()
         Me.TermSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.TermDataSet = New Global.SlsRepDataSet()
+        Me.TermDataSet = New Global.BelviLio.SlsRepDataSet()
         Me.ProviderLabel = New System.Windows.Forms.Label()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.BtnCancel = New System.Windows.Forms.Button()
         Me.SaveButton = New System.Windows.Forms.Button()
         Me.AccountCombo = New System.Windows.Forms.ComboBox()
         Me.ProviderSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.ProviderDataSet = New Global.PayCodeDataSet3()
+        Me.ProviderDataSet = New Global.BelviLio.PayCodeDataSet3()
         Me.OwnerCombo = New System.Windows.Forms.ComboBox()
         Me.CodeSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.CodeDataSet = New Global.DrwDataSet()
+        Me.CodeDataSet = New Global.BelviLio.DrwDataSet()
         Me.BranchCombo = New System.Windows.Forms.ComboBox()
         Me.LookupSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.LookupDataSet = New Global.StaDataSet()
+        Me.LookupDataSet = New Global.BelviLio.StaDataSet()
         Me.EnableCheck = New System.Windows.Forms.CheckBox()
         Me.AccountLabel = New System.Windows.Forms.Label()
         Me.OwnerLabel = New System.Windows.Forms.Label()
         Me.BranchLabel = New System.Windows.Forms.Label()
-        Me.RateUpdater = New Global.FilteredTableAdapter()
-        Me.CodeUpdater = New Global.CodeUpdater()
-        Me.ProviderUpdater = New Global.ProviderUpdater()
-        Me.TermUpdater = New Global.TableAdapter3()
-        Me.ContactUpdater = New Global.ContactUpdater()
-        Me.BranchUpdater = New Global.BranchUpdater()
+        Me.RateUpdater = New Global.BelviLio.FilteredTableAdapter()
+        Me.CodeUpdater = New Global.BelviLio.CodeUpdater()
+        Me.ProviderUpdater = New Global.BelviLio.ProviderUpdater()
+        Me.TermUpdater = New Global.BelviLio.TableAdapter3()
+        Me.ContactUpdater = New Global.BelviLio.ContactUpdater()
+        Me.BranchUpdater = New Global.BelviLio.BranchUpdater()
         Me.ChannelCombo = New System.Windows.Forms.ComboBox()
         Me.ChannelSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.ChannelDataSet = New Global.LocalizationDataSet()
+        Me.ChannelDataSet = New Global.BelviLio.LocalizationDataSet()
         Me.ChannelLabel = New System.Windows.Forms.Label()
-        Me.ChannelUpdater = New Global.ChannelUpdater()
+        Me.ChannelUpdater = New Global.BelviLio.ChannelUpdater()
         Me.OptionCombo = New System.Windows.Forms.ComboBox()
         Me.OptionLabel = New System.Windows.Forms.Label()
         Me.HelpProvider = New System.Windows.Forms.HelpProvider()
@@ -69,24 +69,24 @@ Partial Class OptionsForm2
         Me.SecondFlagCheck = New System.Windows.Forms.CheckBox()
         Me.PrimaryCombo = New System.Windows.Forms.ComboBox()
         Me.AccountSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.AccountDataSet = New Global.PayCodeDataSet4()
+        Me.AccountDataSet = New Global.BelviLio.PayCodeDataSet4()
         Me.PrimaryLabel = New System.Windows.Forms.Label()
-        Me.AccountUpdater = New Global.AccountUpdater()
+        Me.AccountUpdater = New Global.BelviLio.AccountUpdater()
         Me.LedgerCombo = New System.Windows.Forms.ComboBox()
         Me.ProductSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.ProductDataSet = New Global.PayCodeDataSet2()
+        Me.ProductDataSet = New Global.BelviLio.PayCodeDataSet2()
         Me.LedgerLabel = New System.Windows.Forms.Label()
-        Me.ProductUpdater = New Global.ProductUpdater()
+        Me.ProductUpdater = New Global.BelviLio.ProductUpdater()
         Me.ProductLabel = New System.Windows.Forms.Label()
         Me.TaxCombo = New System.Windows.Forms.ComboBox()
         Me.TaxSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.SupplierDataSet = New Global.OverrideCodeDataSet()
-        Me.SupplierUpdater = New Global.SupplierUpdater()
+        Me.SupplierDataSet = New Global.BelviLio.OverrideCodeDataSet()
+        Me.SupplierUpdater = New Global.BelviLio.SupplierUpdater()
         Me.SupplierCombo = New System.Windows.Forms.ComboBox()
         Me.UserSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.UserDataSet = New Global.GfcCodeDataSet()
+        Me.UserDataSet = New Global.BelviLio.GfcCodeDataSet()
         Me.SupplierLabel = New System.Windows.Forms.Label()
-        Me.UserUpdater = New Global.ReportTableAdapter()
+        Me.UserUpdater = New Global.BelviLio.ReportTableAdapter()
         CType(Me.BranchSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.BranchDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ContactSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -660,29 +660,29 @@ Partial Class OptionsForm2
     Friend WithEvents AccountLabel As System.Windows.Forms.Label
     Friend WithEvents OwnerLabel As System.Windows.Forms.Label
     Friend WithEvents BranchLabel As System.Windows.Forms.Label
-    Friend WithEvents LookupDataSet As Global.StaDataSet
+    Friend WithEvents LookupDataSet As Global.BelviLio.StaDataSet
     Friend WithEvents LookupSource As System.Windows.Forms.BindingSource
-    Friend WithEvents RateUpdater As Global.FilteredTableAdapter
-    Friend WithEvents CodeDataSet As Global.DrwDataSet
+    Friend WithEvents RateUpdater As Global.BelviLio.FilteredTableAdapter
+    Friend WithEvents CodeDataSet As Global.BelviLio.DrwDataSet
     Friend WithEvents CodeSource As System.Windows.Forms.BindingSource
-    Friend WithEvents CodeUpdater As Global.CodeUpdater
-    Friend WithEvents ProviderDataSet As Global.PayCodeDataSet3
+    Friend WithEvents CodeUpdater As Global.BelviLio.CodeUpdater
+    Friend WithEvents ProviderDataSet As Global.BelviLio.PayCodeDataSet3
     Friend WithEvents ProviderSource As System.Windows.Forms.BindingSource
-    Friend WithEvents ProviderUpdater As Global.ProviderUpdater
-    Friend WithEvents TermDataSet As Global.SlsRepDataSet
+    Friend WithEvents ProviderUpdater As Global.BelviLio.ProviderUpdater
+    Friend WithEvents TermDataSet As Global.BelviLio.SlsRepDataSet
     Friend WithEvents TermSource As System.Windows.Forms.BindingSource
-    Friend WithEvents TermUpdater As Global.TableAdapter3
-    Friend WithEvents ContactDataSet As Global.CurrencyDataSet
+    Friend WithEvents TermUpdater As Global.BelviLio.TableAdapter3
+    Friend WithEvents ContactDataSet As Global.BelviLio.CurrencyDataSet
     Friend WithEvents ContactSource As System.Windows.Forms.BindingSource
-    Friend WithEvents ContactUpdater As Global.ContactUpdater
-    Friend WithEvents BranchDataSet As Global.TaxCodeDataSet
+    Friend WithEvents ContactUpdater As Global.BelviLio.ContactUpdater
+    Friend WithEvents BranchDataSet As Global.BelviLio.TaxCodeDataSet
     Friend WithEvents BranchSource As System.Windows.Forms.BindingSource
-    Friend WithEvents BranchUpdater As Global.BranchUpdater
+    Friend WithEvents BranchUpdater As Global.BelviLio.BranchUpdater
     Friend WithEvents ChannelCombo As System.Windows.Forms.ComboBox
     Friend WithEvents ChannelLabel As System.Windows.Forms.Label
-    Friend WithEvents ChannelDataSet As Global.LocalizationDataSet
+    Friend WithEvents ChannelDataSet As Global.BelviLio.LocalizationDataSet
     Friend WithEvents ChannelSource As System.Windows.Forms.BindingSource
-    Friend WithEvents ChannelUpdater As Global.ChannelUpdater
+    Friend WithEvents ChannelUpdater As Global.BelviLio.ChannelUpdater
     Friend WithEvents OptionCombo As System.Windows.Forms.ComboBox
     Friend WithEvents OptionLabel As System.Windows.Forms.Label
     Friend WithEvents HelpProvider As System.Windows.Forms.HelpProvider
@@ -690,23 +690,23 @@ Partial Class OptionsForm2
     Friend WithEvents SecondFlagCheck As System.Windows.Forms.CheckBox
     Friend WithEvents PrimaryCombo As System.Windows.Forms.ComboBox
     Friend WithEvents PrimaryLabel As System.Windows.Forms.Label
-    Friend WithEvents AccountDataSet As Global.PayCodeDataSet4
+    Friend WithEvents AccountDataSet As Global.BelviLio.PayCodeDataSet4
     Friend WithEvents AccountSource As System.Windows.Forms.BindingSource
-    Friend WithEvents AccountUpdater As Global.AccountUpdater
+    Friend WithEvents AccountUpdater As Global.BelviLio.AccountUpdater
     Friend WithEvents LedgerCombo As System.Windows.Forms.ComboBox
     Friend WithEvents LedgerLabel As System.Windows.Forms.Label
-    Friend WithEvents ProductDataSet As Global.PayCodeDataSet2
+    Friend WithEvents ProductDataSet As Global.BelviLio.PayCodeDataSet2
     Friend WithEvents ProductSource As System.Windows.Forms.BindingSource
-    Friend WithEvents ProductUpdater As Global.ProductUpdater
+    Friend WithEvents ProductUpdater As Global.BelviLio.ProductUpdater
     Friend WithEvents ProductLabel As System.Windows.Forms.Label
     Friend WithEvents TaxCombo As System.Windows.Forms.ComboBox
     Friend WithEvents TaxSource As System.Windows.Forms.BindingSource
-    Friend WithEvents SupplierDataSet As Global.OverrideCodeDataSet
-    Friend WithEvents SupplierUpdater As Global.SupplierUpdater
+    Friend WithEvents SupplierDataSet As Global.BelviLio.OverrideCodeDataSet
+    Friend WithEvents SupplierUpdater As Global.BelviLio.SupplierUpdater
     Friend WithEvents SupplierCombo As System.Windows.Forms.ComboBox
     Friend WithEvents SupplierLabel As System.Windows.Forms.Label
-    Friend WithEvents UserDataSet As Global.GfcCodeDataSet
+    Friend WithEvents UserDataSet As Global.BelviLio.GfcCodeDataSet
     Friend WithEvents UserSource As System.Windows.Forms.BindingSource
-    Friend WithEvents UserUpdater As Global.ReportTableAdapter
+    Friend WithEvents UserUpdater As Global.BelviLio.ReportTableAdapter
 
 End Class

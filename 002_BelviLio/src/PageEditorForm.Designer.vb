@@ -27,11 +27,11 @@ Partial Class PageEditorForm
         Me.PagesGrid = New System.Windows.Forms.DataGridView()
         Me.PageNameColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.PageBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.PageDataSet = New Global.SetupDataSet()
+        Me.PageDataSet = New Global.BelviLio.SetupDataSet()
         Me.PageSelector = New System.Windows.Forms.ComboBox()
         Me.SelectorBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.SettingsDataSet = New Global.LocationDataSet()
-        Me.AppSettings = New Global.AppSettings()
+        Me.SettingsDataSet = New Global.BelviLio.LocationDataSet()
+        Me.AppSettings = New Global.BelviLio.AppSettings()
         Me.AddButton = New System.Windows.Forms.Button()
         Me.RemoveButton = New System.Windows.Forms.Button()
         Me.ErrorLabel = New System.Windows.Forms.Label()
@@ -188,12 +188,12 @@ Partial Class PageEditorForm
     End Sub
     Friend WithEvents PagesGrid As System.Windows.Forms.DataGridView
     Friend WithEvents PageBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents PageDataSet As Global.SetupDataSet
+    Friend WithEvents PageDataSet As Global.BelviLio.SetupDataSet
     Friend WithEvents PageNameColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents PageSelector As System.Windows.Forms.ComboBox
-    Friend WithEvents SettingsDataSet As Global.LocationDataSet
+    Friend WithEvents SettingsDataSet As Global.BelviLio.LocationDataSet
     Friend WithEvents SelectorBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents AppSettings As Global.AppSettings
+    Friend WithEvents AppSettings As Global.BelviLio.AppSettings
     Friend WithEvents AddButton As System.Windows.Forms.Button
     Friend WithEvents RemoveButton As System.Windows.Forms.Button
     Friend WithEvents ErrorLabel As System.Windows.Forms.Label

@@ -1,0 +1,2 @@
+' The delegate MainForm.UpdateTextBox posts to the UI thread with BeginInvoke.
+Public Delegate Sub VoidHandler()
