@@ -287,7 +287,13 @@ Public NotInheritable Class MainForm
 
         ' The service list is read once. A service installed after startup is never reported until
         ' the window is reopened.
-        myServiceController = ServiceController.GetServices
+        ' Mono does not implement the service list where services are not kept the Windows way; the
+        ' poller then runs as it does when neither service is installed.
+        Try
+            myServiceController = ServiceController.GetServices
+        Catch ex As NotImplementedException
+            myServiceController = New ServiceController() {}
+        End Try
 
         While Not _running
 
