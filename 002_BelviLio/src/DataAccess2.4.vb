@@ -125,7 +125,7 @@ Partial Friend Module DataAccess2
     ''' Reads one numeric column for a store. It returns 987654321 on any failure, and also when
     ''' CDec cannot convert a NULL value.
     ''' </summary>
-    Public Function GetFieldValue(ByVal strStoreNumber As String, ByVal strFieldName As String) As Decimal
+    Public Function GetFieldAmount(ByVal strStoreNumber As String, ByVal strFieldName As String) As Decimal
         Dim Logs As Logger.LogEntry
         Dim cmd As SqlCommand
         Dim cn As New SqlConnection(BuildConnectionString())

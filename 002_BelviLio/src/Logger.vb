@@ -2,7 +2,7 @@ Imports System.Data.Sql
 Imports System.Data.SqlClient
 Imports System.IO
 
-Public NotInheritable Class Logger
+Partial Public NotInheritable Class Logger
 
     Public Sub New()
 
@@ -305,11 +305,11 @@ Public NotInheritable Class Logger
     ''' <summary>
     ''' Until set, the level holds the enum's zero value and the date holds DateTime.MinValue.
     ''' </summary>
-    Public NotInheritable Class LogEntry
-        Private level As LogLevel
-        Private entryDate As DateTime
-        Private source As String
-        Private message As String
+    Partial Public NotInheritable Class LogEntry
+        Public level As LogLevel
+        Public entryDate As DateTime
+        Public source As String
+        Public message As String
         Public Function GetLevel() As LogLevel
             Return level
         End Function

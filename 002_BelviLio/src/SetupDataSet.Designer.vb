@@ -849,6 +849,7 @@ Partial Public NotInheritable Class SetupDataSet
             Me.TableName = StringTable.GetString(-1302962458)
             Me.BeginInit
             Me.InitializeColumns
+            Me.InitVars
             Me.EndInit
         End Sub
         
