@@ -30,7 +30,10 @@ Public Class AppConfig
         {"customertemplateid", "Cust_Template_Num"}, {"usecustomertemplate", "Cust_Template_Enabled"},
         {"abbreviatestates", "StateAbbrEnable"}, {"confirmorders", "Order_Confirm"}, {"confirmordersenabled", "Order_Confirm"},
         {"ibatchsize", "batch_update_size"}, {"customertype", "CPCustType"}, {"matchcustomerbyphone", "CustPhoneEnable"},
-        {"lookupcustomerbyphone", "CustPhoneEnable"}, {"usesalesrep", "SLS_REPEnabled"}}
+        {"lookupcustomerbyphone", "CustPhoneEnable"}, {"usesalesrep", "SLS_REPEnabled"},
+        {"payment", "cppayment"}, {"invoicelocation", "cpinvloc"}, {"priceoverridecode", "prc_ovrd_code"},
+        {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
+        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}}
 
     Private ReadOnly values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
     Private settingsPath As String
@@ -137,7 +140,7 @@ Public Class AppConfig
     Private Function SettingsRow(ByVal create As Boolean) As SetupDataSet.SetupRow
         Dim table As SetupDataSet.SetupDataTable = DataAccess2.ApiData.Setup
         If rowIndex < table.Rows.Count Then
-            Return table(rowIndex)
+            Return CType(table.Rows(rowIndex), SetupDataSet.SetupRow)
         End If
         If Not create Then
             Return Nothing
@@ -188,6 +191,14 @@ Public Class AppConfig
             flag = (Val(value.ToString()) <> 0)
         End If
         Return flag
+    End Function
+
+    Private Function ReadDate(ByVal key As String) As Date
+        Dim value As Object = ReadSetting(key)
+        If value Is Nothing Then
+            Return Date.MinValue
+        End If
+        Return CDate(value)
     End Function
 
     Private Function ReadNumber(ByVal key As String) As Integer
@@ -257,140 +268,65 @@ Public Class AppConfig
         WriteSettingsFile()
     End Sub
 
-    Public Property AbbreviateStates() As Boolean
-        Get
-            Return ReadFlag("abbreviatestates")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("abbreviatestates", value)
-        End Set
-    End Property
+    Public Function AbbreviateStates() As Boolean
+        Return ReadFlag("abbreviatestates")
+    End Function
 
-    Public Property AccountCode() As String
-        Get
-            Return ReadText("accountcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("accountcode", value)
-        End Set
-    End Property
+    Public Function AccountCode() As String
+        Return ReadText("accountcode")
+    End Function
 
-    Public Property AccountId() As String
-        Get
-            Return ReadText("accountid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("accountid", value)
-        End Set
-    End Property
+    Public Function AccountId() As String
+        Return ReadText("accountid")
+    End Function
 
-    Public Property AllowMultiplePages() As Boolean
-        Get
-            Return ReadFlag("allowmultiplepages")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("allowmultiplepages", value)
-        End Set
-    End Property
+    Public Function AllowMultiplePages() As Boolean
+        Return ReadFlag("allowmultiplepages")
+    End Function
 
-    Public Property AlternateDatabaseName() As String
-        Get
-            Return ReadText("alternatedatabasename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("alternatedatabasename", value)
-        End Set
-    End Property
+    Public Function AlternateDatabaseName() As String
+        Return ReadText("alternatedatabasename")
+    End Function
 
-    Public Property ApiHost() As String
-        Get
-            Return ReadText("apihost")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apihost", value)
-        End Set
-    End Property
+    Public Function ApiHost() As String
+        Return ReadText("apihost")
+    End Function
 
-    Public Property ApiKey() As String
-        Get
-            Return ReadText("apikey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apikey", value)
-        End Set
-    End Property
+    Public Function ApiKey() As String
+        Return ReadText("apikey")
+    End Function
 
-    Public Property ApiSecret() As String
-        Get
-            Return ReadText("apisecret")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apisecret", value)
-        End Set
-    End Property
+    Public Function ApiSecret() As String
+        Return ReadText("apisecret")
+    End Function
 
-    Public Property ApiSite() As String
-        Get
-            Return ReadText("apisite")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apisite", value)
-        End Set
-    End Property
+    Public Function ApiSite() As String
+        Return ReadText("apisite")
+    End Function
 
-    Public Property ApiToken() As String
-        Get
-            Return ReadText("apitoken")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apitoken", value)
-        End Set
-    End Property
+    Public Function ApiToken() As String
+        Return ReadText("apitoken")
+    End Function
 
-    Public Property ApplicationName() As String
-        Get
-            Return ReadText("applicationname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("applicationname", value)
-        End Set
-    End Property
+    Public Function ApplicationName() As String
+        Return ReadText("applicationname")
+    End Function
 
-    Public Property AssignLoyaltyProgram() As Boolean
-        Get
-            Return ReadFlag("assignloyaltyprogram")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("assignloyaltyprogram", value)
-        End Set
-    End Property
+    Public Function AssignLoyaltyProgram() As Boolean
+        Return ReadFlag("assignloyaltyprogram")
+    End Function
 
-    Public Property AutoCreateItems() As Boolean
-        Get
-            Return ReadFlag("autocreateitems")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("autocreateitems", value)
-        End Set
-    End Property
+    Public Function AutoCreateItems() As Boolean
+        Return ReadFlag("autocreateitems")
+    End Function
 
-    Public Property AutoNumberCustomers() As Boolean
-        Get
-            Return ReadFlag("autonumbercustomers")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("autonumbercustomers", value)
-        End Set
-    End Property
+    Public Function AutoNumberCustomers() As Boolean
+        Return ReadFlag("autonumbercustomers")
+    End Function
 
-    Public Property bAddMods() As Boolean
-        Get
-            Return ReadFlag("baddmods")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("baddmods", value)
-        End Set
-    End Property
+    Public Function bAddMods() As Boolean
+        Return ReadFlag("baddmods")
+    End Function
 
     Public Property BarcodeType() As String
         Get
@@ -401,122 +337,57 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property bCouponInc() As Boolean
-        Get
-            Return ReadFlag("bcouponinc")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("bcouponinc", value)
-        End Set
-    End Property
+    Public Function bCouponInc() As Boolean
+        Return ReadFlag("bcouponinc")
+    End Function
 
-    Public Property BinLocation() As String
-        Get
-            Return ReadText("binlocation")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("binlocation", value)
-        End Set
-    End Property
+    Public Function BinLocation() As String
+        Return ReadText("binlocation")
+    End Function
 
-    Public Property BinLocationCode() As String
-        Get
-            Return ReadText("binlocationcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("binlocationcode", value)
-        End Set
-    End Property
+    Public Function BinLocationCode() As String
+        Return ReadText("binlocationcode")
+    End Function
 
-    Public Property bListIncludeAd() As Boolean
-        Get
-            Return ReadFlag("blistincludead")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("blistincludead", value)
-        End Set
-    End Property
+    Public Function bListIncludeAd() As Boolean
+        Return ReadFlag("blistincludead")
+    End Function
 
-    Public Property bModifierInc() As Boolean
-        Get
-            Return ReadFlag("bmodifierinc")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("bmodifierinc", value)
-        End Set
-    End Property
+    Public Function bModifierInc() As Boolean
+        Return ReadFlag("bmodifierinc")
+    End Function
 
-    Public Property BOMFunctionality() As Boolean
-        Get
-            Return ReadFlag("bomfunctionality")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("bomfunctionality", value)
-        End Set
-    End Property
+    Public Function BOMFunctionality() As Boolean
+        Return ReadFlag("bomfunctionality")
+    End Function
 
-    Public Property BOMKey() As String
-        Get
-            Return ReadText("bomkey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bomkey", value)
-        End Set
-    End Property
+    Public Function BOMKey() As String
+        Return ReadText("bomkey")
+    End Function
 
-    Public Property BranchCode() As String
-        Get
-            Return ReadText("branchcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("branchcode", value)
-        End Set
-    End Property
+    Public Function BranchCode() As String
+        Return ReadText("branchcode")
+    End Function
 
-    Public Property bUseFastAccessTable() As Boolean
-        Get
-            Return ReadFlag("busefastaccesstable")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("busefastaccesstable", value)
-        End Set
-    End Property
+    Public Function bUseFastAccessTable() As Boolean
+        Return ReadFlag("busefastaccesstable")
+    End Function
 
-    Public Property bUseLiveQuantity() As Boolean
-        Get
-            Return ReadFlag("buselivequantity")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("buselivequantity", value)
-        End Set
-    End Property
+    Public Function bUseLiveQuantity() As Boolean
+        Return ReadFlag("buselivequantity")
+    End Function
 
-    Public Property bUseRowCountQuantity() As Boolean
-        Get
-            Return ReadFlag("buserowcountquantity")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("buserowcountquantity", value)
-        End Set
-    End Property
+    Public Function bUseRowCountQuantity() As Boolean
+        Return ReadFlag("buserowcountquantity")
+    End Function
 
-    Public Property bUseStoreFilter() As Boolean
-        Get
-            Return ReadFlag("busestorefilter")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("busestorefilter", value)
-        End Set
-    End Property
+    Public Function bUseStoreFilter() As Boolean
+        Return ReadFlag("busestorefilter")
+    End Function
 
-    Public Property BusinessType() As String
-        Get
-            Return ReadText("businesstype")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("businesstype", value)
-        End Set
-    End Property
+    Public Function BusinessType() As String
+        Return ReadText("businesstype")
+    End Function
 
     Public Function bwl() As String
         Return ReadText("bwl")
@@ -532,221 +403,101 @@ Public Class AppConfig
         WriteSetting("bwm", value)
     End Sub
 
-    Public Property bwn() As String
-        Get
-            Return ReadText("bwn")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bwn", value)
-        End Set
-    End Property
+    Public Function bwn() As String
+        Return ReadText("bwn")
+    End Function
 
-    Public Property bwo() As String
-        Get
-            Return ReadText("bwo")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bwo", value)
-        End Set
-    End Property
+    Public Function bwo() As String
+        Return ReadText("bwo")
+    End Function
 
-    Public Property bwp() As String
-        Get
-            Return ReadText("bwp")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bwp", value)
-        End Set
-    End Property
+    Public Function bwp() As String
+        Return ReadText("bwp")
+    End Function
 
-    Public Property bwv() As String
-        Get
-            Return ReadText("bwv")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bwv", value)
-        End Set
-    End Property
+    Public Function bwv() As String
+        Return ReadText("bwv")
+    End Function
 
-    Public Property bww() As String
-        Get
-            Return ReadText("bww")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bww", value)
-        End Set
-    End Property
+    Public Function bww() As String
+        Return ReadText("bww")
+    End Function
 
-    Public Property bwx() As String
-        Get
-            Return ReadText("bwx")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bwx", value)
-        End Set
-    End Property
+    Public Function bwx() As String
+        Return ReadText("bwx")
+    End Function
 
-    Public Property bxo() As String
-        Get
-            Return ReadText("bxo")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("bxo", value)
-        End Set
-    End Property
+    Public Function bxo() As String
+        Return ReadText("bxo")
+    End Function
 
-    Public Property byj() As String
-        Get
-            Return ReadText("byj")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("byj", value)
-        End Set
-    End Property
+    Public Function byj() As String
+        Return ReadText("byj")
+    End Function
 
-    Public Property byk() As String
-        Get
-            Return ReadText("byk")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("byk", value)
-        End Set
-    End Property
+    Public Function byk() As String
+        Return ReadText("byk")
+    End Function
 
-    Public Property byt() As Boolean
-        Get
-            Return ReadFlag("byt")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("byt", value)
-        End Set
-    End Property
+    Public Function byt() As Boolean
+        Return ReadFlag("byt")
+    End Function
 
-    Public Property callSuccess() As String
-        Get
-            Return ReadText("callsuccess")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("callsuccess", value)
-        End Set
-    End Property
+    Public Function callSuccess() As String
+        Return ReadText("callsuccess")
+    End Function
 
-    Public Property ChannelCode() As String
-        Get
-            Return ReadText("channelcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("channelcode", value)
-        End Set
-    End Property
+    Public Function ChannelCode() As String
+        Return ReadText("channelcode")
+    End Function
 
-    Public Property CheckDuplicateTickets() As Boolean
-        Get
-            Return ReadFlag("checkduplicatetickets")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("checkduplicatetickets", value)
-        End Set
-    End Property
+    Public Function CheckDuplicateTickets() As Boolean
+        Return ReadFlag("checkduplicatetickets")
+    End Function
 
-    Public Property CheckInventory() As Boolean
-        Get
-            Return ReadFlag("checkinventory")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("checkinventory", value)
-        End Set
-    End Property
+    Public Function CheckInventory() As Boolean
+        Return ReadFlag("checkinventory")
+    End Function
 
-    Public Property ClientTableSuffix() As String
-        Get
-            Return ReadText("clienttablesuffix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("clienttablesuffix", value)
-        End Set
-    End Property
+    Public Function ClientTableSuffix() As String
+        Return ReadText("clienttablesuffix")
+    End Function
 
-    Public Property CompanyCode() As String
-        Get
-            Return ReadText("companycode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("companycode", value)
-        End Set
-    End Property
+    Public Function CompanyCode() As String
+        Return ReadText("companycode")
+    End Function
 
-    Public Property CompanyId() As String
-        Get
-            Return ReadText("companyid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("companyid", value)
-        End Set
-    End Property
+    Public Function CompanyId() As String
+        Return ReadText("companyid")
+    End Function
 
-    Public Property CompleteCode() As String
-        Get
-            Return ReadText("completecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("completecode", value)
-        End Set
-    End Property
+    Public Function CompleteCode() As String
+        Return ReadText("completecode")
+    End Function
 
-    Public Property ConfirmOrders() As Boolean
-        Get
-            Return ReadFlag("confirmorders")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("confirmorders", value)
-        End Set
-    End Property
+    Public Function ConfirmOrders() As Boolean
+        Return ReadFlag("confirmorders")
+    End Function
 
-    Public Property ConfirmOrdersEnabled() As Boolean
-        Get
-            Return ReadFlag("confirmordersenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("confirmordersenabled", value)
-        End Set
-    End Property
+    Public Function ConfirmOrdersEnabled() As Boolean
+        Return ReadFlag("confirmordersenabled")
+    End Function
 
-    Public Property CP_ENABLE_INVENTORY_SEEDING() As Boolean
-        Get
-            Return ReadFlag("cp_enable_inventory_seeding")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("cp_enable_inventory_seeding", value)
-        End Set
-    End Property
+    Public Function CP_ENABLE_INVENTORY_SEEDING() As Boolean
+        Return ReadFlag("cp_enable_inventory_seeding")
+    End Function
 
-    Public Property cpaddtlreg() As String
-        Get
-            Return ReadText("cpaddtlreg")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("cpaddtlreg", value)
-        End Set
-    End Property
+    Public Function cpaddtlreg() As String
+        Return ReadText("cpaddtlreg")
+    End Function
 
-    Public Property cpaddtlsale() As String
-        Get
-            Return ReadText("cpaddtlsale")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("cpaddtlsale", value)
-        End Set
-    End Property
+    Public Function cpaddtlsale() As String
+        Return ReadText("cpaddtlsale")
+    End Function
 
-    Public Property CpDatabase() As String
-        Get
-            Return ReadText("cpdatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("cpdatabase", value)
-        End Set
-    End Property
+    Public Function CpDatabase() As String
+        Return ReadText("cpdatabase")
+    End Function
 
     Public Property cpplanpromo() As Boolean
         Get
@@ -757,23 +508,13 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property cpseq() As String
-        Get
-            Return ReadText("cpseq")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("cpseq", value)
-        End Set
-    End Property
+    Public Function cpseq() As String
+        Return ReadText("cpseq")
+    End Function
 
-    Public Property createAccount() As Boolean
-        Get
-            Return ReadFlag("createaccount")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("createaccount", value)
-        End Set
-    End Property
+    Public Function createAccount() As Boolean
+        Return ReadFlag("createaccount")
+    End Function
 
     Public Property CreditNoteType() As String
         Get
@@ -793,203 +534,93 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property CurrencyCode() As String
-        Get
-            Return ReadText("currencycode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("currencycode", value)
-        End Set
-    End Property
+    Public Function CurrencyCode() As String
+        Return ReadText("currencycode")
+    End Function
 
-    Public Property CustomerCategory() As String
-        Get
-            Return ReadText("customercategory")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("customercategory", value)
-        End Set
-    End Property
+    Public Function CustomerCategory() As String
+        Return ReadText("customercategory")
+    End Function
 
-    Public Property CustomerImportEnabled() As Boolean
-        Get
-            Return ReadFlag("customerimportenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("customerimportenabled", value)
-        End Set
-    End Property
+    Public Function CustomerImportEnabled() As Boolean
+        Return ReadFlag("customerimportenabled")
+    End Function
 
-    Public Property CustomersEnabled() As Boolean
-        Get
-            Return ReadFlag("customersenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("customersenabled", value)
-        End Set
-    End Property
+    Public Function CustomersEnabled() As Boolean
+        Return ReadFlag("customersenabled")
+    End Function
 
-    Public Property customerSyncEnabled() As Boolean
-        Get
-            Return ReadFlag("customersyncenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("customersyncenabled", value)
-        End Set
-    End Property
+    Public Function customerSyncEnabled() As Boolean
+        Return ReadFlag("customersyncenabled")
+    End Function
 
-    Public Property CustomerTableSuffix() As String
-        Get
-            Return ReadText("customertablesuffix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("customertablesuffix", value)
-        End Set
-    End Property
+    Public Function CustomerTableSuffix() As String
+        Return ReadText("customertablesuffix")
+    End Function
 
-    Public Property CustomerTemplateId() As String
-        Get
-            Return ReadText("customertemplateid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("customertemplateid", value)
-        End Set
-    End Property
+    Public Function CustomerTemplateId() As String
+        Return ReadText("customertemplateid")
+    End Function
 
-    Public Property DatabaseName() As String
-        Get
-            Return ReadText("databasename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("databasename", value)
-        End Set
-    End Property
+    Public Function DatabaseName() As String
+        Return ReadText("databasename")
+    End Function
 
-    Public Property DatabasePrefix() As String
-        Get
-            Return ReadText("databaseprefix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("databaseprefix", value)
-        End Set
-    End Property
+    Public Function DatabasePrefix() As String
+        Return ReadText("databaseprefix")
+    End Function
 
-    Public Property DateMode() As String
-        Get
-            Return ReadText("datemode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("datemode", value)
-        End Set
-    End Property
+    Public Function DateMode() As String
+        Return ReadText("datemode")
+    End Function
 
-    Public Property DefaultLocation() As String
-        Get
-            Return ReadText("defaultlocation")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("defaultlocation", value)
-        End Set
-    End Property
+    Public Function DefaultLocation() As String
+        Return ReadText("defaultlocation")
+    End Function
 
-    Public Property DefaultPaymentCode() As String
-        Get
-            Return ReadText("defaultpaymentcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("defaultpaymentcode", value)
-        End Set
-    End Property
+    Public Function DefaultPaymentCode() As String
+        Return ReadText("defaultpaymentcode")
+    End Function
 
-    Public Property DefaultStoreId() As String
-        Get
-            Return ReadText("defaultstoreid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("defaultstoreid", value)
-        End Set
-    End Property
+    Public Function DefaultStoreId() As String
+        Return ReadText("defaultstoreid")
+    End Function
 
-    Public Property DefaultStoreLocation() As String
-        Get
-            Return ReadText("defaultstorelocation")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("defaultstorelocation", value)
-        End Set
-    End Property
+    Public Function DefaultStoreLocation() As String
+        Return ReadText("defaultstorelocation")
+    End Function
 
-    Public Property DrawerId() As String
-        Get
-            Return ReadText("drawerid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("drawerid", value)
-        End Set
-    End Property
+    Public Function DrawerId() As String
+        Return ReadText("drawerid")
+    End Function
 
-    Public Property DualDocumentMode() As Boolean
-        Get
-            Return ReadFlag("dualdocumentmode")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("dualdocumentmode", value)
-        End Set
-    End Property
+    Public Function DualDocumentMode() As Boolean
+        Return ReadFlag("dualdocumentmode")
+    End Function
 
-    Public Property EmailEnabled() As Boolean
-        Get
-            Return ReadFlag("emailenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("emailenabled", value)
-        End Set
-    End Property
+    Public Function EmailEnabled() As Boolean
+        Return ReadFlag("emailenabled")
+    End Function
 
-    Public Property EmailFrom() As String
-        Get
-            Return ReadText("emailfrom")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("emailfrom", value)
-        End Set
-    End Property
+    Public Function EmailFrom() As String
+        Return ReadText("emailfrom")
+    End Function
 
-    Public Property EmailOnFailure() As Boolean
-        Get
-            Return ReadFlag("emailonfailure")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("emailonfailure", value)
-        End Set
-    End Property
+    Public Function EmailOnFailure() As Boolean
+        Return ReadFlag("emailonfailure")
+    End Function
 
-    Public Property EmailOnSuccess() As Boolean
-        Get
-            Return ReadFlag("emailonsuccess")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("emailonsuccess", value)
-        End Set
-    End Property
+    Public Function EmailOnSuccess() As Boolean
+        Return ReadFlag("emailonsuccess")
+    End Function
 
-    Public Property EmailTo() As String
-        Get
-            Return ReadText("emailto")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("emailto", value)
-        End Set
-    End Property
+    Public Function EmailTo() As String
+        Return ReadText("emailto")
+    End Function
 
-    Public Property EmployeeTips() As String
-        Get
-            Return ReadText("employeetips")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("employeetips", value)
-        End Set
-    End Property
+    Public Function EmployeeTips() As String
+        Return ReadText("employeetips")
+    End Function
 
     Public Property Enabled() As Boolean
         Get
@@ -1000,572 +631,257 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property Environment() As String
-        Get
-            Return ReadText("environment")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("environment", value)
-        End Set
-    End Property
+    Public Function Environment() As String
+        Return ReadText("environment")
+    End Function
 
-    Public Property erpCategory() As String
-        Get
-            Return ReadText("erpcategory")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("erpcategory", value)
-        End Set
-    End Property
+    Public Function erpCategory() As String
+        Return ReadText("erpcategory")
+    End Function
 
-    Public Property ERPDBName() As String
-        Get
-            Return ReadText("erpdbname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("erpdbname", value)
-        End Set
-    End Property
+    Public Function ERPDBName() As String
+        Return ReadText("erpdbname")
+    End Function
 
-    Public Property erpEnabled() As Boolean
-        Get
-            Return ReadFlag("erpenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("erpenabled", value)
-        End Set
-    End Property
+    Public Function erpEnabled() As Boolean
+        Return ReadFlag("erpenabled")
+    End Function
 
-    Public Property erpTable() As String
-        Get
-            Return ReadText("erptable")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("erptable", value)
-        End Set
-    End Property
+    Public Function erpTable() As String
+        Return ReadText("erptable")
+    End Function
 
-    Public Property ExportProducts() As Boolean
-        Get
-            Return ReadFlag("exportproducts")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("exportproducts", value)
-        End Set
-    End Property
+    Public Function ExportProducts() As Boolean
+        Return ReadFlag("exportproducts")
+    End Function
 
-    Public Property FallbackLocation() As String
-        Get
-            Return ReadText("fallbacklocation")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("fallbacklocation", value)
-        End Set
-    End Property
+    Public Function FallbackLocation() As String
+        Return ReadText("fallbacklocation")
+    End Function
 
-    Public Property FeeChargeNumber() As String
-        Get
-            Return ReadText("feechargenumber")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("feechargenumber", value)
-        End Set
-    End Property
+    Public Function FeeChargeNumber() As String
+        Return ReadText("feechargenumber")
+    End Function
 
-    Public Property FlagEnabled() As Boolean
-        Get
-            Return ReadFlag("flagenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("flagenabled", value)
-        End Set
-    End Property
+    Public Function FlagEnabled() As Boolean
+        Return ReadFlag("flagenabled")
+    End Function
 
-    Public Property ForceImport() As Boolean
-        Get
-            Return ReadFlag("forceimport")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("forceimport", value)
-        End Set
-    End Property
+    Public Function ForceImport() As Boolean
+        Return ReadFlag("forceimport")
+    End Function
 
-    Public Property GenerateCustomerIds() As Boolean
-        Get
-            Return ReadFlag("generatecustomerids")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("generatecustomerids", value)
-        End Set
-    End Property
+    Public Function GenerateCustomerIds() As Boolean
+        Return ReadFlag("generatecustomerids")
+    End Function
 
-    Public Property GetApCode() As String
-        Get
-            Return ReadText("apcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("apcode", value)
-        End Set
-    End Property
+    Public Function GetApCode() As String
+        Return ReadText("apcode")
+    End Function
 
-    Public Property GetApprovalKey() As String
-        Get
-            Return ReadText("approvalkey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("approvalkey", value)
-        End Set
-    End Property
+    Public Function GetApprovalKey() As String
+        Return ReadText("approvalkey")
+    End Function
 
-    Public Property GetAutoSave() As Boolean
-        Get
-            Return ReadFlag("autosave")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("autosave", value)
-        End Set
-    End Property
+    Public Function GetAutoSave() As Boolean
+        Return ReadFlag("autosave")
+    End Function
 
-    Public Property GetBranchId() As String
-        Get
-            Return ReadText("branchid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("branchid", value)
-        End Set
-    End Property
+    Public Function GetBranchId() As String
+        Return ReadText("branchid")
+    End Function
 
-    Public Property GetClientId() As String
-        Get
-            Return ReadText("clientid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("clientid", value)
-        End Set
-    End Property
+    Public Function GetClientId() As String
+        Return ReadText("clientid")
+    End Function
 
-    Public Property GetCompanyId() As String
-        Get
-            Return ReadText("companyid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("companyid", value)
-        End Set
-    End Property
+    Public Function GetCompanyId() As String
+        Return ReadText("companyid")
+    End Function
 
-    Public Property getcpi() As String
-        Get
-            Return ReadText("cpi")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("cpi", value)
-        End Set
-    End Property
+    Public Function getcpi() As String
+        Return ReadText("cpi")
+    End Function
 
-    Public Property GetCustomerKey() As String
-        Get
-            Return ReadText("customerkey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("customerkey", value)
-        End Set
-    End Property
+    Public Function GetCustomerKey() As String
+        Return ReadText("customerkey")
+    End Function
 
-    Public Property GetCustomerType() As String
-        Get
-            Return ReadText("customertype")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("customertype", value)
-        End Set
-    End Property
+    Public Function GetCustomerType() As String
+        Return ReadText("customertype")
+    End Function
 
-    Public Property GetDatabaseName() As String
-        Get
-            Return ReadText("databasename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("databasename", value)
-        End Set
-    End Property
+    Public Function GetDatabaseName() As String
+        Return ReadText("databasename")
+    End Function
 
-    Public Property GetDefaultLocation() As String
-        Get
-            Return ReadText("defaultlocation")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("defaultlocation", value)
-        End Set
-    End Property
+    Public Function GetDefaultLocation() As String
+        Return ReadText("defaultlocation")
+    End Function
 
-    Public Property getEnterpriseId() As String
-        Get
-            Return ReadText("enterpriseid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("enterpriseid", value)
-        End Set
-    End Property
+    Public Function getEnterpriseId() As String
+        Return ReadText("enterpriseid")
+    End Function
 
-    Public Property getinstnm() As String
-        Get
-            Return ReadText("instnm")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("instnm", value)
-        End Set
-    End Property
+    Public Function getinstnm() As String
+        Return ReadText("instnm")
+    End Function
 
-    Public Property getinstuser() As String
-        Get
-            Return ReadText("instuser")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("instuser", value)
-        End Set
-    End Property
+    Public Function getinstuser() As String
+        Return ReadText("instuser")
+    End Function
 
-    Public Property GetJournalEntryPostfix() As String
-        Get
-            Return ReadText("journalentrypostfix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("journalentrypostfix", value)
-        End Set
-    End Property
+    Public Function GetJournalEntryPostfix() As String
+        Return ReadText("journalentrypostfix")
+    End Function
 
-    Public Property GetJournalPostfix() As String
-        Get
-            Return ReadText("journalpostfix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("journalpostfix", value)
-        End Set
-    End Property
+    Public Function GetJournalPostfix() As String
+        Return ReadText("journalpostfix")
+    End Function
 
-    Public Property GetKeyCode() As String
-        Get
-            Return ReadText("keycode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("keycode", value)
-        End Set
-    End Property
+    Public Function GetKeyCode() As String
+        Return ReadText("keycode")
+    End Function
 
-    Public Property GetKeyName() As String
-        Get
-            Return ReadText("keyname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("keyname", value)
-        End Set
-    End Property
+    Public Function GetKeyName() As String
+        Return ReadText("keyname")
+    End Function
 
-    Public Property GetLogLevel() As Integer
-        Get
-            Return ReadNumber("loglevel")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("loglevel", value)
-        End Set
-    End Property
+    Public Function GetLogLevel() As Integer
+        Return ReadNumber("loglevel")
+    End Function
 
-    Public Property GetLogTableName() As String
-        Get
-            Return ReadText("logtablename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("logtablename", value)
-        End Set
-    End Property
+    Public Function GetLogTableName() As String
+        Return ReadText("logtablename")
+    End Function
 
-    Public Property GetMailRecipient() As String
-        Get
-            Return ReadText("mailrecipient")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("mailrecipient", value)
-        End Set
-    End Property
+    Public Function GetMailRecipient() As String
+        Return ReadText("mailrecipient")
+    End Function
 
-    Public Property GetMailSender() As String
-        Get
-            Return ReadText("mailsender")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("mailsender", value)
-        End Set
-    End Property
+    Public Function GetMailSender() As String
+        Return ReadText("mailsender")
+    End Function
 
-    Public Property getMerchantId() As String
-        Get
-            Return ReadText("merchantid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("merchantid", value)
-        End Set
-    End Property
+    Public Function getMerchantId() As String
+        Return ReadText("merchantid")
+    End Function
 
-    Public Property GetMiscFeeChargeCode() As String
-        Get
-            Return ReadText("miscfeechargecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("miscfeechargecode", value)
-        End Set
-    End Property
+    Public Function GetMiscFeeChargeCode() As String
+        Return ReadText("miscfeechargecode")
+    End Function
 
-    Public Property GetOperatorName() As String
-        Get
-            Return ReadText("operatorname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("operatorname", value)
-        End Set
-    End Property
+    Public Function GetOperatorName() As String
+        Return ReadText("operatorname")
+    End Function
 
-    Public Property GetPayCode() As String
-        Get
-            Return ReadText("paycode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("paycode", value)
-        End Set
-    End Property
+    Public Function GetPayCode() As String
+        Return ReadText("paycode")
+    End Function
 
-    Public Property GetPlatform() As String
-        Get
-            Return ReadText("platform")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("platform", value)
-        End Set
-    End Property
+    Public Function GetPlatform() As String
+        Return ReadText("platform")
+    End Function
 
-    Public Property GetPriceList() As String
-        Get
-            Return ReadText("pricelist")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("pricelist", value)
-        End Set
-    End Property
+    Public Function GetPriceList() As String
+        Return ReadText("pricelist")
+    End Function
 
-    Public Property GetProgramName() As String
-        Get
-            Return ReadText("programname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("programname", value)
-        End Set
-    End Property
+    Public Function GetProgramName() As String
+        Return ReadText("programname")
+    End Function
 
-    Public Property GetSequenceTable() As String
-        Get
-            Return ReadText("sequencetable")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sequencetable", value)
-        End Set
-    End Property
+    Public Function GetSequenceTable() As String
+        Return ReadText("sequencetable")
+    End Function
 
-    Public Property getserial() As String
-        Get
-            Return ReadText("serial")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("serial", value)
-        End Set
-    End Property
+    Public Function getserial() As String
+        Return ReadText("serial")
+    End Function
 
-    Public Property GetServerName() As String
-        Get
-            Return ReadText("servername")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("servername", value)
-        End Set
-    End Property
+    Public Function GetServerName() As String
+        Return ReadText("servername")
+    End Function
 
-    Public Property GetShippingChargeCode() As String
-        Get
-            Return ReadText("shippingchargecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("shippingchargecode", value)
-        End Set
-    End Property
+    Public Function GetShippingChargeCode() As String
+        Return ReadText("shippingchargecode")
+    End Function
 
-    Public Property GetSourceDatabase() As String
-        Get
-            Return ReadText("sourcedatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourcedatabase", value)
-        End Set
-    End Property
+    Public Function GetSourceDatabase() As String
+        Return ReadText("sourcedatabase")
+    End Function
 
-    Public Property GetStoreId() As String
-        Get
-            Return ReadText("storeid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storeid", value)
-        End Set
-    End Property
+    Public Function GetStoreId() As String
+        Return ReadText("storeid")
+    End Function
 
-    Public Property GetStoreLogin() As String
-        Get
-            Return ReadText("storelogin")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storelogin", value)
-        End Set
-    End Property
+    Public Function GetStoreLogin() As String
+        Return ReadText("storelogin")
+    End Function
 
-    Public Property getStoreNumber() As String
-        Get
-            Return ReadText("storenumber")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storenumber", value)
-        End Set
-    End Property
+    Public Function getStoreNumber() As String
+        Return ReadText("storenumber")
+    End Function
 
-    Public Property GetStorePassword() As String
-        Get
-            Return ReadText("storepassword")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storepassword", value)
-        End Set
-    End Property
+    Public Function GetStorePassword() As String
+        Return ReadText("storepassword")
+    End Function
 
-    Public Property GetSyncStartDate() As String
-        Get
-            Return ReadText("syncstartdate")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("syncstartdate", value)
-        End Set
-    End Property
+    Public Function GetSyncStartDate() As Date
+        Return ReadDate("syncstartdate")
+    End Function
 
-    Public Property GetTablePostfix() As String
-        Get
-            Return ReadText("tablepostfix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("tablepostfix", value)
-        End Set
-    End Property
+    Public Function GetTablePostfix() As String
+        Return ReadText("tablepostfix")
+    End Function
 
-    Public Property GetTableSuffix() As String
-        Get
-            Return ReadText("tablesuffix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("tablesuffix", value)
-        End Set
-    End Property
+    Public Function GetTableSuffix() As String
+        Return ReadText("tablesuffix")
+    End Function
 
-    Public Property GetTargetDatabase() As String
-        Get
-            Return ReadText("targetdatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("targetdatabase", value)
-        End Set
-    End Property
+    Public Function GetTargetDatabase() As String
+        Return ReadText("targetdatabase")
+    End Function
 
-    Public Property GetTransferMaxOnly() As Boolean
-        Get
-            Return ReadFlag("transfermaxonly")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("transfermaxonly", value)
-        End Set
-    End Property
+    Public Function GetTransferMaxOnly() As Boolean
+        Return ReadFlag("transfermaxonly")
+    End Function
 
-    Public Property GetUaKey() As String
-        Get
-            Return ReadText("uakey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("uakey", value)
-        End Set
-    End Property
+    Public Function GetUaKey() As String
+        Return ReadText("uakey")
+    End Function
 
-    Public Property GetUseCustomOptions() As Boolean
-        Get
-            Return ReadFlag("usecustomoptions")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomoptions", value)
-        End Set
-    End Property
+    Public Function GetUseCustomOptions() As Boolean
+        Return ReadFlag("usecustomoptions")
+    End Function
 
-    Public Property GetUserId() As String
-        Get
-            Return ReadText("userid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("userid", value)
-        End Set
-    End Property
+    Public Function GetUserId() As String
+        Return ReadText("userid")
+    End Function
 
-    Public Property GetUserName() As String
-        Get
-            Return ReadText("username")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("username", value)
-        End Set
-    End Property
+    Public Function GetUserName() As String
+        Return ReadText("username")
+    End Function
 
-    Public Property GetWebServiceKey() As String
-        Get
-            Return ReadText("webservicekey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("webservicekey", value)
-        End Set
-    End Property
+    Public Function GetWebServiceKey() As String
+        Return ReadText("webservicekey")
+    End Function
 
-    Public Property GiftCardPaymentCode() As String
-        Get
-            Return ReadText("giftcardpaymentcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("giftcardpaymentcode", value)
-        End Set
-    End Property
+    Public Function GiftCardPaymentCode() As String
+        Return ReadText("giftcardpaymentcode")
+    End Function
 
-    Public Property GiftCardProvider() As String
-        Get
-            Return ReadText("giftcardprovider")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("giftcardprovider", value)
-        End Set
-    End Property
+    Public Function GiftCardProvider() As String
+        Return ReadText("giftcardprovider")
+    End Function
 
-    Public Property GiftCertificatePaymentCode() As String
-        Get
-            Return ReadText("giftcertificatepaymentcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("giftcertificatepaymentcode", value)
-        End Set
-    End Property
+    Public Function GiftCertificatePaymentCode() As String
+        Return ReadText("giftcertificatepaymentcode")
+    End Function
 
-    Public Property iBatchSize() As Integer
-        Get
-            Return ReadNumber("ibatchsize")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("ibatchsize", value)
-        End Set
-    End Property
+    Public Function iBatchSize() As Integer
+        Return ReadNumber("ibatchsize")
+    End Function
 
     Public Property Impreso() As Boolean
         Get
@@ -1585,482 +901,217 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property InitDBConn() As Boolean
-        Get
-            Return ReadFlag("initdbconn")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("initdbconn", value)
-        End Set
-    End Property
+    Public Function InitDBConn() As Boolean
+        Return ReadFlag("initdbconn")
+    End Function
 
-    Public Property IntegrationMode() As String
-        Get
-            Return ReadText("integrationmode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("integrationmode", value)
-        End Set
-    End Property
+    Public Function IntegrationMode() As String
+        Return ReadText("integrationmode")
+    End Function
 
-    Public Property IntegratorId() As String
-        Get
-            Return ReadText("integratorid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("integratorid", value)
-        End Set
-    End Property
+    Public Function IntegratorId() As String
+        Return ReadText("integratorid")
+    End Function
 
-    Public Property IntegratorPassword() As String
-        Get
-            Return ReadText("integratorpassword")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("integratorpassword", value)
-        End Set
-    End Property
+    Public Function IntegratorPassword() As String
+        Return ReadText("integratorpassword")
+    End Function
 
-    Public Property InternalOrderStatus() As String
-        Get
-            Return ReadText("internalorderstatus")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("internalorderstatus", value)
-        End Set
-    End Property
+    Public Function InternalOrderStatus() As String
+        Return ReadText("internalorderstatus")
+    End Function
 
-    Public Property iPriceLevel() As Integer
-        Get
-            Return ReadNumber("ipricelevel")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("ipricelevel", value)
-        End Set
-    End Property
+    Public Function iPriceLevel() As Integer
+        Return ReadNumber("ipricelevel")
+    End Function
 
-    Public Property iRecordsPerRequest() As Integer
-        Get
-            Return ReadNumber("irecordsperrequest")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("irecordsperrequest", value)
-        End Set
-    End Property
+    Public Function iRecordsPerRequest() As Integer
+        Return ReadNumber("irecordsperrequest")
+    End Function
 
-    Public Property IsCustomerSyncEnabled() As Boolean
-        Get
-            Return ReadFlag("iscustomersyncenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("iscustomersyncenabled", value)
-        End Set
-    End Property
+    Public Function IsCustomerSyncEnabled() As Boolean
+        Return ReadFlag("iscustomersyncenabled")
+    End Function
 
-    Public Property IsCustomSKURequired() As Boolean
-        Get
-            Return ReadFlag("iscustomskurequired")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("iscustomskurequired", value)
-        End Set
-    End Property
+    Public Function IsCustomSKURequired() As Boolean
+        Return ReadFlag("iscustomskurequired")
+    End Function
 
-    Public Property IsFileLogEnabled() As Boolean
-        Get
-            Return ReadFlag("isfilelogenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("isfilelogenabled", value)
-        End Set
-    End Property
+    Public Function IsFileLogEnabled() As Boolean
+        Return ReadFlag("isfilelogenabled")
+    End Function
 
-    Public Property IsLoyaltyEnabled() As Boolean
-        Get
-            Return ReadFlag("isloyaltyenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("isloyaltyenabled", value)
-        End Set
-    End Property
+    Public Function IsLoyaltyEnabled() As Boolean
+        Return ReadFlag("isloyaltyenabled")
+    End Function
 
-    Public Property IsNetSuite() As Boolean
-        Get
-            Return ReadFlag("isnetsuite")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("isnetsuite", value)
-        End Set
-    End Property
+    Public Function IsNetSuite() As Boolean
+        Return ReadFlag("isnetsuite")
+    End Function
 
-    Public Property isOffline() As Boolean
-        Get
-            Return ReadFlag("isoffline")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("isoffline", value)
-        End Set
-    End Property
+    Public Function isOffline() As Boolean
+        Return ReadFlag("isoffline")
+    End Function
 
-    Public Property IsRemoteLogEnabled() As Boolean
-        Get
-            Return ReadFlag("isremotelogenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("isremotelogenabled", value)
-        End Set
-    End Property
+    Public Function IsRemoteLogEnabled() As Boolean
+        Return ReadFlag("isremotelogenabled")
+    End Function
 
-    Public Property JobExecutionInterval() As Integer
-        Get
-            Return ReadNumber("jobexecutioninterval")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("jobexecutioninterval", value)
-        End Set
-    End Property
+    Public Function JobExecutionInterval() As Integer
+        Return ReadNumber("jobexecutioninterval")
+    End Function
 
-    Public Property journalId() As String
-        Get
-            Return ReadText("journalid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("journalid", value)
-        End Set
-    End Property
+    Public Function journalId() As String
+        Return ReadText("journalid")
+    End Function
 
-    Public Property Key() As String
-        Get
-            Return ReadText("key")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("key", value)
-        End Set
-    End Property
+    Public Function Key() As String
+        Return ReadText("key")
+    End Function
 
-    Public Property kph() As String
-        Get
-            Return ReadText("kph")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("kph", value)
-        End Set
-    End Property
+    Public Function kph() As String
+        Return ReadText("kph")
+    End Function
 
-    Public Property kps() As String
-        Get
-            Return ReadText("kps")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("kps", value)
-        End Set
-    End Property
+    Public Function kps() As String
+        Return ReadText("kps")
+    End Function
 
-    Public Property kqi() As Boolean
-        Get
-            Return ReadFlag("kqi")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("kqi", value)
-        End Set
-    End Property
+    Public Function kqi() As Boolean
+        Return ReadFlag("kqi")
+    End Function
 
-    Public Property kql() As Boolean
-        Get
-            Return ReadFlag("kql")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("kql", value)
-        End Set
-    End Property
+    Public Function kql() As Boolean
+        Return ReadFlag("kql")
+    End Function
 
-    Public Property kqy() As Boolean
-        Get
-            Return ReadFlag("kqy")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("kqy", value)
-        End Set
-    End Property
+    Public Function kqy() As Boolean
+        Return ReadFlag("kqy")
+    End Function
 
-    Public Property krd() As Boolean
-        Get
-            Return ReadFlag("krd")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krd", value)
-        End Set
-    End Property
+    Public Function krd() As Boolean
+        Return ReadFlag("krd")
+    End Function
 
-    Public Property krj() As Boolean
-        Get
-            Return ReadFlag("krj")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krj", value)
-        End Set
-    End Property
+    Public Function krj() As Boolean
+        Return ReadFlag("krj")
+    End Function
 
-    Public Property krk() As Boolean
-        Get
-            Return ReadFlag("krk")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krk", value)
-        End Set
-    End Property
+    Public Function krk() As Boolean
+        Return ReadFlag("krk")
+    End Function
 
-    Public Property krr() As Boolean
-        Get
-            Return ReadFlag("krr")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krr", value)
-        End Set
-    End Property
+    Public Function krr() As Boolean
+        Return ReadFlag("krr")
+    End Function
 
-    Public Property krw() As Boolean
-        Get
-            Return ReadFlag("krw")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krw", value)
-        End Set
-    End Property
+    Public Function krw() As Boolean
+        Return ReadFlag("krw")
+    End Function
 
-    Public Property krx() As Boolean
-        Get
-            Return ReadFlag("krx")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("krx", value)
-        End Set
-    End Property
+    Public Function krx() As Boolean
+        Return ReadFlag("krx")
+    End Function
 
-    Public Property LedgerCode() As String
-        Get
-            Return ReadText("ledgercode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("ledgercode", value)
-        End Set
-    End Property
+    Public Function LedgerCode() As String
+        Return ReadText("ledgercode")
+    End Function
 
-    Public Property LinkedDatabasePrefix() As String
-        Get
-            Return ReadText("linkeddatabaseprefix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("linkeddatabaseprefix", value)
-        End Set
-    End Property
+    Public Function LinkedDatabasePrefix() As String
+        Return ReadText("linkeddatabaseprefix")
+    End Function
 
-    Public Property LocationCode() As String
-        Get
-            Return ReadText("locationcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("locationcode", value)
-        End Set
-    End Property
+    Public Function LocationCode() As String
+        Return ReadText("locationcode")
+    End Function
 
-    Public Property LoggingLevel() As Integer
-        Get
-            Return ReadNumber("logginglevel")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("logginglevel", value)
-        End Set
-    End Property
+    Public Function LoggingLevel() As Integer
+        Return ReadNumber("logginglevel")
+    End Function
 
-    Public Property Login() As String
-        Get
-            Return ReadText("login")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("login", value)
-        End Set
-    End Property
+    Public Function Login() As String
+        Return ReadText("login")
+    End Function
 
-    Public Property LoginName() As String
-        Get
-            Return ReadText("loginname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("loginname", value)
-        End Set
-    End Property
+    Public Function LoginName() As String
+        Return ReadText("loginname")
+    End Function
 
-    Public Property LookupCustomerByPhone() As Boolean
-        Get
-            Return ReadFlag("lookupcustomerbyphone")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("lookupcustomerbyphone", value)
-        End Set
-    End Property
+    Public Function LookupCustomerByPhone() As Boolean
+        Return ReadFlag("lookupcustomerbyphone")
+    End Function
 
-    Public Property LookupUserId() As Boolean
-        Get
-            Return ReadFlag("lookupuserid")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("lookupuserid", value)
-        End Set
-    End Property
+    Public Function LookupUserId() As Boolean
+        Return ReadFlag("lookupuserid")
+    End Function
 
-    Public Property LoyaltyEnabled() As Boolean
-        Get
-            Return ReadFlag("loyaltyenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("loyaltyenabled", value)
-        End Set
-    End Property
+    Public Function LoyaltyEnabled() As Boolean
+        Return ReadFlag("loyaltyenabled")
+    End Function
 
-    Public Property LoyaltyPaymentCode() As String
-        Get
-            Return ReadText("loyaltypaymentcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("loyaltypaymentcode", value)
-        End Set
-    End Property
+    Public Function LoyaltyPaymentCode() As String
+        Return ReadText("loyaltypaymentcode")
+    End Function
 
-    Public Property LoyaltyProgramCode() As String
-        Get
-            Return ReadText("loyaltyprogramcode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("loyaltyprogramcode", value)
-        End Set
-    End Property
+    Public Function LoyaltyProgramCode() As String
+        Return ReadText("loyaltyprogramcode")
+    End Function
 
-    Public Property MailEnabled() As Boolean
-        Get
-            Return ReadFlag("mailenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mailenabled", value)
-        End Set
-    End Property
+    Public Function MailEnabled() As Boolean
+        Return ReadFlag("mailenabled")
+    End Function
 
-    Public Property MailOnFailure() As Boolean
-        Get
-            Return ReadFlag("mailonfailure")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mailonfailure", value)
-        End Set
-    End Property
+    Public Function MailOnFailure() As Boolean
+        Return ReadFlag("mailonfailure")
+    End Function
 
-    Public Property MailOnSuccess() As Boolean
-        Get
-            Return ReadFlag("mailonsuccess")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mailonsuccess", value)
-        End Set
-    End Property
+    Public Function MailOnSuccess() As Boolean
+        Return ReadFlag("mailonsuccess")
+    End Function
 
-    Public Property MailRecipient() As String
-        Get
-            Return ReadText("mailrecipient")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("mailrecipient", value)
-        End Set
-    End Property
+    Public Function MailRecipient() As String
+        Return ReadText("mailrecipient")
+    End Function
 
-    Public Property MailSender() As String
-        Get
-            Return ReadText("mailsender")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("mailsender", value)
-        End Set
-    End Property
+    Public Function MailSender() As String
+        Return ReadText("mailsender")
+    End Function
 
-    Public Property MapCardTypes() As Boolean
-        Get
-            Return ReadFlag("mapcardtypes")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mapcardtypes", value)
-        End Set
-    End Property
+    Public Function MapCardTypes() As Boolean
+        Return ReadFlag("mapcardtypes")
+    End Function
 
-    Public Property MapShipMethods() As Boolean
-        Get
-            Return ReadFlag("mapshipmethods")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mapshipmethods", value)
-        End Set
-    End Property
+    Public Function MapShipMethods() As Boolean
+        Return ReadFlag("mapshipmethods")
+    End Function
 
-    Public Property MapShipVia() As Boolean
-        Get
-            Return ReadFlag("mapshipvia")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("mapshipvia", value)
-        End Set
-    End Property
+    Public Function MapShipVia() As Boolean
+        Return ReadFlag("mapshipvia")
+    End Function
 
-    Public Property MatchCustomerByPhone() As Boolean
-        Get
-            Return ReadFlag("matchcustomerbyphone")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("matchcustomerbyphone", value)
-        End Set
-    End Property
+    Public Function MatchCustomerByPhone() As Boolean
+        Return ReadFlag("matchcustomerbyphone")
+    End Function
 
-    Public Property MatchPaymentCodes() As Boolean
-        Get
-            Return ReadFlag("matchpaymentcodes")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("matchpaymentcodes", value)
-        End Set
-    End Property
+    Public Function MatchPaymentCodes() As Boolean
+        Return ReadFlag("matchpaymentcodes")
+    End Function
 
-    Public Property MiscFeeChargeCode() As String
-        Get
-            Return ReadText("miscfeechargecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("miscfeechargecode", value)
-        End Set
-    End Property
+    Public Function MiscFeeChargeCode() As String
+        Return ReadText("miscfeechargecode")
+    End Function
 
-    Public Property MrDatabase() As String
-        Get
-            Return ReadText("mrdatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("mrdatabase", value)
-        End Set
-    End Property
+    Public Function MrDatabase() As String
+        Return ReadText("mrdatabase")
+    End Function
 
-    Public Property NormalizeStates() As Boolean
-        Get
-            Return ReadFlag("normalizestates")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("normalizestates", value)
-        End Set
-    End Property
+    Public Function NormalizeStates() As Boolean
+        Return ReadFlag("normalizestates")
+    End Function
 
-    Public Property NoteLoyaltyAmount() As Boolean
-        Get
-            Return ReadFlag("noteloyaltyamount")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("noteloyaltyamount", value)
-        End Set
-    End Property
+    Public Function NoteLoyaltyAmount() As Boolean
+        Return ReadFlag("noteloyaltyamount")
+    End Function
 
     Public Property OptionValue() As String
         Get
@@ -2071,86 +1122,41 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property OrderStatus() As String
-        Get
-            Return ReadText("orderstatus")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("orderstatus", value)
-        End Set
-    End Property
+    Public Function OrderStatus() As String
+        Return ReadText("orderstatus")
+    End Function
 
-    Public Property OwnerCode() As String
-        Get
-            Return ReadText("ownercode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("ownercode", value)
-        End Set
-    End Property
+    Public Function OwnerCode() As String
+        Return ReadText("ownercode")
+    End Function
 
-    Public Property P21IsEnabled() As Boolean
-        Get
-            Return ReadFlag("p21isenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("p21isenabled", value)
-        End Set
-    End Property
+    Public Function P21IsEnabled() As Boolean
+        Return ReadFlag("p21isenabled")
+    End Function
 
-    Public Property PaymentMode() As String
-        Get
-            Return ReadText("paymentmode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("paymentmode", value)
-        End Set
-    End Property
+    Public Function PaymentMode() As String
+        Return ReadText("paymentmode")
+    End Function
 
-    Public Property PickStatus() As String
-        Get
-            Return ReadText("pickstatus")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("pickstatus", value)
-        End Set
-    End Property
+    Public Function PickStatus() As String
+        Return ReadText("pickstatus")
+    End Function
 
-    Public Property PickupShipMethod() As String
-        Get
-            Return ReadText("pickupshipmethod")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("pickupshipmethod", value)
-        End Set
-    End Property
+    Public Function PickupShipMethod() As String
+        Return ReadText("pickupshipmethod")
+    End Function
 
-    Public Property PoolingEnabled() As Boolean
-        Get
-            Return ReadFlag("poolingenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("poolingenabled", value)
-        End Set
-    End Property
+    Public Function PoolingEnabled() As Boolean
+        Return ReadFlag("poolingenabled")
+    End Function
 
-    Public Property PostTickets() As Boolean
-        Get
-            Return ReadFlag("posttickets")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("posttickets", value)
-        End Set
-    End Property
+    Public Function PostTickets() As Boolean
+        Return ReadFlag("posttickets")
+    End Function
 
-    Public Property PostTicketsSecondary() As Boolean
-        Get
-            Return ReadFlag("postticketssecondary")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("postticketssecondary", value)
-        End Set
-    End Property
+    Public Function PostTicketsSecondary() As Boolean
+        Return ReadFlag("postticketssecondary")
+    End Function
 
     Public Property PriceCheck_enabled() As Boolean
         Get
@@ -2161,298 +1167,138 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property PriceOverride() As String
-        Get
-            Return ReadText("priceoverride")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("priceoverride", value)
-        End Set
-    End Property
+    Public Function PriceOverride() As String
+        Return ReadText("priceoverride")
+    End Function
 
-    Public Property PrimaryCode() As String
-        Get
-            Return ReadText("primarycode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("primarycode", value)
-        End Set
-    End Property
+    Public Function PrimaryCode() As String
+        Return ReadText("primarycode")
+    End Function
 
-    Public Property PrimaryProcedure() As String
-        Get
-            Return ReadText("primaryprocedure")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("primaryprocedure", value)
-        End Set
-    End Property
+    Public Function PrimaryProcedure() As String
+        Return ReadText("primaryprocedure")
+    End Function
 
-    Public Property PrimarySchema() As String
-        Get
-            Return ReadText("primaryschema")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("primaryschema", value)
-        End Set
-    End Property
+    Public Function PrimarySchema() As String
+        Return ReadText("primaryschema")
+    End Function
 
-    Public Property ProcedureName() As String
-        Get
-            Return ReadText("procedurename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("procedurename", value)
-        End Set
-    End Property
+    Public Function ProcedureName() As String
+        Return ReadText("procedurename")
+    End Function
 
-    Public Property ProcessAfterImport() As Boolean
-        Get
-            Return ReadFlag("processafterimport")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("processafterimport", value)
-        End Set
-    End Property
+    Public Function ProcessAfterImport() As Boolean
+        Return ReadFlag("processafterimport")
+    End Function
 
-    Public Property ProcessorEnabled() As Boolean
-        Get
-            Return ReadFlag("processorenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("processorenabled", value)
-        End Set
-    End Property
+    Public Function ProcessorEnabled() As Boolean
+        Return ReadFlag("processorenabled")
+    End Function
 
-    Public Property ProcessSecondary() As Boolean
-        Get
-            Return ReadFlag("processsecondary")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("processsecondary", value)
-        End Set
-    End Property
+    Public Function ProcessSecondary() As Boolean
+        Return ReadFlag("processsecondary")
+    End Function
 
-    Public Property ProcessSecondaryAfterImport() As Boolean
-        Get
-            Return ReadFlag("processsecondaryafterimport")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("processsecondaryafterimport", value)
-        End Set
-    End Property
+    Public Function ProcessSecondaryAfterImport() As Boolean
+        Return ReadFlag("processsecondaryafterimport")
+    End Function
 
-    Public Property ProviderCode() As String
-        Get
-            Return ReadText("providercode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("providercode", value)
-        End Set
-    End Property
+    Public Function ProviderCode() As String
+        Return ReadText("providercode")
+    End Function
 
-    Public Property pullHistory() As String
-        Get
-            Return ReadText("pullhistory")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("pullhistory", value)
-        End Set
-    End Property
+    Public Function pullHistory() As Integer
+        Return ReadNumber("pullhistory")
+    End Function
 
-    Public Property RateCode() As String
-        Get
-            Return ReadText("ratecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("ratecode", value)
-        End Set
-    End Property
+    Public Function RateCode() As String
+        Return ReadText("ratecode")
+    End Function
 
-    Public Property RecordReadError() As String
-        Get
-            Return ReadText("recordreaderror")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("recordreaderror", value)
-        End Set
-    End Property
+    Public Function RecordReadError() As String
+        Return ReadText("recordreaderror")
+    End Function
 
-    Public Property RedeemLoyaltyPoints() As Boolean
-        Get
-            Return ReadFlag("redeemloyaltypoints")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("redeemloyaltypoints", value)
-        End Set
-    End Property
+    Public Function RedeemLoyaltyPoints() As Boolean
+        Return ReadFlag("redeemloyaltypoints")
+    End Function
 
-    Public Property ReportAllOrders() As String
-        Get
-            Return ReadText("reportallorders")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("reportallorders", value)
-        End Set
-    End Property
+    Public Function ReportAllOrders() As Boolean
+        Return ReadFlag("reportallorders")
+    End Function
 
-    Public Property ReportMismatches() As Boolean
-        Get
-            Return ReadFlag("reportmismatches")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("reportmismatches", value)
-        End Set
-    End Property
+    Public Function ReportMismatches() As Boolean
+        Return ReadFlag("reportmismatches")
+    End Function
 
-    Public Property ReportMissingField() As String
-        Get
-            Return ReadText("reportmissingfield")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("reportmissingfield", value)
-        End Set
-    End Property
+    Public Function ReportMissingField() As String
+        Return ReadText("reportmissingfield")
+    End Function
 
-    Public Property ReportRejectedOrders() As String
-        Get
-            Return ReadText("reportrejectedorders")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("reportrejectedorders", value)
-        End Set
-    End Property
+    Public Function ReportRejectedOrders() As Boolean
+        Return ReadFlag("reportrejectedorders")
+    End Function
 
-    Public Property restApiKey() As String
-        Get
-            Return ReadText("restapikey")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("restapikey", value)
-        End Set
-    End Property
+    Public Function restApiKey() As String
+        Return ReadText("restapikey")
+    End Function
 
-    Public Property restApiPassword() As String
-        Get
-            Return ReadText("restapipassword")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("restapipassword", value)
-        End Set
-    End Property
+    Public Function restApiPassword() As String
+        Return ReadText("restapipassword")
+    End Function
 
-    Public Property restApiUserName() As String
-        Get
-            Return ReadText("restapiusername")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("restapiusername", value)
-        End Set
-    End Property
+    Public Function restApiUserName() As String
+        Return ReadText("restapiusername")
+    End Function
 
-    Public Property RMSDBName() As String
-        Get
-            Return ReadText("rmsdbname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("rmsdbname", value)
-        End Set
-    End Property
+    Public Function RMSDBName() As String
+        Return ReadText("rmsdbname")
+    End Function
 
-    Public Property RMSDBType() As String
-        Get
-            Return ReadText("rmsdbtype")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("rmsdbtype", value)
-        End Set
-    End Property
+    Public Function RMSDBType() As String
+        Return ReadText("rmsdbtype")
+    End Function
 
-    Public Property RunPostProcedure() As Boolean
-        Get
-            Return ReadFlag("runpostprocedure")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("runpostprocedure", value)
-        End Set
-    End Property
+    Public Function RunPostProcedure() As Boolean
+        Return ReadFlag("runpostprocedure")
+    End Function
 
-    Public Property RunProcedures() As Boolean
-        Get
-            Return ReadFlag("runprocedures")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("runprocedures", value)
-        End Set
-    End Property
+    Public Function RunProcedures() As Boolean
+        Return ReadFlag("runprocedures")
+    End Function
 
-    Public Property sAttributeLabel() As String
-        Get
-            Return ReadText("sattributelabel")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sattributelabel", value)
-        End Set
-    End Property
+    Public Function sAttributeLabel() As String
+        Return ReadText("sattributelabel")
+    End Function
 
     Public Sub SaveUseHttps(ByVal value As Boolean)
         WriteSetting("usehttps", value)
         WriteSettingsFile()
     End Sub
 
-    Public Property sDatabaseName() As String
-        Get
-            Return ReadText("sdatabasename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sdatabasename", value)
-        End Set
-    End Property
+    Public Function sDatabaseName() As String
+        Return ReadText("sdatabasename")
+    End Function
 
-    Public Property SecondaryName() As String
-        Get
-            Return ReadText("secondaryname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("secondaryname", value)
-        End Set
-    End Property
+    Public Function SecondaryName() As String
+        Return ReadText("secondaryname")
+    End Function
 
-    Public Property SecondaryProcedure() As String
-        Get
-            Return ReadText("secondaryprocedure")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("secondaryprocedure", value)
-        End Set
-    End Property
+    Public Function SecondaryProcedure() As String
+        Return ReadText("secondaryprocedure")
+    End Function
 
-    Public Property SecondarySchema() As String
-        Get
-            Return ReadText("secondaryschema")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("secondaryschema", value)
-        End Set
-    End Property
+    Public Function SecondarySchema() As String
+        Return ReadText("secondaryschema")
+    End Function
 
-    Public Property SecondFlagEnabled() As Boolean
-        Get
-            Return ReadFlag("secondflagenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("secondflagenabled", value)
-        End Set
-    End Property
+    Public Function SecondFlagEnabled() As Boolean
+        Return ReadFlag("secondflagenabled")
+    End Function
 
-    Public Property ServerName() As String
-        Get
-            Return ReadText("servername")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("servername", value)
-        End Set
-    End Property
+    Public Function ServerName() As String
+        Return ReadText("servername")
+    End Function
 
     Public Sub SetKeyCode(ByVal value As String)
         WriteSetting("keycode", value)
@@ -2478,212 +1324,97 @@ Public Class AppConfig
         WriteSetting("usehttps", value)
     End Sub
 
-    Public Property ShippingChargeCode() As String
-        Get
-            Return ReadText("shippingchargecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("shippingchargecode", value)
-        End Set
-    End Property
+    Public Function ShippingChargeCode() As String
+        Return ReadText("shippingchargecode")
+    End Function
 
-    Public Property ShippingChargeNumber() As String
-        Get
-            Return ReadText("shippingchargenumber")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("shippingchargenumber", value)
-        End Set
-    End Property
+    Public Function ShippingChargeNumber() As String
+        Return ReadText("shippingchargenumber")
+    End Function
 
-    Public Property SmtpPort() As String
-        Get
-            Return ReadText("smtpport")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("smtpport", value)
-        End Set
-    End Property
+    Public Function SmtpPort() As String
+        Return ReadText("smtpport")
+    End Function
 
-    Public Property SmtpServer() As String
-        Get
-            Return ReadText("smtpserver")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("smtpserver", value)
-        End Set
-    End Property
+    Public Function SmtpServer() As String
+        Return ReadText("smtpserver")
+    End Function
 
-    Public Property SourceCode() As String
-        Get
-            Return ReadText("sourcecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourcecode", value)
-        End Set
-    End Property
+    Public Function SourceCode() As String
+        Return ReadText("sourcecode")
+    End Function
 
-    Public Property SourceDatabase() As String
-        Get
-            Return ReadText("sourcedatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourcedatabase", value)
-        End Set
-    End Property
+    Public Function SourceDatabase() As String
+        Return ReadText("sourcedatabase")
+    End Function
 
-    Public Property SourceName() As String
-        Get
-            Return ReadText("sourcename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourcename", value)
-        End Set
-    End Property
+    Public Function SourceName() As String
+        Return ReadText("sourcename")
+    End Function
 
-    Public Property SourcePriceLevel() As String
-        Get
-            Return ReadText("sourcepricelevel")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourcepricelevel", value)
-        End Set
-    End Property
+    Public Function SourcePriceLevel() As String
+        Return ReadText("sourcepricelevel")
+    End Function
 
-    Public Property SourceServer() As String
-        Get
-            Return ReadText("sourceserver")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sourceserver", value)
-        End Set
-    End Property
+    Public Function SourceServer() As String
+        Return ReadText("sourceserver")
+    End Function
 
-    Public Property SpecialCardType() As String
-        Get
-            Return ReadText("specialcardtype")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("specialcardtype", value)
-        End Set
-    End Property
+    Public Function SpecialCardType() As String
+        Return ReadText("specialcardtype")
+    End Function
 
-    Public Property SplitItem() As Boolean
-        Get
-            Return ReadFlag("splititem")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("splititem", value)
-        End Set
-    End Property
+    Public Function SplitItem() As Boolean
+        Return ReadFlag("splititem")
+    End Function
 
-    Public Property SplitShippingCharges() As Boolean
-        Get
-            Return ReadFlag("splitshippingcharges")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("splitshippingcharges", value)
-        End Set
-    End Property
+    Public Function SplitShippingCharges() As Boolean
+        Return ReadFlag("splitshippingcharges")
+    End Function
 
-    Public Property SplitShippingTotals() As Boolean
-        Get
-            Return ReadFlag("splitshippingtotals")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("splitshippingtotals", value)
-        End Set
-    End Property
+    Public Function SplitShippingTotals() As Boolean
+        Return ReadFlag("splitshippingtotals")
+    End Function
 
-    Public Property SQLDBName() As String
-        Get
-            Return ReadText("sqldbname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sqldbname", value)
-        End Set
-    End Property
+    Public Function SQLDBName() As String
+        Return ReadText("sqldbname")
+    End Function
 
-    Public Property SQLDBView() As String
-        Get
-            Return ReadText("sqldbview")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sqldbview", value)
-        End Set
-    End Property
+    Public Function SQLDBView() As String
+        Return ReadText("sqldbview")
+    End Function
 
-    Public Property SQLProcessRecords() As Integer
-        Get
-            Return ReadNumber("sqlprocessrecords")
-        End Get
-        Set(ByVal value As Integer)
-            WriteSetting("sqlprocessrecords", value)
-        End Set
-    End Property
+    Public Function SQLProcessRecords() As Integer
+        Return ReadNumber("sqlprocessrecords")
+    End Function
 
-    Public Property sQuantitySource() As String
-        Get
-            Return ReadText("squantitysource")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("squantitysource", value)
-        End Set
-    End Property
+    Public Function sQuantitySource() As String
+        Return ReadText("squantitysource")
+    End Function
 
-    Public Property sRMSDbType() As String
-        Get
-            Return ReadText("srmsdbtype")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("srmsdbtype", value)
-        End Set
-    End Property
+    Public Function sRMSDbType() As String
+        Return ReadText("srmsdbtype")
+    End Function
 
-    Public Property sRowCountTable() As String
-        Get
-            Return ReadText("srowcounttable")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("srowcounttable", value)
-        End Set
-    End Property
+    Public Function sRowCountTable() As String
+        Return ReadText("srowcounttable")
+    End Function
 
-    Public Property sStoreCurrency() As String
-        Get
-            Return ReadText("sstorecurrency")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sstorecurrency", value)
-        End Set
-    End Property
+    Public Function sStoreCurrency() As String
+        Return ReadText("sstorecurrency")
+    End Function
 
-    Public Property sStoreFilter() As String
-        Get
-            Return ReadText("sstorefilter")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("sstorefilter", value)
-        End Set
-    End Property
+    Public Function sStoreFilter() As String
+        Return ReadText("sstorefilter")
+    End Function
 
-    Public Property StationId() As String
-        Get
-            Return ReadText("stationid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("stationid", value)
-        End Set
-    End Property
+    Public Function StationId() As String
+        Return ReadText("stationid")
+    End Function
 
-    Public Property StoreCode() As String
-        Get
-            Return ReadText("storecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storecode", value)
-        End Set
-    End Property
+    Public Function StoreCode() As String
+        Return ReadText("storecode")
+    End Function
 
     Public Property StoreId() As String
         Get
@@ -2694,32 +1425,17 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property StoreLogin() As String
-        Get
-            Return ReadText("storelogin")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storelogin", value)
-        End Set
-    End Property
+    Public Function StoreLogin() As String
+        Return ReadText("storelogin")
+    End Function
 
-    Public Property StorePassword() As String
-        Get
-            Return ReadText("storepassword")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("storepassword", value)
-        End Set
-    End Property
+    Public Function StorePassword() As String
+        Return ReadText("storepassword")
+    End Function
 
-    Public Property SubscriberSyncEnabled() As Boolean
-        Get
-            Return ReadFlag("subscribersyncenabled")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("subscribersyncenabled", value)
-        End Set
-    End Property
+    Public Function SubscriberSyncEnabled() As Boolean
+        Return ReadFlag("subscribersyncenabled")
+    End Function
 
     Public Property SupplierCode() As String
         Get
@@ -2730,68 +1446,33 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property SyncCategories() As Boolean
-        Get
-            Return ReadFlag("synccategories")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("synccategories", value)
-        End Set
-    End Property
+    Public Function SyncCategories() As Boolean
+        Return ReadFlag("synccategories")
+    End Function
 
-    Public Property SyncInventory() As Boolean
-        Get
-            Return ReadFlag("syncinventory")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("syncinventory", value)
-        End Set
-    End Property
+    Public Function SyncInventory() As Boolean
+        Return ReadFlag("syncinventory")
+    End Function
 
-    Public Property syncRows() As String
-        Get
-            Return ReadText("syncrows")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("syncrows", value)
-        End Set
-    End Property
+    Public Function syncRows() As String
+        Return ReadText("syncrows")
+    End Function
 
-    Public Property TableName() As String
-        Get
-            Return ReadText("tablename")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("tablename", value)
-        End Set
-    End Property
+    Public Function TableName() As String
+        Return ReadText("tablename")
+    End Function
 
-    Public Property TablePrefix() As String
-        Get
-            Return ReadText("tableprefix")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("tableprefix", value)
-        End Set
-    End Property
+    Public Function TablePrefix() As String
+        Return ReadText("tableprefix")
+    End Function
 
-    Public Property TargetDatabase() As String
-        Get
-            Return ReadText("targetdatabase")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("targetdatabase", value)
-        End Set
-    End Property
+    Public Function TargetDatabase() As String
+        Return ReadText("targetdatabase")
+    End Function
 
-    Public Property TargetPriceLevel() As String
-        Get
-            Return ReadText("targetpricelevel")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("targetpricelevel", value)
-        End Set
-    End Property
+    Public Function TargetPriceLevel() As String
+        Return ReadText("targetpricelevel")
+    End Function
 
     Public Property TaxCode() As String
         Get
@@ -2802,401 +1483,181 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property TaxOverrideCode() As String
-        Get
-            Return ReadText("taxoverridecode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("taxoverridecode", value)
-        End Set
-    End Property
+    Public Function TaxOverrideCode() As String
+        Return ReadText("taxoverridecode")
+    End Function
 
-    Public Property TemplateCustomer() As String
-        Get
-            Return ReadText("templatecustomer")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("templatecustomer", value)
-        End Set
-    End Property
+    Public Function TemplateCustomer() As String
+        Return ReadText("templatecustomer")
+    End Function
 
-    Public Property TermsCode() As String
-        Get
-            Return ReadText("termscode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("termscode", value)
-        End Set
-    End Property
+    Public Function TermsCode() As String
+        Return ReadText("termscode")
+    End Function
 
-    Public Property TimeZoneMode() As String
-        Get
-            Return ReadText("timezonemode")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("timezonemode", value)
-        End Set
-    End Property
+    Public Function TimeZoneMode() As String
+        Return ReadText("timezonemode")
+    End Function
 
-    Public Property ToggleByCardType() As Boolean
-        Get
-            Return ReadFlag("togglebycardtype")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("togglebycardtype", value)
-        End Set
-    End Property
+    Public Function ToggleByCardType() As Boolean
+        Return ReadFlag("togglebycardtype")
+    End Function
 
-    Public Property TrackLoyalty() As Boolean
-        Get
-            Return ReadFlag("trackloyalty")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("trackloyalty", value)
-        End Set
-    End Property
+    Public Function TrackLoyalty() As Boolean
+        Return ReadFlag("trackloyalty")
+    End Function
 
-    Public Property TrackShippingLevels() As Boolean
-        Get
-            Return ReadFlag("trackshippinglevels")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("trackshippinglevels", value)
-        End Set
-    End Property
+    Public Function TrackShippingLevels() As Boolean
+        Return ReadFlag("trackshippinglevels")
+    End Function
 
-    Public Property UseAlternateDescription() As Boolean
-        Get
-            Return ReadFlag("usealternatedescription")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usealternatedescription", value)
-        End Set
-    End Property
+    Public Function UseAlternateDescription() As Boolean
+        Return ReadFlag("usealternatedescription")
+    End Function
 
-    Public Property UseBinLocation() As Boolean
-        Get
-            Return ReadFlag("usebinlocation")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usebinlocation", value)
-        End Set
-    End Property
+    Public Function UseBinLocation() As Boolean
+        Return ReadFlag("usebinlocation")
+    End Function
 
-    Public Property UseCompleteCode() As Boolean
-        Get
-            Return ReadFlag("usecompletecode")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecompletecode", value)
-        End Set
-    End Property
+    Public Function UseCompleteCode() As Boolean
+        Return ReadFlag("usecompletecode")
+    End Function
 
-    Public Property UseCustomerDataAccess() As Boolean
-        Get
-            Return ReadFlag("usecustomerdataaccess")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomerdataaccess", value)
-        End Set
-    End Property
+    Public Function UseCustomerDataAccess() As Boolean
+        Return ReadFlag("usecustomerdataaccess")
+    End Function
 
-    Public Property UseCustomerDefaults() As Boolean
-        Get
-            Return ReadFlag("usecustomerdefaults")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomerdefaults", value)
-        End Set
-    End Property
+    Public Function UseCustomerDefaults() As Boolean
+        Return ReadFlag("usecustomerdefaults")
+    End Function
 
-    Public Property UseCustomerLocation() As Boolean
-        Get
-            Return ReadFlag("usecustomerlocation")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomerlocation", value)
-        End Set
-    End Property
+    Public Function UseCustomerLocation() As Boolean
+        Return ReadFlag("usecustomerlocation")
+    End Function
 
-    Public Property UseCustomerSettings() As Boolean
-        Get
-            Return ReadFlag("usecustomersettings")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomersettings", value)
-        End Set
-    End Property
+    Public Function UseCustomerSettings() As Boolean
+        Return ReadFlag("usecustomersettings")
+    End Function
 
-    Public Property UseCustomerTemplate() As Boolean
-        Get
-            Return ReadFlag("usecustomertemplate")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usecustomertemplate", value)
-        End Set
-    End Property
+    Public Function UseCustomerTemplate() As Boolean
+        Return ReadFlag("usecustomertemplate")
+    End Function
 
-    Public Property UseDefaultLocation() As Boolean
-        Get
-            Return ReadFlag("usedefaultlocation")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usedefaultlocation", value)
-        End Set
-    End Property
+    Public Function UseDefaultLocation() As Boolean
+        Return ReadFlag("usedefaultlocation")
+    End Function
 
-    Public Property useEmpyeeTips() As Boolean
-        Get
-            Return ReadFlag("useempyeetips")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useempyeetips", value)
-        End Set
-    End Property
+    Public Function useEmpyeeTips() As Boolean
+        Return ReadFlag("useempyeetips")
+    End Function
 
-    Public Property UseExtendedFields() As Boolean
-        Get
-            Return ReadFlag("useextendedfields")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useextendedfields", value)
-        End Set
-    End Property
+    Public Function UseExtendedFields() As Boolean
+        Return ReadFlag("useextendedfields")
+    End Function
 
-    Public Property UseGridItems() As Boolean
-        Get
-            Return ReadFlag("usegriditems")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usegriditems", value)
-        End Set
-    End Property
+    Public Function UseGridItems() As Boolean
+        Return ReadFlag("usegriditems")
+    End Function
 
-    Public Property UseHttps() As Boolean
-        Get
-            Return ReadFlag("usehttps")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usehttps", value)
-        End Set
-    End Property
+    Public Function UseHttps() As Boolean
+        Return ReadFlag("usehttps")
+    End Function
 
-    Public Property useJournal() As Boolean
-        Get
-            Return ReadFlag("usejournal")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usejournal", value)
-        End Set
-    End Property
+    Public Function useJournal() As Boolean
+        Return ReadFlag("usejournal")
+    End Function
 
-    Public Property UseLineInfoSerial() As Boolean
-        Get
-            Return ReadFlag("uselineinfoserial")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("uselineinfoserial", value)
-        End Set
-    End Property
+    Public Function UseLineInfoSerial() As Boolean
+        Return ReadFlag("uselineinfoserial")
+    End Function
 
-    Public Property UseOrderIdAsDiscountSku() As Boolean
-        Get
-            Return ReadFlag("useorderidasdiscountsku")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useorderidasdiscountsku", value)
-        End Set
-    End Property
+    Public Function UseOrderIdAsDiscountSku() As Boolean
+        Return ReadFlag("useorderidasdiscountsku")
+    End Function
 
-    Public Property UseOrderIdAsReference() As Boolean
-        Get
-            Return ReadFlag("useorderidasreference")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useorderidasreference", value)
-        End Set
-    End Property
+    Public Function UseOrderIdAsReference() As Boolean
+        Return ReadFlag("useorderidasreference")
+    End Function
 
-    Public Property UseOrderIdReference() As Boolean
-        Get
-            Return ReadFlag("useorderidreference")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useorderidreference", value)
-        End Set
-    End Property
+    Public Function UseOrderIdReference() As Boolean
+        Return ReadFlag("useorderidreference")
+    End Function
 
-    Public Property UsePageStore() As Boolean
-        Get
-            Return ReadFlag("usepagestore")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usepagestore", value)
-        End Set
-    End Property
+    Public Function UsePageStore() As Boolean
+        Return ReadFlag("usepagestore")
+    End Function
 
-    Public Property UseReferenceNumber() As Boolean
-        Get
-            Return ReadFlag("usereferencenumber")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usereferencenumber", value)
-        End Set
-    End Property
+    Public Function UseReferenceNumber() As Boolean
+        Return ReadFlag("usereferencenumber")
+    End Function
 
-    Public Property UserId() As String
-        Get
-            Return ReadText("userid")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("userid", value)
-        End Set
-    End Property
+    Public Function UserId() As String
+        Return ReadText("userid")
+    End Function
 
-    Public Property UseSalesRep() As Boolean
-        Get
-            Return ReadFlag("usesalesrep")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usesalesrep", value)
-        End Set
-    End Property
+    Public Function UseSalesRep() As Boolean
+        Return ReadFlag("usesalesrep")
+    End Function
 
-    Public Property UseSequentialCustomerNumbers() As Boolean
-        Get
-            Return ReadFlag("usesequentialcustomernumbers")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usesequentialcustomernumbers", value)
-        End Set
-    End Property
+    Public Function UseSequentialCustomerNumbers() As Boolean
+        Return ReadFlag("usesequentialcustomernumbers")
+    End Function
 
-    Public Property UseSessionPages() As Boolean
-        Get
-            Return ReadFlag("usesessionpages")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usesessionpages", value)
-        End Set
-    End Property
+    Public Function UseSessionPages() As Boolean
+        Return ReadFlag("usesessionpages")
+    End Function
 
-    Public Property UseShipMethodCodes() As Boolean
-        Get
-            Return ReadFlag("useshipmethodcodes")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useshipmethodcodes", value)
-        End Set
-    End Property
+    Public Function UseShipMethodCodes() As Boolean
+        Return ReadFlag("useshipmethodcodes")
+    End Function
 
-    Public Property UseShopperLocation() As Boolean
-        Get
-            Return ReadFlag("useshopperlocation")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useshopperlocation", value)
-        End Set
-    End Property
+    Public Function UseShopperLocation() As Boolean
+        Return ReadFlag("useshopperlocation")
+    End Function
 
-    Public Property UseShortVariantKey() As Boolean
-        Get
-            Return ReadFlag("useshortvariantkey")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useshortvariantkey", value)
-        End Set
-    End Property
+    Public Function UseShortVariantKey() As Boolean
+        Return ReadFlag("useshortvariantkey")
+    End Function
 
-    Public Property UseStoredCustomerName() As Boolean
-        Get
-            Return ReadFlag("usestoredcustomername")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usestoredcustomername", value)
-        End Set
-    End Property
+    Public Function UseStoredCustomerName() As Boolean
+        Return ReadFlag("usestoredcustomername")
+    End Function
 
-    Public Property UseStoredSession() As Boolean
-        Get
-            Return ReadFlag("usestoredsession")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usestoredsession", value)
-        End Set
-    End Property
+    Public Function UseStoredSession() As Boolean
+        Return ReadFlag("usestoredsession")
+    End Function
 
-    Public Property UseTransactionIdAsNumber() As Boolean
-        Get
-            Return ReadFlag("usetransactionidasnumber")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usetransactionidasnumber", value)
-        End Set
-    End Property
+    Public Function UseTransactionIdAsNumber() As Boolean
+        Return ReadFlag("usetransactionidasnumber")
+    End Function
 
-    Public Property UseTransactionIdAsOrderNumber() As Boolean
-        Get
-            Return ReadFlag("usetransactionidasordernumber")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usetransactionidasordernumber", value)
-        End Set
-    End Property
+    Public Function UseTransactionIdAsOrderNumber() As Boolean
+        Return ReadFlag("usetransactionidasordernumber")
+    End Function
 
-    Public Property UseUnitSeparator() As Boolean
-        Get
-            Return ReadFlag("useunitseparator")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("useunitseparator", value)
-        End Set
-    End Property
+    Public Function UseUnitSeparator() As Boolean
+        Return ReadFlag("useunitseparator")
+    End Function
 
-    Public Property UseVariantPricing() As Boolean
-        Get
-            Return ReadFlag("usevariantpricing")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usevariantpricing", value)
-        End Set
-    End Property
+    Public Function UseVariantPricing() As Boolean
+        Return ReadFlag("usevariantpricing")
+    End Function
 
-    Public Property UseWebTicketNumbers() As Boolean
-        Get
-            Return ReadFlag("usewebticketnumbers")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("usewebticketnumbers", value)
-        End Set
-    End Property
+    Public Function UseWebTicketNumbers() As Boolean
+        Return ReadFlag("usewebticketnumbers")
+    End Function
 
-    Public Property ValidateDrawer() As Boolean
-        Get
-            Return ReadFlag("validatedrawer")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("validatedrawer", value)
-        End Set
-    End Property
+    Public Function ValidateDrawer() As Boolean
+        Return ReadFlag("validatedrawer")
+    End Function
 
-    Public Property VerifyQuantity() As Boolean
-        Get
-            Return ReadFlag("verifyquantity")
-        End Get
-        Set(ByVal value As Boolean)
-            WriteSetting("verifyquantity", value)
-        End Set
-    End Property
+    Public Function VerifyQuantity() As Boolean
+        Return ReadFlag("verifyquantity")
+    End Function
 
-    Public Property ViewName() As String
-        Get
-            Return ReadText("viewname")
-        End Get
-        Set(ByVal value As String)
-            WriteSetting("viewname", value)
-        End Set
-    End Property
+    Public Function ViewName() As String
+        Return ReadText("viewname")
+    End Function
 
     Public Property VoucherType() As String
         Get
@@ -3216,39 +1677,175 @@ Public Class AppConfig
         End Set
     End Property
 
-    Public Property WarehouseCode() As String
+    Public Function WarehouseCode() As String
+        Return ReadText("warehousecode")
+    End Function
+
+    Public Function WebPaymentCode() As String
+        Return ReadText("webpaymentcode")
+    End Function
+
+    Public Function WebServiceKey() As String
+        Return ReadText("webservicekey")
+    End Function
+
+    Public Function WorkstationId() As String
+        Return ReadText("workstationid")
+    End Function
+    Public Sub SetStoreid(ByVal value As String)
+        WriteSetting("storeid", value)
+    End Sub
+
+    Public Sub Setstationid(ByVal value As String)
+        WriteSetting("stationid", value)
+    End Sub
+
+    Public Sub SetdrawerID(ByVal value As String)
+        WriteSetting("drawerid", value)
+    End Sub
+
+    Public Sub SetPayment(ByVal value As String)
+        WriteSetting("payment", value)
+    End Sub
+
+    Public Sub SetCurrencyCode(ByVal value As String)
+        WriteSetting("currencycode", value)
+    End Sub
+
+    Public Sub SetTaxCode(ByVal value As String)
+        WriteSetting("taxcode", value)
+    End Sub
+
+    Public Sub SetInvoiceLocation(ByVal value As String)
+        WriteSetting("invoicelocation", value)
+    End Sub
+
+    Public Sub SetPriceOverrideCode(ByVal value As String)
+        WriteSetting("priceoverridecode", value)
+    End Sub
+
+    Public Sub SetGiftCardCode(ByVal value As String)
+        WriteSetting("giftcardcode", value)
+    End Sub
+
+    Public Sub SetGiftCardPayment(ByVal value As String)
+        WriteSetting("giftcardpayment", value)
+    End Sub
+
+    Public Sub SetLiabilityPayment(ByVal value As String)
+        WriteSetting("liabilitypayment", value)
+    End Sub
+
+    Public Sub SetSalesRep(ByVal value As String)
+        WriteSetting("salesrep", value)
+    End Sub
+
+    Public Sub SetProductRunnerEnabled(ByVal value As Boolean)
+        WriteSetting("productrunnerenabled", value)
+    End Sub
+
+    Public Property IsProductRunnerEnabled() As Boolean
         Get
-            Return ReadText("warehousecode")
+            Return ReadFlag("productrunnerenabled")
         End Get
-        Set(ByVal value As String)
-            WriteSetting("warehousecode", value)
+        Set(ByVal value As Boolean)
+            WriteSetting("productrunnerenabled", value)
         End Set
     End Property
 
-    Public Property WebPaymentCode() As String
+    Public Property GetActive() As Boolean
         Get
-            Return ReadText("webpaymentcode")
+            Return ReadFlag("active")
         End Get
-        Set(ByVal value As String)
-            WriteSetting("webpaymentcode", value)
+        Set(ByVal value As Boolean)
+            WriteSetting("active", value)
         End Set
     End Property
 
-    Public Property WebServiceKey() As String
+    Public Property IsActive() As Boolean
         Get
-            Return ReadText("webservicekey")
+            Return ReadFlag("active")
         End Get
-        Set(ByVal value As String)
-            WriteSetting("webservicekey", value)
+        Set(ByVal value As Boolean)
+            WriteSetting("active", value)
         End Set
     End Property
 
-    Public Property WorkstationId() As String
+    Public Property ApiUser() As String
         Get
-            Return ReadText("workstationid")
+            Return ReadText("apiuser")
         End Get
         Set(ByVal value As String)
-            WriteSetting("workstationid", value)
+            WriteSetting("apiuser", value)
         End Set
     End Property
+
+    Public Property ApiPassword() As String
+        Get
+            Return ReadText("apipassword")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("apipassword", value)
+        End Set
+    End Property
+
+    Public Property ComApiKey() As String
+        Get
+            Return ReadText("comapikey")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("comapikey", value)
+        End Set
+    End Property
+
+    Public Property CPInvoicePrefix() As String
+        Get
+            Return ReadText("cpinvoiceprefix")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("cpinvoiceprefix", value)
+        End Set
+    End Property
+
+    Public Property CPInvoiceStart() As String
+        Get
+            Return ReadText("cpinvoicestart")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("cpinvoicestart", value)
+        End Set
+    End Property
+
+    Public Property RMSLogin() As String
+        Get
+            Return ReadText("rmslogin")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("rmslogin", value)
+        End Set
+    End Property
+
+    Public Property RMSPass() As String
+        Get
+            Return ReadText("rmspass")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("rmspass", value)
+        End Set
+    End Property
+
+    Public Property CPDaysBackward() As Integer
+        Get
+            Return ReadNumber("cpdaysbackward")
+        End Get
+        Set(ByVal value As Integer)
+            WriteSetting("cpdaysbackward", value)
+        End Set
+    End Property
+
+    Public Sub SetParameters(ByVal login As String, ByVal password As String, ByVal webServiceKey As String)
+        WriteSetting("storelogin", login)
+        WriteSetting("storepassword", password)
+        WriteSetting("webservicekey", webServiceKey)
+    End Sub
 End Class

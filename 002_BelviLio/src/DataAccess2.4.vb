@@ -125,7 +125,7 @@ Partial Friend Module DataAccess2
     ''' Reads one numeric column for a store. It returns 987654321 on any failure, and also when
     ''' CDec cannot convert a NULL value.
     ''' </summary>
-    Public Function GetFieldAmount(ByVal strStoreNumber As String, ByVal strFieldName As String) As Decimal
+    Public Function GetQuantityForStore(ByVal strStoreNumber As String, ByVal strFieldName As String) As Decimal
         Dim Logs As Logger.LogEntry
         Dim cmd As SqlCommand
         Dim cn As New SqlConnection(BuildConnectionString())
@@ -286,10 +286,10 @@ Partial Friend Module DataAccess2
                 ' the last row read wins.
                 While .Read()
                     ' The login always comes from the argument, never from the row.
-                    credentials.StoreLogin(strLoginName)
-                    credentials.StorePassword(reader(StringTable.ewh(-1303088761)).ToString())
-                    credentials.WebServiceKey(reader(StringTable.ewh(-1303089037)).ToString())
-                    credentials.ServiceUrl(reader(StringTable.ewh(-1303089041)).ToString())
+                    credentials.StoreLogin = strLoginName
+                    credentials.StorePassword = reader(StringTable.ewh(-1303088761)).ToString()
+                    credentials.WebServiceKey = reader(StringTable.ewh(-1303089037)).ToString()
+                    credentials.ServiceUrl = reader(StringTable.ewh(-1303089041)).ToString()
                 End While
             End With
             cn.Close()

@@ -1,8 +1,156 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+
 Partial Module DataAccess2
+
+    ''' <summary>How a price or product run selects its rows: all of them, or only the changed ones.</summary>
     Public Enum RunMode
         Initial = 0
         anytime = 0
         Update = 1
         onDemand = 1
     End Enum
+
+    ''' <summary>The settings, under the name some files use for them.</summary>
+    Public ReadOnly Property ApiSettings() As AppConfig
+        Get
+            Return Config
+        End Get
+    End Property
+
+    Public Property LockFilePath() As String
+        Get
+            Return LockPath
+        End Get
+        Set(ByVal value As String)
+            LockPath = value
+        End Set
+    End Property
+
+    Public Property SyncFilePath() As String
+        Get
+            Return MarkerPath
+        End Get
+        Set(ByVal value As String)
+            MarkerPath = value
+        End Set
+    End Property
+
+    ' The names below are the ones callers use for functions this module holds under another name.
+
+    Public Function CleanText(ByVal value As String) As String
+        Return getcleanstring(value)
+    End Function
+
+    Public Function Sanitize(ByVal value As String) As String
+        Return getcleanstring(value)
+    End Function
+
+    Public Function GetItemPrice(ByVal item As String, ByVal group As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal fieldName As String) As Decimal
+        Return GetAmountWithFallback(item, group, code1, code2, code3, fieldName)
+    End Function
+
+    Public Function GetPriceByCodes(ByVal item As String, ByVal group As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal fieldName As String) As Decimal
+        Return GetAlternateAmountWithFallback(item, group, code1, code2, code3, fieldName)
+    End Function
+
+    Public Function LoadAmounts(ByVal item As String, ByVal group As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String) As AmountHolder
+        Return GetPeriodMetricsWithFallback(item, group, code1, code2, code3)
+    End Function
+
+    Public Function LoadAmountHolder(ByVal item As String, ByVal group As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String) As AmountHolder
+        Return GetPeriodMetricsWithFallback(item, group, code1, code2, code3)
+    End Function
+
+    Public Function LoadDescriptions(ByVal item As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String) As ServiceCredentials
+        Return GetServiceCredentials(item, code1, code2, code3)
+    End Function
+
+    Public Function GetQuantityByCodes(ByVal item As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String) As Integer
+        Return CountCodeMatches(item, code1, code2, code3)
+    End Function
+
+    Public Function GetQuantityByLocation(ByVal item As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal fieldName As String) As Integer
+        Return CountFieldMatches(item, code1, code2, code3, fieldName)
+    End Function
+
+    Public Function GetQuantity(ByVal item As String) As Decimal
+        Return getNextPriceOfferId(item)
+    End Function
+
+    Public Function GetSchemaVersion() As Integer
+        Return ComputeDelayMilliseconds()
+    End Function
+
+    Public Function GetSettingValue(ByVal customerNumber As String) As String
+        Return LookupDescription(customerNumber)
+    End Function
+
+    Public Function GetSettingLabel(ByVal customerNumber As String) As String
+        Return LookupCode(customerNumber)
+    End Function
+
+    Public Function GetOptionalValue(ByVal value As String) As String
+        Return LookupTitle(value)
+    End Function
+
+    Public Function ExecuteScalarWithRetry(ByVal value As String) As String
+        Return FetchScalarText(value)
+    End Function
+
+    Public Function LogInvalidPrefix(ByVal item As String) As Boolean
+        Return HasPendingItem(item)
+    End Function
+
+    Public Function GetTotalByKey(ByVal key As String) As Integer
+        Return GetCountByKey(key)
+    End Function
+
+    ''' <summary>True when the text has the form name@domain.tld.</summary>
+    Public Function IsValidEmail(ByVal email As String) As Boolean
+        Return email IsNot Nothing AndAlso Regex.IsMatch(email, "^[^@\s]+@[^@\s]+\.[^@\s]+$")
+    End Function
+
+    Public Function MatchesPattern(ByVal email As String) As Boolean
+        Return IsValidEmail(email)
+    End Function
+
+    ''' <summary>
+    ''' The unit price after the line's coupon: the coupon is shared over the line in proportion to
+    ''' the line amount, so a 10.00 coupon on a 40.00 line of 20.00 units gives 15.00.
+    ''' </summary>
+    Public Function CalculateNetAmount(ByVal lineAmount As Decimal, ByVal couponAmount As Decimal, ByVal unitPrice As Decimal) As Decimal
+        Return Math.Round(unitPrice * (lineAmount - Math.Abs(couponAmount)) / lineAmount, 2)
+    End Function
+
+    ''' <summary>Deletes the file, trying again for a while when another process still holds it.</summary>
+    Public Sub DeleteFileWithRetry(ByVal filePath As String)
+        For attempt As Integer = 1 To 20
+            Try
+                If File.Exists(filePath) Then
+                    File.Delete(filePath)
+                End If
+                Return
+            Catch ex As IOException
+                If attempt = 20 Then
+                    Throw
+                End If
+                Threading.Thread.Sleep(500)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>Deletes every file in the folder; the folder itself stays.</summary>
+    Public Sub ClearDirectory(ByVal folderPath As String)
+        For Each filePath As String In Directory.GetFiles(folderPath)
+            File.Delete(filePath)
+        Next
+    End Sub
+End Module
+
+''' <summary>The version of the .NET runtime the program runs on.</summary>
+Public Module FrameworkVersion
+    Public Function GetFrameworkVersion() As String
+        Return System.Runtime.InteropServices.RuntimeEnvironment.GetSystemVersion()
+    End Function
 End Module

@@ -7,6 +7,16 @@ Partial Public NotInheritable Class Logger
     ''' </summary>
     Partial Public NotInheritable Class LogEntry
 
+        Public Sub AddToLogMessage(ByVal item As Date)
+            SetDate(item)
+        End Sub
+        Public Sub AddToLogMessage(ByVal item As BelviLio.LogLevel)
+            SetLevel(item)
+        End Sub
+        Public Sub AddToLogMessage(ByVal item As String)
+            SetSource(item)
+        End Sub
+
         Public Sub SetValue(ByVal item As Date)
             SetDate(item)
         End Sub

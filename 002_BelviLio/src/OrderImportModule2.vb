@@ -1064,7 +1064,7 @@ Module OrderImportModule2
                                 ' Example: a product total of 95, shipping 10 in one slot and no
                                 ' adjustments give 105. Tax is set separately and is not part of
                                 ' this sum.
-                                totals.GrandTotal(totals.GetProductTotal() + totals.GetShippingTotal1() + totals.ShippingTotal2() + totals.ShippingTotal3() +
+                                totals.GrandTotal = (totals.GetProductTotal() + totals.GetShippingTotal1() + totals.ShippingTotal2() + totals.ShippingTotal3() +
                                                   totals.ShippingTotal4() + totals.ShippingTotal5() + totals.Adjustment1() + totals.Adjustment2() + totals.Adjustment3())
                                 SqlDataAccess.LoadRecord(DataAccess2.Config.GetOperatorName(), totals)
 

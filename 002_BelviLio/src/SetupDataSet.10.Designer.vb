@@ -533,6 +533,12 @@ Partial Public NotInheritable Class SetupDataSet
 
     Partial Public NotInheritable Class InvLocDataTable
 
+        Default Public ReadOnly Property Item(ByVal index As Integer) As InvLocRow
+            Get
+                Return CType(Me.Rows(index), InvLocRow)
+            End Get
+        End Property
+
         Public ReadOnly Property IdColumn() As Global.System.Data.DataColumn
             Get
                 Return Me._keyColumn

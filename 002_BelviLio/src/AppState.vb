@@ -1,0 +1,75 @@
+''' <summary>
+''' The program's state as the maker's service (MRCPIAPIV2) sees it: reachability, the licence,
+''' the latest version, and the record of imported orders and order notes, which go to the log.
+''' The key sent with each call is the one the licence dialog sends.
+''' </summary>
+Public Module AppState
+
+    Private Function NewClient() As MRCPAPIV2.MRCPIAPIV2SoapClient
+        Return New MRCPAPIV2.MRCPIAPIV2SoapClient()
+    End Function
+
+    ''' <summary>True when the service answers a ping.</summary>
+    Public Function Ping() As Boolean
+        Try
+            Return Not String.IsNullOrEmpty(NewClient().Ping(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm()))
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>The licence check: True only when the service says this copy is licensed.</summary>
+    Public Function knc() As Boolean
+        Try
+            Return NewClient().License(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm())
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>Asks the service for the latest version of the program and keeps it in LatestVersion.</summary>
+    Public Sub yi()
+        Dim reply As String = NewClient().Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), DataAccess2.VersionText)
+        If Not String.IsNullOrEmpty(reply) Then
+            DataAccess2.LatestVersion = reply
+        End If
+    End Sub
+
+    ''' <summary>True when the service allows this version to be installed.</summary>
+    Public Function CheckVersion(ByVal version As String) As Boolean
+        Dim allowed As Boolean = False
+        Try
+            Boolean.TryParse(NewClient().Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), version), allowed)
+        Catch ex As Exception
+            allowed = False
+        End Try
+        Return allowed
+    End Function
+
+    ''' <summary>Writes a note of the given section to the log.</summary>
+    Public Sub AddNote(ByVal section As String, ByVal text As String)
+        Dim entry As New Logger.LogEntry()
+        entry.SetDate(Now)
+        entry.SetLevel(LogLevel.INFORMATIONAL)
+        entry.SetSource(section)
+        entry.SetMessage(text)
+        Dim log As New Logger()
+        log.Log(entry)
+    End Sub
+
+    ''' <summary>Records an imported order: one log entry that lists its fields.</summary>
+    Public Sub RecordOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As String, ByVal chargeDate As String, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal status As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
+        Dim fields() As String = {transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, taxAmount.ToString(), shippingAmount.ToString(), productAmount.ToString(), couponAmount.ToString(), totalAmount.ToString(), giftMessage, webStoreId, status, info, miscFeeAmount.ToString()}
+        Dim entry As New Logger.LogEntry()
+        entry.SetDate(Now)
+        entry.SetLevel(LogLevel.EVENTS)
+        entry.SetSource("AppState.RecordOrder")
+        entry.SetMessage(String.Join(vbTab, fields))
+        Dim log As New Logger()
+        log.Log(entry)
+    End Sub
+
+    Public Sub RecordImportedOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As String, ByVal chargeDate As String, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal status As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
+        RecordOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, taxAmount, shippingAmount, productAmount, couponAmount, totalAmount, giftMessage, webStoreId, status, info, miscFeeAmount)
+    End Sub
+End Module
