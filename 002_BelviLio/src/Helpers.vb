@@ -213,6 +213,10 @@ Public Module PriceCalculator
         Return state
     End Function
 
+    Public Function CalculateRate(ByVal itemCode As String, ByVal price As Decimal, ByVal priceCode As String, ByVal priceColumn As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal kind As String) As LoyaltyRateState
+        Return CalculatePrice(itemCode, price, priceCode, priceColumn, code1, code2, code3, kind)
+    End Function
+
     Public Function BuildPOSProduct(ByVal itemCode As String, ByVal price As Decimal, ByVal allocation As String, ByVal priceColumn As String, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal kind As String) As LoyaltyRateState
         Return CalculatePrice(itemCode, price, allocation, priceColumn, code1, code2, code3, kind)
     End Function

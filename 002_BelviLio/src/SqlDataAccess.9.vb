@@ -172,4 +172,9 @@ Partial Module SqlDataAccess
     Public Function SaveProductRecordWithNote(ByVal iscustom1 As String, ByVal pbcustom6 As String, ByVal pbcustom5 As String, ByVal iscustom7 As String, ByVal iscustom8 As String, ByVal sfcustom1 As String, ByVal iscustom5 As String, ByVal iscustom2 As String, ByVal iscustom3 As String, ByVal pbcustom4 As String, ByVal custom10 As String, ByVal sfcustom3 As String, ByVal custom09 As String, ByVal custom08 As String, ByVal custom07 As String, ByVal custom06 As String, ByVal custom05 As String, ByVal custom04 As String, ByVal pricesched As String) As Boolean
         Return SaveProductRecordWithPriceSchedule(iscustom1, pbcustom6, pbcustom5, iscustom7, iscustom8, sfcustom1, iscustom5, iscustom2, iscustom3, pbcustom4, custom10, sfcustom3, custom09, custom08, custom07, custom06, custom05, custom04, pricesched)
     End Function
+
+    ''' <summary>The item's amount at the configured location (GetScaledAmount with a multiplier of 1).</summary>
+    Public Function GetAmount(ByVal itemCode As String) As Decimal
+        Return GetScaledAmount(itemCode, DataAccess2.Config.LocationCode, 1)
+    End Function
 End Module
