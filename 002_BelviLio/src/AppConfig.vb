@@ -33,7 +33,7 @@ Public Class AppConfig
         {"lookupcustomerbyphone", "CustPhoneEnable"}, {"usesalesrep", "SLS_REPEnabled"},
         {"payment", "cppayment"}, {"invoicelocation", "cpinvloc"}, {"priceoverridecode", "prc_ovrd_code"},
         {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
-        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}}
+        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"}}
 
     Private ReadOnly values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
     Private settingsPath As String
@@ -487,13 +487,23 @@ Public Class AppConfig
         Return ReadFlag("cp_enable_inventory_seeding")
     End Function
 
-    Public Function cpaddtlreg() As String
-        Return ReadText("cpaddtlreg")
-    End Function
+    Public Property cpaddtlreg() As String
+        Get
+            Return ReadText("cpaddtlreg")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("cpaddtlreg", value)
+        End Set
+    End Property
 
-    Public Function cpaddtlsale() As String
-        Return ReadText("cpaddtlsale")
-    End Function
+    Public Property cpaddtlsale() As String
+        Get
+            Return ReadText("cpaddtlsale")
+        End Get
+        Set(ByVal value As String)
+            WriteSetting("cpaddtlsale", value)
+        End Set
+    End Property
 
     Public Function CpDatabase() As String
         Return ReadText("cpdatabase")
@@ -507,10 +517,6 @@ Public Class AppConfig
             WriteSetting("cpplanpromo", value)
         End Set
     End Property
-
-    Public Function cpseq() As String
-        Return ReadText("cpseq")
-    End Function
 
     Public Function createAccount() As Boolean
         Return ReadFlag("createaccount")
@@ -1692,6 +1698,11 @@ Public Class AppConfig
     Public Function WorkstationId() As String
         Return ReadText("workstationid")
     End Function
+    ''' <summary>The sequence number of the Setup row that holds the settings (CurrentRow).</summary>
+    Public Function cpseq() As Integer
+        Return CurrentRow
+    End Function
+
     Public Sub SetStoreid(ByVal value As String)
         WriteSetting("storeid", value)
     End Sub

@@ -146,6 +146,23 @@ Partial Module DataAccess2
             File.Delete(filePath)
         Next
     End Sub
+
+    ''' <summary>Reads the settings file again, so changed settings take effect without a restart.</summary>
+    Public Sub ctp()
+        Config.Reload()
+    End Sub
+
+    ''' <summary>
+    ''' The two attributes of the options dialog ('Action On No Sale' and 'Preorder Available') must
+    ''' be mapped to separate attributes.
+    ''' </summary>
+    Public Function ValidateCredentials(ByVal firstAttribute As String, ByVal secondAttribute As String) As Boolean
+        Return firstAttribute <> secondAttribute
+    End Function
+
+    Public Function EncodePassword(ByVal password As String) As String
+        Return EncryptIt(password)
+    End Function
 End Module
 
 ''' <summary>The version of the .NET runtime the program runs on.</summary>

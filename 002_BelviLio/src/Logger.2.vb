@@ -92,6 +92,13 @@ Partial Public NotInheritable Class Logger
             End If
         End Sub
 
+        Public Sub LineTypeLevel(ByVal item As BelviLio.LogLevel)
+            SetLevel(item)
+        End Sub
+        Public Sub Description(ByVal item As String)
+            SetMessage(item)
+        End Sub
+
         Public Sub setMessageLogLevel(ByVal item As BelviLio.LogLevel)
             SetLevel(item)
         End Sub
@@ -237,6 +244,14 @@ Partial Public NotInheritable Class Logger
         End Property
 
         Public Property Msg() As String
+            Get
+                Return message
+            End Get
+            Set(ByVal value As String)
+                SetMessage(value)
+            End Set
+        End Property
+        Public Property Details() As String
             Get
                 Return message
             End Get

@@ -359,6 +359,18 @@ Partial Public NotInheritable Class SetupDataSet
             Return Nothing
         End Function
 
+        Public Function GetRow(ByVal index As Integer) As SetupRow
+            Return CType(Me.Rows(index), SetupRow)
+        End Function
+
+        Public Function GetSetupBySequence(ByVal sequence As Integer) As SetupRow
+            Return Me.GetRow(sequence)
+        End Function
+
+        Public Function FindByKey(ByVal keycode As String) As SetupRow
+            Return Me.FindBykeycode(keycode)
+        End Function
+
         Private Function BindColumn(ByVal name As String, ByVal type As Global.System.Type) As Global.System.Data.DataColumn
             Dim column As Global.System.Data.DataColumn = MyBase.Columns(name)
             If (column Is Nothing) Then
@@ -598,6 +610,19 @@ Partial Public NotInheritable Class SetupDataSet
         End If
         Return column
     End Function
+
+    ''' <summary>The Setup table under the names the settings dialogs use.</summary>
+    Public ReadOnly Property Settings() As SetupDataTable
+        Get
+            Return Me._setupTable
+        End Get
+    End Property
+
+    Public ReadOnly Property SettingsTable() As SetupDataTable
+        Get
+            Return Me._setupTable
+        End Get
+    End Property
 
     ''' <summary>The inventory locations: the rows of the InvLoc table.</summary>
     Public ReadOnly Property jsp() As InvLocDataTable

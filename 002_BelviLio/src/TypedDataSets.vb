@@ -362,6 +362,12 @@ End Class
 
 Public Class BarcodeDataSet
     Inherits DataSet
+
+    Public ReadOnly BarcodeTable As New BarcodeDataTable()
+
+    Public Sub New()
+        Tables.Add(BarcodeTable)
+    End Sub
     Public Class BarcodeDataTable
         Inherits TypedTable
         Public Sub New()
@@ -372,6 +378,12 @@ End Class
 
 Public Class StaDataSet
     Inherits DataSet
+
+    Public ReadOnly StaTable As New StaDataTable()
+
+    Public Sub New()
+        Tables.Add(StaTable)
+    End Sub
     Public Class StaDataTable
         Inherits TypedTable
         Public Sub New()
