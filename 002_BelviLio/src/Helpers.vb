@@ -7,7 +7,9 @@ Imports Newtonsoft.Json
 Public Module TextSplitter
 
     Public Function HasSeparator(ByVal code As String) As Boolean
-        Return code IsNot Nothing AndAlso code.Contains(DataAccess2.DefaultName)
+        ' As in SqlDataAccess.ClassifyInput, the separator is one character: a longer DefaultName
+        ' never splits a code.
+        Return code IsNot Nothing AndAlso Len(DataAccess2.DefaultName) = 1 AndAlso code.Contains(DataAccess2.DefaultName)
     End Function
 
     Public Function GetPartBeforeSeparator(ByVal code As String) As String

@@ -246,6 +246,10 @@ Public Class OrderTotals
     Public Sub ShippingTotal1(ByVal value As Decimal)
         charges(0) = value
     End Sub
+    ''' <summary>With a text, the document type (the importers pass the same text as DocumentType).</summary>
+    Public Sub ShippingTotal1(ByVal documentType As String)
+        documentKind = documentType
+    End Sub
 
     Public Property Charge2() As Decimal
         Get
