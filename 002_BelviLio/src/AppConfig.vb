@@ -4,7 +4,7 @@ Imports System.IO
 ''' The program's settings (DataAccess2.Config). They are kept in the Setup table of the
 ''' SetupDataSet file that the settings dialogs write with ApiData.WriteXml: creating the object
 ''' loads that file into DataAccess2.ApiData, and every member below reads and writes its setting
-''' there. A setting that the Setup row holds no column for is kept for the run only. The members
+''' there; a setting the Setup table holds no column for gets a text column of its name. The members
 ''' are the names the program's files call; names that differ only by a Get, Set or Save in front
 ''' stand for the same setting, and a Save member also writes the file.
 ''' </summary>
@@ -35,7 +35,6 @@ Public Class AppConfig
         {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
         {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"}}
 
-    Private ReadOnly values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
     Private settingsPath As String
     Private rowIndex As Integer
 
@@ -53,8 +52,8 @@ Public Class AppConfig
         DataAccess2.ApiData = New SetupDataSet()
         If File.Exists(settingsPath) Then
             DataAccess2.ApiData.ReadXml(settingsPath)
+            ReadOtherSettings()
         End If
-        values.Clear()
     End Sub
 
     ''' <summary>Writes DataAccess2.ApiData to the settings file.</summary>
@@ -152,28 +151,52 @@ Public Class AppConfig
         Return row
     End Function
 
-    Public Function ReadSetting(ByVal key As String) As Object
+    ''' <summary>The Setup column of a setting: its own column, else a text column named after the setting.</summary>
+    Private Shared Function ColumnOf(ByVal key As String) As String
         Dim column As String = Nothing
         If SetupColumns.TryGetValue(key, column) Then
-            Dim row As SetupDataSet.SetupRow = SettingsRow(False)
-            If row Is Nothing OrElse row.IsNull(column) Then
-                Return Nothing
-            End If
-            Return row(column)
+            Return column
         End If
-        Dim value As Object = Nothing
-        values.TryGetValue(key, value)
-        Return value
+        Return key
+    End Function
+
+    Public Function ReadSetting(ByVal key As String) As Object
+        Dim column As String = ColumnOf(key)
+        Dim row As SetupDataSet.SetupRow = SettingsRow(False)
+        If row Is Nothing OrElse Not row.Table.Columns.Contains(column) OrElse row.IsNull(column) Then
+            Return Nothing
+        End If
+        Return row(column)
     End Function
 
     Public Sub WriteSetting(ByVal key As String, ByVal value As Object)
-        Dim column As String = Nothing
-        If SetupColumns.TryGetValue(key, column) Then
-            Dim row As SetupDataSet.SetupRow = SettingsRow(True)
-            row(column) = If(value Is Nothing, CObj(DBNull.Value), value)
-        Else
-            values(key) = value
+        Dim column As String = ColumnOf(key)
+        Dim row As SetupDataSet.SetupRow = SettingsRow(True)
+        If Not row.Table.Columns.Contains(column) Then
+            row.Table.Columns.Add(column, GetType(String))
         End If
+        row(column) = If(value Is Nothing, CObj(DBNull.Value), value)
+    End Sub
+
+    ''' <summary>
+    ''' Reads back the settings that have no column of their own: ReadXml keeps only the columns
+    ''' the table knows, so the other fields of each Setup row are added here from the file.
+    ''' </summary>
+    Private Sub ReadOtherSettings()
+        Dim table As SetupDataSet.SetupDataTable = DataAccess2.ApiData.Setup
+        Dim rowName As String = Xml.XmlConvert.EncodeLocalName(table.TableName)
+        Dim rows As List(Of XElement) = XDocument.Load(settingsPath).Root.Elements().Where(Function(element) element.Name.LocalName = rowName).ToList()
+        For index As Integer = 0 To Math.Min(rows.Count, table.Rows.Count) - 1
+            For Each field As XElement In rows(index).Elements()
+                Dim name As String = Xml.XmlConvert.DecodeName(field.Name.LocalName)
+                If Not table.Columns.Contains(name) Then
+                    table.Columns.Add(name, GetType(String))
+                End If
+                If table.Rows(index).IsNull(name) AndAlso table.Columns(name).DataType Is GetType(String) Then
+                    table.Rows(index)(name) = field.Value
+                End If
+            Next
+        Next
     End Sub
 
     Private Function ReadText(ByVal key As String) As String

@@ -36,6 +36,7 @@ Public Class CoreSettings
         Dim config As New AppConfig(file)
         config.SaveSettings("db-host", "clerk", "retail", "secret")
         config.SetKeyCode("K-7")
+        config.SetTransferMaxOnly(True)
         DataAccess2.ApiData.WriteXml(config.SetupFilePath)
 
         Dim reloaded As New AppConfig(file)
@@ -44,6 +45,7 @@ Public Class CoreSettings
         Assert.Equal("clerk", reloaded.LoginName())
         Assert.Equal("retail", reloaded.DatabaseName())
         Assert.Equal("K-7", reloaded.GetKeyCode())
+        Assert.True(reloaded.GetTransferMaxOnly())
     End Sub
 
     <Fact>
