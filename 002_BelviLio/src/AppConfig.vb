@@ -1778,6 +1778,12 @@ Public Class AppConfig
         WriteSetting("productrunnerenabled", value)
     End Sub
 
+    ''' <summary>Puts the product runner setting in force: it is stored and the settings file written.</summary>
+    Public Sub ApplyProductRunner(ByVal enabled As Boolean)
+        SetProductRunnerEnabled(enabled)
+        WriteSettingsFile()
+    End Sub
+
     Public Property IsProductRunnerEnabled() As Boolean
         Get
             Return ReadFlag("productrunnerenabled")

@@ -18,6 +18,16 @@ Public Module AppState
         End Try
     End Function
 
+    ''' <summary>Opens a connection to the POS database (the main one, Config.DatabaseName): True when it opens; a failure is logged.</summary>
+    Public Function ConnectToCPSalesPath() As Boolean
+        Return DataAccess2.CanConnect()
+    End Function
+
+    ''' <summary>Opens a connection to the integration database (Config.AlternateDatabaseName): True when it opens; a failure is logged.</summary>
+    Public Function ConnectToBridge() As Boolean
+        Return DataAccess2.TestConnection()
+    End Function
+
     ''' <summary>The licence check: True only when the service says this copy is licensed.</summary>
     Public Function knc() As Boolean
         Try

@@ -36,6 +36,16 @@ Partial Module DataAccess2
         End Set
     End Property
 
+    ''' <summary>
+    ''' Finds the entries of the id wherever they stand: the pending ones, then the completed ones
+    ''' (both tables have the same name and columns).
+    ''' </summary>
+    Public Function ctq(ByVal entryId As Long) As DataTable
+        Dim found As DataTable = GetPendingEntries(entryId)
+        found.Merge(GetCompletedEntries(entryId))
+        Return found
+    End Function
+
     ' The names below are the ones callers use for functions this module holds under another name.
 
     Public Function CleanText(ByVal value As String) As String

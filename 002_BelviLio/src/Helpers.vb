@@ -182,6 +182,24 @@ Public Module GiftCardValidator
         adapter.Connection.ConnectionString = DataAccess2.BuildConnectionString()
         Return adapter.GetRecords()
     End Function
+
+    ''' <summary>
+    ''' The restart that applies new settings (RunProgressForm): the program's services are restarted,
+    ''' or started where stopped, with a message box for each. A failure to list the services is logged.
+    ''' </summary>
+    Public Sub Execute()
+        Try
+            DataAccess2.START_POS_AUTO(1)
+        Catch ex As Exception
+            Dim entry As New Logger.LogEntry()
+            entry.SetDate(Now)
+            entry.SetLevel(LogLevel.ERRORS)
+            entry.SetSource("GiftCardValidator.Execute")
+            entry.SetMessage(ex.Message)
+            Dim log As New Logger()
+            log.Log(entry)
+        End Try
+    End Sub
 End Module
 
 ''' <summary>Whether an item the order names is on file; no item is created here.</summary>

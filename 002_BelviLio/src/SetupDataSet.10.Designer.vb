@@ -649,4 +649,14 @@ Partial Public NotInheritable Class SetupDataSet
             Return Me.AttributeMap
         End Get
     End Property
+
+    ''' <summary>The results of the gift card inquiry (SyncDialog), a table of this DataSet made when first asked for.</summary>
+    Public ReadOnly Property ResultTable() As Global.System.Data.DataTable
+        Get
+            If Not Me.Tables.Contains("ResultTable") Then
+                Me.Tables.Add("ResultTable")
+            End If
+            Return Me.Tables("ResultTable")
+        End Get
+    End Property
 End Class

@@ -292,9 +292,11 @@ End Class
 Public Class CurrencyDataSet
     Inherits DataSet
 
-    Public ReadOnly CurrencyCodeTable As New TypedTable("CurrencyCode")
+    ''' <summary>The inventory actions (OptionsForm2 binds table IWizardAction, column Description).</summary>
+    Public ReadOnly CurrencyCodeTable As New TypedTable("IWizardAction")
 
     Public Sub New()
+        CurrencyCodeTable.Columns.Add("Description")
         Tables.Add(CurrencyCodeTable)
     End Sub
 End Class
@@ -320,6 +322,16 @@ Public Class ContactUpdater
 
     Public Function Update(ByVal dataRows() As DataRow) As Integer
         Return Adapter.Update(dataRows)
+    End Function
+
+    Public Property ClearBeforeFill() As Boolean = True
+
+    ''' <summary>Fills the table as the form's other lookup adapters do, on this adapter's connection.</summary>
+    Public Function Fill(ByVal dataTable As DataTable) As Integer
+        Dim lookup As New LookupAdapter()
+        lookup.Connection.ConnectionString = Connection.ConnectionString
+        lookup.ClearBeforeFill = ClearBeforeFill
+        Return lookup.Fill(dataTable)
     End Function
 End Class
 
