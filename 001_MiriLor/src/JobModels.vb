@@ -3,16 +3,7 @@
 
 Public NotInheritable Class CustomerModels
     Public Class CustomerAddress
-        Public Property city As String
-        Public Property company As String
-        Public Property country As String
-        Public Property email As String
-        Public Property first_name As String
-        Public Property last_name As String
-        Public Property postcode As String
-        Public Property state As String
-        Public Property street As String()
-        Public Property telephone As String
+        Inherits Global.MiriLor.BillingAddress
     End Class
     Public Class CustomerAttributes
         Public Property is_enabled As String
@@ -66,8 +57,7 @@ End Class
 
 ''' <summary>Reply of the order and invoice posts.</summary>
 Public Class ApiResponse
-    Public Property status As String
-    Public Property message As String
+    Inherits ApiResult
 End Class
 
 Public Class Order2
@@ -121,16 +111,7 @@ Public Class BillingAddress
 End Class
 
 Public Class ShippingAddress
-    Public Property city As String
-    Public Property company As String
-    Public Property country As String
-    Public Property email As String
-    Public Property first_name As String
-    Public Property last_name As String
-    Public Property postcode As String
-    Public Property state As String
-    Public Property street As String()
-    Public Property telephone As String
+    Inherits BillingAddress
 End Class
 
 Public Class Subtotal
@@ -138,23 +119,23 @@ Public Class Subtotal
 End Class
 
 Public Class Tax
-    Public Property value As String
+    Inherits Subtotal
 End Class
 
 Public Class Shipping
-    Public Property value As String
+    Inherits Subtotal
 End Class
 
 Public Class InvoiceSubtotal
-    Public Property value As String
+    Inherits Subtotal
 End Class
 
 Public Class InvoiceTax
-    Public Property value As String
+    Inherits Subtotal
 End Class
 
 Public Class InvoiceShipping
-    Public Property value As String
+    Inherits Subtotal
 End Class
 
 Public Class GiftCard
@@ -163,8 +144,7 @@ Public Class GiftCard
 End Class
 
 Public Class InvoiceGiftCard
-    Public Property giftcardnumber As String
-    Public Property value As String
+    Inherits GiftCard
 End Class
 
 Public Class Coupon
@@ -174,35 +154,15 @@ Public Class Coupon
 End Class
 
 Public Class InvoiceCoupon
-    Public Property couponcode As String
-    Public Property description As String
-    Public Property value As String
+    Inherits Coupon
 End Class
 
 Public Class InvoiceBillingAddress
-    Public Property city As String
-    Public Property company As String
-    Public Property country As String
-    Public Property email As String
-    Public Property first_name As String
-    Public Property last_name As String
-    Public Property postcode As String
-    Public Property state As String
-    Public Property street As String()
-    Public Property telephone As String
+    Inherits BillingAddress
 End Class
 
 Public Class InvoiceShippingAddress
-    Public Property city As String
-    Public Property company As String
-    Public Property country As String
-    Public Property email As String
-    Public Property first_name As String
-    Public Property last_name As String
-    Public Property postcode As String
-    Public Property state As String
-    Public Property street As String()
-    Public Property telephone As String
+    Inherits BillingAddress
 End Class
 
 Public Class ShipmentTotals
@@ -292,8 +252,7 @@ End Class
 
 Public NotInheritable Class ShipmentMessages
     Public Class ShipmentResponse
-        Public Property status As String
-        Public Property message As String
+        Inherits Global.MiriLor.ApiResult
     End Class
 End Class
 
@@ -316,8 +275,7 @@ Public Class CreditMemoRequest
 End Class
 
 Public Class CreditMemoResponse
-    Public Property status As String
-    Public Property message As String
+    Inherits ApiResult
 End Class
 
 Public NotInheritable Class PaymentModels
@@ -334,8 +292,7 @@ Public NotInheritable Class PaymentModels
         Public Property attributes As PaymentAttributes
     End Class
     Public Class PaymentResponse
-        Public Property status As String
-        Public Property message As String
+        Inherits Global.MiriLor.ApiResult
     End Class
 End Class
 
@@ -351,32 +308,13 @@ End Class
 
 Public NotInheritable Class bk
     Public Class ApiResponse
-        Public Property status As String
-        Public Property message As String
+        Inherits Global.MiriLor.ApiResult
     End Class
     Public Class Address
-        Public Property city As String
-        Public Property company As String
-        Public Property country As String
-        Public Property email As String
-        Public Property first_name As String
-        Public Property last_name As String
-        Public Property postcode As String
-        Public Property state As String
-        Public Property street As String()
-        Public Property telephone As String
+        Inherits Global.MiriLor.BillingAddress
     End Class
     Public Class ShippingAddress
-        Public Property city As String
-        Public Property company As String
-        Public Property country As String
-        Public Property email As String
-        Public Property first_name As String
-        Public Property last_name As String
-        Public Property postcode As String
-        Public Property state As String
-        Public Property street As String()
-        Public Property telephone As String
+        Inherits Global.MiriLor.BillingAddress
     End Class
     Public Class InvoiceItem
         Public Property id As String
@@ -418,12 +356,10 @@ End Class
 
 Public NotInheritable Class gn
     Public Class ApiResult
-        Public Property status As String
-        Public Property message As String
+        Inherits Global.MiriLor.ApiResult
     End Class
     Public Class OrderResponse
-        Public Property status As String
-        Public Property message As String
+        Inherits Global.MiriLor.ApiResult
     End Class
     Public Class OrderEnvelope
         Public Property order As OrderResponse
@@ -447,10 +383,6 @@ Public NotInheritable Class cz
         Public Property RowTimestamp As Long
     End Class
     Public Class OrderRequest
-        Public Property email As String
-        Public Property first_name As String
-        Public Property last_name As String
-        Public Property status As String
-        Public Property subscriber_source As String
+        Inherits Global.MiriLor.OrderModels.OrderRequest
     End Class
 End Class

@@ -1,17 +1,5 @@
 ' Records and tables the job modules pass between them, written from their callers.
 
-Public Class PriceResult
-End Class
-
-Public Class DataRecord
-End Class
-
-Public Class BalanceInfo
-End Class
-
-Public Class OrderTotals
-End Class
-
 Public Class CacheItem
 End Class
 
