@@ -1,8 +1,5 @@
 ' Records and tables the job modules pass between them, written from their callers.
 
-Public Class CacheItem
-End Class
-
 Public Class ProductTable
 End Class
 

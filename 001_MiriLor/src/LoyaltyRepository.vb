@@ -357,6 +357,18 @@ Public NotInheritable Class LoyaltyRepository
     End Function
     Public NotInheritable Class TransactionBatch
         Private transactions As Transaction()
+        Public Function GetTransactions() As Transaction()
+            Return transactions
+        End Function
+        Public Sub SetTransactions(ByVal value As Transaction())
+            transactions = value
+        End Sub
+        Public Sub cco(ByVal value As Transaction())
+            transactions = value
+        End Sub
+        Public Function cco() As Transaction()
+            Return transactions
+        End Function
     End Class
     Public NotInheritable Class Transaction
         Private accountId As Long
@@ -433,6 +445,30 @@ Public NotInheritable Class LoyaltyRepository
         ' total redeem value
         Private netTotal As Decimal
         ' grand total after redeem
+        Public Function cdf() As String
+            Return orderNumber
+        End Function
+        Public Sub cdf(ByVal value As String)
+            orderNumber = value
+        End Sub
+        Public Sub cdf(ByVal value As Decimal)
+            redeemTotal = value
+        End Sub
+        Public Function cdh() As Decimal
+            Return grandTotal
+        End Function
+        Public Sub cdh(ByVal value As Decimal)
+            grandTotal = value
+        End Sub
+        Public Function fpe() As Decimal
+            Return redeemTotal
+        End Function
+        Public Function cdg() As Decimal
+            Return netTotal
+        End Function
+        Public Sub cdg(ByVal value As Decimal)
+            netTotal = value
+        End Sub
     End Class
     Public NotInheritable Class RewardOption
         Private optionCode As String
@@ -555,6 +591,67 @@ Public NotInheritable Class LoyaltyRepository
         ''cents
         Private trxType As Integer
         '' trx_type
+        Public Function cee() As Long
+            Return orderId
+        End Function
+        Public Sub cee(ByVal value As Long)
+            orderId = value
+        End Sub
+        Public Function fpf() As Decimal
+            Return totalPointValue
+        End Function
+        Public Sub fpf(ByVal value As Decimal)
+            totalPointValue = value
+        End Sub
+        Public Function fpg() As Integer
+            Return totalRedeemValue
+        End Function
+        Public Sub fpg(ByVal value As Integer)
+            totalRedeemValue = value
+        End Sub
+        Public Function cef() As Integer
+            Return pointAddValue
+        End Function
+        Public Sub cef(ByVal value As Integer)
+            pointAddValue = value
+        End Sub
+        Public Function ceg() As Integer
+            Return orderAmount
+        End Function
+        Public Sub ceg(ByVal value As Integer)
+            orderAmount = value
+        End Sub
+        Public Function ceh() As Integer
+            Return chto
+        End Function
+        Public Sub ceh(ByVal value As Integer)
+            chto = value
+        End Sub
+        Public Function cei() As Integer
+            Return payAmount
+        End Function
+        Public Sub cei(ByVal value As Integer)
+            payAmount = value
+        End Sub
+        Public Function cej() As Integer
+            Return cents
+        End Function
+        Public Sub cej(ByVal value As Integer)
+            cents = value
+        End Sub
+        Public Function cek() As Integer
+            Return trxType
+        End Function
+        Public Sub cek(ByVal value As Integer)
+            trxType = value
+        End Sub
+        ' The batch builders set the point value (Decimal) and the redeem value (Integer) through cee too.
+        Public Sub cee(ByVal value As Decimal)
+            totalPointValue = value
+        End Sub
+        Public Sub cee(ByVal value As Integer)
+            totalRedeemValue = value
+        End Sub
     End Class
 End Class
 
