@@ -38,6 +38,10 @@ Public Module SqlRewriter
                     statements.Add(current.ToString()) : current.Clear() : i += 2
                     Continue While
                 End If
+                ' T-SQL needs no semicolon before the SELECT after INSERT ... VALUES (...) or SET NOCOUNT ON
+                If upper = "SELECT" AndAlso depth = 0 AndAlso Regex.IsMatch(current.ToString(), "^\s*(INSERT\b.*\bVALUES\s*\(.*\)|SET\s+NOCOUNT\s+\w+)\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline) Then
+                    statements.Add(current.ToString()) : current.Clear()
+                End If
                 current.Append(word)
                 i += word.Length
                 Continue While
@@ -63,6 +67,11 @@ Public Module SqlRewriter
         sql = Regex.Replace(sql, "\[([^\]]*)\]", """$1""")
         sql = Regex.Replace(sql, "(?:(?:""[^""]*""|\w+)\s*\.\s*)?(?:""dbo""|\bdbo)\s*\.\s*", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?:""[^""]*""|\b\w+)\s*\.\.", "")
+        ' the database's own name before a table stands for the default schema
+        sql = Regex.Replace(sql, "(?:""" & Regex.Escape(database) & """|\b" & Regex.Escape(database) & ")\s*\.\s*(?:""([^""]+)""|(\w+))", """$1$2""", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\b""?sys""?\s*\.\s*""?tables""?", "(SELECT name FROM sqlite_master WHERE type = 'table')", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\bsysobjects\b", "(SELECT name AS id, name FROM sqlite_master)", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\bsyscolumns\b", "(SELECT t.name AS id, c.name FROM sqlite_master t, pragma_table_info(t.name) c)", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bWITH\s*\(\s*NOLOCK\s*\)", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "@@ROWCOUNT", "changes()", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "@@IDENTITY", "last_insert_rowid()", RegexOptions.IgnoreCase)

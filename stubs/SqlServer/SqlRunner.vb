@@ -96,7 +96,7 @@ Public Class SqlRunner
     End Function
 
     Private Shared ReadOnly IfElse As New Regex("^IF\s+(.+?)\s+BEGIN\s+(.*?)\s+END(?:\s+ELSE\s+BEGIN\s+(.*?)\s+END)?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-    Private Shared ReadOnly IfPlain As New Regex("^IF\s+((?:NOT\s+)?EXISTS\s*\((?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!))\))\s*(.+)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+    Private Shared ReadOnly IfPlain As New Regex("^IF\s+((?:NOT\s+)?EXISTS\s*\((?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!))\))\s*(.+?)(?:\s+ELSE\s+(.+))?$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
 
     Private Function ExecuteStatement(statement As String, parameters As Dictionary(Of String, Object), results As List(Of StatementResult)) As StatementResult
         Dim m = Regex.Match(statement, "^SET\s+NOCOUNT\s+(ON|OFF)$", RegexOptions.IgnoreCase)
@@ -232,10 +232,13 @@ Public Class SqlRunner
 
     ' SQLite's messages put in SQL Server's numbers and words.
     Private Shared Function Translate(message As String) As StatementResult
-        Dim m = Regex.Match(message, "no such table: (?:\w+\.)?(\S+)")
+        message = message.Replace("SQLite error", "").Trim()
+        Dim m = Regex.Match(message, "(?:no such table|unknown database):? (?:\w+\.)?(\S+)")
         If m.Success Then Return Failure(208, "Invalid object name '" & m.Groups(1).Value & "'.")
         m = Regex.Match(message, "no such column: (\S+)")
         If m.Success Then Return Failure(207, "Invalid column name '" & m.Groups(1).Value & "'.")
+        m = Regex.Match(message, "ambiguous column name: (\S+)")
+        If m.Success Then Return Failure(209, "Ambiguous column name '" & m.Groups(1).Value & "'.")
         If message.Contains("UNIQUE constraint") Then Return Failure(2627, "Violation of PRIMARY KEY or UNIQUE KEY constraint. " & message)
         If message.Contains("syntax error") Then Return Failure(102, "Incorrect syntax. " & message)
         Return Failure(50000, message)
