@@ -1,0 +1,67 @@
+Imports System.Diagnostics
+Imports System.Xml.Linq
+
+Namespace Tests
+
+    ''' <summary>
+    ''' Starts the web store and MRCPIAPIV2 stand-ins (stubs/WebStore) on the ports that tests/App.config
+    ''' names (18091, 18092), with a temporary copy of stubs/WebStore/sample-store.xml as the store's
+    ''' data file, for the tests of the WebStore collection; stops them afterwards.
+    ''' </summary>
+    Public Class WebStoreStandIns
+        Implements IDisposable
+
+        Public ReadOnly DataFile As String
+        Public ReadOnly MrcpFolder As String
+        Private ReadOnly work As String
+        Private ReadOnly sample As String
+        Private ReadOnly server As Process
+
+        Public Sub New()
+            Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+            While Not File.Exists(Path.Combine(root, "Program.slnx"))
+                root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar))
+            End While
+            Dim stubs As String = Path.Combine(root, "stubs", "WebStore")
+            sample = Path.Combine(stubs, "sample-store.xml")
+            work = Path.Combine(Path.GetTempPath(), "webstore-tests-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(work)
+            DataFile = Path.Combine(work, "store.xml")
+            MrcpFolder = Path.Combine(work, "mrcp")
+            Reset()
+            Dim exe As String = Directory.GetFiles(Path.Combine(stubs, "bin"), "WebStore.exe", SearchOption.AllDirectories).First()
+            server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" 18091 ""{1}"" 18092 ""{2}""", exe, DataFile, MrcpFolder)) With {.UseShellExecute = False})
+            For attempt As Integer = 1 To 100
+                Try
+                    Using probe As New Net.Sockets.TcpClient("127.0.0.1", 18092)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Sub
+
+        ''' <summary>Puts the sample data back; the stand-in reads its data file for each request.</summary>
+        Public Sub Reset()
+            File.Copy(sample, DataFile, True)
+        End Sub
+
+        Public Function Data() As XDocument
+            Return XDocument.Load(DataFile)
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If Not server.HasExited Then server.Kill()
+            server.WaitForExit()
+            Directory.Delete(work, True)
+        End Sub
+
+    End Class
+
+    <CollectionDefinition("WebStore")>
+    Public Class WebStoreCollection
+        Implements ICollectionFixture(Of WebStoreStandIns)
+    End Class
+
+End Namespace
