@@ -25,7 +25,7 @@ Public Class MrcpService
             Case "Logging"
                 Dim values = request.Descendants().Where(Function(e) Not e.HasElements).Select(Function(e) e.Name.LocalName & "=" & e.Value)
                 File.AppendAllText(IO.Path.Combine(folder, "logging.log"), DateTime.UtcNow.ToString("o") & " " & String.Join(" | ", values) & Environment.NewLine)
-                Return Reply(operation, "OK")
+                Return New XElement(Tempuri + "LoggingResponse")
             Case "CustContactExportFileUpload"
                 Dim bytes As Byte() = Convert.FromBase64String(If(Field(request, "f"), ""))
                 Dim uploads As String = IO.Path.Combine(folder, "uploads")

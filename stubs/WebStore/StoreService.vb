@@ -72,9 +72,9 @@ Public Class StoreService
     End Sub
 
     ' Mono's WCF writes a [Serializable] header class with the DataContractSerializer, as its fields
-    ' (webServiceKeyField ...), not as the XmlSerializer's WebServiceKey: both are read.
+    ' (webServiceKeyField, _WebServiceKey), not as the XmlSerializer's WebServiceKey: all are read.
     Private Shared Function HeaderValue(ByVal header As XElement, ByVal name As String) As String
-        Dim value As XElement = header.Elements().FirstOrDefault(Function(e) String.Equals(e.Name.LocalName, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(e.Name.LocalName, name & "Field", StringComparison.OrdinalIgnoreCase))
+        Dim value As XElement = header.Elements().FirstOrDefault(Function(e) {name, name & "Field", "_" & name}.Contains(e.Name.LocalName, StringComparer.OrdinalIgnoreCase))
         Return If(value Is Nothing, Nothing, value.Value)
     End Function
 
