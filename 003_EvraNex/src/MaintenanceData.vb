@@ -1,0 +1,46 @@
+Imports System.IO
+
+''' <summary>
+''' The service's own settings, marker paths and item helpers that no other part holds.
+''' </summary>
+Friend Module MaintenanceData
+    ''' <summary>Marker files of the four imports, beside the executable: each exists while its
+    ''' import runs and is released by the import's completion step.</summary>
+    Public cis As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cis")
+    Public cit As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cit")
+    Public ciu As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciu")
+    Public civ As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
+
+    ''' <summary>The key the worker timer hands to fy.blr and hx.cay in mode 0.</summary>
+    Public cht As String = String.Empty
+
+    ''' <summary>True when an item goes through hx.cay rather than fy.blr; the rule is not
+    ''' shown in the first commit, so every item takes fy.blr.</summary>
+    Public Function cjj(ByVal item As String) As Boolean
+        Return False
+    End Function
+
+    ' The loads that set the worker threads' priorities (cjl/frj when chq.flu is off, ftd/ftb when
+    ' on). How they are measured is not shown; equal loads give the secondary thread Normal.
+    Public Function cjl(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function ftd(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function frj(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function ftb(ByVal item As String) As Integer
+        Return 0
+    End Function
+
+    ''' <summary>The heartbeat's step when chq.flo is on; not shown in the first commit.</summary>
+    Public Sub cjt()
+    End Sub
+
+    ''' <summary>The daily check of OnDailyMaintenanceElapsed (which no timer runs); not shown.</summary>
+    Public Function fso() As Boolean
+        Return False
+    End Function
+End Module
