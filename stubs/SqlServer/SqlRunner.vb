@@ -63,6 +63,11 @@ Public Class SqlRunner
         connection.Close()
     End Sub
 
+    ' A pooled connection handed out again starts with the session's defaults.
+    Public Sub Reset()
+        noCount = False
+    End Sub
+
     Public Sub BeginTransaction()
         Run("BEGIN")
     End Sub
@@ -192,7 +197,22 @@ Public Class SqlRunner
                 column.Scale = If(scale.Success, CInt(scale.Groups(1).Value), If(baseType.EndsWith("money"), 4, 0))
             Case "datetime", "datetime2", "date", "smalldatetime", "timestamp" : column.Kind = ColumnKind.DateTime
             Case "varbinary", "binary", "image", "blob" : column.Kind = ColumnKind.Binary
-            Case Else : column.Kind = ColumnKind.Text
+            Case "nvarchar", "varchar", "nchar", "char", "text", "ntext" : column.Kind = ColumnKind.Text
+            Case Else
+                ' an expression: the type of its values
+                Dim kinds = rows.Select(Function(row) row(index)).Where(Function(value) Not (value Is Nothing OrElse TypeOf value Is DBNull)).Select(Function(value) System.Type.GetTypeCode(value.GetType())).Distinct().ToList()
+                column.Kind = ColumnKind.Text
+                If kinds.Count = 1 Then
+                    Select Case kinds(0)
+                        Case TypeCode.Int64, TypeCode.Int32, TypeCode.Int16, TypeCode.Byte
+                            column.Kind = If(rows.Any(Function(row) TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue)), ColumnKind.BigInt, ColumnKind.Int)
+                        Case TypeCode.Double, TypeCode.Single : column.Kind = ColumnKind.Float
+                        Case TypeCode.Decimal : column.Kind = ColumnKind.Decimal : column.Scale = 4
+                        Case TypeCode.Boolean : column.Kind = ColumnKind.Bit
+                        Case TypeCode.DateTime : column.Kind = ColumnKind.DateTime
+                        Case TypeCode.Object : column.Kind = ColumnKind.Binary
+                    End Select
+                End If
         End Select
         Return column
     End Function

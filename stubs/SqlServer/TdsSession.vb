@@ -63,6 +63,7 @@ Public Class TdsSession
             Dim header = ReadExact(8)
             If header Is Nothing Then Return Nothing
             type = header(0)
+            If (header(1) And &H18) <> 0 Then runner.Reset()
             Dim body = ReadExact(header(2) * 256 + header(3) - 8)
             If body Is Nothing Then Return Nothing
             message.Write(body, 0, body.Length)
@@ -290,7 +291,7 @@ Public Class TdsSession
             Case ColumnKind.Bit : Put(1, If(CBool(value), CByte(1), CByte(0)))
             Case ColumnKind.Float : Put(8) : Put(BitConverter.GetBytes(CDbl(value)))
             Case ColumnKind.Decimal
-                Dim d = Math.Round(CDec(value), column.Scale)
+                Dim d = Math.Round(CDec(value), column.Scale, MidpointRounding.AwayFromZero)
                 Dim whole = Decimal.Truncate(Math.Abs(d) * CDec(Math.Pow(10, column.Scale)))
                 Dim bits = Decimal.GetBits(whole)
                 Put(17, If(d < 0, CByte(0), CByte(1))) : PutInt(bits(0)) : PutInt(bits(1)) : PutInt(bits(2)) : PutInt(0)
