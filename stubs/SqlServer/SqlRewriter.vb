@@ -64,7 +64,7 @@ Public Module SqlRewriter
                                                                     literals.Add("'" & m.Groups(1).Value & "'")
                                                                     Return Mark & (literals.Count - 1) & Mark
                                                                 End Function)
-        sql = Regex.Replace(sql, "\[([^\]]*)\]", """$1""")
+        sql = Regex.Replace(sql, "\[((?:[^\]]|\]\])*)\]", Function(m) """" & m.Groups(1).Value.Replace("]]", "]").Replace("""", """""") & """")
         sql = Regex.Replace(sql, "(?:(?:""[^""]*""|\w+)\s*\.\s*)?(?:""dbo""|\bdbo)\s*\.\s*", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?:""[^""]*""|\b\w+)\s*\.\.", "")
         sql = Regex.Replace(sql, "(?:(?:""[^""]*""|\b\w+)\s*\.\s*)?(?:""sys""|\bsys)\s*\.\s*(?:""tables""|tables\b)", "(SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%')", RegexOptions.IgnoreCase)

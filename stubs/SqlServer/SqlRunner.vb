@@ -5,6 +5,8 @@ Imports Mono.Data.Sqlite
 
 Public Enum ColumnKind
     Text
+    TinyInt
+    SmallInt
     Int
     BigInt
     Bit
@@ -35,6 +37,8 @@ Public Class SqlStore
 
     Public Sub New(path As String, schemaPath As String)
         Dim isNew = Not File.Exists(path)
+        Dim folder = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(path))
+        Directory.CreateDirectory(folder)
         ConnectionString = "Data Source=" & path & ";Version=3;"
         If isNew AndAlso schemaPath IsNot Nothing Then
             Dim runner As New SqlRunner(Me)
@@ -43,6 +47,11 @@ Public Class SqlStore
             Next
             runner.Close()
         End If
+        ' readers go on while another connection writes
+        Using connection As New SqliteConnection(ConnectionString), command As New SqliteCommand("PRAGMA journal_mode = WAL", connection)
+            connection.Open()
+            command.ExecuteNonQuery()
+        End Using
     End Sub
 End Class
 
@@ -182,7 +191,9 @@ Public Class SqlRunner
         Dim type = If(declared, "").ToLowerInvariant()
         Dim baseType = Regex.Match(type, "^\w*").Value
         Select Case baseType
-            Case "int", "integer", "smallint", "tinyint"
+            Case "tinyint" : column.Kind = ColumnKind.TinyInt
+            Case "smallint" : column.Kind = ColumnKind.SmallInt
+            Case "int", "integer"
                 column.Kind = ColumnKind.Int
                 For Each row In rows
                     If TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue) Then column.Kind = ColumnKind.BigInt
@@ -221,6 +232,8 @@ Public Class SqlRunner
         If value Is Nothing OrElse TypeOf value Is DBNull Then Return DBNull.Value
         Try
             Select Case kind
+                Case ColumnKind.TinyInt : Return CByte(value)
+                Case ColumnKind.SmallInt : Return CShort(value)
                 Case ColumnKind.Int : Return CInt(value)
                 Case ColumnKind.BigInt : Return CLng(value)
                 Case ColumnKind.Bit : Return CBool(value)

@@ -260,6 +260,8 @@ Public Class TdsSession
         For Each column In result.Columns
             PutInt(0) : PutUShort(9)
             Select Case column.Kind
+                Case ColumnKind.TinyInt : Put(&H26, 1)
+                Case ColumnKind.SmallInt : Put(&H26, 2)
                 Case ColumnKind.Int : Put(&H26, 4)
                 Case ColumnKind.BigInt : Put(&H26, 8)
                 Case ColumnKind.Bit : Put(&H68, 1)
@@ -282,10 +284,12 @@ Public Class TdsSession
     Private Sub WriteValue(column As ColumnInfo, value As Object)
         Dim isNull = value Is Nothing OrElse TypeOf value Is DBNull
         Select Case column.Kind
-            Case ColumnKind.Int, ColumnKind.BigInt, ColumnKind.Bit, ColumnKind.Float, ColumnKind.Decimal, ColumnKind.DateTime
+            Case ColumnKind.TinyInt, ColumnKind.SmallInt, ColumnKind.Int, ColumnKind.BigInt, ColumnKind.Bit, ColumnKind.Float, ColumnKind.Decimal, ColumnKind.DateTime
                 If isNull Then Put(0) : Return
         End Select
         Select Case column.Kind
+            Case ColumnKind.TinyInt : Put(1, CByte(value))
+            Case ColumnKind.SmallInt : Put(2) : PutUShort(CShort(value) And &HFFFF)
             Case ColumnKind.Int : Put(4) : PutInt(CInt(value))
             Case ColumnKind.BigInt : Put(8) : PutLong(CLng(value))
             Case ColumnKind.Bit : Put(1, If(CBool(value), CByte(1), CByte(0)))
