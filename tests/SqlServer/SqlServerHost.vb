@@ -15,8 +15,7 @@ Namespace Tests
             While root IsNot Nothing AndAlso Not File.Exists(Path.Combine(root.FullName, "db", "schema.sql"))
                 root = root.Parent
             End While
-            Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer.exe")
-            If Not File.Exists(exe) Then exe = Path.Combine(root.FullName, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe")
+            Dim exe = Directory.GetFiles(Path.Combine(root.FullName, "stubs", "SqlServer", "bin"), "SqlServer.exe", SearchOption.AllDirectories).First()
             Dim probe As New TcpListener(IPAddress.Loopback, 0)
             probe.Start()
             Port = CType(probe.LocalEndpoint, IPEndPoint).Port
