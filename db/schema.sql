@@ -57,15 +57,15 @@ CREATE TABLE [SuspenseUsers] ([SuspenseUserID] int, [ModifiedTime] nvarchar(50))
 CREATE TABLE [EmailUsers] ([SuspenseUserID] int, [Business] int, [Export] int);
 
 -- mailing list subscribers
-CREATE TABLE [customers] ([id] int PRIMARY KEY, [email] nvarchar(255), [email_bak] nvarchar(255), [first_name] nvarchar(100), [last_name] nvarchar(100), [status] nvarchar(50), [row_ts] datetime, [changed] nvarchar(1), [mailchimp] nvarchar(1), [subscribers] nvarchar(1));
-CREATE TABLE [subscribers] ([email] nvarchar(255), [first_name] nvarchar(100), [last_name] nvarchar(100), [status] nvarchar(50), [customer_id] int, [row_ts] datetime, [subscriber_source] nvarchar(50), [created_at] datetime, [updated_at] datetime, [source_updated_at] datetime, [source_pushed_at] datetime);
+CREATE TABLE [customers] ([id] int PRIMARY KEY, [customer_id] int, [email] nvarchar(255), [email_bak] nvarchar(255), [first_name] nvarchar(100), [last_name] nvarchar(100), [status] nvarchar(50), [row_ts] bigint, [changed] nvarchar(1), [mailchimp] nvarchar(1), [subscribers] nvarchar(1));
+CREATE TABLE [subscribers] ([email] nvarchar(255), [first_name] nvarchar(100), [last_name] nvarchar(100), [status] nvarchar(50), [customer_id] int, [row_ts] bigint, [subscriber_source] nvarchar(50), [created_at] datetime, [updated_at] datetime, [source_updated_at] datetime, [source_pushed_at] datetime);
 
 -- product attributes and inventory
-CREATE TABLE [t_order_attribute_label_value] ([item_integration_id] nvarchar(50), [AbstractColor] nvarchar(100), [BackPrintColor] nvarchar(100), [BrDate] nvarchar(50), [BrTime] nvarchar(50), [Message] nvarchar(255), [SolidColor] nvarchar(100), [StripeColor] nvarchar(100), [WebText] nvarchar(255), [BackFrontStr] nvarchar(255));
+CREATE TABLE [t_order_attribute_label_value] ([item_integration_id] nvarchar(50), [SolidColor] nvarchar(100), [AbstractColor] nvarchar(100), [StripeColor] nvarchar(100), [WebText] nvarchar(255), [Message] nvarchar(255), [BackPrintColor] nvarchar(100), [BrDate] nvarchar(50), [BrTime] nvarchar(50), [Brdetail] nvarchar(255), [Datedetail] nvarchar(255), [DayOfWeek] datetime, [GBDate] datetime, [GCondition] datetime, [GQuotemedo] datetime, [MRDate] datetime, [MRTime] nvarchar(50), [MsgBack] nvarchar(255), [MsgFront] nvarchar(255), [SDteamcolor] nvarchar(100), [GilTabode] nvarchar(100), [TeamColor] nvarchar(100), [Sagment] nvarchar(100), [Seletdesign] nvarchar(100), [Sily] nvarchar(100), [YLoc] nvarchar(50), [XLoc] nvarchar(50), [Num Front] nvarchar(50), [Back Front Str] nvarchar(255), [BackFrontStr] nvarchar(255));
 CREATE TABLE [INVENTORYBYLOCATION] ([STOREID] nvarchar(50), [LOCATION] nvarchar(50), [ITEMID] nvarchar(50), [ORDERTYPEID] int, [ORDERSTATUSID] int, [INVENTORYUPDATED] datetime, [QTYONHAND] decimal(18,4), [QTYONPURCHASEORDER] decimal(18,4), [QTYONBACKORDER] decimal(18,4));
 
 -- barcode and price tables (prefix "dbo")
-CREATE TABLE [dbo_Prices] ([pScannedBarcode] nvarchar(50), [pQty] decimal(18,4), [pCostMoney] decimal(18,2), [pCostNon] decimal(18,2), [pRRPMoney] decimal(18,2), [pRRPNon] decimal(18,2), [pSupplierUnitDesc] nvarchar(255), [pQtyInCase] decimal(18,4), [CaseCostMoney] decimal(18,2), [CaseCostNon] decimal(18,2), [pVatRate] decimal(18,2), [Family] nvarchar(50), [Aisle] nvarchar(50), [Shelf] nvarchar(50), [Peg] nvarchar(50), [Location] nvarchar(50));
+CREATE TABLE [dbo_Prices] ([pScannedBarcode] nvarchar(50), [pQty] decimal(18,4), [pCostMoney] decimal(18,2), [pCostNon] decimal(18,2), [pRRPMoney] decimal(18,2), [pRRPNon] decimal(18,2), [pSupplierUnitDesc] nvarchar(255), [pQtyInCase] decimal(18,4), [CaseCostMoney] decimal(18,2), [CaseCostNon] decimal(18,2), [pVatRate] decimal(18,2), [Family] decimal(18,2), [Aisle] nvarchar(50), [Shelf] decimal(18,2), [Peg] decimal(18,2), [Location] decimal(18,2));
 CREATE TABLE [dbo_OrderHist] ([ID] int IDENTITY(1,1) PRIMARY KEY, [hQty] decimal(18,4), [hOrderType] nvarchar(50), [hAction] nvarchar(50), [hAppId] nvarchar(50), [hOrderDate] datetime, [hSO] nvarchar(50), [hPO] nvarchar(50), [hBay] nvarchar(50), [hBarcode] nvarchar(50), [hSupplierProductCode] nvarchar(50), [hVerifyMethod] nvarchar(50), [hEpos] nvarchar(50), [hStatus] nvarchar(50), [hComment] nvarchar(255));
 CREATE TABLE [dbo_PriceONOFF] ([pScannedBarcode] nvarchar(50), [pSynchCP] datetime, [pCCField] nvarchar(50));
 CREATE TABLE [dbo_CPList] ([cpFirstName] nvarchar(100), [cpLastName] nvarchar(100), [pHoldingAppID] nvarchar(50), [pCPno] nvarchar(50));
@@ -74,7 +74,7 @@ CREATE TABLE [F9205_OrderLog] ([LineReference] nvarchar(50), [LastUpdated] datet
 -- ERP order lines and lookups
 CREATE TABLE [SALESLINE] ([SALESID] nvarchar(50), [LineNumber] nvarchar(50));
 CREATE TABLE [eiLSCPItemData] ([ID] int IDENTITY(1,1) PRIMARY KEY, [order_number] nvarchar(50));
-CREATE TABLE [eiLSCPOrderHeaderData] ([RequestedPickDateTime] datetime, [APISite] nvarchar(50));
+CREATE TABLE [eiLSCPOrderHeaderData] ([ID] bigint, [RequestedPickDateTime] datetime, [APISite] nvarchar(50));
 CREATE TABLE [ei3PLLookup-CustomerAPI] ([CustomerAPI] nvarchar(255), [rev] nvarchar(50));
 CREATE TABLE [vCP_DOS] ([PSM] nvarchar(50));
 CREATE TABLE [vCP_Pickup_Behaviors] ([Company] nvarchar(100), [Workstation] nvarchar(50));
