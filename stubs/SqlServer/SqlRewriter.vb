@@ -60,7 +60,7 @@ Public Module SqlRewriter
     Public Function Rewrite(statement As String, database As String) As String
         ' string literals are set aside so that nothing below touches them
         Dim literals As New List(Of String)
-        Dim sql = Regex.Replace(statement, "N?'((?:[^']|'')*)'", Function(m)
+        Dim sql = Regex.Replace(statement, "(?:\bN)?'((?:[^']|'')*)'", Function(m)
                                                                     literals.Add("'" & m.Groups(1).Value & "'")
                                                                     Return Mark & (literals.Count - 1) & Mark
                                                                 End Function)

@@ -132,9 +132,10 @@ Public Class SqlRunner
         Dim sql = SqlRewriter.Rewrite(statement, Database)
         Try
             Using command As New SqliteCommand(sql, connection)
-                For Each name In Regex.Matches(sql, "@\w+").Cast(Of Match)().Select(Function(x) x.Value).Distinct()
+                For Each name In Regex.Matches(sql, "'(?:[^']|'')*'|@\w+").Cast(Of Match)().Select(Function(x) x.Value).Where(Function(x) x.StartsWith("@")).Distinct()
                     Dim value As Object = Nothing
-                    If parameters.TryGetValue(name, value) Then command.Parameters.Add(New SqliteParameter(name, ToSqlite(value)))
+                    If Not parameters.TryGetValue(name, value) Then Return Failure(137, "Must declare the scalar variable """ & name & """.")
+                    command.Parameters.Add(New SqliteParameter(name, ToSqlite(value)))
                 Next
                 Return Read(command, sql)
             End Using
