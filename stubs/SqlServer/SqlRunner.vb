@@ -63,7 +63,7 @@ Public Class SqlRunner
     Public Sub New(store As SqlStore)
         connection = New SqliteConnection(store.ConnectionString)
         connection.Open()
-        Using pragma As New SqliteCommand("PRAGMA busy_timeout = 10000", connection)
+        Using pragma As New SqliteCommand("PRAGMA busy_timeout = 10000; PRAGMA synchronous = NORMAL", connection)
             pragma.ExecuteNonQuery()
         End Using
     End Sub
