@@ -25,15 +25,21 @@ Public Class TdsSession
                 Dim type As Byte
                 Dim data = ReadMessage(type)
                 If data Is Nothing Then Exit Do
-                Select Case type
-                    Case &H12 : PreLogin()
-                    Case &H10 : Login(data)
-                    Case &H1 : Batch(data)
-                    Case &H3 : Rpc(data)
-                    Case &HE : TransactionRequest(data)
-                    Case &H6 : WriteDone(&HFD, &H20, 0, 0)
-                    Case Else : WriteError(50000, "Unsupported TDS message type " & type) : WriteDone(&HFD, 2, 0, 0)
-                End Select
+                Try
+                    Select Case type
+                        Case &H12 : PreLogin()
+                        Case &H10 : Login(data)
+                        Case &H1 : Batch(data)
+                        Case &H3 : Rpc(data)
+                        Case &HE : TransactionRequest(data)
+                        Case &H6 : WriteDone(&HFD, &H20, 0, 0)
+                        Case Else : Throw New NotSupportedException("TDS message type " & type)
+                    End Select
+                Catch ex As Exception When type <> &H12 AndAlso type <> &H10
+                    output = New MemoryStream
+                    WriteError(50000, ex.Message)
+                    WriteDone(&HFD, 2, 0, 0)
+                End Try
                 Flush()
             Loop
         Catch ex As IOException
@@ -425,6 +431,14 @@ Public Class TdsReader
                 If Not text Then Return raw
                 If type = &HE7 OrElse type = &HEF Then Return Encoding.Unicode.GetString(raw)
                 Return Encoding.GetEncoding(28591).GetString(raw)
+            Case &H22, &H23, &H63 ' IMAGE TEXT NTEXT
+                Bytes(4)
+                If type <> &H22 Then Bytes(5)
+                Dim length = BitConverter.ToInt32(Bytes(4), 0)
+                If length = -1 Then Return DBNull.Value
+                Dim raw = Bytes(length)
+                If type = &H22 Then Return raw
+                Return If(type = &H63, Encoding.Unicode.GetString(raw), Encoding.GetEncoding(28591).GetString(raw))
             Case &HF1 ' XML
                 If [Byte]() <> 0 Then Chars([Byte]()) : Chars([Byte]()) : Chars(Word())
                 Dim raw = Plp()
