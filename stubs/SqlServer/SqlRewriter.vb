@@ -32,7 +32,7 @@ Public Module SqlRewriter
             If Char.IsLetter(c) AndAlso (i = 0 OrElse Not (Char.IsLetterOrDigit(batch(i - 1)) OrElse batch(i - 1) = "_"c OrElse batch(i - 1) = "@"c)) Then
                 Dim word = Regex.Match(batch.Substring(i), "^\w+").Value
                 Dim upper = word.ToUpperInvariant()
-                If upper = "BEGIN" AndAlso Not Regex.IsMatch(batch.Substring(i), "^BEGIN\s+TRAN", RegexOptions.IgnoreCase) Then depth += 1
+                If upper = "CASE" OrElse upper = "BEGIN" AndAlso Not Regex.IsMatch(batch.Substring(i), "^BEGIN\s+TRAN", RegexOptions.IgnoreCase) Then depth += 1
                 If upper = "END" AndAlso depth > 0 Then depth -= 1
                 If upper = "GO" AndAlso depth = 0 AndAlso Regex.IsMatch(batch.Substring(0, i), "(^|\n)[ \t]*$") AndAlso Regex.IsMatch(batch.Substring(i + 2), "^[ \t]*(\r?\n|$)") Then
                     statements.Add(current.ToString()) : current.Clear() : i += 2
