@@ -32,7 +32,7 @@ Public Module SqlRewriter
             If Char.IsLetter(c) AndAlso (i = 0 OrElse Not (Char.IsLetterOrDigit(batch(i - 1)) OrElse batch(i - 1) = "_"c OrElse batch(i - 1) = "@"c)) Then
                 Dim word = Regex.Match(batch.Substring(i), "^\w+").Value
                 Dim upper = word.ToUpperInvariant()
-                If upper = "BEGIN" AndAlso Not Regex.IsMatch(batch.Substring(i), "^BEGIN\s+TRAN", RegexOptions.IgnoreCase) Then depth += 1
+                If upper = "CASE" OrElse upper = "BEGIN" AndAlso Not Regex.IsMatch(batch.Substring(i), "^BEGIN\s+TRAN", RegexOptions.IgnoreCase) Then depth += 1
                 If upper = "END" AndAlso depth > 0 Then depth -= 1
                 If upper = "GO" AndAlso depth = 0 AndAlso Regex.IsMatch(batch.Substring(0, i), "(^|\n)[ \t]*$") AndAlso Regex.IsMatch(batch.Substring(i + 2), "^[ \t]*(\r?\n|$)") Then
                     statements.Add(current.ToString()) : current.Clear() : i += 2
@@ -60,18 +60,18 @@ Public Module SqlRewriter
     Public Function Rewrite(statement As String, database As String) As String
         ' string literals are set aside so that nothing below touches them
         Dim literals As New List(Of String)
-        Dim sql = Regex.Replace(statement, "N?'((?:[^']|'')*)'", Function(m)
+        Dim sql = Regex.Replace(statement, "(?:\bN)?'((?:[^']|'')*)'", Function(m)
                                                                     literals.Add("'" & m.Groups(1).Value & "'")
                                                                     Return Mark & (literals.Count - 1) & Mark
                                                                 End Function)
-        sql = Regex.Replace(sql, "\[([^\]]*)\]", """$1""")
+        sql = Regex.Replace(sql, "\[((?:[^\]]|\]\])*)\]", Function(m) """" & m.Groups(1).Value.Replace("]]", "]").Replace("""", """""") & """")
         sql = Regex.Replace(sql, "(?:(?:""[^""]*""|\w+)\s*\.\s*)?(?:""dbo""|\bdbo)\s*\.\s*", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?:""[^""]*""|\b\w+)\s*\.\.", "")
+        sql = Regex.Replace(sql, "(?:(?:""[^""]*""|\b\w+)\s*\.\s*)?(?:""sys""|\bsys)\s*\.\s*(?:""tables""|tables\b)", "(SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%')", RegexOptions.IgnoreCase)
         ' the database's own name before a table stands for the default schema
         sql = Regex.Replace(sql, "(?:""" & Regex.Escape(database) & """|\b" & Regex.Escape(database) & ")\s*\.\s*(?:""([^""]+)""|(\w+))", """$1$2""", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, "\b""?sys""?\s*\.\s*""?tables""?", "(SELECT name FROM sqlite_master WHERE type = 'table')", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, "\bsysobjects\b", "(SELECT name AS id, name FROM sqlite_master)", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, "\bsyscolumns\b", "(SELECT t.name AS id, c.name FROM sqlite_master t, pragma_table_info(t.name) c)", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\bsysobjects\b", "(SELECT name COLLATE NOCASE AS id, name COLLATE NOCASE AS name FROM sqlite_master)", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\bsyscolumns\b", "(SELECT t.name COLLATE NOCASE AS id, c.name COLLATE NOCASE AS name FROM sqlite_master t, pragma_table_info(t.name) c)", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bWITH\s*\(\s*NOLOCK\s*\)", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "@@ROWCOUNT", "changes()", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "@@IDENTITY", "last_insert_rowid()", RegexOptions.IgnoreCase)
@@ -80,8 +80,8 @@ Public Module SqlRewriter
         sql = Regex.Replace(sql, "@\w+", Function(m) m.Value.ToLowerInvariant())
         sql = Regex.Replace(sql, "^TRUNCATE\s+TABLE\b", "DELETE FROM", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "^(BEGIN|COMMIT|ROLLBACK)\s+TRAN(SACTION)?\b.*$", "$1", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, """?INFORMATION_SCHEMA""?\s*\.\s*""?TABLES""?", "(SELECT '" & database & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite_%')", RegexOptions.IgnoreCase)
-        sql = Regex.Replace(sql, """?INFORMATION_SCHEMA""?\s*\.\s*""?COLUMNS""?", "(SELECT '" & database & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, t.name AS TABLE_NAME, c.name AS COLUMN_NAME, c.type AS DATA_TYPE, c.cid + 1 AS ORDINAL_POSITION FROM sqlite_master t, pragma_table_info(t.name) c WHERE t.type IN ('table','view'))", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, """?INFORMATION_SCHEMA""?\s*\.\s*""?TABLES""?", "(SELECT '" & database & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE NOCASE AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite_%')", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, """?INFORMATION_SCHEMA""?\s*\.\s*""?COLUMNS""?", "(SELECT '" & database & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, t.name COLLATE NOCASE AS TABLE_NAME, c.name COLLATE NOCASE AS COLUMN_NAME, c.type AS DATA_TYPE, c.cid + 1 AS ORDINAL_POSITION FROM sqlite_master t, pragma_table_info(t.name) c WHERE t.type IN ('table','view'))", RegexOptions.IgnoreCase)
         If Regex.IsMatch(sql, "^CREATE\s+TABLE", RegexOptions.IgnoreCase) Then
             sql = Regex.Replace(sql, "\b(?:BIG)?INT\s+IDENTITY\s*(?:\(\s*\d+\s*,\s*\d+\s*\))?\s*(?:NOT\s+NULL\s+)?PRIMARY\s+KEY", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "\(\s*max\s*\)", "", RegexOptions.IgnoreCase)

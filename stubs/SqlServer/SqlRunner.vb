@@ -5,6 +5,8 @@ Imports Mono.Data.Sqlite
 
 Public Enum ColumnKind
     Text
+    TinyInt
+    SmallInt
     Int
     BigInt
     Bit
@@ -35,6 +37,8 @@ Public Class SqlStore
 
     Public Sub New(path As String, schemaPath As String)
         Dim isNew = Not File.Exists(path)
+        Dim folder = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(path))
+        Directory.CreateDirectory(folder)
         ConnectionString = "Data Source=" & path & ";Version=3;"
         If isNew AndAlso schemaPath IsNot Nothing Then
             Dim runner As New SqlRunner(Me)
@@ -43,6 +47,11 @@ Public Class SqlStore
             Next
             runner.Close()
         End If
+        ' readers go on while another connection writes
+        Using connection As New SqliteConnection(ConnectionString), command As New SqliteCommand("PRAGMA journal_mode = WAL", connection)
+            connection.Open()
+            command.ExecuteNonQuery()
+        End Using
     End Sub
 End Class
 
@@ -54,13 +63,18 @@ Public Class SqlRunner
     Public Sub New(store As SqlStore)
         connection = New SqliteConnection(store.ConnectionString)
         connection.Open()
-        Using pragma As New SqliteCommand("PRAGMA busy_timeout = 10000", connection)
+        Using pragma As New SqliteCommand("PRAGMA busy_timeout = 10000; PRAGMA synchronous = NORMAL", connection)
             pragma.ExecuteNonQuery()
         End Using
     End Sub
 
     Public Sub Close()
         connection.Close()
+    End Sub
+
+    ' A pooled connection handed out again starts with the session's defaults.
+    Public Sub Reset()
+        noCount = False
     End Sub
 
     Public Sub BeginTransaction()
@@ -118,9 +132,10 @@ Public Class SqlRunner
         Dim sql = SqlRewriter.Rewrite(statement, Database)
         Try
             Using command As New SqliteCommand(sql, connection)
-                For Each name In Regex.Matches(sql, "@\w+").Cast(Of Match)().Select(Function(x) x.Value).Distinct()
+                For Each name In Regex.Matches(sql, "'(?:[^']|'')*'|@\w+").Cast(Of Match)().Select(Function(x) x.Value).Where(Function(x) x.StartsWith("@")).Distinct()
                     Dim value As Object = Nothing
-                    If parameters.TryGetValue(name, value) Then command.Parameters.Add(New SqliteParameter(name, ToSqlite(value)))
+                    If Not parameters.TryGetValue(name, value) Then Return Failure(137, "Must declare the scalar variable """ & name & """.")
+                    command.Parameters.Add(New SqliteParameter(name, ToSqlite(value)))
                 Next
                 Return Read(command, sql)
             End Using
@@ -177,7 +192,9 @@ Public Class SqlRunner
         Dim type = If(declared, "").ToLowerInvariant()
         Dim baseType = Regex.Match(type, "^\w*").Value
         Select Case baseType
-            Case "int", "integer", "smallint", "tinyint"
+            Case "tinyint" : column.Kind = ColumnKind.TinyInt
+            Case "smallint" : column.Kind = ColumnKind.SmallInt
+            Case "int", "integer"
                 column.Kind = ColumnKind.Int
                 For Each row In rows
                     If TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue) Then column.Kind = ColumnKind.BigInt
@@ -192,7 +209,22 @@ Public Class SqlRunner
                 column.Scale = If(scale.Success, CInt(scale.Groups(1).Value), If(baseType.EndsWith("money"), 4, 0))
             Case "datetime", "datetime2", "date", "smalldatetime", "timestamp" : column.Kind = ColumnKind.DateTime
             Case "varbinary", "binary", "image", "blob" : column.Kind = ColumnKind.Binary
-            Case Else : column.Kind = ColumnKind.Text
+            Case "nvarchar", "varchar", "nchar", "char", "text", "ntext" : column.Kind = ColumnKind.Text
+            Case Else
+                ' an expression: the type of its values
+                Dim kinds = rows.Select(Function(row) row(index)).Where(Function(value) Not (value Is Nothing OrElse TypeOf value Is DBNull)).Select(Function(value) System.Type.GetTypeCode(value.GetType())).Distinct().ToList()
+                column.Kind = ColumnKind.Text
+                If kinds.Count = 1 Then
+                    Select Case kinds(0)
+                        Case TypeCode.Int64, TypeCode.Int32, TypeCode.Int16, TypeCode.Byte
+                            column.Kind = If(rows.Any(Function(row) TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue)), ColumnKind.BigInt, ColumnKind.Int)
+                        Case TypeCode.Double, TypeCode.Single : column.Kind = ColumnKind.Float
+                        Case TypeCode.Decimal : column.Kind = ColumnKind.Decimal : column.Scale = 4
+                        Case TypeCode.Boolean : column.Kind = ColumnKind.Bit
+                        Case TypeCode.DateTime : column.Kind = ColumnKind.DateTime
+                        Case TypeCode.Object : column.Kind = ColumnKind.Binary
+                    End Select
+                End If
         End Select
         Return column
     End Function
@@ -201,6 +233,8 @@ Public Class SqlRunner
         If value Is Nothing OrElse TypeOf value Is DBNull Then Return DBNull.Value
         Try
             Select Case kind
+                Case ColumnKind.TinyInt : Return CByte(value)
+                Case ColumnKind.SmallInt : Return CShort(value)
                 Case ColumnKind.Int : Return CInt(value)
                 Case ColumnKind.BigInt : Return CLng(value)
                 Case ColumnKind.Bit : Return CBool(value)

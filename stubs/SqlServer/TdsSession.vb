@@ -25,15 +25,21 @@ Public Class TdsSession
                 Dim type As Byte
                 Dim data = ReadMessage(type)
                 If data Is Nothing Then Exit Do
-                Select Case type
-                    Case &H12 : PreLogin()
-                    Case &H10 : Login(data)
-                    Case &H1 : Batch(data)
-                    Case &H3 : Rpc(data)
-                    Case &HE : TransactionRequest(data)
-                    Case &H6 : WriteDone(&HFD, &H20, 0, 0)
-                    Case Else : WriteError(50000, "Unsupported TDS message type " & type) : WriteDone(&HFD, 2, 0, 0)
-                End Select
+                Try
+                    Select Case type
+                        Case &H12 : PreLogin()
+                        Case &H10 : Login(data)
+                        Case &H1 : Batch(data)
+                        Case &H3 : Rpc(data)
+                        Case &HE : TransactionRequest(data)
+                        Case &H6 : WriteDone(&HFD, &H20, 0, 0)
+                        Case Else : Throw New NotSupportedException("TDS message type " & type)
+                    End Select
+                Catch ex As Exception When type <> &H12 AndAlso type <> &H10
+                    output = New MemoryStream
+                    WriteError(50000, ex.Message)
+                    WriteDone(&HFD, 2, 0, 0)
+                End Try
                 Flush()
             Loop
         Catch ex As IOException
@@ -63,6 +69,7 @@ Public Class TdsSession
             Dim header = ReadExact(8)
             If header Is Nothing Then Return Nothing
             type = header(0)
+            If (header(1) And &H18) <> 0 Then runner.Reset()
             Dim body = ReadExact(header(2) * 256 + header(3) - 8)
             If body Is Nothing Then Return Nothing
             message.Write(body, 0, body.Length)
@@ -259,6 +266,8 @@ Public Class TdsSession
         For Each column In result.Columns
             PutInt(0) : PutUShort(9)
             Select Case column.Kind
+                Case ColumnKind.TinyInt : Put(&H26, 1)
+                Case ColumnKind.SmallInt : Put(&H26, 2)
                 Case ColumnKind.Int : Put(&H26, 4)
                 Case ColumnKind.BigInt : Put(&H26, 8)
                 Case ColumnKind.Bit : Put(&H68, 1)
@@ -281,16 +290,18 @@ Public Class TdsSession
     Private Sub WriteValue(column As ColumnInfo, value As Object)
         Dim isNull = value Is Nothing OrElse TypeOf value Is DBNull
         Select Case column.Kind
-            Case ColumnKind.Int, ColumnKind.BigInt, ColumnKind.Bit, ColumnKind.Float, ColumnKind.Decimal, ColumnKind.DateTime
+            Case ColumnKind.TinyInt, ColumnKind.SmallInt, ColumnKind.Int, ColumnKind.BigInt, ColumnKind.Bit, ColumnKind.Float, ColumnKind.Decimal, ColumnKind.DateTime
                 If isNull Then Put(0) : Return
         End Select
         Select Case column.Kind
+            Case ColumnKind.TinyInt : Put(1, CByte(value))
+            Case ColumnKind.SmallInt : Put(2) : PutUShort(CShort(value) And &HFFFF)
             Case ColumnKind.Int : Put(4) : PutInt(CInt(value))
             Case ColumnKind.BigInt : Put(8) : PutLong(CLng(value))
             Case ColumnKind.Bit : Put(1, If(CBool(value), CByte(1), CByte(0)))
             Case ColumnKind.Float : Put(8) : Put(BitConverter.GetBytes(CDbl(value)))
             Case ColumnKind.Decimal
-                Dim d = Math.Round(CDec(value), column.Scale)
+                Dim d = Math.Round(CDec(value), column.Scale, MidpointRounding.AwayFromZero)
                 Dim whole = Decimal.Truncate(Math.Abs(d) * CDec(Math.Pow(10, column.Scale)))
                 Dim bits = Decimal.GetBits(whole)
                 Put(17, If(d < 0, CByte(0), CByte(1))) : PutInt(bits(0)) : PutInt(bits(1)) : PutInt(bits(2)) : PutInt(0)
@@ -420,6 +431,14 @@ Public Class TdsReader
                 If Not text Then Return raw
                 If type = &HE7 OrElse type = &HEF Then Return Encoding.Unicode.GetString(raw)
                 Return Encoding.GetEncoding(28591).GetString(raw)
+            Case &H22, &H23, &H63 ' IMAGE TEXT NTEXT
+                Bytes(4)
+                If type <> &H22 Then Bytes(5)
+                Dim length = BitConverter.ToInt32(Bytes(4), 0)
+                If length = -1 Then Return DBNull.Value
+                Dim raw = Bytes(length)
+                If type = &H22 Then Return raw
+                Return If(type = &H63, Encoding.Unicode.GetString(raw), Encoding.GetEncoding(28591).GetString(raw))
             Case &HF1 ' XML
                 If [Byte]() <> 0 Then Chars([Byte]()) : Chars([Byte]()) : Chars(Word())
                 Dim raw = Plp()
