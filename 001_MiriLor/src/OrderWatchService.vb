@@ -32,7 +32,7 @@ Partial Public NotInheritable Class OrderWatchService
         MySubLog.Add(Now)
         MySubLog.Add("Service Starting.")
 
-        Dim TestConnection = New MiriLor.MRCPAPIV2.MRCPIAPIV2SoapClient
+        Dim TestConnection = New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient
 
         Dim DataLoadInterval As Integer
 

@@ -97,82 +97,82 @@ Partial Public NotInheritable Class SetupDataSet
         End Property
         
         Public Sub AddRowChangingHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintOne
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintOneEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim combined As SetupRowChangeEventHandler = CType(Global.System.Delegate.Combine(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintOne, combined, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintOneEvent, combined, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub RemoveRowChangingHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintOne
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintOneEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim remaining As SetupRowChangeEventHandler = CType(Global.System.Delegate.Remove(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintOne, remaining, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintOneEvent, remaining, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub AddRowChangedHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintTwo
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintTwoEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim combined As SetupRowChangeEventHandler = CType(Global.System.Delegate.Combine(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintTwo, combined, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintTwoEvent, combined, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub RemoveRowChangedHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintTwo
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintTwoEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim remaining As SetupRowChangeEventHandler = CType(Global.System.Delegate.Remove(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintTwo, remaining, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintTwoEvent, remaining, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub AddRowDeletingHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintThree
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintThreeEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim combined As SetupRowChangeEventHandler = CType(Global.System.Delegate.Combine(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintThree, combined, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintThreeEvent, combined, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub RemoveRowDeletingHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintThree
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintThreeEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim remaining As SetupRowChangeEventHandler = CType(Global.System.Delegate.Remove(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintThree, remaining, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintThreeEvent, remaining, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub AddRowDeletedHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintFour
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintFourEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim combined As SetupRowChangeEventHandler = CType(Global.System.Delegate.Combine(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintFour, combined, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintFourEvent, combined, previous)
             Loop While current IsNot previous
         End Sub
         
         Public Sub RemoveRowDeletedHandler(ByVal handler As SetupRowChangeEventHandler)
-            Dim current As SetupRowChangeEventHandler = Me.RowConstraintFour
+            Dim current As SetupRowChangeEventHandler = Me.RowConstraintFourEvent
             Dim previous As SetupRowChangeEventHandler
             Do
                 previous = current
                 Dim remaining As SetupRowChangeEventHandler = CType(Global.System.Delegate.Remove(previous, handler), SetupRowChangeEventHandler)
-                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintFour, remaining, previous)
+                current = Global.System.Threading.Interlocked.CompareExchange(Of SetupRowChangeEventHandler)(Me.RowConstraintFourEvent, remaining, previous)
             Loop While current IsNot previous
         End Sub
         

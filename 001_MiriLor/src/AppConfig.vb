@@ -1,0 +1,1242 @@
+Imports System.IO
+
+''' <summary>
+''' The service's settings (DatabaseHelper.Config). LoadSettings fills the slots below from row 0 of
+''' the settings table in the settings file that ReadConfiguration loads; the Save members write
+''' values back to that row and file. The getters the jobs call read the slots; a getter with no
+''' slot reads the column of its own name in the same row, where the file has one.
+''' </summary>
+Public Class AppConfig
+
+    Private settingsData As SetupDataSet
+
+    ' Slots filled by LoadSettings; the comment gives the column each is read from.
+    Public Property ConfigurationDate As Date ' installdate
+    Public Property ServerName As String ' keyname
+    Public Property DatabaseName As String ' keycode
+    Public Property InstanceName As String ' cpdbsource
+    Public Property CompanyKey As String ' cpdatabase
+    Public Property LoginName As String ' cpdbuser
+    Public Property EncryptedPassword As String ' cpdbpassword
+    Public Property Text1 As String ' cpstoreid
+    Public Property Text2 As String ' modretuser
+    Public Property Text3 As String ' modretpassword
+    Public Property Text4 As String ' modretwebservicekey
+    Public Property Number1 As Integer ' timer
+    Public Property MaximumLogEntries As Integer ' fullsyntimer
+    Public Property Flag1 As Boolean ' ordersenabled
+    Public Property Text5 As String ' cpstationid
+    Public Property Text6 As String ' cpdrawerid
+    Public Property Text7 As String ' cppayment
+    Public Property Text8 As String ' cpslsrep
+    Public Property Text9 As String ' cpcurncycod
+    Public Property Text10 As String ' cptaxcod
+    Public Property Text11 As String ' cpinvloc
+    Public Property Text12 As String ' cpprice
+    Public Property Text13 As String ' cpslsprice
+    Public Property Flag2 As Boolean ' cpplanpromo
+    Public Property Text14 As String ' cpbarcodtype
+    Public Property Text15 As String ' cpimptype
+    Public Property Flag3 As Boolean ' weborderno
+    Public Property Text18 As String ' webcardtype
+    Public Property Text19 As String ' webcardcpfield
+    Public Property Flag5 As Boolean ' shipenabled
+    Public Property Flag6 As Boolean ' cphtmldesc
+    Public Property Text20 As String ' smtphost
+    Public Property Text21 As String ' smtpport
+    Public Property Text22 As String ' smtpto
+    Public Property Text23 As String ' smtpfrom
+    Public Property Flag7 As Boolean ' smtpenable
+    Public Property Flag8 As Boolean ' smtpordersuccess
+    Public Property Flag9 As Boolean ' smtporderfailed
+    Public Property Text24 As String ' cpmisccharge
+    Public Property Flag10 As Boolean ' miscchargetax
+    Public Property Flag11 As Boolean ' invbylocenabled
+    Public Property DetailedLogging As Boolean ' debugenabled
+    Public Property Flag13 As Boolean ' autoupdate
+    Public Property Flag4 As Boolean ' autoimport
+    Public Property Flag14 As Boolean ' singledrawer
+    Public Property Text25 As String ' itemdescfield
+    Public Property Flag15 As Boolean ' orderpayments
+    Public Property Text26 As String ' catalogname
+    Public Property Flag16 As Boolean ' gfcenabled
+    Public Property Text16 As String ' cpliabilitypayment
+    Public Property Text17 As String ' CpgcPayment
+    Public Property Flag17 As Boolean ' customselectmode
+    Public Property Text27 As String ' customitemselect
+    Public Property Text28 As String ' customgriddedselect
+    Public Property Flag18 As Boolean ' b2benabled
+    Public Property Flag19 As Boolean ' paycodenabled
+    Public Property Text29 As String ' orderdat
+    Public Property Text30 As String ' cpmiscchargefee
+    Public Property LogLevel As MiriLor.LogLevel ' loglevel
+    Public Property Flag20 As Boolean ' serviceenabled
+    Public Property Flag21 As Boolean ' precommitenabled
+    Public Property Text31 As String ' precommitsp
+    Public Property Flag22 As Boolean ' postcommitenabled
+    Public Property Text32 As String ' postcommitsp
+    Public Property Text33 As String ' prc_ovrd_code
+    Public Property Flag23 As Boolean ' business_nam_enable
+    Public Property Flag24 As Boolean ' noninv_enabled
+    Public Property Text34 As String ' noninvqty_field
+    Public Property Flag25 As Boolean ' PriceCheck_enabled
+    Public Property Text35 As String ' PriceCheckCustID
+    Public Property Flag26 As Boolean ' newItemPriority
+    Public Property Flag27 As Boolean ' orderIdAsPO
+    Public Property Text36 As String ' cpgiftcardcod
+    Public Property Flag28 As Boolean ' item_prof_enabled
+    Public Property Flag29 As Boolean ' gc_pin_enabled
+    Public Property Flag30 As Boolean ' Order_Confirm
+    Public Property Flag31 As Boolean ' Call_Back
+    Public Property Flag32 As Boolean ' Multi_Inv
+    Public Property Flag33 As Boolean ' StateAbbrEnable
+    Public Property Text37 As String ' descfield3
+    Public Property Text38 As String ' descfield4
+    Public Property Number2 As Integer ' b2bhistmonths
+    Public Property Flag34 As Boolean ' AltStockUnit
+    Public Property Text39 As String ' AltStockLabel
+    Public Property Text40 As String ' CPCustType
+    Public Property Flag35 As Boolean ' NextCustNumEnabled
+    Public Property Text41 As String ' CPItemCost
+    Public Property Flag36 As Boolean ' CPLoyaltyEnabled
+    Public Property Flag37 As Boolean ' CPNewCustLoyaltyEnabled
+    Public Property Text42 As String ' CPCustLoyaltyProgram
+    Public Property Flag38 As Boolean ' UIDV2Enabled
+    Public Property Flag39 As Boolean ' CheckUpdateHist
+    Public Property Flag40 As Boolean ' UserBeforeAfterEnabled
+    Public Property Flag41 As Boolean ' LoyaltyRedeemEnabled
+    Public Property Text43 As String ' cpLoyaltyPaycode
+    Public Property Flag42 As Boolean ' MultiStoreEnabled
+    Public Property Flag43 As Boolean ' CustByCatEnabled
+    Public Property Text44 As String ' CustCatValue
+    Public Property Flag44 As Boolean ' ImpOrdersByTime
+    Public Property Text45 As String ' ImpOrdersByTimeStart
+    Public Property Text46 As String ' ImpOrdersByTimeEnd
+    Public Property Flag45 As Boolean ' NewItemCreate
+    Public Property Text47 As String ' NewItemTemplate
+    Public Property Flag46 As Boolean ' SLS_REPEnabled
+    Public Property Flag47 As Boolean ' CustPhoneEnable
+    Public Property Number3 As Integer ' batch_update_size
+    Public Property Date1 As Date ' gfc_date_filter
+    Public Property Flag48 As Boolean ' Cust_Template_Enabled
+    Public Property Text48 As String ' Cust_Template_Num
+    Public Property Flag49 As Boolean ' ProfitCenterEnabled
+    Public Property Text49 As String ' rest_api
+    Public Property Date2 As Date ' cust_lst_sal_dat_filter
+    Public Property Flag50 As Boolean ' CustomItemAttrEnabled
+    Public Property Flag51 As Boolean ' ship_meth_cust_str_enable
+    Public Property Text50 As String ' ship_meth_cust_str_value
+    Public Property Flag52 As Boolean ' short_stk_bin_enable
+    Public Property Text51 As String ' short_stk_bin_value
+    Public Property Flag53 As Boolean ' ord_nopay_meth_enable
+    Public Property Text52 As String ' ord_nopay_meth_value
+    Public Property Flag54 As Boolean ' AllowIncompleteOrders
+    Public Property Flag55 As Boolean ' email_marketing_enable
+    Public Property Flag56 As Boolean ' email_marketing_only
+    Public Property Flag57 As Boolean ' email_marketing_cust_add
+    Public Property Flag58 As Boolean ' sendCompletedOrders
+    Public Property Flag59 As Boolean ' ShipLineEnabled
+    Public Property Text53 As String ' ShipLineItem
+    Public Property Flag60 As Boolean ' MiscFeeLineEnabled
+    Public Property Text54 As String ' MiscFeeLineItem
+
+    ' Write-backs: each stores its values in the columns LoadSettings reads them from.
+    Public Sub SaveGroup1(ByVal text12 As String, ByVal text13 As String, ByVal flag2 As Boolean, ByVal text14 As String)
+        Store(1624737722, text12, 1624737702, text13, 1624737687, flag2, 1624737669, text14)
+    End Sub
+    Public Sub SaveGroup2(ByVal flag1 As Boolean, ByVal text5 As String, ByVal text6 As String, ByVal text7 As String, ByVal text8 As String, ByVal text9 As String, ByVal text10 As String, ByVal text11 As String, ByVal text15 As String, ByVal flag3 As Boolean, ByVal flag4 As Boolean, ByVal text16 As String, ByVal text17 As String)
+        Store(1624737514, flag1, 1624737502, text5, 1624737484, text6, 1624737469, text7, 1624737453, text8, 1624737436, text9, 1624737410, text10, 1624737149, text11, 1624737132, text15, 1624737097, flag3, 1624737000, flag4, 1624736599, text16, 1624736697, text17)
+    End Sub
+    Public Sub SaveCredentials(ByVal instanceName As String, ByVal companyKey As String, ByVal loginName As String, ByVal encryptedPassword As String)
+        Store(1624737558, instanceName, 1624737543, companyKey, 1624737780, loginName, 1624737767, encryptedPassword)
+    End Sub
+    Public Sub SaveText18(ByVal text18 As String)
+        Store(1624737086, text18)
+    End Sub
+    Public Sub SaveText19(ByVal text19 As String)
+        Store(1624737051, text19)
+    End Sub
+    Public Sub SaveFlag5(ByVal flag5 As Boolean)
+        Store(1624737267, flag5)
+    End Sub
+    Public Sub SaveFlag6(ByVal flag6 As Boolean)
+        Store(1624737249, flag6)
+    End Sub
+    Public Sub SaveGroup3(ByVal text20 As String, ByVal text21 As String, ByVal text22 As String, ByVal text23 As String, ByVal flag7 As Boolean, ByVal flag8 As Boolean, ByVal flag9 As Boolean)
+        Store(1624737238, text20, 1624737201, text21, 1624737177, text22, 1624737162, text23, 1624737157, flag7, 1624736874, flag8, 1624736861, flag9)
+    End Sub
+    Public Sub SaveText24(ByVal text24 As String)
+        Store(1624736839, text24)
+    End Sub
+    Public Sub SaveFlag10(ByVal flag10 As Boolean)
+        Store(1624736611, flag10)
+    End Sub
+    Public Sub SaveFlag11(ByVal flag11 As Boolean)
+        Store(1624736802, flag11)
+    End Sub
+    Public Sub SaveDetailedLogging(ByVal detailedLogging As Boolean)
+        Store(1624736788, detailedLogging)
+    End Sub
+    Public Sub SaveFlag13(ByVal flag13 As Boolean)
+        Store(1624737019, flag13)
+    End Sub
+    Public Sub SaveFlag4(ByVal flag4 As Boolean)
+        Store(1624737000, flag4)
+    End Sub
+    Public Sub SaveFlag14(ByVal flag14 As Boolean)
+        Store(1624736985, flag14)
+    End Sub
+    Public Sub SaveText25(ByVal text25 As String)
+        Store(1624736972, text25)
+    End Sub
+    Public Sub SaveFlag15(ByVal flag15 As Boolean)
+        Store(1624736940, flag15)
+    End Sub
+    Public Sub SaveText26(ByVal text26 As String)
+        Store(1624736912, text26)
+    End Sub
+    Public Sub SaveFlag16(ByVal flag16 As Boolean)
+        Store(1624736626, flag16)
+    End Sub
+    Public Sub SaveText16(ByVal text16 As String)
+        Store(1624736599, text16)
+    End Sub
+    Public Sub SaveText17(ByVal text17 As String)
+        Store(1624736697, text17)
+    End Sub
+    Public Sub SaveGroup4(ByVal flag17 As Boolean, ByVal text27 As String, ByVal text28 As String)
+        Store(1624736572, flag17, 1624736551, text27, 1624736759, text28)
+    End Sub
+    Public Sub SaveFlag18(ByVal flag18 As Boolean)
+        Store(1624736687, flag18)
+    End Sub
+    Public Sub SaveFlag19(ByVal flag19 As Boolean)
+        Store(1624736668, flag19)
+    End Sub
+    Public Sub SaveText29(ByVal text29 As String)
+        Store(1624736640, text29)
+    End Sub
+    Public Sub SaveText30(ByVal text30 As String)
+        Store(1624736367, text30)
+    End Sub
+    Public Sub SaveLogLevel(ByVal logLevel As MiriLor.LogLevel)
+        Store(1624736337, logLevel)
+    End Sub
+    Public Sub SaveFlag20(ByVal flag20 As Boolean)
+        Store(1624736312, flag20)
+    End Sub
+    Public Sub SaveGroup5(ByVal flag21 As Boolean, ByVal text31 As String)
+        Store(1624736301, flag21, 1624736276, text31)
+    End Sub
+    Public Sub SaveGroup6(ByVal flag22 As Boolean, ByVal text32 As String)
+        Store(1624736481, flag22, 1624736457, text32)
+    End Sub
+    Public Sub SaveText33(ByVal text33 As String)
+        Store(1624736408, text33)
+    End Sub
+    Public Sub SaveFlag23(ByVal flag23 As Boolean)
+        Store(1624736396, flag23)
+    End Sub
+    Public Sub SaveGroup7(ByVal flag24 As Boolean, ByVal text34 As String)
+        Store(1624736106, flag24, 1624736095, text34)
+    End Sub
+    Public Sub SaveGroup8(ByVal flag25 As Boolean, ByVal text35 As String)
+        Store(1624736049, flag25, 1624736030, text35)
+    End Sub
+    Public Sub SaveFlag26(ByVal flag26 As Boolean)
+        Store(1624736001, flag26)
+    End Sub
+    Public Sub SaveFlag27(ByVal flag27 As Boolean)
+        Store(1624736235, flag27)
+    End Sub
+    Public Sub SaveText36(ByVal text36 As String)
+        Store(1624736217, text36)
+    End Sub
+    Public Sub SaveFlag28(ByVal flag28 As Boolean)
+        Store(1624736205, flag28)
+    End Sub
+    Public Sub SaveFlag29(ByVal flag29 As Boolean)
+        Store(1624736181, flag29)
+    End Sub
+    Public Sub SaveFlag30(ByVal flag30 As Boolean)
+        Store(1624736158, flag30)
+    End Sub
+    Public Sub SaveFlag31(ByVal flag31 As Boolean)
+        Store(1624736130, flag31)
+    End Sub
+    Public Sub SaveFlag32(ByVal flag32 As Boolean)
+        Store(1624735858, flag32)
+    End Sub
+    Public Sub SaveFlag33(ByVal flag33 As Boolean)
+        Store(1624735842, flag33)
+    End Sub
+    Public Sub SaveGroup9(ByVal text37 As String, ByVal text38 As String)
+        Store(1624735828, text37, 1624735784, text38)
+    End Sub
+    Public Sub SaveNumber2(ByVal number2 As Integer)
+        Store(1624735756, number2)
+    End Sub
+    Public Sub SaveGroup10(ByVal flag34 As Boolean, ByVal text39 As String)
+        Store(1624735984, flag34, 1624735975, text39)
+    End Sub
+    Public Sub SaveText40(ByVal text40 As String)
+        Store(1624735940, text40)
+    End Sub
+    Public Sub SaveFlag35(ByVal flag35 As Boolean)
+        Store(1624735917, flag35)
+    End Sub
+    Public Sub SaveText41(ByVal text41 As String)
+        Store(1624735882, text41)
+    End Sub
+    Public Sub SaveGroup11(ByVal flag36 As Boolean, ByVal flag37 As Boolean, ByVal text42 As String)
+        Store(1624751982, flag36, 1624751953, flag37, 1624751923, text42)
+    End Sub
+    Public Sub SaveFlag38(ByVal flag38 As Boolean)
+        Store(1624751893, flag38)
+    End Sub
+    Public Sub SaveFlag39(ByVal flag39 As Boolean)
+        Store(1624752120, flag39)
+    End Sub
+    Public Sub SaveFlag40(ByVal flag40 As Boolean)
+        Store(1624752098, flag40)
+    End Sub
+    Public Sub SaveFlag41(ByVal flag41 As Boolean)
+        Store(1624752079, flag41)
+    End Sub
+    Public Sub SaveText43(ByVal text43 As String)
+        Store(1624752042, text43)
+    End Sub
+    Public Sub SaveFlag42(ByVal flag42 As Boolean)
+        Store(1624752029, flag42)
+    End Sub
+    Public Sub SaveGroup12(ByVal flag43 As Boolean, ByVal text44 As String)
+        Store(1624752005, flag43, 1624751724, text44)
+    End Sub
+    Public Sub SaveGroup13(ByVal flag44 As Boolean, ByVal text45 As String, ByVal text46 As String)
+        Store(1624751699, flag44, 1624751685, text45, 1624751644, text46)
+    End Sub
+    Public Sub SaveGroup14(ByVal flag45 As Boolean, ByVal text47 As String)
+        Store(1624751621, flag45, 1624751849, text47)
+    End Sub
+    Public Sub SaveFlag46(ByVal flag46 As Boolean)
+        Store(1624751827, flag46)
+    End Sub
+    Public Sub SaveFlag47(ByVal flag47 As Boolean)
+        Store(1624751812, flag47)
+    End Sub
+    Public Sub SaveNumber3(ByVal number3 As Integer)
+        Store(1624751790, number3)
+    End Sub
+    Public Sub SaveDate1(ByVal date1 As Date)
+        Store(1624751766, date1)
+    End Sub
+    Public Sub SaveGroup15(ByVal flag48 As Boolean, ByVal text48 As String)
+        Store(1624751465, flag48, 1624751445, text48)
+    End Sub
+    Public Sub SaveFlag49(ByVal flag49 As Boolean)
+        Store(1624751421, flag49)
+    End Sub
+    Public Sub SaveText49(ByVal text49 As String)
+        Store(1624751387, text49)
+    End Sub
+    Public Sub SaveDate2(ByVal date2 As Date)
+        Store(1624751601, date2)
+    End Sub
+    Public Sub SaveFlag50(ByVal flag50 As Boolean)
+        Store(1624751571, flag50)
+    End Sub
+    Public Sub SaveGroup16(ByVal flag51 As Boolean, ByVal text50 As String)
+        Store(1624751551, flag51, 1624751519, text50)
+    End Sub
+    Public Sub SaveGroup17(ByVal flag52 As Boolean, ByVal text51 As String)
+        Store(1624751230, flag52, 1624751205, text51)
+    End Sub
+    Public Sub SaveGroup18(ByVal flag53 As Boolean, ByVal text52 As String)
+        Store(1624751171, flag53, 1624751151, text52)
+    End Sub
+    Public Sub SaveFlag54(ByVal flag54 As Boolean)
+        Store(1624751114, flag54)
+    End Sub
+    Public Sub SaveGroup19(ByVal flag55 As Boolean, ByVal flag56 As Boolean, ByVal flag57 As Boolean)
+        Store(1624751350, flag55, 1624751315, flag56, 1624751294, flag57)
+    End Sub
+    Public Sub SaveFlag58(ByVal flag58 As Boolean)
+        Store(1624751257, flag58)
+    End Sub
+    Public Sub SaveGroup20(ByVal text53 As String, ByVal flag59 As Boolean, ByVal text54 As String, ByVal flag60 As Boolean)
+        Store(1624750953, text53, 1624751239, flag59, 1624750917, text54, 1624750940, flag60)
+    End Sub
+
+    ' Getters over the slots.
+    Public Function AutoAddProducts() As Boolean
+        Return Flag45
+    End Function
+    Public Function AutoNumberCustomers() As Boolean
+        Return Flag35
+    End Function
+    Public Function baj() As String
+        Return Text2
+    End Function
+    Public Function bak() As String
+        Return Text3
+    End Function
+    Public Function bal() As String
+        Return Text4
+    End Function
+    Public Function ConfirmOrdersOnline() As Boolean
+        Return Flag30
+    End Function
+    Public Function CustomerHierarchy() As String
+        Return Text1
+    End Function
+    Public Function EmailEnabled() As Boolean
+        Return Flag7
+    End Function
+    Public Function EmailOnError() As Boolean
+        Return Flag9
+    End Function
+    Public Function GetCurrencyCode() As String
+        Return Text9
+    End Function
+    Public Function GetCustomerCategory() As String
+        Return Text44
+    End Function
+    Public Function GetCustomerTemplate() As String
+        Return Text48
+    End Function
+    Public Function GetDatabaseName() As String
+        Return DatabaseName
+    End Function
+    Public Function GetDataLoadInterval() As Integer
+        Return Number1
+    End Function
+    Public Function GetDefaultLocation() As String
+        Return Text11
+    End Function
+    Public Function GetDefaultPaymentCode() As String
+        Return Text7
+    End Function
+    Public Function GetEmailFrom() As String
+        Return Text23
+    End Function
+    Public Function GetEmailTo() As String
+        Return Text22
+    End Function
+    Public Function GetGiftCardPaymentCode() As String
+        Return Text17
+    End Function
+    Public Function GetLogLevel() As MiriLor.LogLevel
+        Return LogLevel
+    End Function
+    Public Function GetLoyaltyProgramCode() As String
+        Return Text42
+    End Function
+    Public Function GetMiscChargeCode() As String
+        Return Text24
+    End Function
+    Public Function GetPriceLevel() As String
+        Return Text12
+    End Function
+    Public Function GetRegisterId() As String
+        Return Text6
+    End Function
+    Public Function GetSpecialCardType() As String
+        Return Text18
+    End Function
+    Public Function GetStationId() As String
+        Return Text5
+    End Function
+    Public Function GetStoreCode() As String
+        Return Text1
+    End Function
+    Public Function GetStoreCreditPaymentCode() As String
+        Return Text16
+    End Function
+    Public Function GetStoreID() As String
+        Return Text1
+    End Function
+    Public Function GetStoreLogin() As String
+        Return Text2
+    End Function
+    Public Function GetStorePassword() As String
+        Return Text3
+    End Function
+    Public Function GetWebServiceKey() As String
+        Return Text4
+    End Function
+    Public Function IntegrationType() As String
+        Return Text15
+    End Function
+    Public Function IsOrderUploadEnabled() As Boolean
+        Return Flag1
+    End Function
+    Public Function IsScheduleCheckEnabled() As Boolean
+        Return Flag44
+    End Function
+    Public Function LookupByPhone() As Boolean
+        Return Flag47
+    End Function
+    Public Function MailHost() As String
+        Return Text20
+    End Function
+    Public Function MailPort() As String
+        Return Text21
+    End Function
+    Public Function NormalizeStates() As Boolean
+        Return Flag33
+    End Function
+    Public Function ReturnStoreID() As String
+        Return Text1
+    End Function
+    Public Function RunCustomProcedure() As Boolean
+        Return Flag21
+    End Function
+    Public Function RunPostProcedure() As Boolean
+        Return Flag22
+    End Function
+    Public Function SmtpServer() As String
+        Return Text20
+    End Function
+    Public Function SmtpServerPort() As String
+        Return Text21
+    End Function
+    Public Function TimeWindowEnd() As String
+        Return Text46
+    End Function
+    Public Function TimeWindowStart() As String
+        Return Text45
+    End Function
+    Public Function UseLoyaltyProgram() As Boolean
+        Return Flag36
+    End Function
+    Public Function UsePoNumberAsReference() As Boolean
+        Return Flag27
+    End Function
+    Public Function UseShipMethodMapping() As Boolean
+        Return Flag51
+    End Function
+
+    ' Setters over the slots; they change the running settings only.
+    Public Sub SetCurrencyCode(ByVal value As String)
+        Text9 = value
+    End Sub
+    Public Sub SetDefaultGiftCardCode(ByVal value As String)
+        Text36 = value
+    End Sub
+    Public Sub SetDefaultInvLocId(ByVal value As String)
+        Text11 = value
+    End Sub
+    Public Sub SetDefaultPayment(ByVal value As String)
+        Text7 = value
+    End Sub
+    Public Sub SetDefaultSalesRep(ByVal value As String)
+        Text8 = value
+    End Sub
+    Public Sub SetDefaultTaxCode(ByVal value As String)
+        Text10 = value
+    End Sub
+    Public Sub SetDefProContCode(ByVal value As String)
+        Text33 = value
+    End Sub
+    Public Sub SetDrawerId(ByVal value As String)
+        Text6 = value
+    End Sub
+    Public Sub SetGiftCertPayment(ByVal value As String)
+        Text17 = value
+    End Sub
+    Public Sub SetLiabilityPayment(ByVal value As String)
+        Text16 = value
+    End Sub
+    Public Sub SetStationId(ByVal value As String)
+        Text5 = value
+    End Sub
+    Public Sub SetStoreId(ByVal value As String)
+        Text1 = value
+    End Sub
+
+    ' Settings with no slot: each reads the column of its own name in the settings row.
+    Public Function AccountCode() As String
+        Return CStr(Setting("AccountCode", String.Empty))
+    End Function
+    Public Function AccountId() As String
+        Return CStr(Setting("AccountId", String.Empty))
+    End Function
+    Public Function AccountLookupEnabled() As Boolean
+        Return CBool(Setting("AccountLookupEnabled", False))
+    End Function
+    Public Function ApiEmail() As String
+        Return CStr(Setting("ApiEmail", String.Empty))
+    End Function
+    Public Function ApiHost() As String
+        Return CStr(Setting("ApiHost", String.Empty))
+    End Function
+    Public Function ApiKey() As String
+        Return CStr(Setting("ApiKey", String.Empty))
+    End Function
+    Public Function ApiSecret() As String
+        Return CStr(Setting("ApiSecret", String.Empty))
+    End Function
+    Public Function ApiUser() As String
+        Return CStr(Setting("ApiUser", String.Empty))
+    End Function
+    Public Function baa() As String
+        Return CStr(Setting("baa", String.Empty))
+    End Function
+    Public Function bac() As String
+        Return CStr(Setting("bac", String.Empty))
+    End Function
+    Public Function baf() As String
+        Return CStr(Setting("baf", String.Empty))
+    End Function
+    Public Function bam() As String
+        Return CStr(Setting("bam", String.Empty))
+    End Function
+    Public Function ban() As String
+        Return CStr(Setting("ban", String.Empty))
+    End Function
+    Public Function bao() As String
+        Return CStr(Setting("bao", String.Empty))
+    End Function
+    Public Function bap() As String
+        Return CStr(Setting("bap", String.Empty))
+    End Function
+    Public Function baq() As String
+        Return CStr(Setting("baq", String.Empty))
+    End Function
+    Public Function bar() As String
+        Return CStr(Setting("bar", String.Empty))
+    End Function
+    Public Function bas() As String
+        Return CStr(Setting("bas", String.Empty))
+    End Function
+    Public Function BatchSize() As Integer
+        Return CInt(Setting("BatchSize", 0))
+    End Function
+    Public Function bau() As String
+        Return CStr(Setting("bau", String.Empty))
+    End Function
+    Public Function bay() As String
+        Return CStr(Setting("bay", String.Empty))
+    End Function
+    Public Function baz() As String
+        Return CStr(Setting("baz", String.Empty))
+    End Function
+    Public Function bba() As String
+        Return CStr(Setting("bba", String.Empty))
+    End Function
+    Public Function bbc() As String
+        Return CStr(Setting("bbc", String.Empty))
+    End Function
+    Public Function bbd() As String
+        Return CStr(Setting("bbd", String.Empty))
+    End Function
+    Public Function bbg() As String
+        Return CStr(Setting("bbg", String.Empty))
+    End Function
+    Public Function bbh() As String
+        Return CStr(Setting("bbh", String.Empty))
+    End Function
+    Public Function bbi() As String
+        Return CStr(Setting("bbi", String.Empty))
+    End Function
+    Public Function bbl() As String
+        Return CStr(Setting("bbl", String.Empty))
+    End Function
+    Public Function bbo() As String
+        Return CStr(Setting("bbo", String.Empty))
+    End Function
+    Public Function bbp() As String
+        Return CStr(Setting("bbp", String.Empty))
+    End Function
+    Public Function bbq() As String
+        Return CStr(Setting("bbq", String.Empty))
+    End Function
+    Public Function bbs() As String
+        Return CStr(Setting("bbs", String.Empty))
+    End Function
+    Public Function bbt() As String
+        Return CStr(Setting("bbt", String.Empty))
+    End Function
+    Public Function bbu() As String
+        Return CStr(Setting("bbu", String.Empty))
+    End Function
+    Public Function bbv() As String
+        Return CStr(Setting("bbv", String.Empty))
+    End Function
+    Public Function bca() As String
+        Return CStr(Setting("bca", String.Empty))
+    End Function
+    Public Function bcc() As String
+        Return CStr(Setting("bcc", String.Empty))
+    End Function
+    Public Function BodyMessage() As String
+        Return CStr(Setting("BodyMessage", String.Empty))
+    End Function
+    Public Function ClientKeyColumn() As String
+        Return CStr(Setting("ClientKeyColumn", String.Empty))
+    End Function
+    Public Function CompactKeys() As Boolean
+        Return CBool(Setting("CompactKeys", False))
+    End Function
+    Public Function ControlSkuProcedure() As String
+        Return CStr(Setting("ControlSkuProcedure", String.Empty))
+    End Function
+    Public Function CountRecordsEnabled() As Boolean
+        Return CBool(Setting("CountRecordsEnabled", False))
+    End Function
+    Public Function CreditLevel() As String
+        Return CStr(Setting("CreditLevel", String.Empty))
+    End Function
+    Public Function CustomerCreateEnabled() As Boolean
+        Return CBool(Setting("CustomerCreateEnabled", False))
+    End Function
+    Public Function CustomerExportEnabled() As Boolean
+        Return CBool(Setting("CustomerExportEnabled", False))
+    End Function
+    Public Function CustomerTable() As String
+        Return CStr(Setting("CustomerTable", String.Empty))
+    End Function
+    Public Function DatabaseSchema() As String
+        Return CStr(Setting("DatabaseSchema", String.Empty))
+    End Function
+    Public Function DatabaseType() As String
+        Return CStr(Setting("DatabaseType", String.Empty))
+    End Function
+    Public Function DPDataSource() As String
+        Return CStr(Setting("DPDataSource", String.Empty))
+    End Function
+    Public Function EmailOnDuplicate() As Boolean
+        Return CBool(Setting("EmailOnDuplicate", False))
+    End Function
+    Public Function ErrorMessage() As String
+        Return CStr(Setting("ErrorMessage", String.Empty))
+    End Function
+    Public Function ExportMode() As String
+        Return CStr(Setting("ExportMode", String.Empty))
+    End Function
+    Public Function FilepathArchive() As String
+        Return CStr(Setting("FilepathArchive", String.Empty))
+    End Function
+    Public Function FilterCustomers() As Boolean
+        Return CBool(Setting("FilterCustomers", False))
+    End Function
+    Public Function FilterCustomerStore() As String
+        Return CStr(Setting("FilterCustomerStore", String.Empty))
+    End Function
+    Public Function fka() As Boolean
+        Return CBool(Setting("fka", False))
+    End Function
+    Public Function fkd() As Boolean
+        Return CBool(Setting("fkd", False))
+    End Function
+    Public Function fkg() As Boolean
+        Return CBool(Setting("fkg", False))
+    End Function
+    Public Function fkh() As Boolean
+        Return CBool(Setting("fkh", False))
+    End Function
+    Public Function fki() As Boolean
+        Return CBool(Setting("fki", False))
+    End Function
+    Public Function fkk() As Boolean
+        Return CBool(Setting("fkk", False))
+    End Function
+    Public Function fkn() As Boolean
+        Return CBool(Setting("fkn", False))
+    End Function
+    Public Function fko() As Boolean
+        Return CBool(Setting("fko", False))
+    End Function
+    Public Function fkq() As Boolean
+        Return CBool(Setting("fkq", False))
+    End Function
+    Public Function fkt() As Boolean
+        Return CBool(Setting("fkt", False))
+    End Function
+    Public Function fkv() As Boolean
+        Return CBool(Setting("fkv", False))
+    End Function
+    Public Function fkw() As Boolean
+        Return CBool(Setting("fkw", False))
+    End Function
+    Public Function fkx() As Boolean
+        Return CBool(Setting("fkx", False))
+    End Function
+    Public Function flc() As Boolean
+        Return CBool(Setting("flc", False))
+    End Function
+    Public Function fld() As Boolean
+        Return CBool(Setting("fld", False))
+    End Function
+    Public Function fle() As Boolean
+        Return CBool(Setting("fle", False))
+    End Function
+    Public Function flh() As Boolean
+        Return CBool(Setting("flh", False))
+    End Function
+    Public Function fli() As Boolean
+        Return CBool(Setting("fli", False))
+    End Function
+    Public Function flj() As Boolean
+        Return CBool(Setting("flj", False))
+    End Function
+    Public Function flk() As Boolean
+        Return CBool(Setting("flk", False))
+    End Function
+    Public Function fll() As Boolean
+        Return CBool(Setting("fll", False))
+    End Function
+    Public Function flo() As Boolean
+        Return CBool(Setting("flo", False))
+    End Function
+    Public Function flp() As Boolean
+        Return CBool(Setting("flp", False))
+    End Function
+    Public Function flq() As Boolean
+        Return CBool(Setting("flq", False))
+    End Function
+    Public Function flt() As Boolean
+        Return CBool(Setting("flt", False))
+    End Function
+    Public Function flu() As Boolean
+        Return CBool(Setting("flu", False))
+    End Function
+    Public Function flv() As Boolean
+        Return CBool(Setting("flv", False))
+    End Function
+    Public Function flw() As Boolean
+        Return CBool(Setting("flw", False))
+    End Function
+    Public Function flx() As Boolean
+        Return CBool(Setting("flx", False))
+    End Function
+    Public Function flz() As Boolean
+        Return CBool(Setting("flz", False))
+    End Function
+    Public Function FolderPath() As String
+        Return CStr(Setting("FolderPath", String.Empty))
+    End Function
+    Public Function GetAlternateDatabaseName() As String
+        Return CStr(Setting("GetAlternateDatabaseName", String.Empty))
+    End Function
+    Public Function GetApiHost() As String
+        Return CStr(Setting("GetApiHost", String.Empty))
+    End Function
+    Public Function GetApiKey() As String
+        Return CStr(Setting("GetApiKey", String.Empty))
+    End Function
+    Public Function GetApiToken() As String
+        Return CStr(Setting("GetApiToken", String.Empty))
+    End Function
+    Public Function GetApplicationName() As String
+        Return CStr(Setting("GetApplicationName", String.Empty))
+    End Function
+    Public Function GetBatchSize() As Integer
+        Return CInt(Setting("GetBatchSize", 0))
+    End Function
+    Public Function GetChannelName() As String
+        Return CStr(Setting("GetChannelName", String.Empty))
+    End Function
+    Public Function GetCompanyId() As String
+        Return CStr(Setting("GetCompanyId", String.Empty))
+    End Function
+    Public Function GetCostSource() As String
+        Return CStr(Setting("GetCostSource", String.Empty))
+    End Function
+    Public Function GetCountColumn() As String
+        Return CStr(Setting("GetCountColumn", String.Empty))
+    End Function
+    Public Function GetDefaultAccount() As String
+        Return CStr(Setting("GetDefaultAccount", String.Empty))
+    End Function
+    Public Function GetFilterClause() As String
+        Return CStr(Setting("GetFilterClause", String.Empty))
+    End Function
+    Public Function GetGiftCardProvider() As String
+        Return CStr(Setting("GetGiftCardProvider", String.Empty))
+    End Function
+    Public Function GetIntegrationMode() As String
+        Return CStr(Setting("GetIntegrationMode", String.Empty))
+    End Function
+    Public Function GetLimit() As Integer
+        Return CInt(Setting("GetLimit", 0))
+    End Function
+    Public Function GetLookupKey() As String
+        Return CStr(Setting("GetLookupKey", String.Empty))
+    End Function
+    Public Function GetMonthOffset() As Integer
+        Return CInt(Setting("GetMonthOffset", 0))
+    End Function
+    Public Function GetOrderFilter() As String
+        Return CStr(Setting("GetOrderFilter", String.Empty))
+    End Function
+    Public Function GetPaymentTable() As String
+        Return CStr(Setting("GetPaymentTable", String.Empty))
+    End Function
+    Public Function GetPickupShipMethod() As String
+        Return CStr(Setting("GetPickupShipMethod", String.Empty))
+    End Function
+    Public Function GetPriceItemNumber() As String
+        Return CStr(Setting("GetPriceItemNumber", String.Empty))
+    End Function
+    Public Function GetProcedureName() As String
+        Return CStr(Setting("GetProcedureName", String.Empty))
+    End Function
+    Public Function GetRawOrdersName() As String
+        Return CStr(Setting("GetRawOrdersName", String.Empty))
+    End Function
+    Public Function GetRxReadyFlagName() As String
+        Return CStr(Setting("GetRxReadyFlagName", String.Empty))
+    End Function
+    Public Function GetSchemaName() As String
+        Return CStr(Setting("GetSchemaName", String.Empty))
+    End Function
+    Public Function GetSecondaryDatabaseName() As String
+        Return CStr(Setting("GetSecondaryDatabaseName", String.Empty))
+    End Function
+    Public Function GetShippingChargeCode() As String
+        Return CStr(Setting("GetShippingChargeCode", String.Empty))
+    End Function
+    Public Function GetSourceDatabase() As String
+        Return CStr(Setting("GetSourceDatabase", String.Empty))
+    End Function
+    Public Function GetSourceSchema() As String
+        Return CStr(Setting("GetSourceSchema", String.Empty))
+    End Function
+    Public Function GetStoreLoginId() As String
+        Return CStr(Setting("GetStoreLoginId", String.Empty))
+    End Function
+    Public Function GetTablePrefix() As String
+        Return CStr(Setting("GetTablePrefix", String.Empty))
+    End Function
+    Public Function GetTermsCode() As String
+        Return CStr(Setting("GetTermsCode", String.Empty))
+    End Function
+    Public Function GetWebServiceToken() As String
+        Return CStr(Setting("GetWebServiceToken", String.Empty))
+    End Function
+    Public Function IgnoreValidation() As Boolean
+        Return CBool(Setting("IgnoreValidation", False))
+    End Function
+    Public Function IncludeAlternates() As Boolean
+        Return CBool(Setting("IncludeAlternates", False))
+    End Function
+    Public Function IsEnabled() As Boolean
+        Return CBool(Setting("IsEnabled", False))
+    End Function
+    Public Function IsPaymentSyncEnabled() As Boolean
+        Return CBool(Setting("IsPaymentSyncEnabled", False))
+    End Function
+    Public Function IsSyncEnabled() As Boolean
+        Return CBool(Setting("IsSyncEnabled", False))
+    End Function
+    Public Function ItemIdSource() As String
+        Return CStr(Setting("ItemIdSource", String.Empty))
+    End Function
+    Public Function LineIdentifier() As String
+        Return CStr(Setting("LineIdentifier", String.Empty))
+    End Function
+    Public Function LocationCode() As String
+        Return CStr(Setting("LocationCode", String.Empty))
+    End Function
+    Public Function LocationFilter() As String
+        Return CStr(Setting("LocationFilter", String.Empty))
+    End Function
+    Public Function LookupPaymentCodes() As Boolean
+        Return CBool(Setting("LookupPaymentCodes", False))
+    End Function
+    Public Function LoyaltyProgramTable() As String
+        Return CStr(Setting("LoyaltyProgramTable", String.Empty))
+    End Function
+    Public Function LoyaltySourceTable() As String
+        Return CStr(Setting("LoyaltySourceTable", String.Empty))
+    End Function
+    Public Function LoyaltySyncEnabled() As Boolean
+        Return CBool(Setting("LoyaltySyncEnabled", False))
+    End Function
+    Public Function NoteLoyaltyDiscount() As Boolean
+        Return CBool(Setting("NoteLoyaltyDiscount", False))
+    End Function
+    Public Function NotifyChanges() As Boolean
+        Return CBool(Setting("NotifyChanges", False))
+    End Function
+    Public Function NotifyChangesEnabled() As Boolean
+        Return CBool(Setting("NotifyChangesEnabled", False))
+    End Function
+    Public Function OmitEmptyVariants() As Boolean
+        Return CBool(Setting("OmitEmptyVariants", False))
+    End Function
+    Public Function OrderDatabase() As String
+        Return CStr(Setting("OrderDatabase", String.Empty))
+    End Function
+    Public Function OrderNumber() As String
+        Return CStr(Setting("OrderNumber", String.Empty))
+    End Function
+    Public Function OrderTable() As String
+        Return CStr(Setting("OrderTable", String.Empty))
+    End Function
+    Public Function OverrideQuantity() As Boolean
+        Return CBool(Setting("OverrideQuantity", False))
+    End Function
+    Public Function PriceLevel() As String
+        Return CStr(Setting("PriceLevel", String.Empty))
+    End Function
+    Public Function PriceType() As String
+        Return CStr(Setting("PriceType", String.Empty))
+    End Function
+    Public Function ProductSyncEnabled() As Boolean
+        Return CBool(Setting("ProductSyncEnabled", False))
+    End Function
+    Public Function QuantityColumn() As String
+        Return CStr(Setting("QuantityColumn", String.Empty))
+    End Function
+    Public Function QueryLimit() As String
+        Return CStr(Setting("QueryLimit", String.Empty))
+    End Function
+    Public Function RefreshCustomerDefaults() As Boolean
+        Return CBool(Setting("RefreshCustomerDefaults", False))
+    End Function
+    Public Function RegionCode() As String
+        Return CStr(Setting("RegionCode", String.Empty))
+    End Function
+    Public Function ReportMismatches() As String
+        Return CStr(Setting("ReportMismatches", String.Empty))
+    End Function
+    Public Function ReturnCustomerID() As String
+        Return CStr(Setting("ReturnCustomerID", String.Empty))
+    End Function
+    Public Function ReturnCustomerNumber() As String
+        Return CStr(Setting("ReturnCustomerNumber", String.Empty))
+    End Function
+    Public Function RunAltProcedure() As Boolean
+        Return CBool(Setting("RunAltProcedure", False))
+    End Function
+    Public Function SchemaName() As String
+        Return CStr(Setting("SchemaName", String.Empty))
+    End Function
+    Public Function SendAttributes() As Boolean
+        Return CBool(Setting("SendAttributes", False))
+    End Function
+    Public Function SendAttributesEnabled() As Boolean
+        Return CBool(Setting("SendAttributesEnabled", False))
+    End Function
+    Public Function ServiceDetailId() As String
+        Return CStr(Setting("ServiceDetailId", String.Empty))
+    End Function
+    Public Function ServiceOrderId() As String
+        Return CStr(Setting("ServiceOrderId", String.Empty))
+    End Function
+    Public Function ServicePortalHost() As String
+        Return CStr(Setting("ServicePortalHost", String.Empty))
+    End Function
+    Public Function ServicePortalPassword() As String
+        Return CStr(Setting("ServicePortalPassword", String.Empty))
+    End Function
+    Public Function ServicePortalUsername() As String
+        Return CStr(Setting("ServicePortalUsername", String.Empty))
+    End Function
+    Public Function SourceDatabase() As String
+        Return CStr(Setting("SourceDatabase", String.Empty))
+    End Function
+    Public Function SourceDatabaseName() As String
+        Return CStr(Setting("SourceDatabaseName", String.Empty))
+    End Function
+    Public Function StartDate() As Date
+        Return CDate(Setting("StartDate", Nothing))
+    End Function
+    Public Function SubscriberSyncEnabled() As Boolean
+        Return CBool(Setting("SubscriberSyncEnabled", False))
+    End Function
+    Public Function SubscriberTable() As String
+        Return CStr(Setting("SubscriberTable", String.Empty))
+    End Function
+    Public Function SyncDatabase() As String
+        Return CStr(Setting("SyncDatabase", String.Empty))
+    End Function
+    Public Function SyncEnabled() As Boolean
+        Return CBool(Setting("SyncEnabled", False))
+    End Function
+    Public Function SyncUnitsOfMeasure() As Boolean
+        Return CBool(Setting("SyncUnitsOfMeasure", False))
+    End Function
+    Public Function TableName() As String
+        Return CStr(Setting("TableName", String.Empty))
+    End Function
+    Public Function TableSuffix() As String
+        Return CStr(Setting("TableSuffix", String.Empty))
+    End Function
+    Public Function ToggleByCardType() As Boolean
+        Return CBool(Setting("ToggleByCardType", False))
+    End Function
+    Public Function TrackLoyalty() As Boolean
+        Return CBool(Setting("TrackLoyalty", False))
+    End Function
+    Public Function UnitCategory() As String
+        Return CStr(Setting("UnitCategory", String.Empty))
+    End Function
+    Public Function UpdateInventory() As Boolean
+        Return CBool(Setting("UpdateInventory", False))
+    End Function
+    Public Function UpdateStockEnabled() As Boolean
+        Return CBool(Setting("UpdateStockEnabled", False))
+    End Function
+    Public Function UseArchiveFolder() As Boolean
+        Return CBool(Setting("UseArchiveFolder", False))
+    End Function
+    Public Function UseCatalogQuantity() As Boolean
+        Return CBool(Setting("UseCatalogQuantity", False))
+    End Function
+    Public Function UseCategoryLookup() As Boolean
+        Return CBool(Setting("UseCategoryLookup", False))
+    End Function
+    Public Function UseCustomerRepository() As Boolean
+        Return CBool(Setting("UseCustomerRepository", False))
+    End Function
+    Public Function UseDrawerQuery() As Boolean
+        Return CBool(Setting("UseDrawerQuery", False))
+    End Function
+    Public Function UseFetchedDescription() As Boolean
+        Return CBool(Setting("UseFetchedDescription", False))
+    End Function
+    Public Function UseLocationFilter() As Boolean
+        Return CBool(Setting("UseLocationFilter", False))
+    End Function
+    Public Function UseLookupKey() As Boolean
+        Return CBool(Setting("UseLookupKey", False))
+    End Function
+    Public Function UseManualPricing() As Boolean
+        Return CBool(Setting("UseManualPricing", False))
+    End Function
+    Public Function UseOrderTotals() As Boolean
+        Return CBool(Setting("UseOrderTotals", False))
+    End Function
+    Public Function UsePromotionPricing() As Boolean
+        Return CBool(Setting("UsePromotionPricing", False))
+    End Function
+    Public Function UseQuantityLookup() As Boolean
+        Return CBool(Setting("UseQuantityLookup", False))
+    End Function
+    Public Function UserCode() As String
+        Return CStr(Setting("UserCode", String.Empty))
+    End Function
+    Public Function UseReportPricing() As Boolean
+        Return CBool(Setting("UseReportPricing", False))
+    End Function
+    Public Function UserName() As String
+        Return CStr(Setting("UserName", String.Empty))
+    End Function
+    Public Function UseSecondaryCompany() As Boolean
+        Return CBool(Setting("UseSecondaryCompany", False))
+    End Function
+    Public Function UseShopperLocation() As Boolean
+        Return CBool(Setting("UseShopperLocation", False))
+    End Function
+    Public Function UseStatusTextAsName() As Boolean
+        Return CBool(Setting("UseStatusTextAsName", False))
+    End Function
+    Public Function UseTermsFilter() As Boolean
+        Return CBool(Setting("UseTermsFilter", False))
+    End Function
+    Public Function UseTransactionIdAsTicket() As Boolean
+        Return CBool(Setting("UseTransactionIdAsTicket", False))
+    End Function
+    Public Function UseUnitSuffixes() As Boolean
+        Return CBool(Setting("UseUnitSuffixes", False))
+    End Function
+    Public Function ValidateLocations() As Boolean
+        Return CBool(Setting("ValidateLocations", False))
+    End Function
+    Public Function var_mrcpicustomer() As String
+        Return CStr(Setting("var_mrcpicustomer", String.Empty))
+    End Function
+    Public Function WebService() As Boolean
+        Return CBool(Setting("WebService", False))
+    End Function
+
+    ''' <summary>The settings file: Setup.xml in the program's folder.</summary>
+    Public Function SetupFilePath() As String
+        Return Path.Combine(DatabaseHelper.AppPath, "Setup.xml")
+    End Function
+
+    Public Function myConfigFileExists() As Boolean
+        Return File.Exists(ConfigDataSet.FilePath())
+    End Function
+
+    ''' <summary>Loads the settings file; settings it holds beyond the typed tables join as columns.</summary>
+    Public Function ReadConfiguration() As Object
+        Dim data As New SetupDataSet
+        data.ReadXml(SetupFilePath(), XmlReadMode.InferSchema)
+        settingsData = data
+        Return data
+    End Function
+
+    Private Function SettingsRow() As DataRow
+        If settingsData Is Nothing Then
+            If myConfigFileExists() Then ReadConfiguration() Else settingsData = New SetupDataSet
+        End If
+        Dim tableName As String = StringLookup.GetString(1624737651)
+        If Not settingsData.Tables.Contains(tableName) Then settingsData.Tables.Add(tableName)
+        Dim table As DataTable = settingsData.Tables(tableName)
+        If table.Rows.Count = 0 Then table.Rows.Add(table.NewRow())
+        Return table.Rows(0)
+    End Function
+
+    ''' <summary>Stores (column id, value) pairs in the settings row and writes the file.</summary>
+    Private Sub Store(ByVal ParamArray pairs() As Object)
+        Dim row As DataRow = SettingsRow()
+        For i As Integer = 0 To pairs.Length - 2 Step 2
+            Dim column As String = StringLookup.GetString(CInt(pairs(i)))
+            Dim value As Object = pairs(i + 1)
+            If TypeOf value Is MiriLor.LogLevel Then value = CInt(value)
+            If Not row.Table.Columns.Contains(column) Then row.Table.Columns.Add(column, GetType(String))
+            row(column) = If(value Is Nothing, CObj(DBNull.Value), value)
+        Next
+        settingsData.WriteXml(SetupFilePath())
+    End Sub
+
+    Friend Function Setting(ByVal name As String, ByVal fallback As Object) As Object
+        Dim row As DataRow = SettingsRow()
+        If row.Table.Columns.Contains(name) AndAlso Not IsDBNull(row(name)) Then Return row(name)
+        Return fallback
+    End Function
+
+    Public Function BuildConnectionString(ByVal server As String, ByVal database As String) As String
+        Dim builder As New System.Data.SqlClient.SqlConnectionStringBuilder
+        builder.DataSource = server
+        builder.InitialCatalog = database
+        builder.UserID = LoginName
+        builder.Password = DatabaseHelper.Password
+        Return builder.ConnectionString
+    End Function
+
+    ''' <summary>
+    ''' The licence answer. What it rests on is not in this program, so it answers no.
+    ''' </summary>
+    Public ReadOnly Property IsValidClient As Boolean
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public Function LogName() As String
+        Return CStr(Setting("LogName", "MiriLor"))
+    End Function
+
+    Public Property HoldFlag As Boolean
+
+    Public Sub SetHoldFlag(ByVal value As Boolean)
+        HoldFlag = value
+    End Sub
+
+    Public Property ReadErrorCount As Integer
+
+    ''' <summary>Counts a field that could not be read from a result row.</summary>
+    Public Sub ReportReadError()
+        ReadErrorCount += 1
+    End Sub
+
+    Public Sub RegisterReadError()
+        ReportReadError()
+    End Sub
+
+End Class

@@ -1,0 +1,58 @@
+Imports System.IO
+
+''' <summary>
+''' The order archive: one text file a day in the archive folder beside the program, plus the
+''' service's availability and version answers, whose basis is not in this program.
+''' </summary>
+Public Module OrderArchive
+
+    Public Function ArchiveFolder() As String
+        Return Path.Combine(DatabaseHelper.AppPath, "archive")
+    End Function
+
+    ''' <summary>Appends one line to the archive file of the given name.</summary>
+    Public Sub aov(ByVal name As String, ByVal line As String)
+        Directory.CreateDirectory(ArchiveFolder())
+        File.AppendAllText(Path.Combine(ArchiveFolder(), name & "_" & Today.ToString("yyyyMMdd") & ".txt"), line & Environment.NewLine)
+    End Sub
+
+    ''' <summary>Archives one imported order as a tab-separated line (also called aou).</summary>
+    Public Sub ArchiveOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As Date, ByVal chargeDate As Date, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal statusMessage As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
+        aov("orders", String.Join(vbTab, New String() {transactionId, transactionType, orderId, customerOrderId, storeId, orderDate.ToString("s"), chargeDate.ToString("s"), shipMethod, cardType, taxAmount.ToString(), shippingAmount.ToString(), productAmount.ToString(), couponAmount.ToString(), totalAmount.ToString(), giftMessage, webStoreId, statusMessage, info, miscFeeAmount.ToString()}))
+    End Sub
+
+    Public Sub aou(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As Date, ByVal chargeDate As Date, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal statusMessage As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
+        ArchiveOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, taxAmount, shippingAmount, productAmount, couponAmount, totalAmount, giftMessage, webStoreId, statusMessage, info, miscFeeAmount)
+    End Sub
+
+    ''' <summary>Deletes the archive files last written before the start of the day keepDays ago.</summary>
+    Public Sub ArchiveOldProducts(ByVal keepDays As Integer)
+        If Not Directory.Exists(ArchiveFolder()) Then Return
+        Dim cutoff As Date = Today.AddDays(-keepDays)
+        For Each archivePath As String In Directory.GetFiles(ArchiveFolder())
+            If File.GetLastWriteTime(archivePath) < cutoff Then File.Delete(archivePath)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Whether the service may do its data loads. What decides it is not in this program, so it
+    ''' answers no.
+    ''' </summary>
+    Public Function IsServiceAvailable() As Boolean
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The version check of the self-update. What decides it is not in this program, so it answers
+    ''' no.
+    ''' </summary>
+    Public Function CheckValue(ByVal version As String) As Boolean
+        Return False
+    End Function
+
+    ''' <summary>Ends the program with the given exit code.</summary>
+    Public Sub Terminate(ByVal exitCode As Integer)
+        Environment.Exit(exitCode)
+    End Sub
+
+End Module
