@@ -18,7 +18,7 @@ Public Module DiagnosticsHelper
 End Module
 
 ''' <summary>Makes the folders the service writes in beside the program.</summary>
-Public Module PermissionGranter
+Partial Public Module PermissionGranter
 
     Public Sub Grant()
         Directory.CreateDirectory(ActivityLogger.LogFolder())
