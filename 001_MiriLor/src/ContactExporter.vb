@@ -146,7 +146,7 @@ Module ContactExporter
     Public Function UploadContactExport() As String
 
         Dim obgect As ActivityLogger.LogEntry
-        Dim ae As New MiriLor.MRCPAPIV2.MRCPIAPIV2SoapClient
+        Dim ae As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient
         Dim Username As String = DatabaseHelper.cgr
         Dim apiuser As String = DatabaseHelper.Config.baa
         Dim result As String = Nothing

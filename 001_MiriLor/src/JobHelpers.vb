@@ -1,0 +1,201 @@
+Imports System.Data.SqlClient
+Imports System.IO
+
+''' <summary>
+''' Item keys with a unit suffix after a dot ("ITEM.CASE"): the part before and after the dot.
+''' </summary>
+Public Module PathHelpers
+    Public Function HasDotSuffix(ByVal key As String) As Boolean
+        Return InStr(key, ".") > 0
+    End Function
+
+    Public Function GetNameBeforeDot(ByVal key As String) As String
+        If Not HasDotSuffix(key) Then Return key
+        Return Left(key, InStr(key, ".") - 1)
+    End Function
+
+    Public Function GetTextAfterDot(ByVal key As String) As String
+        If Not HasDotSuffix(key) Then Return String.Empty
+        Return Mid(key, InStr(key, ".") + 1)
+    End Function
+End Module
+
+''' <summary>
+''' States of web addresses as the store keeps them: trimmed, upper case, and a full US state
+''' name replaced by its two-letter postal code.
+''' </summary>
+Public Module AddressNormalizer
+    Private ReadOnly StateCodes As New Dictionary(Of String, String) From {
+        {"ALABAMA", "AL"}, {"ALASKA", "AK"}, {"ARIZONA", "AZ"}, {"ARKANSAS", "AR"}, {"CALIFORNIA", "CA"},
+        {"COLORADO", "CO"}, {"CONNECTICUT", "CT"}, {"DELAWARE", "DE"}, {"DISTRICT OF COLUMBIA", "DC"},
+        {"FLORIDA", "FL"}, {"GEORGIA", "GA"}, {"HAWAII", "HI"}, {"IDAHO", "ID"}, {"ILLINOIS", "IL"},
+        {"INDIANA", "IN"}, {"IOWA", "IA"}, {"KANSAS", "KS"}, {"KENTUCKY", "KY"}, {"LOUISIANA", "LA"},
+        {"MAINE", "ME"}, {"MARYLAND", "MD"}, {"MASSACHUSETTS", "MA"}, {"MICHIGAN", "MI"}, {"MINNESOTA", "MN"},
+        {"MISSISSIPPI", "MS"}, {"MISSOURI", "MO"}, {"MONTANA", "MT"}, {"NEBRASKA", "NE"}, {"NEVADA", "NV"},
+        {"NEW HAMPSHIRE", "NH"}, {"NEW JERSEY", "NJ"}, {"NEW MEXICO", "NM"}, {"NEW YORK", "NY"},
+        {"NORTH CAROLINA", "NC"}, {"NORTH DAKOTA", "ND"}, {"OHIO", "OH"}, {"OKLAHOMA", "OK"}, {"OREGON", "OR"},
+        {"PENNSYLVANIA", "PA"}, {"RHODE ISLAND", "RI"}, {"SOUTH CAROLINA", "SC"}, {"SOUTH DAKOTA", "SD"},
+        {"TENNESSEE", "TN"}, {"TEXAS", "TX"}, {"UTAH", "UT"}, {"VERMONT", "VT"}, {"VIRGINIA", "VA"},
+        {"WASHINGTON", "WA"}, {"WEST VIRGINIA", "WV"}, {"WISCONSIN", "WI"}, {"WYOMING", "WY"}}
+
+    Public Function NormalizeState(ByVal state As String) As String
+        If state Is Nothing Then Return Nothing
+        Dim key As String = UCase(Trim(state))
+        If StateCodes.ContainsKey(key) Then Return StateCodes(key)
+        Return key
+    End Function
+
+    Public Function aau(ByVal state As String) As String
+        Return NormalizeState(state)
+    End Function
+End Module
+
+''' <summary>
+''' The store's own gift cards (table GiftCards: CardNumber, Balance): a card is valid when its
+''' number is on file, and it covers an amount when its balance is at least that amount.
+''' </summary>
+Public Module GiftCardRules
+    Private Function CardBalance(ByVal cardNumber As String) As Object
+        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+        Dim command As New SqlCommand("SELECT [Balance] FROM [dbo].[GiftCards] WHERE [CardNumber] = @card", connection)
+        command.Parameters.AddWithValue("@card", cardNumber)
+        Try
+            connection.Open()
+            Return command.ExecuteScalar()
+        Catch ex As Exception
+            Return Nothing
+        Finally
+            connection.Close()
+        End Try
+    End Function
+
+    Public Function IsValidCard(ByVal cardNumber As String) As Boolean
+        Return CardBalance(cardNumber) IsNot Nothing
+    End Function
+
+    Public Function HasBalance(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
+        Dim balance As Object = CardBalance(cardNumber)
+        Return balance IsNot Nothing AndAlso Not IsDBNull(balance) AndAlso CDec(balance) >= amount
+    End Function
+
+    Public Function fof(ByVal cardNumber As String) As Boolean
+        Return IsValidCard(cardNumber)
+    End Function
+
+    Public Function btv(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
+        Return HasBalance(cardNumber, amount)
+    End Function
+
+    ' The gift card settings row the importer reads when it issues a new card.
+    Public Function LoadRules() As DataTable
+        Dim table As New DataTable()
+        Try
+            Call New SqlDataAdapter("SELECT TOP 1 * FROM [dbo].[GiftCards]", DatabaseHelper.BuildConnectionString()).Fill(table)
+        Catch ex As Exception
+        End Try
+        Return table
+    End Function
+End Module
+
+''' <summary>
+''' Gift cards of an outside provider: the provider is on when one is configured; its cards are
+''' checked with the same rules as the store's own.
+''' </summary>
+Public Module ProductRules
+    Public Function IsProviderEnabled(ByVal provider As String) As Boolean
+        Return Len(Trim(provider)) > 0
+    End Function
+
+    Public Function apy(ByVal provider As String) As Boolean
+        Return IsProviderEnabled(provider)
+    End Function
+
+    Public Function apy(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
+        Return GiftCardRules.HasBalance(cardNumber, amount)
+    End Function
+
+    Public Function IsValidCard(ByVal cardNumber As String) As Boolean
+        Return GiftCardRules.IsValidCard(cardNumber)
+    End Function
+
+    Public Function apz(ByVal cardNumber As String) As Boolean
+        Return GiftCardRules.IsValidCard(cardNumber)
+    End Function
+
+    Public Function HasBalance(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
+        Return GiftCardRules.HasBalance(cardNumber, amount)
+    End Function
+
+    Public Function fiy() As DataTable
+        Return GiftCardRules.LoadRules()
+    End Function
+End Module
+
+''' <summary>
+''' An order's info field holds a table written as XML; this reads it back.
+''' </summary>
+Public NotInheritable Class TableParser
+    Public Shared Function ParseTable(ByVal text As String) As DataTable
+        Dim data As New DataSet()
+        data.ReadXml(New StringReader(text))
+        If data.Tables.Count = 0 Then Return New DataTable()
+        Return data.Tables(0)
+    End Function
+End Class
+
+''' <summary>
+''' Price overrides (table PriceOverrides: OverrideKey, ItemNumber, Amount, LimitAmount) that the
+''' price check files when a limit is below the item's amount, and updates or removes later.
+''' </summary>
+Public Module PermissionGranter
+    Private Function Run(ByVal sql As String, ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal) As Object
+        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+        Dim command As New SqlCommand(sql, connection)
+        command.Parameters.AddWithValue("@key", key)
+        command.Parameters.AddWithValue("@item", If(item, String.Empty))
+        command.Parameters.AddWithValue("@amount", amount)
+        command.Parameters.AddWithValue("@limit", limit)
+        Try
+            connection.Open()
+            Return command.ExecuteScalar()
+        Catch ex As Exception
+            DatabaseHelper.HadError = True
+            Return Nothing
+        Finally
+            connection.Close()
+        End Try
+    End Function
+
+    Public Sub AddOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
+        Run("INSERT INTO [dbo].[PriceOverrides] ([OverrideKey], [ItemNumber], [Amount], [LimitAmount]) VALUES (@key, @item, @amount, @limit)", key, item, amount, limit)
+    End Sub
+
+    Public Sub UpdateOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
+        Run("UPDATE [dbo].[PriceOverrides] SET [ItemNumber] = @item, [Amount] = @amount, [LimitAmount] = @limit WHERE [OverrideKey] = @key", key, item, amount, limit)
+    End Sub
+
+    Public Sub RemoveOverride(ByVal key As String)
+        Run("DELETE FROM [dbo].[PriceOverrides] WHERE [OverrideKey] = @key", key, Nothing, 0D, 0D)
+    End Sub
+
+    Public Sub ClearOverride(ByVal key As String)
+        RemoveOverride(key)
+    End Sub
+
+    Public Function GetOverrideAmount(ByVal key As String) As Decimal
+        Dim value As Object = Run("SELECT [LimitAmount] FROM [dbo].[PriceOverrides] WHERE [OverrideKey] = @key", key, Nothing, 0D, 0D)
+        If value Is Nothing OrElse IsDBNull(value) Then Return 0D
+        Return CDec(value)
+    End Function
+End Module
+
+''' <summary>
+''' The file operations of the contact export, as My.Computer.FileSystem offers them.
+''' </summary>
+Public Module FileHelper
+    Public ReadOnly Property FileSystem As Microsoft.VisualBasic.MyServices.FileSystemProxy
+        Get
+            Return New Microsoft.VisualBasic.Devices.ServerComputer().FileSystem
+        End Get
+    End Property
+End Module
