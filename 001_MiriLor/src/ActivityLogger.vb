@@ -181,6 +181,9 @@ Public NotInheritable Class ActivityLogger
         Public Sub SetTime(ByVal value As Date)
             SetValue(value)
         End Sub
+        Public Sub SetTimestamp(ByVal value As Date)
+            SetValue(value)
+        End Sub
         Public Sub SetLevel(ByVal value As MiriLor.LogLevel)
             SetValue(value)
         End Sub

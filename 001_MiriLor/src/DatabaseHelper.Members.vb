@@ -3,14 +3,6 @@ Imports System.IO
 
 Partial Friend Module DatabaseHelper
 
-    ''' <summary>How much of the catalogue a product sync sends.</summary>
-    Public Enum SyncMode
-        Full = 0
-        FullCatalog = Full
-        Changed = 1
-        SingleItem = 2
-    End Enum
-
     ' The program's folder and the files the jobs keep beside it (set by Initialize).
     Public AppPath As String
     Public LogPath As String

@@ -1,5 +1,30 @@
 Partial Public Class SetupDataSet
 
+    ' Other names the jobs use for the tables above.
+    Public ReadOnly Property CurrentJobs() As InvLocDataTable
+        Get
+            Return Me.PayCodeTable
+        End Get
+    End Property
+
+    Public ReadOnly Property Items() As InvLocDataTable
+        Get
+            Return Me.PayCodeTable
+        End Get
+    End Property
+
+    Public ReadOnly Property SAppCustAttbl_PopulateData() As CustomItemAttrDataTable
+        Get
+            Return Me.CustomItemAttrTable
+        End Get
+    End Property
+
+    Public ReadOnly Property ChangeTable() As CustomItemAttrDataTable
+        Get
+            Return Me.CustomItemAttrTable
+        End Get
+    End Property
+
     Partial Public Class SetupDataTable
 
         Public ReadOnly Property Column119() As Global.System.Data.DataColumn
@@ -196,17 +221,17 @@ Partial Public Class SetupDataSet
         End Property
 
         Friend Sub InitVars()
-            Me.CustomItemAttrColumn01 = MyBase.Columns("table_name")
-            Me.CustomItemAttrColumn02 = MyBase.Columns("field_name")
-            Me.CustomItemAttrColumn03 = MyBase.Columns("attribute")
+            Me.CustomItemAttrColumn01 = MyBase.Columns(StringLookup.GetString(1624751035))
+            Me.CustomItemAttrColumn02 = MyBase.Columns(StringLookup.GetString(1624751016))
+            Me.CustomItemAttrColumn03 = MyBase.Columns(StringLookup.GetString(1624751001))
         End Sub
 
         Private Sub InitClass()
-            Me.CustomItemAttrColumn01 = New Global.System.Data.DataColumn("table_name", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.CustomItemAttrColumn01 = New Global.System.Data.DataColumn(StringLookup.GetString(1624751035), GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.CustomItemAttrColumn01)
-            Me.CustomItemAttrColumn02 = New Global.System.Data.DataColumn("field_name", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.CustomItemAttrColumn02 = New Global.System.Data.DataColumn(StringLookup.GetString(1624751016), GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.CustomItemAttrColumn02)
-            Me.CustomItemAttrColumn03 = New Global.System.Data.DataColumn("attribute", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.CustomItemAttrColumn03 = New Global.System.Data.DataColumn(StringLookup.GetString(1624751001), GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.CustomItemAttrColumn03)
         End Sub
     End Class
