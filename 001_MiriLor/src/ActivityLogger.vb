@@ -13,7 +13,9 @@ Public NotInheritable Class ActivityLogger
         Return Path.Combine(LogFolder(), "MiriLor_" & day.ToString("yyyyMMdd") & ".log")
     End Function
 
+    ''' <summary>Writes the entry when its level is within the configured LogLevel.</summary>
     Public Sub WriteEntry(ByVal item As LogEntry)
+        If DatabaseHelper.Config IsNot Nothing AndAlso item.Level > DatabaseHelper.Config.LogLevel Then Return
         Dim line As String = "LEVEL{" & item.Level.ToString() & "} DATE{" & item.EntryDate.ToString("yyyy-MM-dd HH:mm:ss") & "} SOURCE{" & item.Source & "} MESSAGE{" & item.Message & "}" & Environment.NewLine
         SyncLock GetType(ActivityLogger)
             VerifyDatabase()

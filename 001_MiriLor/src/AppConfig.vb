@@ -69,7 +69,7 @@ Public Class AppConfig
     Public Property Flag19 As Boolean ' paycodenabled
     Public Property Text29 As String ' orderdat
     Public Property Text30 As String ' cpmiscchargefee
-    Public Property LogLevel As MiriLor.LogLevel ' loglevel
+    Public Property LogLevel As MiriLor.LogLevel = MiriLor.LogLevel.EVENTS ' loglevel
     Public Property Flag20 As Boolean ' serviceenabled
     Public Property Flag21 As Boolean ' precommitenabled
     Public Property Text31 As String ' precommitsp
