@@ -14,6 +14,12 @@ Partial Module DatabaseHelper
     Public cgk As String = "-"
     Public gsComma As String = ","
 
+    ' Read by the jobs and assigned nowhere in the part: the host platform ("WIN" skips the
+    ' Magento lock file), the run mode of the invoice export and the customer-number mode.
+    Public Platform As String
+    Public RunMode As String
+    Public che As String
+
     Public ReadOnly Property KeySeparator As String
         Get
             Return cgk
