@@ -1,36 +1,51 @@
-''' <summary>
-''' Finds the store whose settings an order's location selects, in the store settings table
-''' (DatabaseHelper.myConfigData.configTable: one row per store, cpstoreid and its inventory
-''' location cpinvloc).
-''' </summary>
-Partial Public Class CustomerLookup
-    Private Shared Function RowsAt(ByVal location As String) As List(Of DataRow)
-        Dim found As New List(Of DataRow)
-        For Each row As DataRow In DatabaseHelper.myConfigData.configTable.Rows
-            If String.Equals(Trim(row("cpinvloc").ToString()), Trim(location), StringComparison.OrdinalIgnoreCase) Then found.Add(row)
-        Next
-        Return found
+''' <summary>Finds store configurations (DatabaseHelper.myConfigData) by location and store.</summary>
+Public Class CustomerLookup
+
+    ''' <summary>Loads the store configuration file, if there is one; True when it loaded.</summary>
+    Public Function ReadEntireConfig() As Boolean
+        If Not DatabaseHelper.Config.myConfigFileExists() Then Return False
+        Try
+            Dim data As New ConfigDataSet
+            data.ReadXml(ConfigDataSet.FilePath(), XmlReadMode.IgnoreSchema)
+            DatabaseHelper.myConfigData = data
+            Return True
+        Catch
+            Return False
+        End Try
     End Function
 
-    ' How many stores use this location: 0 unknown, 1 found, more than 1 ambiguous.
+    ''' <summary>Makes sure the configuration tables are there, loaded or empty.</summary>
+    Public Sub LoadConfigTables()
+        If DatabaseHelper.myConfigData Is Nothing Then DatabaseHelper.myConfigData = New ConfigDataSet
+    End Sub
+
+    ''' <summary>Loads the store configurations anew.</summary>
+    Public Sub Refresh()
+        If Not ReadEntireConfig() Then DatabaseHelper.myConfigData = New ConfigDataSet
+    End Sub
+
+    ''' <summary>How many store configurations have the given location.</summary>
     Public Function fmq(ByVal location As String) As Integer
-        Return RowsAt(location).Count
+        LoadConfigTables()
+        Return DatabaseHelper.myConfigData.configTable.SelectByLocation(location).Count
+    End Function
+
+    ''' <summary>The store id of the first configuration with the given location, or Nothing.</summary>
+    Public Function fmr(ByVal location As String) As String
+        LoadConfigTables()
+        Dim rows As List(Of ConfigDataSet.configRow) = DatabaseHelper.myConfigData.configTable.SelectByLocation(location)
+        If rows.Count = 0 Then Return Nothing
+        Return rows(0).cpstoreid
+    End Function
+
+    ''' <summary>True when the store has a configuration.</summary>
+    Public Function fmp(ByVal storeId As String) As Boolean
+        LoadConfigTables()
+        Return DatabaseHelper.myConfigData.configTable.SelectByCPSTOREID(storeId) IsNot Nothing
     End Function
 
     Public Function LocationExists(ByVal location As String) As Boolean
         Return fmq(location) > 0
     End Function
 
-    ' The store id of the (first) store at this location, or Nothing.
-    Public Function fmr(ByVal location As String) As String
-        Dim found As List(Of DataRow) = RowsAt(location)
-        If found.Count = 0 Then Return Nothing
-        Return found(0)("cpstoreid").ToString()
-    End Function
-
-    ' True when the store has a settings row that ApplyConfigRow can copy.
-    Public Function fmp(ByVal storeId As String) As Boolean
-        If storeId Is Nothing Then Return False
-        Return DatabaseHelper.myConfigData.configTable.SelectByCPSTOREID(storeId) IsNot Nothing
-    End Function
 End Class
