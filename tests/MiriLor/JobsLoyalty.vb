@@ -1,0 +1,48 @@
+Imports MiriLor
+
+''' <summary>
+''' The loyalty sale summary the transaction import writes after an order (LoyaltyRepository),
+''' with the store database out of reach (a closed port), so the stored CHTO counts as 0.
+''' </summary>
+Public Class JobsLoyalty
+    Public Sub New()
+        DatabaseHelper.Initialize()
+        DatabaseHelper.Config.ServerName = "127.0.0.1,1"
+        DatabaseHelper.Config.DatabaseName = "store"
+        DatabaseHelper.Config.LoginName = "sa"
+        DatabaseHelper.Password = String.Empty
+    End Sub
+
+    Private Shared Function Batch(ByVal accountId As Long, ByVal ParamArray amounts() As Decimal) As LoyaltyRepository.TransactionBatch
+        Dim result As New LoyaltyRepository.TransactionBatch()
+        result.SetTransactions(New LoyaltyRepository.Transaction(amounts.Length - 1) {})
+        For index As Integer = 0 To amounts.Length - 1
+            Dim item As New LoyaltyRepository.Transaction()
+            item.SetAccountId(accountId)
+            item.SetAmount(amounts(index))
+            result.GetTransactions()(index) = item
+        Next
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub SummarySumsTheBatchAndRoundsTheIntegerTotalsPerLine()
+        Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildSummary(Batch(77, 2.5D, 2.5D), "1001", 12)
+        Assert.Equal(77L, summary.cee())
+        Assert.Equal(5D, summary.fpf())
+        ' 2.5 then 2.5 round to even after each addition: 2, then 4.
+        Assert.Equal(4, summary.fpg())
+        Assert.Equal(0, summary.cef())
+        Assert.Equal(4, summary.cei())
+        Assert.Equal(4, summary.cek())
+        Assert.Equal(12, summary.cej())
+    End Sub
+
+    <Fact>
+    Public Sub AdjustedSummaryRoundsEachAmountBeforeAdding()
+        Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildAdjustedSummary(Batch(5, 2.5D, 2.5D), "1001", 0)
+        Assert.Equal(5D, summary.fpf())
+        ' CInt(2.5) is 2 for each line.
+        Assert.Equal(4, summary.fpg())
+    End Sub
+End Class
