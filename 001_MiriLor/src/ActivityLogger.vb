@@ -5,8 +5,11 @@ Imports System.IO
 ''' </summary>
 Public NotInheritable Class ActivityLogger
 
+    ''' <summary>The logs folder in the program's folder (DatabaseHelper.AppPath once Initialize has run).</summary>
     Public Shared Function LogFolder() As String
-        Return Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "logs")
+        Dim programFolder As String = DatabaseHelper.AppPath
+        If String.IsNullOrEmpty(programFolder) Then programFolder = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Return Path.Combine(programFolder, "logs")
     End Function
 
     Private Shared Function LogFileFor(ByVal day As Date) As String
