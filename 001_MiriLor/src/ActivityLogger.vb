@@ -5,15 +5,20 @@ Imports System.IO
 ''' </summary>
 Public NotInheritable Class ActivityLogger
 
+    ''' <summary>The logs folder in the program's folder (DatabaseHelper.AppPath once Initialize has run).</summary>
     Public Shared Function LogFolder() As String
-        Return Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "logs")
+        Dim programFolder As String = DatabaseHelper.AppPath
+        If String.IsNullOrEmpty(programFolder) Then programFolder = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Return Path.Combine(programFolder, "logs")
     End Function
 
     Private Shared Function LogFileFor(ByVal day As Date) As String
         Return Path.Combine(LogFolder(), "MiriLor_" & day.ToString("yyyyMMdd") & ".log")
     End Function
 
+    ''' <summary>Writes the entry when its level is within the configured LogLevel.</summary>
     Public Sub WriteEntry(ByVal item As LogEntry)
+        If DatabaseHelper.Config IsNot Nothing AndAlso item.Level > DatabaseHelper.Config.LogLevel Then Return
         Dim line As String = "LEVEL{" & item.Level.ToString() & "} DATE{" & item.EntryDate.ToString("yyyy-MM-dd HH:mm:ss") & "} SOURCE{" & item.Source & "} MESSAGE{" & item.Message & "}" & Environment.NewLine
         SyncLock GetType(ActivityLogger)
             VerifyDatabase()
@@ -179,6 +184,9 @@ Public NotInheritable Class ActivityLogger
             SetValue(value)
         End Sub
         Public Sub SetTime(ByVal value As Date)
+            SetValue(value)
+        End Sub
+        Public Sub SetTimestamp(ByVal value As Date)
             SetValue(value)
         End Sub
         Public Sub SetLevel(ByVal value As MiriLor.LogLevel)
