@@ -14,6 +14,19 @@ Friend Module MaintenanceData
     ''' <summary>The key the worker timer hands to fy.blr and hx.cay in mode 0.</summary>
     Public cht As String = String.Empty
 
+    ''' <summary>Reloads the settings (MiriLor's DatabaseHelper.LoadSettings). It stands here
+    ''' beside cjj(item), which has no counterpart, so that both forms bind.</summary>
+    Public Sub cjj()
+        MiriLor.DatabaseHelper.LoadSettings()
+    End Sub
+
+    ''' <summary>The pause in ms between polls of a running import or worker thread. Its counterpart,
+    ''' BelviLio's ComputeDelayMilliseconds, scales a count read by a hidden query and never goes below
+    ''' 1000 ms; without that query the floor is what stands.</summary>
+    Public Function frd() As Integer
+        Return 1000
+    End Function
+
     ''' <summary>True when an item goes through hx.cay rather than fy.blr; the rule is not
     ''' shown in the first commit, so every item takes fy.blr.</summary>
     Public Function cjj(ByVal item As String) As Boolean
