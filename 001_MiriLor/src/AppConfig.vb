@@ -904,7 +904,7 @@ Public Class AppConfig
         Return CStr(Setting("GetSourceSchema", String.Empty))
     End Function
     Public Function GetStoreLoginId() As String
-        Return CStr(Setting("GetStoreLoginId", String.Empty))
+        Return Text2
     End Function
     Public Function GetTablePrefix() As String
         Return CStr(Setting("GetTablePrefix", String.Empty))
@@ -913,7 +913,7 @@ Public Class AppConfig
         Return CStr(Setting("GetTermsCode", String.Empty))
     End Function
     Public Function GetWebServiceToken() As String
-        Return CStr(Setting("GetWebServiceToken", String.Empty))
+        Return Text4
     End Function
     Public Function IgnoreValidation() As Boolean
         Return CBool(Setting("IgnoreValidation", False))

@@ -1,7 +1,9 @@
+Imports MiriLor
+
 Namespace Tests
 
     ''' <summary>
-    ''' The maker's MRCPIAPIV2 operations that the program calls, through its own client, against the
+    ''' The maker's MRCPIAPIV2 operations that the programs call, through their own code, against the
     ''' stand-in.
     ''' </summary>
     <Collection("WebStore")>
@@ -11,6 +13,7 @@ Namespace Tests
 
         Public Sub New(ByVal standIns As WebStoreStandIns)
             Me.standIns = standIns
+            WebStoreStandIns.UseStoreCredentialsInMiriLor()
         End Sub
 
         <Fact>
@@ -21,14 +24,15 @@ Namespace Tests
         End Sub
 
         <Fact>
-        Public Sub UploadedContactExportIsKept()
-            Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
+        Public Sub ContactExportIsUploadedAfterAPing()
             Dim bytes As Byte() = {80, 75, 3, 4, 9}
-            Assert.Equal("Pong", client.Ping("key", "user"))
+            File.WriteAllBytes(DatabaseHelper.chz, bytes)
+            Try
+                Assert.Equal("Export from JD complete - 5 bytes received", ContactExporter.UploadContactExport())
+            Finally
+                File.Delete(DatabaseHelper.chz)
+            End Try
 
-            Dim answer As String = client.CustContactExportFileUpload("key", "user", bytes, "user_ContactExport")
-
-            Assert.Equal("5 bytes received", answer)
             Assert.Contains(Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")), Function(f) File.ReadAllBytes(f).SequenceEqual(bytes))
         End Sub
 

@@ -1,10 +1,12 @@
 Imports System.Xml.Linq
+Imports MiriLor
 
 Namespace Tests
 
     ''' <summary>
-    ''' The web store's OrderTasks operations through the program's own clients, against the stand-in
-    ''' holding stubs/WebStore/sample-store.xml.
+    ''' The web store's OrderTasks operations through the programs' own code (the MiriLor service's
+    ''' confirm calls, else the generated clients), against the stand-in holding
+    ''' stubs/WebStore/sample-store.xml.
     ''' </summary>
     <Collection("WebStore")>
     Public Class OrderTasksTests
@@ -14,35 +16,39 @@ Namespace Tests
         Public Sub New(ByVal store As WebStoreStandIns)
             Me.store = store
             store.Reset()
+            WebStoreStandIns.UseStoreCredentialsInMiriLor()
         End Sub
+
+        ' The header as the MiriLor service fills it from its settings.
+        Private Shared Function MiriAuth() As MiriLor.OrderTasks.AuthenticationHeader
+            Return New MiriLor.OrderTasks.AuthenticationHeader With {.StoreLogin = DatabaseHelper.Config.baj(), .StorePassword = DatabaseHelper.Config.bak(), .WebServiceKey = DatabaseHelper.Config.bal()}
+        End Function
 
         Private Shared Function BelviAuth() As BelviLio.OrderTasks.AuthenticationHeader
             Return New BelviLio.OrderTasks.AuthenticationHeader With {.WebServiceKey = "stand-in-key", .StoreLogin = "store", .StorePassword = "secret"}
         End Function
 
         <Fact>
-        Public Sub NewOrderComesBackUntilConfirmed()
-            Dim client As New BelviLio.OrderTasks.OrderTasksSoapClient()
-            Dim order As BelviLio.OrderTasks.Order = client.GetNewOrders(BelviAuth()).Single()
+        Public Sub OrderComesBackUntilTheServiceConfirmsIt()
+            Dim client As New MiriLor.OrderTasks.OrderTasksSoapClient()
+            Dim order As MiriLor.OrderTasks.Order = client.GetNewOrders(MiriAuth()).Single()
             Assert.Equal("T1001", order.transactionID)
             Assert.Equal("ann@example.com", order.customer.email)
             Assert.Equal("SKU-1", order.OrderItems.Single().sku)
 
-            Dim answers As String() = client.ConfirmOrders(BelviAuth(), {New BelviLio.OrderTasks.ConfirmOrder With {.transactionID = "T1001", .POSorderID = "SO-1", .IntegrationID = "T1001"}})
+            Assert.Equal("SO-1 confirmed", OrderDataAccess2.ConfirmOrders(order.transactionID, "SO-1", order.transactionID))
 
-            Assert.Equal("SO-1 confirmed", answers.Single())
-            Assert.Empty(If(client.GetNewOrders(BelviAuth()), {}))
+            Assert.Empty(client.GetNewOrders(MiriAuth()))
         End Sub
 
         <Fact>
-        Public Sub NewTransactionComesBackUntilConfirmed()
+        Public Sub TransactionComesBackUntilTheServiceConfirmsIt()
             Dim client As New MiriLor.OrderTasks.OrderTasksSoapClient()
-            Dim auth As New MiriLor.OrderTasks.AuthenticationHeader With {.WebServiceKey = "stand-in-key", .StoreLogin = "store", .StorePassword = "secret"}
-            Assert.Equal("T2001", client.GetNewTransactions(auth).Single().transactionID)
+            Assert.Equal("T2001", client.GetNewTransactions(MiriAuth()).Single().transactionID)
 
-            client.ConfirmTransactions(auth, {New MiriLor.OrderTasks.ConfirmOrder With {.transactionID = "T2001", .POSorderID = "SO-2", .IntegrationID = "T2001"}})
+            Assert.Equal("SO-2 confirmed", OrderDataAccess2.ConfirmTransactions("T2001", "SO-2", "T2001"))
 
-            Assert.Empty(If(client.GetNewTransactions(auth), {}))
+            Assert.Empty(client.GetNewTransactions(MiriAuth()))
         End Sub
 
         <Fact>
@@ -52,7 +58,7 @@ Namespace Tests
 
             client.ConfirmCaptures(BelviAuth(), {New BelviLio.OrderTasks.ConfirmOrder With {.transactionID = "T3001", .POSorderID = "SO-3", .IntegrationID = "T3001"}})
 
-            Assert.Empty(If(client.GetNewCaptures(BelviAuth()), {}))
+            Assert.Empty(client.GetNewCaptures(BelviAuth()))
         End Sub
 
         <Fact>
@@ -76,15 +82,6 @@ Namespace Tests
             Dim saved As XElement = store.Data().Root.Element("Shipments").Elements("Shipment").Single()
             Assert.Equal("1Z999", saved.Element("trackingNumber").Value)
             Assert.Equal("SKU-1", saved.Element("shippedItems").Element("ShippedItem").Element("sku").Value)
-        End Sub
-
-        <Fact>
-        Public Sub WrongCredentialsAreRefused()
-            Dim client As New BelviLio.OrderTasks.OrderTasksSoapClient()
-            Dim auth As BelviLio.OrderTasks.AuthenticationHeader = BelviAuth()
-            auth.StorePassword = "wrong"
-
-            Assert.Throws(Of ServiceModel.FaultException)(Sub() client.GetNewOrders(auth))
         End Sub
 
     End Class

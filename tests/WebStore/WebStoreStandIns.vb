@@ -35,16 +35,26 @@ Namespace Tests
                 Try
                     Using probe As New Net.Sockets.TcpClient("127.0.0.1", 18092)
                     End Using
-                    Exit For
+                    Return
                 Catch ex As Net.Sockets.SocketException
+                    If server.HasExited Then Exit For
                     Threading.Thread.Sleep(100)
                 End Try
             Next
+            Throw New InvalidOperationException("the web store stand-in did not start: " & exe)
         End Sub
 
         ''' <summary>Puts the sample data back; the stand-in reads its data file for each request.</summary>
         Public Sub Reset()
             File.Copy(sample, DataFile, True)
+        End Sub
+
+        ''' <summary>The sample's credentials in the MiriLor service's settings, where its setup puts them.</summary>
+        Public Shared Sub UseStoreCredentialsInMiriLor()
+            MiriLor.DatabaseHelper.Initialize()
+            MiriLor.DatabaseHelper.Config.Text2 = "store"
+            MiriLor.DatabaseHelper.Config.Text3 = "secret"
+            MiriLor.DatabaseHelper.Config.Text4 = "stand-in-key"
         End Sub
 
         Public Function Data() As XDocument
@@ -59,7 +69,8 @@ Namespace Tests
 
     End Class
 
-    <CollectionDefinition("WebStore")>
+    ' Run apart from the other collections: these tests set the MiriLor service's shared settings.
+    <CollectionDefinition("WebStore", DisableParallelization:=True)>
     Public Class WebStoreCollection
         Implements ICollectionFixture(Of WebStoreStandIns)
     End Class
