@@ -35,13 +35,10 @@ Public NotInheritable Class ActivityLogger
     Public Function TestConnection() As Boolean
         Try
             VerifyDatabase()
-            Dim probe As String = Path.Combine(LogFolder(), Guid.NewGuid().ToString("N") & ".tmp")
-            File.WriteAllText(probe, String.Empty)
-            File.Delete(probe)
-            Return True
         Catch
             Return False
         End Try
+        Return DiagnosticsHelper.IsDirectoryWritable(LogFolder())
     End Function
 
     ''' <summary>Deletes the log files of the days before yesterday.</summary>

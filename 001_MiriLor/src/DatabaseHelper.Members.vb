@@ -149,10 +149,6 @@ Partial Friend Module DatabaseHelper
         Return version.Major.ToString() & "." & version.Minor.ToString()
     End Function
 
-    ''' <summary>On the start that adds the Flag16 column: the settings file is written with every column.</summary>
-    Private Sub CheckSchemaVersion()
-        Config.ReadConfiguration()
-    End Sub
 
     ' Lookups whose SQL is not in this program. Each logs that and answers as its neighbours do
     ' on a failed query (no row: 0, False or Nothing).
@@ -164,6 +160,10 @@ Partial Friend Module DatabaseHelper
         entry.SetValue(name)
         entry.SetMessage("The query of " & name & " is not known here.")
         logger.WriteEntry(entry)
+    End Sub
+
+    Private Sub CheckSchemaVersion()
+        LogUnknownQuery("CheckSchemaVersion")
     End Sub
 
     Private Function QueryRawValue(ByVal key As String) As String

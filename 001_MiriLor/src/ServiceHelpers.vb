@@ -5,8 +5,12 @@ Public Module DiagnosticsHelper
 
     ''' <summary>True when a file can be written in the program's folder.</summary>
     Public Function IsApplicationDirectoryWritable() As Boolean
+        Return IsDirectoryWritable(DatabaseHelper.AppPath)
+    End Function
+
+    Public Function IsDirectoryWritable(ByVal folder As String) As Boolean
         Try
-            Dim probe As String = Path.Combine(DatabaseHelper.AppPath, Guid.NewGuid().ToString("N") & ".tmp")
+            Dim probe As String = Path.Combine(folder, Guid.NewGuid().ToString("N") & ".tmp")
             File.WriteAllText(probe, String.Empty)
             File.Delete(probe)
             Return True
