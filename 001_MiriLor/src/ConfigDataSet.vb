@@ -135,9 +135,12 @@ Public Class ConfigDataSet
 
 End Class
 
-''' <summary>Names and labels of the store configurations.</summary>
+''' <summary>
+''' Names and labels of the store configurations. The labels' wording is not known here, so each
+''' holds its own name.
+''' </summary>
 Public Module ConfigStrings
     Public Const configTableNames As String = "config"
-    Public Const SET_CONFIG_STORE As String = "Stores: "
-    Public Const SET_CONFIG_STORE_NONE As String = "No stores"
+    Public Const SET_CONFIG_STORE As String = "SET_CONFIG_STORE"
+    Public Const SET_CONFIG_STORE_NONE As String = "SET_CONFIG_STORE_NONE"
 End Module

@@ -31,9 +31,21 @@ Partial Friend Module DatabaseHelper
     Public che As String
     Public cgr As String
 
+    ''' <summary>The character between the segments of a grid item's key (also read as Separator and cgk).</summary>
     Public KeySeparator As String = "-"
-    Public Separator As String = "-"
-    Public cgk As String = "-"
+
+    Public ReadOnly Property Separator As String
+        Get
+            Return KeySeparator
+        End Get
+    End Property
+
+    Public ReadOnly Property cgk As String
+        Get
+            Return KeySeparator
+        End Get
+    End Property
+
     Public gsComma As String = ","
 
     ''' <summary>"WIN" on Windows; the platform's name elsewhere.</summary>
