@@ -374,15 +374,6 @@ Public Class AppConfig
     Public Function AutoNumberCustomers() As Boolean
         Return Flag35
     End Function
-    Public Function baj() As String
-        Return Text2
-    End Function
-    Public Function bak() As String
-        Return Text3
-    End Function
-    Public Function bal() As String
-        Return Text4
-    End Function
     Public Function ConfirmOrdersOnline() As Boolean
         Return Flag30
     End Function
@@ -554,6 +545,95 @@ Public Class AppConfig
         Text1 = value
     End Sub
 
+    ' Other names of the getters above, as the twin import jobs call them.
+    Public Function baf() As String
+        Return GetCompanyId()
+    End Function
+    Public Function baj() As String
+        Return GetStoreLogin()
+    End Function
+    Public Function bak() As String
+        Return GetStorePassword()
+    End Function
+    Public Function bal() As String
+        Return GetWebServiceKey()
+    End Function
+    Public Function bam() As String
+        Return GetStationId()
+    End Function
+    Public Function ban() As String
+        Return GetRegisterId()
+    End Function
+    Public Function bao() As String
+        Return GetDefaultPaymentCode()
+    End Function
+    Public Function bap() As String
+        Return GetDefaultAccount()
+    End Function
+    Public Function bas() As String
+        Return GetDefaultLocation()
+    End Function
+    Public Function bau() As String
+        Return GetIntegrationMode()
+    End Function
+    Public Function bay() As String
+        Return GetEmailFrom()
+    End Function
+    Public Function baz() As String
+        Return GetEmailTo()
+    End Function
+    Public Function bba() As String
+        Return GetShippingChargeCode()
+    End Function
+    Public Function bbi() As String
+        Return GetMiscChargeCode()
+    End Function
+    Public Function bbo() As String
+        Return GetGiftCardProvider()
+    End Function
+    Public Function bbs() As String
+        Return GetCustomerCategory()
+    End Function
+    Public Function bbu() As String
+        Return GetLoyaltyProgramCode()
+    End Function
+    Public Function bca() As String
+        Return GetCustomerTemplate()
+    End Function
+    Public Function bcc() As String
+        Return GetPickupShipMethod()
+    End Function
+    Public Function fka() As Boolean
+        Return UseTransactionIdAsTicket()
+    End Function
+    Public Function fkg() As Boolean
+        Return EmailEnabled()
+    End Function
+    Public Function fkn() As Boolean
+        Return UseArchiveFolder()
+    End Function
+    Public Function fkx() As Boolean
+        Return UseStatusTextAsName()
+    End Function
+    Public Function fll() As Boolean
+        Return UseLoyaltyProgram()
+    End Function
+    Public Function flo() As Boolean
+        Return RunCustomProcedure()
+    End Function
+    Public Function flq() As Boolean
+        Return ValidateLocations()
+    End Function
+    Public Function flt() As Boolean
+        Return AutoAddProducts()
+    End Function
+    Public Function flw() As Boolean
+        Return UseCustomerRepository()
+    End Function
+    Public Function flz() As Boolean
+        Return UseShopperLocation()
+    End Function
+
     ' Settings with no slot: each reads the column of its own name in the settings row.
     Public Function AccountCode() As String
         Return CStr(Setting("AccountCode", String.Empty))
@@ -585,44 +665,14 @@ Public Class AppConfig
     Public Function bac() As String
         Return CStr(Setting("bac", String.Empty))
     End Function
-    Public Function baf() As String
-        Return CStr(Setting("baf", String.Empty))
-    End Function
-    Public Function bam() As String
-        Return CStr(Setting("bam", String.Empty))
-    End Function
-    Public Function ban() As String
-        Return CStr(Setting("ban", String.Empty))
-    End Function
-    Public Function bao() As String
-        Return CStr(Setting("bao", String.Empty))
-    End Function
-    Public Function bap() As String
-        Return CStr(Setting("bap", String.Empty))
-    End Function
     Public Function baq() As String
         Return CStr(Setting("baq", String.Empty))
     End Function
     Public Function bar() As String
         Return CStr(Setting("bar", String.Empty))
     End Function
-    Public Function bas() As String
-        Return CStr(Setting("bas", String.Empty))
-    End Function
     Public Function BatchSize() As Integer
         Return CInt(Setting("BatchSize", 0))
-    End Function
-    Public Function bau() As String
-        Return CStr(Setting("bau", String.Empty))
-    End Function
-    Public Function bay() As String
-        Return CStr(Setting("bay", String.Empty))
-    End Function
-    Public Function baz() As String
-        Return CStr(Setting("baz", String.Empty))
-    End Function
-    Public Function bba() As String
-        Return CStr(Setting("bba", String.Empty))
     End Function
     Public Function bbc() As String
         Return CStr(Setting("bbc", String.Empty))
@@ -636,14 +686,8 @@ Public Class AppConfig
     Public Function bbh() As String
         Return CStr(Setting("bbh", String.Empty))
     End Function
-    Public Function bbi() As String
-        Return CStr(Setting("bbi", String.Empty))
-    End Function
     Public Function bbl() As String
         Return CStr(Setting("bbl", String.Empty))
-    End Function
-    Public Function bbo() As String
-        Return CStr(Setting("bbo", String.Empty))
     End Function
     Public Function bbp() As String
         Return CStr(Setting("bbp", String.Empty))
@@ -651,23 +695,11 @@ Public Class AppConfig
     Public Function bbq() As String
         Return CStr(Setting("bbq", String.Empty))
     End Function
-    Public Function bbs() As String
-        Return CStr(Setting("bbs", String.Empty))
-    End Function
     Public Function bbt() As String
         Return CStr(Setting("bbt", String.Empty))
     End Function
-    Public Function bbu() As String
-        Return CStr(Setting("bbu", String.Empty))
-    End Function
     Public Function bbv() As String
         Return CStr(Setting("bbv", String.Empty))
-    End Function
-    Public Function bca() As String
-        Return CStr(Setting("bca", String.Empty))
-    End Function
-    Public Function bcc() As String
-        Return CStr(Setting("bcc", String.Empty))
     End Function
     Public Function BodyMessage() As String
         Return CStr(Setting("BodyMessage", String.Empty))
@@ -723,14 +755,8 @@ Public Class AppConfig
     Public Function FilterCustomerStore() As String
         Return CStr(Setting("FilterCustomerStore", String.Empty))
     End Function
-    Public Function fka() As Boolean
-        Return CBool(Setting("fka", False))
-    End Function
     Public Function fkd() As Boolean
         Return CBool(Setting("fkd", False))
-    End Function
-    Public Function fkg() As Boolean
-        Return CBool(Setting("fkg", False))
     End Function
     Public Function fkh() As Boolean
         Return CBool(Setting("fkh", False))
@@ -740,9 +766,6 @@ Public Class AppConfig
     End Function
     Public Function fkk() As Boolean
         Return CBool(Setting("fkk", False))
-    End Function
-    Public Function fkn() As Boolean
-        Return CBool(Setting("fkn", False))
     End Function
     Public Function fko() As Boolean
         Return CBool(Setting("fko", False))
@@ -758,9 +781,6 @@ Public Class AppConfig
     End Function
     Public Function fkw() As Boolean
         Return CBool(Setting("fkw", False))
-    End Function
-    Public Function fkx() As Boolean
-        Return CBool(Setting("fkx", False))
     End Function
     Public Function flc() As Boolean
         Return CBool(Setting("flc", False))
@@ -783,20 +803,8 @@ Public Class AppConfig
     Public Function flk() As Boolean
         Return CBool(Setting("flk", False))
     End Function
-    Public Function fll() As Boolean
-        Return CBool(Setting("fll", False))
-    End Function
-    Public Function flo() As Boolean
-        Return CBool(Setting("flo", False))
-    End Function
     Public Function flp() As Boolean
         Return CBool(Setting("flp", False))
-    End Function
-    Public Function flq() As Boolean
-        Return CBool(Setting("flq", False))
-    End Function
-    Public Function flt() As Boolean
-        Return CBool(Setting("flt", False))
     End Function
     Public Function flu() As Boolean
         Return CBool(Setting("flu", False))
@@ -804,14 +812,8 @@ Public Class AppConfig
     Public Function flv() As Boolean
         Return CBool(Setting("flv", False))
     End Function
-    Public Function flw() As Boolean
-        Return CBool(Setting("flw", False))
-    End Function
     Public Function flx() As Boolean
         Return CBool(Setting("flx", False))
-    End Function
-    Public Function flz() As Boolean
-        Return CBool(Setting("flz", False))
     End Function
     Public Function FolderPath() As String
         Return CStr(Setting("FolderPath", String.Empty))
