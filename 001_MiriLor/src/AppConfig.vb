@@ -425,6 +425,9 @@ Public Class AppConfig
     Public Function GetMiscChargeCode() As String
         Return Text24
     End Function
+    Public Function GetPickupShipMethod() As String
+        Return Text50
+    End Function
     Public Function GetPriceLevel() As String
         Return Text12
     End Function
@@ -497,6 +500,9 @@ Public Class AppConfig
     Public Function TimeWindowStart() As String
         Return Text45
     End Function
+    Public Function UseCustomerRepository() As Boolean
+        Return Flag48
+    End Function
     Public Function UseLoyaltyProgram() As Boolean
         Return Flag36
     End Function
@@ -504,6 +510,9 @@ Public Class AppConfig
         Return Flag27
     End Function
     Public Function UseShipMethodMapping() As Boolean
+        Return Flag5
+    End Function
+    Public Function UseShopperLocation() As Boolean
         Return Flag51
     End Function
 
@@ -875,9 +884,6 @@ Public Class AppConfig
     Public Function GetPaymentTable() As String
         Return CStr(Setting("GetPaymentTable", String.Empty))
     End Function
-    Public Function GetPickupShipMethod() As String
-        Return CStr(Setting("GetPickupShipMethod", String.Empty))
-    End Function
     Public Function GetPriceItemNumber() As String
         Return CStr(Setting("GetPriceItemNumber", String.Empty))
     End Function
@@ -1091,9 +1097,6 @@ Public Class AppConfig
     Public Function UseCategoryLookup() As Boolean
         Return CBool(Setting("UseCategoryLookup", False))
     End Function
-    Public Function UseCustomerRepository() As Boolean
-        Return CBool(Setting("UseCustomerRepository", False))
-    End Function
     Public Function UseDrawerQuery() As Boolean
         Return CBool(Setting("UseDrawerQuery", False))
     End Function
@@ -1129,9 +1132,6 @@ Public Class AppConfig
     End Function
     Public Function UseSecondaryCompany() As Boolean
         Return CBool(Setting("UseSecondaryCompany", False))
-    End Function
-    Public Function UseShopperLocation() As Boolean
-        Return CBool(Setting("UseShopperLocation", False))
     End Function
     Public Function UseStatusTextAsName() As Boolean
         Return CBool(Setting("UseStatusTextAsName", False))
