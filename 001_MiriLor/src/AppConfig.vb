@@ -479,6 +479,12 @@ Public Class AppConfig
     Public Function NormalizeStates() As Boolean
         Return Flag33
     End Function
+    Public Function NotifyChanges() As Boolean
+        Return Flag50
+    End Function
+    Public Function NotifyChangesEnabled() As Boolean
+        Return Flag50
+    End Function
     Public Function ReturnStoreID() As String
         Return Text1
     End Function
@@ -499,6 +505,12 @@ Public Class AppConfig
     End Function
     Public Function TimeWindowStart() As String
         Return Text45
+    End Function
+    Public Function UpdateInventory() As Boolean
+        Return Flag11
+    End Function
+    Public Function UpdateStockEnabled() As Boolean
+        Return Flag11
     End Function
     Public Function UseCustomerRepository() As Boolean
         Return Flag48
@@ -965,12 +977,6 @@ Public Class AppConfig
     Public Function NoteLoyaltyDiscount() As Boolean
         Return CBool(Setting("NoteLoyaltyDiscount", False))
     End Function
-    Public Function NotifyChanges() As Boolean
-        Return CBool(Setting("NotifyChanges", False))
-    End Function
-    Public Function NotifyChangesEnabled() As Boolean
-        Return CBool(Setting("NotifyChangesEnabled", False))
-    End Function
     Public Function OmitEmptyVariants() As Boolean
         Return CBool(Setting("OmitEmptyVariants", False))
     End Function
@@ -1081,12 +1087,6 @@ Public Class AppConfig
     End Function
     Public Function UnitCategory() As String
         Return CStr(Setting("UnitCategory", String.Empty))
-    End Function
-    Public Function UpdateInventory() As Boolean
-        Return CBool(Setting("UpdateInventory", False))
-    End Function
-    Public Function UpdateStockEnabled() As Boolean
-        Return CBool(Setting("UpdateStockEnabled", False))
     End Function
     Public Function UseArchiveFolder() As Boolean
         Return CBool(Setting("UseArchiveFolder", False))
