@@ -425,6 +425,9 @@ Public Class AppConfig
     Public Function GetMiscChargeCode() As String
         Return Text24
     End Function
+    Public Function GetPickupShipMethod() As String
+        Return Text50
+    End Function
     Public Function GetPriceLevel() As String
         Return Text12
     End Function
@@ -476,6 +479,12 @@ Public Class AppConfig
     Public Function NormalizeStates() As Boolean
         Return Flag33
     End Function
+    Public Function NotifyChanges() As Boolean
+        Return Flag50
+    End Function
+    Public Function NotifyChangesEnabled() As Boolean
+        Return Flag50
+    End Function
     Public Function ReturnStoreID() As String
         Return Text1
     End Function
@@ -497,6 +506,15 @@ Public Class AppConfig
     Public Function TimeWindowStart() As String
         Return Text45
     End Function
+    Public Function UpdateInventory() As Boolean
+        Return Flag11
+    End Function
+    Public Function UpdateStockEnabled() As Boolean
+        Return Flag11
+    End Function
+    Public Function UseCustomerRepository() As Boolean
+        Return Flag48
+    End Function
     Public Function UseLoyaltyProgram() As Boolean
         Return Flag36
     End Function
@@ -504,6 +522,9 @@ Public Class AppConfig
         Return Flag27
     End Function
     Public Function UseShipMethodMapping() As Boolean
+        Return Flag5
+    End Function
+    Public Function UseShopperLocation() As Boolean
         Return Flag51
     End Function
 
@@ -875,9 +896,6 @@ Public Class AppConfig
     Public Function GetPaymentTable() As String
         Return CStr(Setting("GetPaymentTable", String.Empty))
     End Function
-    Public Function GetPickupShipMethod() As String
-        Return CStr(Setting("GetPickupShipMethod", String.Empty))
-    End Function
     Public Function GetPriceItemNumber() As String
         Return CStr(Setting("GetPriceItemNumber", String.Empty))
     End Function
@@ -958,12 +976,6 @@ Public Class AppConfig
     End Function
     Public Function NoteLoyaltyDiscount() As Boolean
         Return CBool(Setting("NoteLoyaltyDiscount", False))
-    End Function
-    Public Function NotifyChanges() As Boolean
-        Return CBool(Setting("NotifyChanges", False))
-    End Function
-    Public Function NotifyChangesEnabled() As Boolean
-        Return CBool(Setting("NotifyChangesEnabled", False))
     End Function
     Public Function OmitEmptyVariants() As Boolean
         Return CBool(Setting("OmitEmptyVariants", False))
@@ -1076,12 +1088,6 @@ Public Class AppConfig
     Public Function UnitCategory() As String
         Return CStr(Setting("UnitCategory", String.Empty))
     End Function
-    Public Function UpdateInventory() As Boolean
-        Return CBool(Setting("UpdateInventory", False))
-    End Function
-    Public Function UpdateStockEnabled() As Boolean
-        Return CBool(Setting("UpdateStockEnabled", False))
-    End Function
     Public Function UseArchiveFolder() As Boolean
         Return CBool(Setting("UseArchiveFolder", False))
     End Function
@@ -1090,9 +1096,6 @@ Public Class AppConfig
     End Function
     Public Function UseCategoryLookup() As Boolean
         Return CBool(Setting("UseCategoryLookup", False))
-    End Function
-    Public Function UseCustomerRepository() As Boolean
-        Return CBool(Setting("UseCustomerRepository", False))
     End Function
     Public Function UseDrawerQuery() As Boolean
         Return CBool(Setting("UseDrawerQuery", False))
@@ -1129,9 +1132,6 @@ Public Class AppConfig
     End Function
     Public Function UseSecondaryCompany() As Boolean
         Return CBool(Setting("UseSecondaryCompany", False))
-    End Function
-    Public Function UseShopperLocation() As Boolean
-        Return CBool(Setting("UseShopperLocation", False))
     End Function
     Public Function UseStatusTextAsName() As Boolean
         Return CBool(Setting("UseStatusTextAsName", False))
