@@ -5,15 +5,20 @@ Imports System.IO
 ''' </summary>
 Public NotInheritable Class ActivityLogger
 
+    ''' <summary>The logs folder in the program's folder (DatabaseHelper.AppPath once Initialize has run).</summary>
     Public Shared Function LogFolder() As String
-        Return Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "logs")
+        Dim programFolder As String = DatabaseHelper.AppPath
+        If String.IsNullOrEmpty(programFolder) Then programFolder = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Return Path.Combine(programFolder, "logs")
     End Function
 
     Private Shared Function LogFileFor(ByVal day As Date) As String
         Return Path.Combine(LogFolder(), "MiriLor_" & day.ToString("yyyyMMdd") & ".log")
     End Function
 
+    ''' <summary>Writes the entry when its level is within the configured LogLevel.</summary>
     Public Sub WriteEntry(ByVal item As LogEntry)
+        If DatabaseHelper.Config IsNot Nothing AndAlso item.Level > DatabaseHelper.Config.LogLevel Then Return
         Dim line As String = "LEVEL{" & item.Level.ToString() & "} DATE{" & item.EntryDate.ToString("yyyy-MM-dd HH:mm:ss") & "} SOURCE{" & item.Source & "} MESSAGE{" & item.Message & "}" & Environment.NewLine
         SyncLock GetType(ActivityLogger)
             VerifyDatabase()
@@ -30,13 +35,10 @@ Public NotInheritable Class ActivityLogger
     Public Function TestConnection() As Boolean
         Try
             VerifyDatabase()
-            Dim probe As String = Path.Combine(LogFolder(), Guid.NewGuid().ToString("N") & ".tmp")
-            File.WriteAllText(probe, String.Empty)
-            File.Delete(probe)
-            Return True
         Catch
             Return False
         End Try
+        Return DiagnosticsHelper.IsDirectoryWritable(LogFolder())
     End Function
 
     ''' <summary>Deletes the log files of the days before yesterday.</summary>

@@ -31,9 +31,21 @@ Partial Friend Module DatabaseHelper
     Public che As String
     Public cgr As String
 
+    ''' <summary>The character between the segments of a grid item's key (also read as Separator and cgk).</summary>
     Public KeySeparator As String = "-"
-    Public Separator As String = "-"
-    Public cgk As String = "-"
+
+    Public ReadOnly Property Separator As String
+        Get
+            Return KeySeparator
+        End Get
+    End Property
+
+    Public ReadOnly Property cgk As String
+        Get
+            Return KeySeparator
+        End Get
+    End Property
+
     Public gsComma As String = ","
 
     ''' <summary>"WIN" on Windows; the platform's name elsewhere.</summary>
@@ -149,10 +161,6 @@ Partial Friend Module DatabaseHelper
         Return version.Major.ToString() & "." & version.Minor.ToString()
     End Function
 
-    ''' <summary>On the start that adds the Flag16 column: the settings file is written with every column.</summary>
-    Private Sub CheckSchemaVersion()
-        Config.ReadConfiguration()
-    End Sub
 
     ' Lookups whose SQL is not in this program. Each logs that and answers as its neighbours do
     ' on a failed query (no row: 0, False or Nothing).
@@ -164,6 +172,10 @@ Partial Friend Module DatabaseHelper
         entry.SetValue(name)
         entry.SetMessage("The query of " & name & " is not known here.")
         logger.WriteEntry(entry)
+    End Sub
+
+    Private Sub CheckSchemaVersion()
+        LogUnknownQuery("CheckSchemaVersion")
     End Sub
 
     Private Function QueryRawValue(ByVal key As String) As String
