@@ -26,24 +26,66 @@ Friend NotInheritable Class chq
         End Get
     End Property
 
-    ''' <summary>Heartbeat step cjt.</summary>
-    Public Shared Property flo As Boolean
+    ' The service's own switches and secondary source have no counterpart: they are kept in the same
+    ' settings file (Setup.xml) under the names the service reads them by.
+    Private Shared Function Flag(ByVal name As String) As Boolean
+        Return CBool(MiriLor.DatabaseHelper.Config.Setting(name, False))
+    End Function
+
+    ''' <summary>Heartbeat step cjt on.</summary>
+    Public Shared ReadOnly Property flo As Boolean
+        Get
+            Return Flag("flo")
+        End Get
+    End Property
     ''' <summary>Option handed to fy.blr and hx.cay; picks the load functions.</summary>
-    Public Shared Property flu As Boolean
+    Public Shared ReadOnly Property flu As Boolean
+        Get
+            Return Flag("flu")
+        End Get
+    End Property
     ''' <summary>Notifications on.</summary>
-    Public Shared Property flv As Boolean
+    Public Shared ReadOnly Property flv As Boolean
+        Get
+            Return Flag("flv")
+        End Get
+    End Property
     ''' <summary>Imports and the 01:01 info messages on.</summary>
-    Public Shared Property fls As Boolean
+    Public Shared ReadOnly Property fls As Boolean
+        Get
+            Return Flag("fls")
+        End Get
+    End Property
     ''' <summary>The 00:01 info messages on.</summary>
-    Public Shared Property fmc As Boolean
+    Public Shared ReadOnly Property fmc As Boolean
+        Get
+            Return Flag("fmc")
+        End Get
+    End Property
     ''' <summary>fp.bje in place of hb.btt.</summary>
-    Public Shared Property fmu As Boolean
+    Public Shared ReadOnly Property fmu As Boolean
+        Get
+            Return Flag("fmu")
+        End Get
+    End Property
     ''' <summary>Unsent-SMS check on.</summary>
-    Public Shared Property fni As Boolean
+    Public Shared ReadOnly Property fni As Boolean
+        Get
+            Return Flag("fni")
+        End Get
+    End Property
     ''' <summary>The 2-hour clean-up of old entries on.</summary>
-    Public Shared Property fng As Boolean
+    Public Shared ReadOnly Property fng As Boolean
+        Get
+            Return Flag("fng")
+        End Get
+    End Property
     ''' <summary>The secondary source; when set, the secondary/quaternary imports run (dt.apz).</summary>
-    Public Shared Property bbp As String
+    Public Shared ReadOnly Property bbp As String
+        Get
+            Return CStr(MiriLor.DatabaseHelper.Config.Setting("bbp", String.Empty))
+        End Get
+    End Property
 
     ' Run after the MRCPAPIV2 client is made on each heartbeat and worker tick; what they do is
     ' not shown in the first commit.

@@ -1,0 +1,58 @@
+Imports System.Reflection
+
+''' <summary>
+''' EvraNex's MaintenanceService jobs, each called as its timer calls it (sender and event
+''' arguments unused), through the classes the service is joined to. The service's status (cjf,
+''' MiriLor's ServiceAvailable) answers no here, so the jobs it gates stay idle; these are the jobs
+''' that run.
+''' </summary>
+Public Class EvraNexMaintenanceJobs
+    Private ReadOnly service As New EvraNex.MaintenanceService()
+    Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "evranex-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        MiriLor.DatabaseHelper.Initialize()
+        Directory.CreateDirectory(folder)
+        MiriLor.DatabaseHelper.DataFilePath = Path.Combine(folder, "cix")
+        MiriLor.DatabaseHelper.ExportFilePath = Path.Combine(folder, "ciy")
+        MiriLor.DatabaseHelper.StagingFilePath = Path.Combine(folder, "ciz")
+    End Sub
+
+    Private Sub Run(ByVal name As String, ByVal ParamArray args() As Object)
+        GetType(EvraNex.MaintenanceService).GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(service, args)
+    End Sub
+
+    <Fact>
+    Public Sub StartupTasksReleaseTheMarkersAnEarlierRunLeft()
+        For Each marker As String In {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+            File.Create(marker).Dispose()
+        Next
+        Run("RunStartupTasks")
+        For Each marker As String In {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+            Assert.False(File.Exists(marker), marker)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub InfoMessagesCheck1RunsAtAnyHourWhenItsTriggerFileIsThere()
+        File.Create(MiriLor.DatabaseHelper.ExportFilePath).Dispose()
+        Run("OnInfoMessagesCheck1Elapsed", Nothing, Nothing)
+        ' The trigger is taken and the run's own marker (cix) made and released again.
+        Assert.False(File.Exists(MiriLor.DatabaseHelper.ExportFilePath))
+        Assert.False(File.Exists(MiriLor.DatabaseHelper.DataFilePath))
+    End Sub
+
+    <Fact>
+    Public Sub InfoMessagesCheck2RunsOnceForItsTriggerFile()
+        File.Create(MiriLor.DatabaseHelper.StagingFilePath).Dispose()
+        Run("OnInfoMessagesCheck2Elapsed", Nothing, Nothing)
+        Assert.False(File.Exists(MiriLor.DatabaseHelper.StagingFilePath))
+    End Sub
+
+    <Fact>
+    Public Sub LogCleaningTickRefreshesTheServiceStatus()
+        MiriLor.DatabaseHelper.ServiceAvailable = True
+        Run("OnLogCleaningElapsed", Nothing, Nothing)
+        Assert.Equal(MiriLor.OrderArchive.IsServiceAvailable(), MiriLor.DatabaseHelper.ServiceAvailable)
+    End Sub
+End Class
