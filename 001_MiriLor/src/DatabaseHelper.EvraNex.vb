@@ -2,10 +2,6 @@
 ' connection steps as OrderWatchService's).
 Partial Module DatabaseHelper
 
-    Public Sub cji()
-        Initialize()
-    End Sub
-
     Public Sub cjy()
         RefreshServiceStatus()
     End Sub

@@ -11,6 +11,16 @@ Friend Module MaintenanceData
     Public ciu As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciu")
     Public civ As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
 
+    ''' <summary>The start step: MiriLor's DatabaseHelper.Initialize, then the paths of the
+    ''' info-message files (cix, ciy, ciz are DataFilePath, ExportFilePath and StagingFilePath there),
+    ''' which nothing in MiriLor sets; they stand beside the executable like the import markers.</summary>
+    Public Sub cji()
+        MiriLor.DatabaseHelper.Initialize()
+        MiriLor.DatabaseHelper.DataFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cix")
+        MiriLor.DatabaseHelper.ExportFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciy")
+        MiriLor.DatabaseHelper.StagingFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciz")
+    End Sub
+
     ''' <summary>The key the worker timer hands to fy.blr and hx.cay in mode 0.</summary>
     Public cht As String = String.Empty
 

@@ -8,14 +8,10 @@ Imports System.Reflection
 ''' </summary>
 Public Class EvraNexMaintenanceJobs
     Private ReadOnly service As New EvraNex.MaintenanceService()
-    Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "evranex-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        MiriLor.DatabaseHelper.Initialize()
-        Directory.CreateDirectory(folder)
-        MiriLor.DatabaseHelper.DataFilePath = Path.Combine(folder, "cix")
-        MiriLor.DatabaseHelper.ExportFilePath = Path.Combine(folder, "ciy")
-        MiriLor.DatabaseHelper.StagingFilePath = Path.Combine(folder, "ciz")
+        ' The service's start step: MiriLor's Initialize and the paths of its own files.
+        EvraNex.cji()
     End Sub
 
     Private Sub Run(ByVal name As String, ByVal ParamArray args() As Object)
