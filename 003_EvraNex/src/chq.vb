@@ -1,5 +1,5 @@
 ''' <summary>
-''' The service's settings. fkt, flx and bbd are MiriLor's settings (DatabaseHelper.Config, loaded
+''' The service's settings. fkt, flx, bbd and bbp are MiriLor's settings (DatabaseHelper.Config, loaded
 ''' by cjj) under the names this service reads them by; the others are this service's own and have
 ''' no counterpart in the other parts.
 ''' </summary>
@@ -26,7 +26,15 @@ Friend NotInheritable Class chq
         End Get
     End Property
 
-    ' The service's own switches and secondary source have no counterpart: they are kept in the same
+    ''' <summary>The provider setting dt.apz tests (Config.bbo, GetGiftCardProvider): when set,
+    ''' the secondary and quaternary imports run.</summary>
+    Public Shared ReadOnly Property bbp As String
+        Get
+            Return MiriLor.DatabaseHelper.Config.bbo()
+        End Get
+    End Property
+
+    ' The service's own switches have no counterpart: they are kept in the same
     ' settings file (Setup.xml) under the names the service reads them by.
     Private Shared Function Flag(ByVal name As String) As Boolean
         Return CBool(MiriLor.DatabaseHelper.Config.Setting(name, False))
@@ -78,12 +86,6 @@ Friend NotInheritable Class chq
     Public Shared ReadOnly Property fng As Boolean
         Get
             Return Flag("fng")
-        End Get
-    End Property
-    ''' <summary>The secondary source; when set, the secondary/quaternary imports run (dt.apz).</summary>
-    Public Shared ReadOnly Property bbp As String
-        Get
-            Return CStr(MiriLor.DatabaseHelper.Config.Setting("bbp", String.Empty))
         End Get
     End Property
 

@@ -2,14 +2,14 @@ Imports System.IO
 
 ''' <summary>
 ''' The secondary (cit) and quaternary (civ) imports. apz(source) picks the pair the timers run:
-''' False for primary/tertiary, True for secondary/quaternary. apz() and aqa are the completion
+''' False for primary/tertiary, True for secondary/quaternary; it is MiriLor's ProductRules.apy
+''' (IsProviderEnabled), called the same way on the same setting. apz() and aqa are the completion
 ''' steps that release the cit and civ markers; aqb is the quaternary import body and aqc the
 ''' 01:01 info-messages job of the secondary side, neither shown in the first commit.
 ''' </summary>
 Friend Module dt
-    ''' <summary>True when a secondary source is named (chq.bbp).</summary>
-    Public Function apz(ByVal source As String) As Boolean
-        Return Not String.IsNullOrEmpty(source)
+    Public Function apz(ByVal provider As String) As Boolean
+        Return MiriLor.ProductRules.apy(provider)
     End Function
 
     Public Sub apz()

@@ -2,8 +2,8 @@
 ''' The item source of RefreshStaleItems and the bodies of the primary (cis) and secondary (cit)
 ''' imports. fqa gives the items as an o DataSet; the query that fills it is not shown in the first
 ''' commit, so the list comes back empty. bwp(id, date) tells whether an item is due before its
-''' 14 days are up; nothing shown marks one due. The import bodies and the start-up steps (bwm,
-''' fpx, bwq) are not shown either and do no work.
+''' 14 days are up: MiriLor's DatabaseHelper.SetLastUpdate, the same (key, date) check. The import
+''' bodies and the start-up steps (bwm, fpx, bwq) are not shown either and do no work.
 ''' </summary>
 Friend Module hn
     Public bwm As Boolean
@@ -13,7 +13,7 @@ Friend Module hn
     End Function
 
     Public Function bwp(ByVal item As String, ByVal lastUpdate As Date) As Boolean
-        Return False
+        Return MiriLor.DatabaseHelper.SetLastUpdate(item, lastUpdate)
     End Function
 
     Public Sub bwp()
