@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 
 ''' <summary>
@@ -51,22 +50,14 @@ Public Module AddressNormalizer
 End Module
 
 ''' <summary>
-''' The store's own gift cards (table GiftCards: CardNumber, Balance): a card is valid when its
-''' number is on file, and it covers an amount when its balance is at least that amount.
+''' The store's own gift cards: a card is valid when its number is on file, and it covers an
+''' amount when its balance is at least that amount. The card query is not in this program, so no
+''' card is on file.
 ''' </summary>
 Public Module GiftCardRules
     Private Function CardBalance(ByVal cardNumber As String) As Object
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand("SELECT [Balance] FROM [dbo].[GiftCards] WHERE [CardNumber] = @card", connection)
-        command.Parameters.AddWithValue("@card", cardNumber)
-        Try
-            connection.Open()
-            Return command.ExecuteScalar()
-        Catch ex As Exception
-            Return Nothing
-        Finally
-            connection.Close()
-        End Try
+        DatabaseHelper.LogUnknownJobQuery("GiftCardRules")
+        Return Nothing
     End Function
 
     Public Function IsValidCard(ByVal cardNumber As String) As Boolean
@@ -86,14 +77,10 @@ Public Module GiftCardRules
         Return HasBalance(cardNumber, amount)
     End Function
 
-    ' The gift card settings row the importer reads when it issues a new card.
+    ' The gift card settings row the importer reads when it issues a new card (query not known here).
     Public Function LoadRules() As DataTable
-        Dim table As New DataTable()
-        Try
-            Call New SqlDataAdapter("SELECT TOP 1 * FROM [dbo].[GiftCards]", DatabaseHelper.BuildConnectionString()).Fill(table)
-        Catch ex As Exception
-        End Try
-        Return table
+        DatabaseHelper.LogUnknownJobQuery("LoadRules")
+        Return New DataTable()
     End Function
 End Module
 
@@ -144,38 +131,25 @@ Public NotInheritable Class TableParser
 End Class
 
 ''' <summary>
-''' Price overrides (table PriceOverrides: OverrideKey, ItemNumber, Amount, LimitAmount) that the
-''' price check files when a limit is below the item's amount, and updates or removes later.
+''' Price overrides that the price check files when a limit is below the item's amount, and
+''' updates or removes later. The override queries are not in this program: each logs that.
 ''' </summary>
 Public Module PermissionGranter
-    Private Function Run(ByVal sql As String, ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal) As Object
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand(sql, connection)
-        command.Parameters.AddWithValue("@key", key)
-        command.Parameters.AddWithValue("@item", If(item, String.Empty))
-        command.Parameters.AddWithValue("@amount", amount)
-        command.Parameters.AddWithValue("@limit", limit)
-        Try
-            connection.Open()
-            Return command.ExecuteScalar()
-        Catch ex As Exception
-            DatabaseHelper.HadError = True
-            Return Nothing
-        Finally
-            connection.Close()
-        End Try
+    Private Function Run(ByVal name As String) As Object
+        DatabaseHelper.LogUnknownJobQuery(name)
+        Return Nothing
     End Function
 
     Public Sub AddOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        Run("INSERT INTO [dbo].[PriceOverrides] ([OverrideKey], [ItemNumber], [Amount], [LimitAmount]) VALUES (@key, @item, @amount, @limit)", key, item, amount, limit)
+        Run("AddOverride")
     End Sub
 
     Public Sub UpdateOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        Run("UPDATE [dbo].[PriceOverrides] SET [ItemNumber] = @item, [Amount] = @amount, [LimitAmount] = @limit WHERE [OverrideKey] = @key", key, item, amount, limit)
+        Run("UpdateOverride")
     End Sub
 
     Public Sub RemoveOverride(ByVal key As String)
-        Run("DELETE FROM [dbo].[PriceOverrides] WHERE [OverrideKey] = @key", key, Nothing, 0D, 0D)
+        Run("RemoveOverride")
     End Sub
 
     Public Sub ClearOverride(ByVal key As String)
@@ -183,7 +157,7 @@ Public Module PermissionGranter
     End Sub
 
     Public Function GetOverrideAmount(ByVal key As String) As Decimal
-        Dim value As Object = Run("SELECT [LimitAmount] FROM [dbo].[PriceOverrides] WHERE [OverrideKey] = @key", key, Nothing, 0D, 0D)
+        Dim value As Object = Run("GetOverrideAmount")
         If value Is Nothing OrElse IsDBNull(value) Then Return 0D
         Return CDec(value)
     End Function

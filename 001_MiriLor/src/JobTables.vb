@@ -35,18 +35,16 @@ Public Class Bootstrapper
 End Class
 
 ''' <summary>
-''' Reads an order's or an account's address of one type (table OrderAddresses: OrderId,
-''' AddressType and the address columns).
+''' Reads an order's or an account's address of one type. The address query is not in this
+''' program, so the table comes back empty.
 ''' </summary>
 Public Class AddressDatabase
     Public ReadOnly Connection As New SqlConnection()
 
     Private Function FillAddress(ByVal table As DataTable, ByVal id As Long, ByVal addressType As Byte) As Integer
-        Dim adapter As New SqlDataAdapter("SELECT * FROM [dbo].[OrderAddresses] WHERE [OrderId] = @id AND [AddressType] = @type", Connection)
-        adapter.SelectCommand.Parameters.AddWithValue("@id", id)
-        adapter.SelectCommand.Parameters.AddWithValue("@type", CInt(addressType))
+        DatabaseHelper.LogUnknownJobQuery("AddressDatabase")
         table.Clear()
-        Return adapter.Fill(table)
+        Return 0
     End Function
 
     Public Function FillByOrderAddress(ByVal table As DataTable, ByVal orderId As Long, ByVal addressType As Byte) As Integer
@@ -69,7 +67,9 @@ Public Class DataAccess
     Public ReadOnly sCon As New SqlConnection()
 
     Public Function GetCustomer(ByVal table As DataTable, ByVal customerId As String) As Integer
-        Dim adapter As New SqlDataAdapter("SELECT * FROM [dbo].[AR_CUST] WHERE [CUST_NO] = @id", sCon)
+        ' The customer table of SaveCustomer and CustomerExists; CustomerRepository.GetCustomer reads
+        ' columns 4 to 37 in this order (0 to 3 are not read).
+        Dim adapter As New SqlDataAdapter("SELECT CUST_NO, NAM, FST_NAM, LST_NAM, CUST_TYP, SLS_REP, LOY_PGM_COD, ALLOW_AR_CHRG, ALLOW_TKTS, NO_CR_LIM, CUST_NAM_TYP, EMAIL_STATEMENT, INCLUDE_IN_MARKETING_MAILOUTS, CATEG_COD, SHIP_VIA_COD, SHIP_ZONE_COD, TERMS_COD, AR_ACCT_NO, PROF_ALPHA_1, PROF_ALPHA_2, PROF_ALPHA_3, PROF_ALPHA_4, PROF_ALPHA_5, PROF_COD_1, PROF_COD_2, PROF_COD_3, PROF_COD_4, PROF_COD_5, PROF_DAT_1, PROF_DAT_2, PROF_DAT_3, PROF_DAT_4, PROF_DAT_5, PROF_NO_1, PROF_NO_2, PROF_NO_3, PROF_NO_4, PROF_NO_5 FROM " + DatabaseHelper.Config.var_mrcpicustomer + " WHERE [CUST_NO] = @id", sCon)
         adapter.SelectCommand.Parameters.AddWithValue("@id", customerId)
         table.Clear()
         Return adapter.Fill(table)
@@ -134,7 +134,7 @@ Public Class LegacyHelper
     Inherits DataSet
 End Class
 
-''' <summary>The customers (table Customers, column ACT_NO) the price pass walks.</summary>
+''' <summary>The customers (data table Customers, column ACT_NO) the price pass walks.</summary>
 Public Class OrderDataSet
     Inherits DataSet
 End Class
@@ -145,66 +145,36 @@ Public Class OrderTable
 End Class
 
 ''' <summary>
-''' Loads what the price passes walk: the customers and the waiting price changes.
+''' Loads what the price passes walk: the customers and the waiting price changes. Their queries
+''' are not in this program, so both come back empty.
 ''' </summary>
 Public Module DataProvider
     Public Function LoadItemSet() As DataSet
+        DatabaseHelper.LogUnknownJobQuery("LoadItemSet")
         Dim data As New OrderDataSet()
-        Dim adapter As New SqlDataAdapter("SELECT [ACT_NO] FROM [dbo].[Customers]", DatabaseHelper.BuildConnectionString())
-        adapter.Fill(data, "Customers")
+        data.Tables.Add("Customers").Columns.Add("ACT_NO", GetType(String))
         Return data
     End Function
 
     Public Function LoadOrderTable() As OrderTable
-        Dim table As New OrderTable()
-        Dim adapter As New SqlDataAdapter("SELECT * FROM [dbo].[PriceChanges]", DatabaseHelper.BuildConnectionString())
-        adapter.Fill(table)
-        Return table
+        DatabaseHelper.LogUnknownJobQuery("LoadOrderTable")
+        Return New OrderTable()
     End Function
 End Module
 
 ''' <summary>
 ''' Opens the document batch that an import run files its orders under and returns its id: a new
-''' batch row (InsertArchiveRecord) or the open batch of the register (ArchiveFile).
+''' batch row (InsertArchiveRecord) or the open batch of the register (ArchiveFile). The batch
+''' queries are not in this program, so no batch id comes back.
 ''' </summary>
 Public Class DocumentArchiver
     Public Function InsertArchiveRecord(ByVal companyId As String, ByVal registerId As String, ByVal closed As Boolean, ByVal openedAt As Date, ByVal location As String, ByVal stationId As String, ByVal status As String) As String
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand("INSERT INTO [dbo].[DocumentBatches] ([CompanyId], [RegisterId], [Closed], [OpenedAt], [Location], [StationId], [Status]) VALUES (@company, @register, @closed, @opened, @location, @station, @status); SELECT CAST(SCOPE_IDENTITY() AS int)", connection)
-        command.Parameters.AddWithValue("@company", companyId)
-        command.Parameters.AddWithValue("@register", registerId)
-        command.Parameters.AddWithValue("@closed", closed)
-        command.Parameters.AddWithValue("@opened", openedAt)
-        command.Parameters.AddWithValue("@location", location)
-        command.Parameters.AddWithValue("@station", stationId)
-        command.Parameters.AddWithValue("@status", status)
-        Try
-            connection.Open()
-            Return CStr(command.ExecuteScalar())
-        Catch ex As Exception
-            DatabaseHelper.HadError = True
-            Return String.Empty
-        Finally
-            connection.Close()
-        End Try
+        DatabaseHelper.LogUnknownJobQuery("InsertArchiveRecord")
+        Return String.Empty
     End Function
 
     Public Function ArchiveFile(ByVal companyId As String, ByVal registerId As String, ByVal account As String, ByVal stationId As String) As String
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand("SELECT MAX([BatchId]) FROM [dbo].[DocumentBatches] WHERE [CompanyId] = @company AND [RegisterId] = @register AND [StationId] = @station AND [Closed] = 0", connection)
-        command.Parameters.AddWithValue("@company", companyId)
-        command.Parameters.AddWithValue("@register", registerId)
-        command.Parameters.AddWithValue("@station", stationId)
-        Try
-            connection.Open()
-            Dim value As Object = command.ExecuteScalar()
-            If value Is Nothing OrElse IsDBNull(value) Then Return InsertArchiveRecord(companyId, registerId, False, Now, account, stationId, String.Empty)
-            Return value.ToString()
-        Catch ex As Exception
-            DatabaseHelper.HadError = True
-            Return String.Empty
-        Finally
-            connection.Close()
-        End Try
+        DatabaseHelper.LogUnknownJobQuery("ArchiveFile")
+        Return String.Empty
     End Function
 End Class

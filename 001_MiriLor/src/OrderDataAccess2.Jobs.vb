@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Partial Module OrderDataAccess2
     Public Enum InsertMode
         STANDARD
@@ -77,21 +75,10 @@ Partial Module OrderDataAccess2
         Return CombineSegments(segment1, segment2, segment3)
     End Function
 
-    ' One column of the item's row in the item table; Nothing when the item or the column is missing.
+    ' One column of the item's row; the item query is not in this program, so it answers Nothing.
     Private Function ItemColumn(ByVal itemCode As String, ByVal column As String) As String
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand("SELECT [" & column & "] FROM [dbo].[IM_ITEM] WHERE [ITEM_NO] = @item", connection)
-        command.Parameters.AddWithValue("@item", itemCode)
-        Try
-            connection.Open()
-            Dim value As Object = command.ExecuteScalar()
-            If value Is Nothing OrElse IsDBNull(value) Then Return Nothing
-            Return value.ToString()
-        Catch ex As Exception
-            Return Nothing
-        Finally
-            connection.Close()
-        End Try
+        DatabaseHelper.LogUnknownJobQuery("ItemColumn " & column)
+        Return Nothing
     End Function
 
     Public Function LookupItemCategory(ByVal itemCode As String) As String
@@ -118,33 +105,16 @@ Partial Module OrderDataAccess2
         Return ItemColumn(itemCode, "ITEM_TYP")
     End Function
 
-    ' The item's row as JSON text, sent with the product as its JSON-format field.
+    ' The item's row as JSON text, sent with the product as its JSON-format field; the item query
+    ' is not in this program, so it answers the empty text.
     Public Function GetItemValue(ByVal itemCode As String) As String
-        Dim table As New DataTable()
-        Dim adapter As New SqlDataAdapter("SELECT * FROM [dbo].[IM_ITEM] WHERE [ITEM_NO] = @item", DatabaseHelper.BuildConnectionString())
-        adapter.SelectCommand.Parameters.AddWithValue("@item", itemCode)
-        Try
-            adapter.Fill(table)
-        Catch ex As Exception
-            Return String.Empty
-        End Try
-        Return Newtonsoft.Json.JsonConvert.SerializeObject(table)
+        DatabaseHelper.LogUnknownJobQuery("GetItemValue")
+        Return String.Empty
     End Function
 
-    ' Quantity on hand of the item over all locations.
+    ' Quantity on hand of the item over all locations; the stock query is not in this program.
     Public Function GetStockAmount(ByVal itemCode As String) As Decimal
-        Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-        Dim command As New SqlCommand("SELECT SUM([QTY_ON_HND]) FROM [dbo].[IM_INV] WHERE [ITEM_NO] = @item", connection)
-        command.Parameters.AddWithValue("@item", itemCode)
-        Try
-            connection.Open()
-            Dim value As Object = command.ExecuteScalar()
-            If value Is Nothing OrElse IsDBNull(value) Then Return 0D
-            Return CDec(value)
-        Catch ex As Exception
-            Return 0D
-        Finally
-            connection.Close()
-        End Try
+        DatabaseHelper.LogUnknownJobQuery("GetStockAmount")
+        Return 0D
     End Function
 End Module
