@@ -1,0 +1,98 @@
+''' <summary>
+''' The service's settings. fkt, flx, bbd and bbp are MiriLor's settings (DatabaseHelper.Config, loaded
+''' by cjj) under the names this service reads them by; the others are this service's own and have
+''' no counterpart in the other parts.
+''' </summary>
+Friend NotInheritable Class chq
+    ''' <summary>The data-load interval in minutes (Config.GetDataLoadInterval).</summary>
+    Public Shared ReadOnly Property fkt As Integer
+        Get
+            Return MiriLor.DatabaseHelper.Config.GetDataLoadInterval()
+        End Get
+    End Property
+
+    ''' <summary>Upload enabled (Config.IsOrderUploadEnabled): gates the item refresh, the
+    ''' worker checks, the notifications and the SMS check.</summary>
+    Public Shared ReadOnly Property flx As Boolean
+        Get
+            Return MiriLor.DatabaseHelper.Config.IsOrderUploadEnabled()
+        End Get
+    End Property
+
+    ''' <summary>The database name put into the import-activity queries (Config.DatabaseName).</summary>
+    Public Shared ReadOnly Property bbd As String
+        Get
+            Return MiriLor.DatabaseHelper.Config.DatabaseName
+        End Get
+    End Property
+
+    ''' <summary>The provider setting dt.apz tests (Config.bbo, GetGiftCardProvider): when set,
+    ''' the secondary and quaternary imports run.</summary>
+    Public Shared ReadOnly Property bbp As String
+        Get
+            Return MiriLor.DatabaseHelper.Config.bbo()
+        End Get
+    End Property
+
+    ' The service's own switches have no counterpart: they are kept in the same
+    ' settings file (Setup.xml) under the names the service reads them by.
+    Private Shared Function Flag(ByVal name As String) As Boolean
+        Return CBool(MiriLor.DatabaseHelper.Config.Setting(name, False))
+    End Function
+
+    ''' <summary>Heartbeat step cjt on.</summary>
+    Public Shared ReadOnly Property flo As Boolean
+        Get
+            Return Flag("flo")
+        End Get
+    End Property
+    ''' <summary>Option handed to fy.blr and hx.cay; picks the load functions.</summary>
+    Public Shared ReadOnly Property flu As Boolean
+        Get
+            Return Flag("flu")
+        End Get
+    End Property
+    ''' <summary>Notifications on.</summary>
+    Public Shared ReadOnly Property flv As Boolean
+        Get
+            Return Flag("flv")
+        End Get
+    End Property
+    ''' <summary>Imports and the 01:01 info messages on.</summary>
+    Public Shared ReadOnly Property fls As Boolean
+        Get
+            Return Flag("fls")
+        End Get
+    End Property
+    ''' <summary>The 00:01 info messages on.</summary>
+    Public Shared ReadOnly Property fmc As Boolean
+        Get
+            Return Flag("fmc")
+        End Get
+    End Property
+    ''' <summary>fp.bje in place of hb.btt.</summary>
+    Public Shared ReadOnly Property fmu As Boolean
+        Get
+            Return Flag("fmu")
+        End Get
+    End Property
+    ''' <summary>Unsent-SMS check on.</summary>
+    Public Shared ReadOnly Property fni As Boolean
+        Get
+            Return Flag("fni")
+        End Get
+    End Property
+    ''' <summary>The 2-hour clean-up of old entries on.</summary>
+    Public Shared ReadOnly Property fng As Boolean
+        Get
+            Return Flag("fng")
+        End Get
+    End Property
+
+    ' Run after the MRCPAPIV2 client is made on each heartbeat and worker tick; what they do is
+    ' not shown in the first commit.
+    Public Shared Sub bam()
+    End Sub
+    Public Shared Sub bab()
+    End Sub
+End Class

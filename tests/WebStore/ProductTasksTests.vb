@@ -1,0 +1,54 @@
+Imports System.Xml.Linq
+Imports MiriLor
+
+Namespace Tests
+
+    ''' <summary>
+    ''' The web store's ProductTasks operations through the MiriLor service's own calls, with the
+    ''' store credentials in its settings, against the stand-in holding stubs/WebStore/sample-store.xml.
+    ''' </summary>
+    <Collection("WebStore")>
+    Public Class ProductTasksTests
+
+        Private ReadOnly store As WebStoreStandIns
+
+        Public Sub New(ByVal store As WebStoreStandIns)
+            Me.store = store
+            store.Reset()
+            WebStoreStandIns.UseStoreCredentialsInMiriLor()
+        End Sub
+
+        <Fact>
+        Public Sub ConnectionCheckPassesOnlyWithTheStoreCredentials()
+            Assert.True(DatabaseHelper.CheckWebServiceConnection())
+
+            DatabaseHelper.Config.Text3 = "wrong"
+
+            Assert.False(DatabaseHelper.CheckWebServiceConnection())
+        End Sub
+
+        <Fact>
+        Public Sub UpdatedProductsAreKeptInTheStore()
+            Dim product As New MiriLor.ProductTasks.POSProduct With {.ItemIntegrationId = "ITEM-9", .SKU = "SKU-9", .QuantityOnHand = 7, .ListPrice = "12.50"}
+
+            Dim answers As String() = OrderDataAccess2.UpdatePosProducts({product})
+
+            Assert.Equal("ITEM-9 stored", answers.Single())
+            Dim saved As XElement = store.Data().Root.Element("POSProducts").Elements("POSProduct").Single()
+            Assert.Equal("SKU-9", saved.Element("SKU").Value)
+            Assert.Equal("7", saved.Element("QuantityOnHand").Value)
+        End Sub
+
+        <Fact>
+        Public Sub InventoryByLocationAnswersWithANode()
+            Dim stock As New MiriLor.ProductTasks.InventoryByLocation With {.ItemIntegrationId = "ITEM-9", .LocationID = "2", .QOH = 3}
+
+            Dim answer As Xml.XmlNode = InventoryUpdater.SubmitInventoryByLocation({stock})
+
+            Assert.Contains("ITEM-9/2 stored", answer.InnerXml)
+            Assert.Equal("3", store.Data().Root.Element("InventoryByLoc").Elements().Single().Element("QOH").Value)
+        End Sub
+
+    End Class
+
+End Namespace
