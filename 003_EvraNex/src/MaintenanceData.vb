@@ -1,0 +1,69 @@
+Imports System.IO
+
+''' <summary>
+''' The service's own settings, marker paths and item helpers that no other part holds.
+''' </summary>
+Friend Module MaintenanceData
+    ''' <summary>Marker files of the four imports, beside the executable: each exists while its
+    ''' import runs and is released by the import's completion step.</summary>
+    Public cis As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cis")
+    Public cit As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cit")
+    Public ciu As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciu")
+    Public civ As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
+
+    ''' <summary>The start step: MiriLor's DatabaseHelper.Initialize, then the paths of the
+    ''' info-message files (cix, ciy, ciz are DataFilePath, ExportFilePath and StagingFilePath there),
+    ''' which nothing in MiriLor sets; they stand beside the executable like the import markers.</summary>
+    Public Sub cji()
+        MiriLor.DatabaseHelper.Initialize()
+        MiriLor.DatabaseHelper.DataFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cix")
+        MiriLor.DatabaseHelper.ExportFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciy")
+        MiriLor.DatabaseHelper.StagingFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciz")
+    End Sub
+
+    ''' <summary>The key the worker timer hands to fy.blr and hx.cay in mode 0.</summary>
+    Public cht As String = String.Empty
+
+    ''' <summary>Reloads the settings (MiriLor's DatabaseHelper.LoadSettings). It stands here
+    ''' beside cjj(item), which has no counterpart, so that both forms bind.</summary>
+    Public Sub cjj()
+        MiriLor.DatabaseHelper.LoadSettings()
+    End Sub
+
+    ''' <summary>The pause in ms between polls of a running import or worker thread. Its counterpart,
+    ''' BelviLio's ComputeDelayMilliseconds, scales a count read by a hidden query and never goes below
+    ''' 1000 ms; without that query the floor is what stands.</summary>
+    Public Function frd() As Integer
+        Return 1000
+    End Function
+
+    ''' <summary>True when an item goes through hx.cay rather than fy.blr; the rule is not
+    ''' shown in the first commit, so every item takes fy.blr.</summary>
+    Public Function cjj(ByVal item As String) As Boolean
+        Return False
+    End Function
+
+    ' The loads that set the worker threads' priorities (cjl/frj when chq.flu is off, ftd/ftb when
+    ' on). How they are measured is not shown; equal loads give the secondary thread Normal.
+    Public Function cjl(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function ftd(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function frj(ByVal item As String) As Integer
+        Return 0
+    End Function
+    Public Function ftb(ByVal item As String) As Integer
+        Return 0
+    End Function
+
+    ''' <summary>The heartbeat's step when chq.flo is on; not shown in the first commit.</summary>
+    Public Sub cjt()
+    End Sub
+
+    ''' <summary>The daily check of OnDailyMaintenanceElapsed (which no timer runs); not shown.</summary>
+    Public Function fso() As Boolean
+        Return False
+    End Function
+End Module
