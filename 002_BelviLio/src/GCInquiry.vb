@@ -39,15 +39,15 @@ Public NotInheritable Class SyncDialog
     Private Sub RunInquiry()
         Dim l As New Logger
         Dim line As New Logger.LogEntry
-        line.LogDateTime(Now)
-        line.Message("Gift Card Inquiry")
+        line.LogDateTime = Now
+        line.Message = "Gift Card Inquiry"
         If DataAccess2.Config.InitDBConn() Then
             If DataAccess2.IsWithinDailyWindow() Then
                 DataAccess2.RunStartup()
             Else
                 ' Time is reset so the entry records when the window check failed, not when the
                 ' inquiry began.
-                line.LogDateTime(Now)
+                line.LogDateTime = Now
                 line.LineTypeLevel(BelviLio.LogLevel.INFORMATIONAL)
                 line.Description("Gift Card inquiry failed from Central Repository.")
                 l.Log(line)
