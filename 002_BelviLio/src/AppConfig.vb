@@ -33,7 +33,8 @@ Public Class AppConfig
         {"lookupcustomerbyphone", "CustPhoneEnable"}, {"usesalesrep", "SLS_REPEnabled"},
         {"payment", "cppayment"}, {"invoicelocation", "cpinvloc"}, {"priceoverridecode", "prc_ovrd_code"},
         {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
-        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"}}
+        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"},
+        {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"}}
 
     Private settingsPath As String
     Private rowIndex As Integer

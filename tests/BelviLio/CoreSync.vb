@@ -20,4 +20,28 @@ Public Class CoreSync
 
         Assert.Equal("held", File.ReadAllText(lockFile))
     End Sub
+
+    <Fact>
+    Public Sub OrderImportWindowComesFromTheSetupFile()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "belvilio-window-" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim written As New SetupDataSet()
+        Dim row As SetupDataSet.SetupRow = written.Setup.NewSetupRow()
+        row(written.Setup.CommandObjectColumn) = "1"
+        row.ordersenabled = True
+        row.ImpOrdersByTime = True
+        row.ImpOrdersByTimeStart = "0000"
+        row.ImpOrdersByTimeEnd = "0000"
+        written.Setup.Rows.Add(row)
+        written.WriteXml(file)
+
+        DataAccess2.Config = New AppConfig(file)
+
+        Assert.True(DataAccess2.Config.PoolingEnabled())
+        Assert.True(DataAccess2.Config.InitDBConn())
+        Assert.False(DataAccess2.IsWithinDailyWindow())
+        DataAccess2.Config.WriteSetting("byk", "2359")
+        If Now.TimeOfDay > TimeSpan.FromMinutes(1) AndAlso Now.TimeOfDay < New TimeSpan(23, 58, 0) Then
+            Assert.True(DataAccess2.IsWithinDailyWindow())
+        End If
+    End Sub
 End Class
