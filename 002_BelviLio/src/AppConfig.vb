@@ -34,7 +34,9 @@ Public Class AppConfig
         {"payment", "cppayment"}, {"invoicelocation", "cpinvloc"}, {"priceoverridecode", "prc_ovrd_code"},
         {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
         {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"},
-        {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"}}
+        {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"},
+        {"autocreateitems", "NewItemCreate"}, {"redeemloyaltypoints", "LoyaltyRedeemEnabled"},
+        {"useorderidasreference", "orderIdAsPO"}, {"useorderidreference", "orderIdAsPO"}, {"usewebticketnumbers", "weborderno"}}
 
     Private settingsPath As String
     Private rowIndex As Integer
