@@ -12,6 +12,50 @@ Public Class FormsJobs
         Return form.Controls.Find(name, True)(0)
     End Function
 
+    ''' <summary>Closes every message box or dialog a job opens over the form, as the user would.</summary>
+    Private Shared Function CloseDialogsOver(ByVal form As Form) As Timer
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                        If open IsNot form Then open.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Return closer
+    End Function
+
+    <Fact>
+    Public Sub StartShowsTheUnlicensedStateAndPollsTheServices()
+        UseNewSettingsFile()
+        DataAccess2.IsActive = False
+        Using form As New MainForm, closer As Timer = CloseDialogsOver(form)
+            form.Show()
+            Dim bar As StatusStrip = CType(Find(form, "StatusStrip"), StatusStrip)
+            Assert.Equal(Drawing.Color.Red, bar.Items("ErrorCount").ForeColor)
+            Dim until As Date = Now.AddSeconds(10)
+            While bar.Items("LastEntry").Text = String.Empty AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+            Assert.Equal(" -=-=-==-", bar.Items("LastEntry").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyEntryRefusesAKeyAndClearsIt()
+        UseNewSettingsFile()
+        DataAccess2.IsActive = False
+        Using form As New KeyEditForm, closer As Timer = CloseDialogsOver(form)
+            form.Show()
+            Find(form, "keynametextbox").Text = "Front store"
+            Find(form, "keyvaluetextbox").Text = "ABCD-1234"
+            CType(Find(form, "okbutton"), Button).PerformClick()
+            Assert.True(form.Visible)
+        End Using
+        Assert.False(DataAccess2.IsActive)
+        Assert.Equal(String.Empty, DataAccess2.Config.GetKeyName())
+    End Sub
+
     <Fact>
     Public Sub AboutShowsTheProgramsAssemblyInfo()
         DataAccess2.LoadAssemblyInfo()
