@@ -39,6 +39,17 @@ Public Class EvraNexMaintenanceJobs
     End Sub
 
     <Fact>
+    Public Sub InfoMessagesCheck1LeavesARunWhoseMarkerStandsAlone()
+        File.Create(MiriLor.DatabaseHelper.ExportFilePath).Dispose()
+        File.Create(MiriLor.DatabaseHelper.DataFilePath).Dispose()
+        Run("OnInfoMessagesCheck1Elapsed", Nothing, Nothing)
+        ' The trigger is taken, but cix marks a run already under way, so nothing starts again.
+        Assert.False(File.Exists(MiriLor.DatabaseHelper.ExportFilePath))
+        Assert.True(File.Exists(MiriLor.DatabaseHelper.DataFilePath))
+        File.Delete(MiriLor.DatabaseHelper.DataFilePath)
+    End Sub
+
+    <Fact>
     Public Sub InfoMessagesCheck2RunsOnceForItsTriggerFile()
         File.Create(MiriLor.DatabaseHelper.StagingFilePath).Dispose()
         Run("OnInfoMessagesCheck2Elapsed", Nothing, Nothing)
