@@ -7,6 +7,16 @@ Partial Public NotInheritable Class Logger
     ''' </summary>
     Partial Public NotInheritable Class LogEntry
 
+        Public Sub AddToLogMessage(ByVal item As Date)
+            SetDate(item)
+        End Sub
+        Public Sub AddToLogMessage(ByVal item As BelviLio.LogLevel)
+            SetLevel(item)
+        End Sub
+        Public Sub AddToLogMessage(ByVal item As String)
+            SetSource(item)
+        End Sub
+
         Public Sub SetValue(ByVal item As Date)
             SetDate(item)
         End Sub
@@ -80,6 +90,13 @@ Partial Public NotInheritable Class Logger
             Else
                 SetMessage(item)
             End If
+        End Sub
+
+        Public Sub LineTypeLevel(ByVal item As BelviLio.LogLevel)
+            SetLevel(item)
+        End Sub
+        Public Sub Description(ByVal item As String)
+            SetMessage(item)
         End Sub
 
         Public Sub setMessageLogLevel(ByVal item As BelviLio.LogLevel)
@@ -227,6 +244,14 @@ Partial Public NotInheritable Class Logger
         End Property
 
         Public Property Msg() As String
+            Get
+                Return message
+            End Get
+            Set(ByVal value As String)
+                SetMessage(value)
+            End Set
+        End Property
+        Public Property Details() As String
             Get
                 Return message
             End Get
