@@ -6,14 +6,10 @@ Imports MiriLor
 ''' </summary>
 Public Class JobsLoyalty
     Public Sub New()
-        DatabaseHelper.Initialize()
-        DatabaseHelper.Config.ServerName = "127.0.0.1,1"
-        DatabaseHelper.Config.DatabaseName = "store"
-        DatabaseHelper.Config.LoginName = "sa"
-        DatabaseHelper.Password = String.Empty
+        Tests.JobsSettings.Load(Nothing)
     End Sub
 
-    Private Shared Function Batch(ByVal accountId As Long, ByVal ParamArray amounts() As Decimal) As LoyaltyRepository.TransactionBatch
+    Friend Shared Function Batch(ByVal accountId As Long, ByVal ParamArray amounts() As Decimal) As LoyaltyRepository.TransactionBatch
         Dim result As New LoyaltyRepository.TransactionBatch()
         result.SetTransactions(New LoyaltyRepository.Transaction(amounts.Length - 1) {})
         For index As Integer = 0 To amounts.Length - 1

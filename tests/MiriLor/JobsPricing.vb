@@ -6,11 +6,7 @@ Imports MiriLor
 ''' </summary>
 Public Class JobsPricing
     Public Sub New()
-        DatabaseHelper.Initialize()
-        DatabaseHelper.Config.ServerName = "127.0.0.1,1"
-        DatabaseHelper.Config.DatabaseName = "store"
-        DatabaseHelper.Config.LoginName = "sa"
-        DatabaseHelper.Password = String.Empty
+        Tests.JobsSettings.Load(Nothing)
     End Sub
 
     <Fact>

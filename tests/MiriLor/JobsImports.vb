@@ -1,0 +1,82 @@
+Imports System.Xml.Linq
+Imports MiriLor
+
+Namespace Tests
+
+    ''' <summary>
+    ''' The three imports that RunStartupTasks picks by the integration type, called as it calls
+    ''' them, with the web store stand-in serving stubs/WebStore/sample-store.xml (order T1001,
+    ''' transaction T2001 without lines) and the SQL Server stand-in behind the settings. Each runs
+    ''' past its web service call into its hidden SQL; what it sends back to the store shows where
+    ''' it ends.
+    ''' </summary>
+    <Collection("WebStore")>
+    Public Class JobsImports
+        Implements IDisposable
+
+        Private ReadOnly store As WebStoreStandIns
+        Private ReadOnly host As New SqlServerHost()
+
+        Public Sub New(ByVal store As WebStoreStandIns)
+            Me.store = store
+            store.Reset()
+            ' Log level 4, the store login, password and web service key, store 1, the customer
+            ' table, and the mismatch report off.
+            JobsSettings.Load(host, "1624736337", "4", "1624737383", "store", "1624737364", "secret", "1624737337", "stand-in-key", "1624737738", "1", "var_mrcpicustomer", "CMTCMF", "ReportMismatches", "False")
+            File.Delete(Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log"))
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            host.Dispose()
+        End Sub
+
+        Private Function Sent(ByVal list As String, ByVal id As String) As XElement
+            Return store.Data().Root.Element(list).Elements("Order").Single(Function(o) o.Element("transactionID").Value = id)
+        End Function
+
+        ' The one new transaction is fetched; having no lines, its sale total does not match its
+        ' product amount, so it is sent back with the sale-mismatch status.
+        <Fact>
+        Public Sub TransactionImportRejectsATransactionWhoseLinesMissTheProductAmount()
+            OrderSyncProcessor.ProcessNewTransactions(DatabaseHelper.Config.CustomerHierarchy)
+
+            Dim log As String = JobsSettings.LogText()
+            Assert.Contains(StringLookup.xm(1624701159) & "1" & StringLookup.xm(1624701151) & "1" & StringLookup.xm(1624701134), log)
+            Assert.Contains(StringLookup.xm(1624700805) & "1001" & StringLookup.xm(1624699142), log)
+            Dim transaction As XElement = Sent("Transactions", "T2001")
+            Assert.Equal("true", transaction.Attribute("confirmed").Value)
+            Assert.Equal(StringLookup.xm(1624668817), transaction.Attribute("POSorderID").Value)
+            Assert.False(DatabaseHelper.HadError)
+        End Sub
+
+        ' The order is fetched, its customer looked up in the customer table, created through the
+        ' hidden SQL and confirmed to the store; the default account has no rows here, so the
+        ' order goes back with that error instead of an order number.
+        <Fact>
+        Public Sub SageX3ImportConfirmsTheCustomerAndSendsTheOrderBackOnAMissingAccount()
+            OrderImporter2.ProcessNewOrders(DatabaseHelper.Config.CustomerHierarchy)
+
+            Dim log As String = JobsSettings.LogText()
+            Assert.Contains(StringLookup.xm(1624701159) & "1" & StringLookup.xm(1624701151) & "1" & StringLookup.xm(1624701134), log)
+            Assert.Contains("Customer DOES NOT Exist S501", log)
+            Assert.Contains("Incorrect syntax", log)
+            Dim customer As XElement = store.Data().Root.Element("Customers").Elements("Customer").Single()
+            Assert.Equal("true", customer.Attribute("confirmed").Value)
+            Dim order As XElement = Sent("Orders", "T1001")
+            Assert.Equal(StringLookup.GetText(1624700867) & DatabaseHelper.Config.GetDefaultAccount(), order.Attribute("POSorderID").Value)
+            Assert.False(DatabaseHelper.HadError)
+        End Sub
+
+        ' Same start; after confirming the customer the import posts it to a REST address that is
+        ' hidden, and the failed address ends the run before the order is confirmed.
+        <Fact>
+        Public Sub DelarImportStopsAtTheHiddenCustomerPostAddress()
+            Assert.Throws(Of UriFormatException)(Sub() OrderImporter.ProcessNewOrders(DatabaseHelper.Config.CustomerHierarchy))
+
+            Assert.Contains("Customer DOES NOT Exist S501", JobsSettings.LogText())
+            Assert.Equal("S501", store.Data().Root.Element("Customers").Elements("Customer").Single().Attribute("IntegrationID").Value)
+            Assert.Null(Sent("Orders", "T1001").Attribute("confirmed"))
+        End Sub
+    End Class
+
+End Namespace
