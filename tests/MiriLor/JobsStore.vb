@@ -31,6 +31,14 @@ Namespace Tests
             Return folder
         End Function
 
+        ' A statement on the store's database, as its other programs or its staff run them.
+        Public Shared Sub Run(ByVal sql As String)
+            Using connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+                connection.Open()
+                Call New SqlCommand(sql, connection).ExecuteNonQuery()
+            End Using
+        End Sub
+
         Public Shared Function LogText() As String
             Dim logFile As String = Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log")
             Return If(File.Exists(logFile), File.ReadAllText(logFile), String.Empty)
@@ -60,14 +68,6 @@ Namespace Tests
             Return JobsLoyalty.Batch(accountId, amounts)
         End Function
 
-        ' A statement on the store's database, as its other programs or its staff run them.
-        Private Sub Run(ByVal sql As String)
-            Using connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
-                connection.Open()
-                Call New SqlCommand(sql, connection).ExecuteNonQuery()
-            End Using
-        End Sub
-
         ' The transaction import (SOAP-01) files the loyalty summary of a sale; the Sage X3 import
         ' reads the sale's type back by the same id. The totals go in by parameter name.
         <Fact>
@@ -95,7 +95,7 @@ Namespace Tests
         ' defaults come from its row by position, and a saved customer is read back.
         <Fact>
         Public Sub TemplateCustomerIsCountedAndItsDefaultsRead()
-            Run("insert into CMTCMF (CUST_NO, CUST_TYP, SLS_REP, CATEG_COD, AR_ACCT_NO, PROF_NO_5) values ('TEMPLATE', 'A', 'REP1', 'WEB', 'AR-9', 2.5)")
+            JobsSettings.Run("insert into CMTCMF (CUST_NO, CUST_TYP, SLS_REP, CATEG_COD, AR_ACCT_NO, PROF_NO_5) values ('TEMPLATE', 'A', 'REP1', 'WEB', 'AR-9', 2.5)")
 
             Assert.True(OrderDataAccess2.CustomerExists("TEMPLATE"))
             Assert.False(OrderDataAccess2.CustomerExists("NOBODY"))
@@ -117,7 +117,7 @@ Namespace Tests
         ' A missing table: the loyalty summary is refused, logged and flagged as the code says.
         <Fact>
         Public Sub SummaryIntoAMissingTableIsLoggedAndFlagged()
-            Run("drop table SALE")
+            JobsSettings.Run("drop table SALE")
             DatabaseHelper.HadError = False
 
             Assert.False(New LoyaltyRepository().InsertSummary(New LoyaltyRepository().BuildSummary(Batch(5, 1D), "5", 0)))

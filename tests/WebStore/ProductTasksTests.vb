@@ -39,16 +39,6 @@ Namespace Tests
             Assert.Equal("7", saved.Element("QuantityOnHand").Value)
         End Sub
 
-        <Fact>
-        Public Sub InventoryByLocationAnswersWithANode()
-            Dim stock As New MiriLor.ProductTasks.InventoryByLocation With {.ItemIntegrationId = "ITEM-9", .LocationID = "2", .QOH = 3}
-
-            Dim answer As Xml.XmlNode = InventoryUpdater.SubmitInventoryByLocation({stock})
-
-            Assert.Contains("ITEM-9/2 stored", answer.InnerXml)
-            Assert.Equal("3", store.Data().Root.Element("InventoryByLoc").Elements().Single().Element("QOH").Value)
-        End Sub
-
     End Class
 
 End Namespace

@@ -1,17 +1,18 @@
+Imports System.Xml
 Imports System.Xml.Linq
 Imports MiriLor
 
 Namespace Tests
 
     ''' <summary>
-    ''' The three imports that RunStartupTasks picks by the integration type, called as it calls
-    ''' them, with the web store stand-in serving stubs/WebStore/sample-store.xml (order T1001,
-    ''' transaction T2001 without lines) and the SQL Server stand-in behind the settings. Each runs
-    ''' past its web service call into its hidden SQL; what it sends back to the store shows where
-    ''' it ends.
+    ''' The jobs that talk to the web store, with its stand-in serving stubs/WebStore/sample-store.xml
+    ''' (order T1001, transaction T2001 without lines) and the SQL Server stand-in behind the
+    ''' settings. The three imports that RunStartupTasks picks by the integration type, called as it
+    ''' calls them, run past their web service call into their hidden SQL; what each sends back to
+    ''' the store shows where it ends. The product sync's stock step runs through.
     ''' </summary>
     <Collection("WebStore")>
-    Public Class JobsImports
+    Public Class JobsWebStore
         Implements IDisposable
 
         Private ReadOnly store As WebStoreStandIns
@@ -76,6 +77,30 @@ Namespace Tests
             Assert.Contains("Customer DOES NOT Exist S501", JobsSettings.LogText())
             Assert.Equal("S501", store.Data().Root.Element("Customers").Elements("Customer").Single().Attribute("IntegrationID").Value)
             Assert.Null(Sent("Orders", "T1001").Attribute("confirmed"))
+        End Sub
+
+        ' The product sync's stock-by-location step for an item (as ProductSync calls it): each
+        ' location is looked up in INVENTORYBYLOCATION and all are sent in one call.
+        <Fact>
+        Public Sub StockOfEachLocationIsSentRoundedDown()
+            ' The locations 2 and 3 as rows of the settings file's location table.
+            Dim file As String = Path.Combine(DatabaseHelper.AppPath, "Setup.xml")
+            Dim settings As XDocument = XDocument.Load(file)
+            Dim ns As XNamespace = settings.Root.Name.Namespace
+            For Each location As String In {"2", "3"}
+                settings.Root.Add(New XElement(ns + XmlConvert.EncodeLocalName(StringLookup.xm(1624750604)), New XElement(ns + "id", location)))
+            Next
+            settings.Save(file)
+            DatabaseHelper.LoadSettings()
+            JobsSettings.Run("insert into INVENTORYBYLOCATION (STOREID, LOCATION, ITEMID, QTYONHAND, QTYONPURCHASEORDER, QTYONBACKORDER) values ('1', '2', 'ITEM-9', 7.9, 4, 1), ('9', '3', 'ITEM-9', 5, 0, 0)")
+
+            InventoryUpdater.LoadLocationStock("ITEM-9", "ITEM-9")
+
+            Dim sent As List(Of XElement) = store.Data().Root.Element("InventoryByLoc").Elements().ToList()
+            Assert.Equal(2, sent.Count)
+            Assert.Equal({"2", "7", "4", "1"}, {"LocationID", "QOH", "QPO", "QBO"}.Select(Function(name) sent(0).Element(name).Value))
+            ' The row of location 3 belongs to another store, so location 3 is sent with nothing.
+            Assert.Equal({"3", "0"}, {"LocationID", "QOH"}.Select(Function(name) sent(1).Element(name).Value))
         End Sub
     End Class
 
