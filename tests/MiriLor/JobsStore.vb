@@ -55,9 +55,9 @@ Namespace Tests
         Private ReadOnly host As New SqlServerHost()
 
         Public Sub New()
-            ' Log level 4 (debugging); the loyalty sales table, the customer table and the template
-            ' customer by name.
-            JobsSettings.Load(host, "1624736337", "4", "bac", "SALE", "var_mrcpicustomer", "CMTCMF", "ReturnCustomerID", "TEMPLATE")
+            ' Log level 4 (debugging); the loyalty sales table, the customer table, the template
+            ' customer and the mailing list tables by name.
+            JobsSettings.Load(host, "1624736337", "4", "bac", "SALE", "var_mrcpicustomer", "CMTCMF", "ReturnCustomerID", "TEMPLATE", "CustomerTable", "customers", "SubscriberTable", "subscribers")
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -112,6 +112,21 @@ Namespace Tests
             template.CUST_TYP = "B"
             OrderDataAccess2.SaveCustomer(template)
             Assert.Equal("B", New CustomerRepository().GetCustomer().CUST_TYP)
+        End Sub
+
+        ' The mailing list sync reads the customers flagged for the list and not yet sent, and ends
+        ' at the newsletter service, whose address is hidden: nothing is recorded as subscribed.
+        <Fact>
+        Public Sub SubscriberSyncReadsFlaggedCustomersAndStopsAtTheHiddenServiceAddress()
+            JobsSettings.Run("insert into customers (id, customer_id, email, first_name, last_name, status, row_ts, subscribers, mailchimp) values (1, 1, 'ann@example.com', 'Ann', 'Lee', 'subscribed', 5, 'T', 'F')")
+
+            Call New SubscriberSyncService().SyncSubscribers()
+
+            Assert.Contains("Invalid URI", JobsSettings.LogText())
+            Using connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+                connection.Open()
+                Assert.Equal(0, CInt(New SqlCommand("select count(*) from subscribers", connection).ExecuteScalar()))
+            End Using
         End Sub
 
         ' A missing table: the loyalty summary is refused, logged and flagged as the code says.
