@@ -22,7 +22,7 @@ Namespace Tests
         Public Sub ConnectionCheckPassesOnlyWithTheStoreCredentials()
             Assert.True(DatabaseHelper.CheckWebServiceConnection())
 
-            DatabaseHelper.Config.Text3 = "wrong"
+            WebStoreStandIns.UseStoreCredentialsInMiriLor("wrong")
 
             Assert.False(DatabaseHelper.CheckWebServiceConnection())
         End Sub

@@ -49,12 +49,9 @@ Namespace Tests
             File.Copy(sample, DataFile, True)
         End Sub
 
-        ''' <summary>The sample's credentials in the MiriLor service's settings, where its setup puts them.</summary>
-        Public Shared Sub UseStoreCredentialsInMiriLor()
-            MiriLor.DatabaseHelper.Initialize()
-            MiriLor.DatabaseHelper.Config.Text2 = "store"
-            MiriLor.DatabaseHelper.Config.Text3 = "secret"
-            MiriLor.DatabaseHelper.Config.Text4 = "stand-in-key"
+        ''' <summary>The sample's credentials in the MiriLor service's settings file, where its setup puts them.</summary>
+        Public Shared Sub UseStoreCredentialsInMiriLor(Optional ByVal password As String = "secret")
+            JobsSettings.Load(Nothing, "1624737383", "store", "1624737364", password, "1624737337", "stand-in-key")
         End Sub
 
         Public Function Data() As XDocument
