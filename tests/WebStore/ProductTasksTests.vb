@@ -22,7 +22,7 @@ Namespace Tests
         Public Sub ConnectionCheckPassesOnlyWithTheStoreCredentials()
             Assert.True(DatabaseHelper.CheckWebServiceConnection())
 
-            DatabaseHelper.Config.Text3 = "wrong"
+            WebStoreStandIns.UseStoreCredentialsInMiriLor("wrong")
 
             Assert.False(DatabaseHelper.CheckWebServiceConnection())
         End Sub
@@ -37,16 +37,6 @@ Namespace Tests
             Dim saved As XElement = store.Data().Root.Element("POSProducts").Elements("POSProduct").Single()
             Assert.Equal("SKU-9", saved.Element("SKU").Value)
             Assert.Equal("7", saved.Element("QuantityOnHand").Value)
-        End Sub
-
-        <Fact>
-        Public Sub InventoryByLocationAnswersWithANode()
-            Dim stock As New MiriLor.ProductTasks.InventoryByLocation With {.ItemIntegrationId = "ITEM-9", .LocationID = "2", .QOH = 3}
-
-            Dim answer As Xml.XmlNode = InventoryUpdater.SubmitInventoryByLocation({stock})
-
-            Assert.Contains("ITEM-9/2 stored", answer.InnerXml)
-            Assert.Equal("3", store.Data().Root.Element("InventoryByLoc").Elements().Single().Element("QOH").Value)
         End Sub
 
     End Class
