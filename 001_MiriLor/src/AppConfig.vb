@@ -1013,8 +1013,8 @@ Public Class AppConfig
     Public Function RegionCode() As String
         Return CStr(Setting("RegionCode", String.Empty))
     End Function
-    Public Function ReportMismatches() As String
-        Return CStr(Setting("ReportMismatches", String.Empty))
+    Public Function ReportMismatches() As Boolean
+        Return CBool(Setting("ReportMismatches", False))
     End Function
     Public Function ReturnCustomerID() As String
         Return CStr(Setting("ReturnCustomerID", String.Empty))
