@@ -36,7 +36,8 @@ Public Class AppConfig
         {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"},
         {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"},
         {"autocreateitems", "NewItemCreate"}, {"redeemloyaltypoints", "LoyaltyRedeemEnabled"},
-        {"useorderidasreference", "orderIdAsPO"}, {"useorderidreference", "orderIdAsPO"}, {"usewebticketnumbers", "weborderno"}}
+        {"useorderidasreference", "orderIdAsPO"}, {"useorderidreference", "orderIdAsPO"}, {"usewebticketnumbers", "weborderno"},
+        {"kqy", "autoupdate"}}
 
     Private settingsPath As String
     Private rowIndex As Integer
