@@ -37,7 +37,9 @@ Public Class AppConfig
         {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"},
         {"autocreateitems", "NewItemCreate"}, {"redeemloyaltypoints", "LoyaltyRedeemEnabled"},
         {"useorderidasreference", "orderIdAsPO"}, {"useorderidreference", "orderIdAsPO"}, {"usewebticketnumbers", "weborderno"},
-        {"kqy", "autoupdate"}}
+        {"kqy", "autoupdate"}, {"timezonemode", "cpimptype"}, {"autonumbercustomers", "NextCustNumEnabled"},
+        {"customercategory", "CustCatValue"}, {"pickupshipmethod", "ship_meth_cust_str_value"},
+        {"useshopperlocation", "ship_meth_cust_str_enable"}, {"specialcardtype", "webcardtype"}, {"normalizestates", "StateAbbrEnable"}}
 
     Private settingsPath As String
     Private rowIndex As Integer
