@@ -1,0 +1,51 @@
+Imports MiriLor
+
+Namespace Tests
+
+    ''' <summary>
+    ''' The maker's MRCPIAPIV2 operations that the programs call, through their own code, against the
+    ''' stand-in.
+    ''' </summary>
+    <Collection("WebStore")>
+    Public Class MrcpTests
+
+        Private ReadOnly standIns As WebStoreStandIns
+
+        Public Sub New(ByVal standIns As WebStoreStandIns)
+            Me.standIns = standIns
+            WebStoreStandIns.UseStoreCredentialsInMiriLor()
+        End Sub
+
+        <Fact>
+        Public Sub LicenseIsNeverGranted()
+            Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
+
+            Assert.False(client.License("any-key", "any-registration"))
+        End Sub
+
+        <Fact>
+        Public Sub ContactExportIsUploadedAfterAPing()
+            Dim bytes As Byte() = {80, 75, 3, 4, 9}
+            File.WriteAllBytes(DatabaseHelper.chz, bytes)
+            Try
+                Assert.Equal("Export from JD complete - 5 bytes received", ContactExporter.UploadContactExport())
+            Finally
+                File.Delete(DatabaseHelper.chz)
+            End Try
+
+            Assert.Contains(Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")), Function(f) File.ReadAllBytes(f).SequenceEqual(bytes))
+        End Sub
+
+        <Fact>
+        Public Sub LoggedEntryIsKept()
+            Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
+            Dim entry As New BelviLio.MRCPAPIV2.Log With {.Date = Now, .source = "MrcpTests", .message = "entry " & Guid.NewGuid().ToString()}
+
+            client.Logging("key", "user", entry)
+
+            Assert.Contains(entry.message, File.ReadAllText(Path.Combine(standIns.MrcpFolder, "logging.log")))
+        End Sub
+
+    End Class
+
+End Namespace
