@@ -33,7 +33,13 @@ Public Class AppConfig
         {"lookupcustomerbyphone", "CustPhoneEnable"}, {"usesalesrep", "SLS_REPEnabled"},
         {"payment", "cppayment"}, {"invoicelocation", "cpinvloc"}, {"priceoverridecode", "prc_ovrd_code"},
         {"giftcardcode", "cpgiftcardcod"}, {"giftcardpayment", "CpgcPayment"}, {"liabilitypayment", "cpliabilitypayment"},
-        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"}}
+        {"salesrep", "CpSlsRep"}, {"rmslogin", "modretuser"}, {"rmspass", "modretpassword"}, {"key", "keycode"},
+        {"poolingenabled", "ordersenabled"}, {"initdbconn", "ImpOrdersByTime"}, {"byj", "ImpOrdersByTimeStart"}, {"byk", "ImpOrdersByTimeEnd"},
+        {"autocreateitems", "NewItemCreate"}, {"redeemloyaltypoints", "LoyaltyRedeemEnabled"},
+        {"useorderidasreference", "orderIdAsPO"}, {"useorderidreference", "orderIdAsPO"}, {"usewebticketnumbers", "weborderno"},
+        {"kqy", "autoupdate"}, {"timezonemode", "cpimptype"}, {"autonumbercustomers", "NextCustNumEnabled"},
+        {"customercategory", "CustCatValue"}, {"pickupshipmethod", "ship_meth_cust_str_value"},
+        {"useshopperlocation", "ship_meth_cust_str_enable"}, {"specialcardtype", "webcardtype"}, {"normalizestates", "StateAbbrEnable"}}
 
     Private settingsPath As String
     Private rowIndex As Integer
