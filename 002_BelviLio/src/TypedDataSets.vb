@@ -309,7 +309,7 @@ Public Class ContactUpdater
 
     Friend ReadOnly Adapter As New System.Data.SqlClient.SqlDataAdapter()
 
-    Friend Property Connection() As System.Data.SqlClient.SqlConnection = New System.Data.SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
+    Friend Property Connection() As System.Data.SqlClient.SqlConnection = New System.Data.SqlClient.SqlConnection()
 
     Friend Property Transaction() As System.Data.SqlClient.SqlTransaction
         Get
