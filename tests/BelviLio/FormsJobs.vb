@@ -13,7 +13,7 @@ Public Class FormsJobs
         DataAccess2.IsActive = False
     End Sub
 
-    Private Shared Function Find(ByVal form As Object, ByVal name As String) As Object
+    Friend Shared Function Find(ByVal form As Object, ByVal name As String) As Object
         Return form.Controls.Find(name, True)(0)
     End Function
 

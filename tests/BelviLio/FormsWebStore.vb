@@ -13,16 +13,12 @@ Namespace Tests
             DataAccess2.Config = New AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-forms-" & Guid.NewGuid().ToString("N") & ".xml"))
         End Sub
 
-        Private Shared Function Find(ByVal form As Object, ByVal name As String) As Object
-            Return form.Controls.Find(name, True)(0)
-        End Function
-
         <Fact>
         Public Sub LicenseViewShowsUnregistered()
             Dim form As Object = New LicenseForm
             form.Show()
-            Find(form, "OK_Button").PerformClick()
-            Assert.Equal("Unregistered", Find(form, "Label1").Text)
+            FormsJobs.Find(form, "OK_Button").PerformClick()
+            Assert.Equal("Unregistered", FormsJobs.Find(form, "Label1").Text)
             form.Dispose()
         End Sub
 
@@ -30,8 +26,8 @@ Namespace Tests
         Public Sub PingGetsTheServicesReply()
             Dim form As Object = New PingForm
             form.Show()
-            Find(form, "btnPing").PerformClick()
-            Assert.Equal("Pong", Find(form, "lblPingReply").Text)
+            FormsJobs.Find(form, "btnPing").PerformClick()
+            Assert.Equal("Pong", FormsJobs.Find(form, "lblPingReply").Text)
             form.Dispose()
         End Sub
 
@@ -39,11 +35,11 @@ Namespace Tests
         Public Sub WebServiceTestSavesTheParametersAndIsGreeted()
             Dim form As Object = New ConnectionSettingsForm
             form.Show()
-            Find(form, "tbStoreLogin").Text = " store "
-            Find(form, "tbStorePassword").Text = "secret"
-            Find(form, "tbWebServiceKey").Text = "stand-in-key"
-            Find(form, "btSave").PerformClick()
-            Assert.Equal("Hello World", Find(form, "lbErrorMessage").Text)
+            FormsJobs.Find(form, "tbStoreLogin").Text = " store "
+            FormsJobs.Find(form, "tbStorePassword").Text = "secret"
+            FormsJobs.Find(form, "tbWebServiceKey").Text = "stand-in-key"
+            FormsJobs.Find(form, "btSave").PerformClick()
+            Assert.Equal("Hello World", FormsJobs.Find(form, "lbErrorMessage").Text)
             form.Dispose()
             Assert.Equal("store", DataAccess2.ApiSettings.RMSLogin)
         End Sub
