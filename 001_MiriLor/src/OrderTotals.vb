@@ -170,7 +170,7 @@ Public Class OrderTotals
         SetSubtotal(value)
     End Sub
     Public Function fii() As Decimal
-        Return subtotalValue
+        Return GetSubtotal()
     End Function
     Public Function amk(ByVal response As Object, ByVal index As Integer) As Decimal
         Return CalculateSubtotal(response, index)
@@ -179,7 +179,7 @@ Public Class OrderTotals
         SetNetAmount(value)
     End Sub
     Public Function fij() As Decimal
-        Return netAmountValue
+        Return GetNetAmount()
     End Function
     Public Function aml(ByVal response As Object, ByVal index As Integer) As Decimal
         Return CalculateTaxable(response, index)
@@ -188,76 +188,76 @@ Public Class OrderTotals
         SetDocumentType(value)
     End Sub
     Public Sub aml(ByVal value As Decimal)
-        charges(0) = value
+        SetCharge1(value)
     End Sub
     Public Function fik() As Decimal
-        Return charges(0)
+        Return GetCharge1()
     End Function
     Public Sub amm(ByVal value As Decimal)
-        charges(1) = value
+        SetCharge2(value)
     End Sub
     Public Function amm() As Decimal
-        Return charges(1)
+        Return GetCharge2()
     End Function
     Public Sub amn(ByVal value As Decimal)
-        charges(2) = value
+        SetCharge3(value)
     End Sub
     Public Function amn() As Decimal
-        Return charges(2)
+        Return GetCharge3()
     End Function
     Public Sub amo(ByVal value As Decimal)
-        charges(3) = value
+        SetCharge4(value)
     End Sub
     Public Function amo() As Decimal
-        Return charges(3)
+        Return GetCharge4()
     End Function
     Public Sub amp(ByVal value As Decimal)
-        charges(4) = value
+        SetCharge5(value)
     End Sub
     Public Function amp() As Decimal
-        Return charges(4)
+        Return GetCharge5()
     End Function
     Public Sub amq(ByVal value As Decimal)
-        extras(0) = value
+        SetExtra1(value)
     End Sub
     Public Function amq() As Decimal
-        Return extras(0)
+        Return GetExtra1()
     End Function
     Public Sub amr(ByVal value As Decimal)
-        extras(1) = value
+        SetExtra2(value)
     End Sub
     Public Function amr() As Decimal
-        Return extras(1)
+        Return GetExtra2()
     End Function
     Public Sub ams(ByVal value As Decimal)
-        extras(2) = value
+        SetExtra3(value)
     End Sub
     Public Function ams() As Decimal
-        Return extras(2)
+        Return GetExtra3()
     End Function
     Public Sub amt(ByVal value As Decimal)
-        taxableValue = value
+        SetTaxableAmount(value)
     End Sub
     Public Function amt() As Decimal
-        Return taxableValue
+        Return GetTaxableAmount()
     End Function
     Public Sub amu(ByVal value As Decimal)
-        taxes(0) = value
+        SetTax1(value)
     End Sub
     Public Sub amv(ByVal value As Decimal)
-        taxes(1) = value
+        SetTax2(value)
     End Sub
     Public Sub amw(ByVal value As Decimal)
-        taxes(2) = value
+        SetTax3(value)
     End Sub
     Public Sub amx(ByVal value As Decimal)
-        taxes(3) = value
+        SetTax4(value)
     End Sub
     Public Sub amy(ByVal value As Decimal)
-        totalValue = value
+        SetTotal(value)
     End Sub
     Public Function amy() As Decimal
-        Return totalValue
+        Return GetTotal()
     End Function
     ' The tbl_Raw_Orders row that SaveOrder writes: reference and Rx fields as set, amounts from the totals.
     Public Sub OrderReference(ByVal value As Object)
@@ -279,51 +279,51 @@ Public Class OrderTotals
         Return orderIdValue.ToString()
     End Function
     Public Function Amount0To500() As Decimal
-        Return subtotalValue
+        Return GetSubtotal()
     End Function
     Public Function Amount501To1250() As Decimal
-        Return netAmountValue
+        Return GetNetAmount()
     End Function
     Public Function AmountOver1250() As Decimal
-        Return taxableValue
+        Return GetTaxableAmount()
     End Function
     Public Function GenericSubstitutionCode() As Decimal
-        Return charges(0)
+        Return GetCharge1()
     End Function
     Public Function EntitlementCategoryType() As Decimal
-        Return charges(1)
+        Return GetCharge2()
     End Function
     Public Function Concessional() As Decimal
-        Return charges(2)
+        Return GetCharge3()
     End Function
     Public Function PbsSafetyNetCategory() As Decimal
-        Return charges(3)
+        Return GetCharge4()
     End Function
     Public Function PbsSafetyNetConcessional() As Decimal
-        Return charges(4)
+        Return GetCharge5()
     End Function
     Public Function TrueSafetyNet() As Decimal
-        Return extras(0)
+        Return GetExtra1()
     End Function
     Public Function RepeatsFlag() As Decimal
-        Return extras(1)
+        Return GetExtra2()
     End Function
     Public Function RepeatsAuthorised() As Decimal
-        Return extras(2)
+        Return GetExtra3()
     End Function
     Public Function EAtemAcs() As Decimal
-        Return taxes(0)
+        Return GetTax1()
     End Function
     Public Function PremiumAmount() As Decimal
-        Return taxes(1)
+        Return GetTax2()
     End Function
     Public Function SpecialAmount() As Decimal
-        Return taxes(2)
+        Return GetTax3()
     End Function
     Public Function PatientAmount() As Decimal
-        Return taxes(3)
+        Return GetTax4()
     End Function
     Public Function TotalAmount() As Decimal
-        Return totalValue
+        Return GetTotal()
     End Function
 End Class
