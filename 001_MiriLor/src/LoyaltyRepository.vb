@@ -364,10 +364,10 @@ Public NotInheritable Class LoyaltyRepository
             transactions = value
         End Sub
         Public Sub cco(ByVal value As Transaction())
-            transactions = value
+            SetTransactions(value)
         End Sub
         Public Function cco() As Transaction()
-            Return transactions
+            Return GetTransactions()
         End Function
     End Class
     Public NotInheritable Class Transaction
