@@ -41,21 +41,23 @@ Public Class ConfigDataSet
             table = source
         End Sub
 
+        ''' <summary>The rows whose column holds the given value (trimmed, case ignored).</summary>
+        Private Function SelectWhere(ByVal column As String, ByVal value As String) As List(Of configRow)
+            Dim result As New List(Of configRow)
+            For Each row As DataRow In table.Rows
+                If String.Equals(CStr(If(IsDBNull(row(column)), String.Empty, row(column))).Trim(), Trim(value), StringComparison.OrdinalIgnoreCase) Then result.Add(New configRow(row))
+            Next
+            Return result
+        End Function
+
         ''' <summary>The row of the given store, or Nothing.</summary>
         Public Function SelectByCPSTOREID(ByVal storeId As String) As configRow
-            For Each row As DataRow In table.Rows
-                If String.Equals(CStr(If(IsDBNull(row("cpstoreid")), String.Empty, row("cpstoreid"))).Trim(), Trim(storeId), StringComparison.OrdinalIgnoreCase) Then Return New configRow(row)
-            Next
-            Return Nothing
+            Return SelectWhere("cpstoreid", storeId).FirstOrDefault()
         End Function
 
         ''' <summary>The rows whose location (cpinvloc) is the given one.</summary>
         Public Function SelectByLocation(ByVal location As String) As List(Of configRow)
-            Dim result As New List(Of configRow)
-            For Each row As DataRow In table.Rows
-                If String.Equals(CStr(If(IsDBNull(row("cpinvloc")), String.Empty, row("cpinvloc"))).Trim(), Trim(location), StringComparison.OrdinalIgnoreCase) Then result.Add(New configRow(row))
-            Next
-            Return result
+            Return SelectWhere("cpinvloc", location)
         End Function
     End Class
 
