@@ -122,13 +122,7 @@ Partial Friend Module DatabaseHelper
             Return True
         Catch ex As Exception
             connection.Close()
-            Dim logger As New ActivityLogger
-            Dim entry As New ActivityLogger.LogEntry
-            entry.SetValue(Now)
-            entry.SetValue(LogLevel.CRITICAL)
-            entry.SetValue("MeasureConnectionLatency")
-            entry.SetMessage(ex.Message & " (" & watch.ElapsedMilliseconds.ToString() & " ms)")
-            logger.WriteEntry(entry)
+            WriteLogEntry(LogLevel.CRITICAL, "MeasureConnectionLatency", ex.Message & " (" & watch.ElapsedMilliseconds.ToString() & " ms)")
             Return False
         End Try
     End Function
@@ -165,12 +159,17 @@ Partial Friend Module DatabaseHelper
     ' Lookups whose SQL is not in this program. Each logs that and answers as its neighbours do
     ' on a failed query (no row: 0, False or Nothing).
     Private Sub LogUnknownQuery(ByVal name As String)
+        WriteLogEntry(LogLevel.ERRORS, name, "The query of " & name & " is not known here.")
+    End Sub
+
+    ''' <summary>Writes one entry, dated now, to the activity log.</summary>
+    Friend Sub WriteLogEntry(ByVal level As LogLevel, ByVal source As String, ByVal message As String)
         Dim logger As New ActivityLogger
         Dim entry As New ActivityLogger.LogEntry
         entry.SetValue(Now)
-        entry.SetValue(LogLevel.ERRORS)
-        entry.SetValue(name)
-        entry.SetMessage("The query of " & name & " is not known here.")
+        entry.SetValue(level)
+        entry.SetValue(source)
+        entry.SetMessage(message)
         logger.WriteEntry(entry)
     End Sub
 

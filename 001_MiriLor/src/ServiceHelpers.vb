@@ -67,13 +67,7 @@ Public Module ApplicationExit
     End Sub
 
     Private Sub OnExit(ByVal sender As Object, ByVal e As EventArgs)
-        Dim logger As New ActivityLogger
-        Dim entry As New ActivityLogger.LogEntry
-        entry.SetValue(Now)
-        entry.SetValue(LogLevel.EVENTS)
-        entry.SetValue("ApplicationExit")
-        entry.SetMessage("Process exiting.")
-        logger.WriteEntry(entry)
+        DatabaseHelper.WriteLogEntry(LogLevel.EVENTS, "ApplicationExit", "Process exiting.")
     End Sub
 
 End Module
