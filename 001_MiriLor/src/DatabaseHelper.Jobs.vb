@@ -7,9 +7,4 @@ Partial Module DatabaseHelper
         Changed
         SingleItem
     End Enum
-
-    ' The job helpers whose query is not in this program log that as the lookups above do.
-    Public Sub LogUnknownJobQuery(ByVal name As String)
-        LogUnknownQuery(name)
-    End Sub
 End Module

@@ -157,8 +157,8 @@ Partial Friend Module DatabaseHelper
 
 
     ' Lookups whose SQL is not in this program. Each logs that and answers as its neighbours do
-    ' on a failed query (no row: 0, False or Nothing).
-    Private Sub LogUnknownQuery(ByVal name As String)
+    ' on a failed query (no row: 0, False or Nothing); the job helpers log theirs the same way.
+    Public Sub LogUnknownQuery(ByVal name As String)
         WriteLogEntry(LogLevel.ERRORS, name, "The query of " & name & " is not known here.")
     End Sub
 

@@ -56,7 +56,7 @@ End Module
 ''' </summary>
 Public Module GiftCardRules
     Private Function CardBalance(ByVal cardNumber As String) As Object
-        DatabaseHelper.LogUnknownJobQuery("GiftCardRules")
+        DatabaseHelper.LogUnknownQuery("GiftCardRules")
         Return Nothing
     End Function
 
@@ -79,7 +79,7 @@ Public Module GiftCardRules
 
     ' The gift card settings row the importer reads when it issues a new card (query not known here).
     Public Function LoadRules() As DataTable
-        DatabaseHelper.LogUnknownJobQuery("LoadRules")
+        DatabaseHelper.LogUnknownQuery("LoadRules")
         Return New DataTable()
     End Function
 End Module
@@ -136,7 +136,7 @@ End Class
 ''' </summary>
 Public Module PermissionGranter
     Private Function Run(ByVal name As String) As Object
-        DatabaseHelper.LogUnknownJobQuery(name)
+        DatabaseHelper.LogUnknownQuery(name)
         Return Nothing
     End Function
 

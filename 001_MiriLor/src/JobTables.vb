@@ -42,7 +42,7 @@ Public Class AddressDatabase
     Public ReadOnly Connection As New SqlConnection()
 
     Private Function FillAddress(ByVal table As DataTable, ByVal id As Long, ByVal addressType As Byte) As Integer
-        DatabaseHelper.LogUnknownJobQuery("AddressDatabase")
+        DatabaseHelper.LogUnknownQuery("AddressDatabase")
         table.Clear()
         Return 0
     End Function
@@ -150,14 +150,14 @@ End Class
 ''' </summary>
 Public Module DataProvider
     Public Function LoadItemSet() As DataSet
-        DatabaseHelper.LogUnknownJobQuery("LoadItemSet")
+        DatabaseHelper.LogUnknownQuery("LoadItemSet")
         Dim data As New OrderDataSet()
         data.Tables.Add("Customers").Columns.Add("ACT_NO", GetType(String))
         Return data
     End Function
 
     Public Function LoadOrderTable() As OrderTable
-        DatabaseHelper.LogUnknownJobQuery("LoadOrderTable")
+        DatabaseHelper.LogUnknownQuery("LoadOrderTable")
         Return New OrderTable()
     End Function
 End Module
@@ -169,12 +169,12 @@ End Module
 ''' </summary>
 Public Class DocumentArchiver
     Public Function InsertArchiveRecord(ByVal companyId As String, ByVal registerId As String, ByVal closed As Boolean, ByVal openedAt As Date, ByVal location As String, ByVal stationId As String, ByVal status As String) As String
-        DatabaseHelper.LogUnknownJobQuery("InsertArchiveRecord")
+        DatabaseHelper.LogUnknownQuery("InsertArchiveRecord")
         Return String.Empty
     End Function
 
     Public Function ArchiveFile(ByVal companyId As String, ByVal registerId As String, ByVal account As String, ByVal stationId As String) As String
-        DatabaseHelper.LogUnknownJobQuery("ArchiveFile")
+        DatabaseHelper.LogUnknownQuery("ArchiveFile")
         Return String.Empty
     End Function
 End Class

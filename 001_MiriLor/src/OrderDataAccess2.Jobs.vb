@@ -77,7 +77,7 @@ Partial Module OrderDataAccess2
 
     ' One column of the item's row; the item query is not in this program, so it answers Nothing.
     Private Function ItemColumn(ByVal itemCode As String, ByVal column As String) As String
-        DatabaseHelper.LogUnknownJobQuery("ItemColumn " & column)
+        DatabaseHelper.LogUnknownQuery("ItemColumn " & column)
         Return Nothing
     End Function
 
@@ -108,13 +108,13 @@ Partial Module OrderDataAccess2
     ' The item's row as JSON text, sent with the product as its JSON-format field; the item query
     ' is not in this program, so it answers the empty text.
     Public Function GetItemValue(ByVal itemCode As String) As String
-        DatabaseHelper.LogUnknownJobQuery("GetItemValue")
+        DatabaseHelper.LogUnknownQuery("GetItemValue")
         Return String.Empty
     End Function
 
     ' Quantity on hand of the item over all locations; the stock query is not in this program.
     Public Function GetStockAmount(ByVal itemCode As String) As Decimal
-        DatabaseHelper.LogUnknownJobQuery("GetStockAmount")
+        DatabaseHelper.LogUnknownQuery("GetStockAmount")
         Return 0D
     End Function
 End Module
