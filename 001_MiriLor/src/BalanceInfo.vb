@@ -149,43 +149,43 @@ Public Class BalanceInfo
         Return codeValue
     End Function
     Public Function fnm() As String
-        Return codeValue
+        Return GetCode()
     End Function
     Public Function GetDescription() As String
         Return description
     End Function
     Public Function fng() As String
-        Return description
+        Return GetDescription()
     End Function
     Public Function GetYear() As String
         Return year
     End Function
     Public Function fnd() As String
-        Return year
+        Return GetYear()
     End Function
     Public Function GetStatus() As String
         Return status
     End Function
     Public Function fnn() As String
-        Return status
+        Return GetStatus()
     End Function
     Public Function GetRank() As String
         Return rank
     End Function
     Public Function fnh() As String
-        Return rank
+        Return GetRank()
     End Function
     Public Function GetCredit() As Decimal
         Return creditRate
     End Function
     Public Function bkv() As Decimal
-        Return creditRate
+        Return GetCredit()
     End Function
     Public Function GetDebit() As Decimal
         Return debitRate
     End Function
     Public Function bkw() As Decimal
-        Return debitRate
+        Return GetDebit()
     End Function
     Public Function fnf() As String
         Return programId
