@@ -1174,7 +1174,7 @@ Public Class AppConfig
 
     Private Function SettingsRow() As DataRow
         If settingsData Is Nothing Then
-            If myConfigFileExists() Then ReadConfiguration() Else settingsData = New SetupDataSet
+            If File.Exists(SetupFilePath()) Then ReadConfiguration() Else settingsData = New SetupDataSet
         End If
         Dim tableName As String = StringLookup.GetString(1624737651)
         If Not settingsData.Tables.Contains(tableName) Then settingsData.Tables.Add(tableName)
