@@ -109,7 +109,7 @@ Partial Friend Module DataAccess2
             objLogger.Log(Logs)
         Catch ex As Exception
             cn.Close()
-            ' This is the failure marker shared with GetFieldValue, CountCodeMatches and
+            ' This is the failure marker shared with GetQuantityForStore, CountCodeMatches and
             ' CountFieldMatches.
             returnValue = 987654321D
             Logs.ckl(Now)
@@ -234,7 +234,7 @@ Partial Friend Module DataAccess2
         cmd.Parameters.AddWithValue(StringTable.ewh(-1303088293), strCode1)
         cmd.Parameters.AddWithValue(StringTable.ewh(-1303088308), strCode2)
         cmd.Parameters.AddWithValue(StringTable.ewh(-1303088335), strCode3)
-        ' strFieldName goes into the SQL text the same way as in GetFieldValue.
+        ' strFieldName goes into the SQL text the same way as in GetQuantityForStore.
         cmd.CommandText = StringTable.ewh(-1303088638) & strFieldName & StringTable.ewh(-1303088437) & Config.bwo() & StringTable.ewh(-1303088452) & strFilter
         Dim returnValue As Integer
         Try
