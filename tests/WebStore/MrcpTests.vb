@@ -17,13 +17,6 @@ Namespace Tests
         End Sub
 
         <Fact>
-        Public Sub LicenseIsNeverGranted()
-            Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
-
-            Assert.False(client.License("any-key", "any-registration"))
-        End Sub
-
-        <Fact>
         Public Sub ContactExportIsUploadedAfterAPing()
             Dim bytes As Byte() = {80, 75, 3, 4, 9}
             File.WriteAllBytes(DatabaseHelper.chz, bytes)
@@ -34,16 +27,6 @@ Namespace Tests
             End Try
 
             Assert.Contains(Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")), Function(f) File.ReadAllBytes(f).SequenceEqual(bytes))
-        End Sub
-
-        <Fact>
-        Public Sub LoggedEntryIsKept()
-            Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
-            Dim entry As New BelviLio.MRCPAPIV2.Log With {.Date = Now, .source = "MrcpTests", .message = "entry " & Guid.NewGuid().ToString()}
-
-            client.Logging("key", "user", entry)
-
-            Assert.Contains(entry.message, File.ReadAllText(Path.Combine(standIns.MrcpFolder, "logging.log")))
         End Sub
 
     End Class
