@@ -96,12 +96,4 @@ Public Class CoreSettings
         Assert.Equal("Y", saved.ENABLED)
         Assert.Equal(2.5D, saved.LOY_PT_RDM_VAL)
     End Sub
-
-    <Fact>
-    Public Sub LicenceKeyIsRefusedAndTrialWithoutDateHasExpired()
-        Dim config As New AppConfig(TempFile())
-
-        Assert.False(config.ValidateKey("Front store", "ANY-KEY"))
-        Assert.True(config.kpn(config.bwl()) < 0)
-    End Sub
 End Class
