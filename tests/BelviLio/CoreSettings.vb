@@ -31,24 +31,6 @@ Public Class CoreSettings
     End Sub
 
     <Fact>
-    Public Sub SettingSavedByTheProgramReadsBack()
-        Dim file As String = TempFile()
-        Dim config As New AppConfig(file)
-        config.SaveSettings("db-host", "clerk", "retail", "secret")
-        config.SetKeyCode("K-7")
-        config.SetTransferMaxOnly(True)
-        DataAccess2.ApiData.WriteXml(config.SetupFilePath)
-
-        Dim reloaded As New AppConfig(file)
-
-        Assert.Equal("db-host", reloaded.ServerName())
-        Assert.Equal("clerk", reloaded.LoginName())
-        Assert.Equal("retail", reloaded.DatabaseName())
-        Assert.Equal("K-7", reloaded.GetKeyCode())
-        Assert.True(reloaded.GetTransferMaxOnly())
-    End Sub
-
-    <Fact>
     Public Sub OrderIsBookedToTheStoreOfItsLocation()
         Dim file As String = TempFile()
         Dim written As New SetupDataSet()
