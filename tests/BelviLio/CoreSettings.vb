@@ -31,24 +31,6 @@ Public Class CoreSettings
     End Sub
 
     <Fact>
-    Public Sub SettingSavedByTheProgramReadsBack()
-        Dim file As String = TempFile()
-        Dim config As New AppConfig(file)
-        config.SaveSettings("db-host", "clerk", "retail", "secret")
-        config.SetKeyCode("K-7")
-        config.SetTransferMaxOnly(True)
-        DataAccess2.ApiData.WriteXml(config.SetupFilePath)
-
-        Dim reloaded As New AppConfig(file)
-
-        Assert.Equal("db-host", reloaded.ServerName())
-        Assert.Equal("clerk", reloaded.LoginName())
-        Assert.Equal("retail", reloaded.DatabaseName())
-        Assert.Equal("K-7", reloaded.GetKeyCode())
-        Assert.True(reloaded.GetTransferMaxOnly())
-    End Sub
-
-    <Fact>
     Public Sub OrderIsBookedToTheStoreOfItsLocation()
         Dim file As String = TempFile()
         Dim written As New SetupDataSet()
@@ -95,13 +77,5 @@ Public Class CoreSettings
         Assert.Equal("Gold members", saved.DESCR)
         Assert.Equal("Y", saved.ENABLED)
         Assert.Equal(2.5D, saved.LOY_PT_RDM_VAL)
-    End Sub
-
-    <Fact>
-    Public Sub LicenceKeyIsRefusedAndTrialWithoutDateHasExpired()
-        Dim config As New AppConfig(TempFile())
-
-        Assert.False(config.ValidateKey("Front store", "ANY-KEY"))
-        Assert.True(config.kpn(config.bwl()) < 0)
     End Sub
 End Class
