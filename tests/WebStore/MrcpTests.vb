@@ -29,6 +29,27 @@ Namespace Tests
             Assert.Contains(Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")), Function(f) File.ReadAllBytes(f).SequenceEqual(bytes))
         End Sub
 
+        <Fact>
+        Public Sub LogEntryGoesToTheServiceWhenItsPingAnswersOk()
+            BelviLio.DataAccess2.Config = New BelviLio.AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-log-" & Guid.NewGuid().ToString("N") & ".xml"))
+            BelviLio.DataAccess2.Config.WriteSetting("loglevel", 4)
+            BelviLio.DataAccess2.Config.WriteSetting("isremotelogenabled", "true")
+            Dim entry As New BelviLio.Logger.LogEntry
+            entry.SetLevel(BelviLio.LogLevel.ERRORS)
+            entry.SetDate(Now)
+            entry.SetSource("MrcpTests")
+            entry.SetMessage("entry " & Guid.NewGuid().ToString())
+            Dim reply As String = Path.Combine(standIns.MrcpFolder, "ping-reply.txt")
+            File.WriteAllText(reply, "OK")
+            Try
+                Call New BelviLio.Logger().Log(entry)
+            Finally
+                File.Delete(reply)
+            End Try
+
+            Assert.Contains(entry.GetMessage(), File.ReadAllText(Path.Combine(standIns.MrcpFolder, "logging.log")))
+        End Sub
+
     End Class
 
 End Namespace
