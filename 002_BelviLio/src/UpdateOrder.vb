@@ -6,11 +6,3 @@ Public Enum UpdateOrder
     InsertUpdateDelete = 0
     UpdateInsertDelete = 1
 End Enum
-Public Enum UpdateOrder2
-    InsertUpdateDelete = 0
-    UpdateInsertDelete = 1
-End Enum
-Public Enum UpdateOrderKind
-    InsertUpdateDelete = 0
-    UpdateInsertDelete = 1
-End Enum
