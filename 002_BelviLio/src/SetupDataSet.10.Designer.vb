@@ -372,12 +372,7 @@ Partial Public NotInheritable Class SetupDataSet
         End Function
 
         Private Function BindColumn(ByVal name As String, ByVal type As Global.System.Type) As Global.System.Data.DataColumn
-            Dim column As Global.System.Data.DataColumn = MyBase.Columns(name)
-            If (column Is Nothing) Then
-                column = New Global.System.Data.DataColumn(name, type, Nothing, Global.System.Data.MappingType.Element)
-                MyBase.Columns.Add(column)
-            End If
-            Return column
+            Return RowRelations.BindColumn(Me, name, type)
         End Function
 
         ''' <summary>Finds each row column by name, adding it when the table does not hold it yet.</summary>
@@ -603,12 +598,7 @@ Partial Public NotInheritable Class SetupDataSet
     End Class
 
     Private Shared Function BindColumn(ByVal table As Global.System.Data.DataTable, ByVal name As String) As Global.System.Data.DataColumn
-        Dim column As Global.System.Data.DataColumn = table.Columns(name)
-        If (column Is Nothing) Then
-            column = New Global.System.Data.DataColumn(name, GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            table.Columns.Add(column)
-        End If
-        Return column
+        Return RowRelations.BindColumn(table, name, GetType(String))
     End Function
 
     ''' <summary>The Setup table under the names the settings dialogs use.</summary>
