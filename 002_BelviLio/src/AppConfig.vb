@@ -178,9 +178,7 @@ Public Class AppConfig
     Public Sub WriteSetting(ByVal key As String, ByVal value As Object)
         Dim column As String = ColumnOf(key)
         Dim row As SetupDataSet.SetupRow = SettingsRow(True)
-        If Not row.Table.Columns.Contains(column) Then
-            row.Table.Columns.Add(column, GetType(String))
-        End If
+        RowRelations.BindColumn(row.Table, column, GetType(String))
         row(column) = If(value Is Nothing, CObj(DBNull.Value), value)
     End Sub
 
@@ -195,9 +193,7 @@ Public Class AppConfig
         For index As Integer = 0 To Math.Min(rows.Count, table.Rows.Count) - 1
             For Each field As XElement In rows(index).Elements()
                 Dim name As String = Xml.XmlConvert.DecodeName(field.Name.LocalName)
-                If Not table.Columns.Contains(name) Then
-                    table.Columns.Add(name, GetType(String))
-                End If
+                RowRelations.BindColumn(table, name, GetType(String))
                 If table.Rows(index).IsNull(name) AndAlso table.Columns(name).DataType Is GetType(String) Then
                     table.Rows(index)(name) = field.Value
                 End If

@@ -13,9 +13,7 @@ Public Class TypedTable
     ''' <summary>Adds the named columns, as text, that are not there yet.</summary>
     Protected Sub AddColumns(ParamArray names() As String)
         For Each name As String In names
-            If Not Columns.Contains(name) Then
-                Columns.Add(name, GetType(String))
-            End If
+            RowRelations.BindColumn(Me, name, GetType(String))
         Next
     End Sub
 End Class
