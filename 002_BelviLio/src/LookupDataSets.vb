@@ -4,6 +4,7 @@ Imports System.Data.SqlClient
 ' Each DataSet holds the table its form names as DataMember, with the columns the form names as
 ' DisplayMember, ValueMember or DataPropertyName. Each adapter fills the table it is given with a
 ' SELECT of that table's own columns from the table of the same name in the main database.
+' The adapters that add nothing to LookupAdapter are its aliases in BelviLio.vbproj.
 
 Public Class LookupSet
     Inherits DataSet
@@ -52,18 +53,10 @@ Public Class PayCodeSetupDataSet
     Public ReadOnly Property PayCodeTable As DataTable = AddTable("Store", "Code")
 End Class
 
-Public Class TableAdapter2
-    Inherits LookupAdapter
-End Class
-
 ' SettingsForm2
 Public Class ShipViaDataSet
     Inherits LookupSet
     Public ReadOnly Property ShipViaTable As DataTable = AddTable("Code", "Code")
-End Class
-
-Public Class TableAdapter
-    Inherits LookupAdapter
 End Class
 
 ' SettingsForm3
@@ -72,17 +65,9 @@ Public Class LoyaltyDataSet
     Public ReadOnly Property ProgramTable As DataTable = AddTable("Configs", "configName")
 End Class
 
-Public Class ConnectedAdapter
-    Inherits LookupAdapter
-End Class
-
 Public Class PayCodeDataSet
     Inherits LookupSet
     Public ReadOnly Property PayCodeTable As DataTable = AddTable("EventMonitorSources", "IdEventMonitorSource")
-End Class
-
-Public Class AppSettingsStore
-    Inherits LookupAdapter
 End Class
 
 ' SettingsForm4
@@ -91,18 +76,10 @@ Public Class CustomerDataSet
     Public ReadOnly Property CustomerTable As DataTable = AddTable("grpJournal", "name")
 End Class
 
-Public Class Adapter
-    Inherits LookupAdapter
-End Class
-
 ' StoreSelectForm
 Public Class StoreDataSet2
     Inherits LookupSet
     Public ReadOnly Property Stores As DataTable = AddTable("CPStore", "CPTerminal")
-End Class
-
-Public Class StoreTableAdapter
-    Inherits LookupAdapter
 End Class
 
 ' RecordsForm
@@ -111,18 +88,10 @@ Public Class LogDataSet
     Public ReadOnly Property IntegratorLogTable As DataTable = AddTable("TP_Users_", "NameLast", "NameFirst", "UsernameDomain", "Enabled", "Privileges")
 End Class
 
-Public Class RecordTableAdapter4
-    Inherits LookupAdapter
-End Class
-
 ' OrderConfirmationForm
 Public Class OrderErrorDataSet
     Inherits LookupSet
     Public ReadOnly Property OrderErrorTable As DataTable = AddTable("PTrans", "OrderID")
-End Class
-
-Public Class OrderTableAdapter
-    Inherits LookupAdapter
 End Class
 
 ' PageEditorForm
