@@ -39,19 +39,19 @@ Public Class OrderTotals
     End Function
 
     Public Function CalculateMerchandiseTotal(ByVal response As OrderTasks.GetNewOrdersResponse, ByVal index As Integer) As Decimal
-        Return Amount(response.GetNewOrdersResult(index).productAmount)
+        Return ComputeSubTotal(response, index)
     End Function
 
     Public Function CalculateMerchandiseTotal(ByVal response As OrderTasks.GetNewTransactionsResponse, ByVal index As Integer) As Decimal
-        Return Amount(response.GetNewTransactionsResult(index).productAmount)
+        Return ComputeSubTotal(response, index)
     End Function
 
     Public Function ProductTotal(ByVal response As OrderTasks.GetNewOrdersResponse, ByVal index As Integer) As Decimal
-        Return Amount(response.GetNewOrdersResult(index).productAmount)
+        Return ComputeSubTotal(response, index)
     End Function
 
     Public Function ProductTotal(ByVal response As OrderTasks.GetNewTransactionsResponse, ByVal index As Integer) As Decimal
-        Return Amount(response.GetNewTransactionsResult(index).productAmount)
+        Return ComputeSubTotal(response, index)
     End Function
 
     Public Function ComputeTaxTotal(ByVal response As OrderTasks.GetNewOrdersResponse, ByVal index As Integer) As Decimal
