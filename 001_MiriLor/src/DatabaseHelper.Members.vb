@@ -156,8 +156,9 @@ Partial Friend Module DatabaseHelper
     End Function
 
 
-    ' Lookups whose SQL is not in this program. Each logs that and answers as its neighbours do
-    ' on a failed query (no row: 0, False or Nothing); the job helpers log theirs the same way.
+    ' Lookups whose SQL is not in this program. Each logs that and answers as its twin in the
+    ' other part's data layer answers on a failed query (README); the job helpers log theirs the
+    ' same way.
     Public Sub LogUnknownQuery(ByVal name As String)
         WriteLogEntry(LogLevel.ERRORS, name, "The query of " & name & " is not known here.")
     End Sub
@@ -184,11 +185,12 @@ Partial Friend Module DatabaseHelper
 
     Public Function ReadIntegerValue(ByVal key As String) As Integer
         LogUnknownQuery("ReadIntegerValue")
-        Return 0
+        Return 100
     End Function
 
     Public Function HasEntryWithRetry(ByVal key As String) As Boolean
         LogUnknownQuery("HasEntryWithRetry")
+        HadError = True
         Return False
     End Function
 
@@ -224,6 +226,7 @@ Partial Friend Module DatabaseHelper
 
     Public Function HasPositiveCount(ByVal key As String) As Boolean
         LogUnknownQuery("HasPositiveCount")
+        HadError = True
         Return False
     End Function
 
@@ -234,12 +237,13 @@ Partial Friend Module DatabaseHelper
 
     Public Function CheckResultIsYes(ByVal key As String) As Boolean
         LogUnknownQuery("CheckResultIsYes")
+        HadError = True
         Return False
     End Function
 
-    Public Function UpsertRecord(ByVal key As String, ByVal value As String) As Boolean
+    Public Function UpsertRecord(ByVal key As String, ByVal value As String) As Integer
         LogUnknownQuery("UpsertRecord")
-        Return False
+        Return 100
     End Function
 
     Public Function LookupStringValue(ByVal key As String) As String
@@ -249,7 +253,7 @@ Partial Friend Module DatabaseHelper
 
     Public Function GetStatusText(ByVal key As String) As String
         LogUnknownQuery("GetStatusText")
-        Return Nothing
+        Return String.Empty
     End Function
 
     Public Function GetTitleByCode(ByVal key As String) As String
@@ -264,17 +268,16 @@ Partial Friend Module DatabaseHelper
 
     Public Function GetAliasByCode(ByVal key As String) As String
         LogUnknownQuery("GetAliasByCode")
-        Return Nothing
+        Return String.Empty
     End Function
 
-    Public Function RunTwoParamScalar(ByVal firstKey As String, ByVal secondKey As String) As String
+    Public Sub RunTwoParamScalar(ByVal firstKey As String, ByVal secondKey As String)
         LogUnknownQuery("RunTwoParamScalar")
-        Return Nothing
-    End Function
+    End Sub
 
     Public Function LoadReportDataSet(ByVal key As String, ByVal accountCode As String) As DataSet
         LogUnknownQuery("LoadReportDataSet")
-        Return Nothing
+        Return New LegacyHelper()
     End Function
 
     Public Sub LogPendingCount()

@@ -129,9 +129,13 @@ Public Class AppDataSet
     End Class
 End Class
 
-''' <summary>A report data set the pricing reads its report table into.</summary>
+''' <summary>The report data set the pricing reads its report table from.</summary>
 Public Class LegacyHelper
     Inherits DataSet
+
+    Public Sub New()
+        Tables.Add(StringLookup.GetString(1624739476))
+    End Sub
 End Class
 
 ''' <summary>The customers (data table Customers, column ACT_NO) the price pass walks.</summary>

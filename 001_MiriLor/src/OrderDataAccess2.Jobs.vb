@@ -75,46 +75,39 @@ Partial Module OrderDataAccess2
         Return CombineSegments(segment1, segment2, segment3)
     End Function
 
-    ' One column of the item's row; the item query is not in this program, so it answers Nothing.
-    Private Function ItemColumn(ByVal itemCode As String, ByVal column As String) As String
-        DatabaseHelper.LogUnknownQuery("ItemColumn " & column)
-        Return Nothing
-    End Function
-
+    ' The item readers the importers call under these names; their twins at the same call sites
+    ' of the other part are QueryDescription, QueryLabel and QueryStatus.
     Public Function LookupItemCategory(ByVal itemCode As String) As String
-        Return ItemColumn(itemCode, "CATEG_COD")
+        Return LookupNameValue(itemCode)
     End Function
 
     Public Function cjz(ByVal itemCode As String) As String
-        Return LookupItemCategory(itemCode)
+        Return LookupNameValue(itemCode)
     End Function
 
     Public Function LookupItemVendor(ByVal itemCode As String) As String
-        Return ItemColumn(itemCode, "ITEM_VEND_NO")
-    End Function
-
-    Public Function LookupItemUnit(ByVal itemCode As String) As String
-        Return ItemColumn(itemCode, "STK_UNIT")
+        Return LookupTextValue(itemCode)
     End Function
 
     Public Function cka(ByVal itemCode As String) As String
-        Return LookupItemUnit(itemCode)
+        Return LookupTextValue(itemCode)
+    End Function
+
+    Public Function LookupItemUnit(ByVal itemCode As String) As String
+        Return LookupStringValueLogged(itemCode)
     End Function
 
     Public Function ckb(ByVal itemCode As String) As String
-        Return ItemColumn(itemCode, "ITEM_TYP")
+        Return LookupStringValueLogged(itemCode)
     End Function
 
-    ' The item's row as JSON text, sent with the product as its JSON-format field; the item query
-    ' is not in this program, so it answers the empty text.
-    Public Function GetItemValue(ByVal itemCode As String) As String
-        DatabaseHelper.LogUnknownQuery("GetItemValue")
-        Return String.Empty
+    ' The item's amount at the configured location (GetScaledValue with a multiplier of 1), as the
+    ' product syncs read it; also read as GetStockAmount.
+    Public Function GetItemValue(ByVal itemCode As String) As Decimal
+        Return GetScaledValue(itemCode, DatabaseHelper.Config.LocationCode, 1)
     End Function
 
-    ' Quantity on hand of the item over all locations; the stock query is not in this program.
     Public Function GetStockAmount(ByVal itemCode As String) As Decimal
-        DatabaseHelper.LogUnknownQuery("GetStockAmount")
-        Return 0D
+        Return GetItemValue(itemCode)
     End Function
 End Module

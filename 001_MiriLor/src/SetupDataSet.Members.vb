@@ -233,6 +233,8 @@ Partial Public Class SetupDataSet
             MyBase.Columns.Add(Me.CustomItemAttrColumn02)
             Me.CustomItemAttrColumn03 = New Global.System.Data.DataColumn(StringLookup.GetString(1624751001), GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.CustomItemAttrColumn03)
+            ' The column the change notifier sorts the attributes by.
+            MyBase.Columns.Add(StringLookup.GetString(1624728065), GetType(String))
         End Sub
     End Class
 
