@@ -44,7 +44,8 @@ Friend Module MaintenanceData
     End Function
 
     ' The loads that set the worker threads' priorities (cjl/frj when chq.flu is off, ftd/ftb when
-    ' on). How they are measured is not shown; equal loads give the secondary thread Normal.
+    ' on). Their BelviLio twins (README) need BelviLio's connection; equal loads give the secondary
+    ' thread Normal.
     Public Function cjl(ByVal item As String) As Integer
         Return 0
     End Function

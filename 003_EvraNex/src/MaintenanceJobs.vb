@@ -41,12 +41,6 @@ Friend Module fu
     End Sub
 End Module
 
-''' <summary>Primary item update: cht in mode 0 from the worker timer, one item in mode 1.</summary>
-Friend Module fy
-    Public Sub blr(ByVal item As String, ByVal mode As Integer, ByVal option1 As Boolean)
-    End Sub
-End Module
-
 ''' <summary>Notification check 3 and its start-up half.</summary>
 Friend Module hb
     Public Sub btt()
@@ -76,12 +70,6 @@ Friend Module hj
     Public Sub bvr()
     End Sub
     Public Sub bvt()
-    End Sub
-End Module
-
-''' <summary>Secondary item update, same arguments as fy.blr.</summary>
-Friend Module hx
-    Public Sub cay(ByVal item As String, ByVal mode As Integer, ByVal option1 As Boolean)
     End Sub
 End Module
 

@@ -56,6 +56,26 @@ Public Class EvraNexMaintenanceJobs
         Assert.False(File.Exists(MiriLor.DatabaseHelper.StagingFilePath))
     End Sub
 
+    ' The worker tick, tried behind the gate with uploads on and a schedule window around now (one
+    ' that wraps runs to the next day), runs both product syncs on cht for the whole catalogue; each
+    ' sends its own full-catalogue statement, whose hidden text the SQL stand-in refuses.
+    <Fact>
+    Public Sub WorkerTickRunsBothProductSyncsOnTheWholeCatalogue()
+        Using host As New Tests.SqlServerHost()
+            Tests.JobsSettings.Load(host, "1624737514", "true", "1624751699", "false", "1624751685", If(Now.Hour = 0, "0000", Now.AddHours(-1).ToString("HHmm")), "1624751644", Now.AddHours(1).ToString("HHmm"))
+            MiriLor.DatabaseHelper.ServiceAvailable = True
+            Try
+                Run("OnWorkerThreadsElapsed", Nothing, Nothing)
+            Finally
+                MiriLor.DatabaseHelper.ServiceAvailable = False
+            End Try
+            Dim log As String = Tests.JobsSettings.LogText()
+            Assert.Contains("SOURCE{" & MiriLor.StringLookup.xm(1624574560) & "} MESSAGE{" & MiriLor.StringLookup.xm(1624755181), log)
+            Assert.Contains(MiriLor.StringLookup.xm(1624574663) & MiriLor.StringLookup.xm(1624574596), log)
+            Assert.Contains(MiriLor.StringLookup.xm(1624573509) & MiriLor.DatabaseHelper.Config.GetDatabaseName(), log)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LogCleaningTickRefreshesTheServiceStatus()
         MiriLor.DatabaseHelper.ServiceAvailable = True
