@@ -1211,12 +1211,10 @@ Public Class AppConfig
         Return builder.ConnectionString
     End Function
 
-    ''' <summary>
-    ''' The licence answer. What it rests on is not in this program, so it answers no.
-    ''' </summary>
+    ''' <summary>The licence answer: the maker's service's (OrderArchive.IsServiceAvailable).</summary>
     Public ReadOnly Property IsValidClient As Boolean
         Get
-            Return False
+            Return OrderArchive.IsServiceAvailable()
         End Get
     End Property
 

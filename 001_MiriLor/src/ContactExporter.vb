@@ -121,8 +121,10 @@ Module ContactExporter
         Dim sb As StringBuilder
         Dim filename As String = DatabaseHelper.cfz & "\MRCPICrmExport"
         ' The folder is emptied first, so the archive built from it holds only files written after
-        ' this point.
+        ' this point: the export file, written inside it.
         DatabaseHelper.ClearDirectoryContents(filename)
+        Directory.CreateDirectory(filename)
+        DatabaseHelper.chy = Path.Combine(filename, Path.GetFileName(DatabaseHelper.chy))
         sb = New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant")
 
         For Each row As DataRow In Msg.Tables("Crm_exp").Rows

@@ -53,6 +53,8 @@ Partial Friend Module DatabaseHelper
         Config.Text2 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737383)))
         Config.Text3 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737364)))
         Config.Text4 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737337)))
+        ' The web key sent to MRCPIAPIV2 (BelviLio's DataAccess2.SettingsFilePath).
+        cgr = Config.GetWebServiceKey()
         Config.Number1 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737319)))
         Config.MaximumLogEntries = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737288)))
         ' Values below 700 become 1500, for example 500 becomes 1500 while 700 is kept. The

@@ -2,7 +2,9 @@ Imports System.IO
 
 ''' <summary>
 ''' The order archive: one text file a day in the archive folder beside the program, plus the
-''' service's availability and version answers, whose basis is not in this program.
+''' service's availability and version answers, which the maker's service (MRCPIAPIV2) gives for
+''' the web key (DatabaseHelper.cgr) and the registration key (Config.baa), as BelviLio's AppState
+''' asks them.
 ''' </summary>
 Public Module OrderArchive
 
@@ -34,20 +36,24 @@ Public Module OrderArchive
         Next
     End Sub
 
-    ''' <summary>
-    ''' Whether the service may do its data loads. What decides it is not in this program, so it
-    ''' answers no.
-    ''' </summary>
+    ''' <summary>Whether the service may do its data loads: True only when the service says this copy is licensed.</summary>
     Public Function IsServiceAvailable() As Boolean
-        Return False
+        Try
+            Return New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient().License(DatabaseHelper.cgr, DatabaseHelper.Config.baa)
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 
-    ''' <summary>
-    ''' The version check of the self-update. What decides it is not in this program, so it answers
-    ''' no.
-    ''' </summary>
+    ''' <summary>The version check of the self-update: True when the service allows this version to be installed.</summary>
     Public Function CheckValue(ByVal version As String) As Boolean
-        Return False
+        Dim allowed As Boolean = False
+        Try
+            Boolean.TryParse(New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient().Version(DatabaseHelper.cgr, DatabaseHelper.Config.baa, version), allowed)
+        Catch ex As Exception
+            allowed = False
+        End Try
+        Return allowed
     End Function
 
     ''' <summary>Ends the program with the given exit code.</summary>
