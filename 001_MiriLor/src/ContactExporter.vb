@@ -124,7 +124,6 @@ Module ContactExporter
         ' this point: the export file, written inside it.
         DatabaseHelper.ClearDirectoryContents(filename)
         Directory.CreateDirectory(filename)
-        DatabaseHelper.chy = Path.Combine(filename, Path.GetFileName(DatabaseHelper.chy))
         sb = New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant")
 
         For Each row As DataRow In Msg.Tables("Crm_exp").Rows

@@ -29,6 +29,7 @@ Partial Friend Module DatabaseHelper
     ' Values the files read and nothing here sets; they stay empty.
     Public RunMode As String
     Public che As String
+    ' The MRCPIAPIV2 web key, set by LoadSettings.
     Public cgr As String
 
     ''' <summary>The character between the segments of a grid item's key (also read as Separator and cgk).</summary>
@@ -98,7 +99,7 @@ Partial Friend Module DatabaseHelper
         gOrdFile = cfz & "orders.dat"
         gPrevOrdFile = cfz & "orders_prev.dat"
         ErrorLogPath = cfz & "error.log"
-        chy = cfz & "contacts.csv"
+        chy = cfz & "MRCPICrmExport" & Path.DirectorySeparatorChar & "contacts.csv"
         chz = cfz & "contacts.zip"
         UpdateFilePath = cfz & "update.exe"
         CurrentVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
