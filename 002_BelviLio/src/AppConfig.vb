@@ -6,7 +6,8 @@ Imports System.IO
 ''' loads that file into DataAccess2.ApiData, and every member below reads and writes its setting
 ''' there; a setting the Setup table holds no column for gets a text column of its name. The members
 ''' are the names the program's files call; names that differ only by a Get, Set or Save in front
-''' stand for the same setting, and a Save member also writes the file.
+''' stand for the same setting, and a Save member also writes the file, as do SetParameters (the web
+''' service credentials) and the setters of the invoice options (OptionsForm), whose dialogs write no file.
 ''' </summary>
 Public Class AppConfig
 
@@ -553,6 +554,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("creditnotetype", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -562,6 +564,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("creditnotetypecode", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -920,6 +923,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As Boolean)
             WriteSetting("impreso", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -929,6 +933,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("impresocode", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -1696,6 +1701,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("vouchertype", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -1705,6 +1711,7 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("vouchertypecode", value)
+            WriteSettingsFile()
         End Set
     End Property
 
@@ -1889,5 +1896,6 @@ Public Class AppConfig
         WriteSetting("storelogin", login)
         WriteSetting("storepassword", password)
         WriteSetting("webservicekey", webServiceKey)
+        WriteSettingsFile()
     End Sub
 End Class

@@ -157,9 +157,24 @@ Partial Module DataAccess2
         Next
     End Sub
 
-    ''' <summary>Reads the settings file again, so changed settings take effect without a restart.</summary>
+    ''' <summary>
+    ''' Reads the settings file again, so changed settings take effect without a restart, and puts the
+    ''' stored database password, decrypted, in ConnectionSuffix (none stored: empty), as the service's
+    ''' LoadSettings does: a password stored unencrypted is encrypted and saved first.
+    ''' </summary>
     Public Sub ctp()
         Config.Reload()
+        Dim stored As String = CStr(Config.ReadSetting("password"))
+        If String.IsNullOrEmpty(stored) Then
+            ConnectionSuffix = ""
+            Return
+        End If
+        Try
+            ConnectionSuffix = DecryptIt(stored)
+        Catch
+            Config.SaveSettings(Config.GetServerName(), Config.GetUserName(), Config.GetDatabaseName(), EncryptIt(stored))
+            ConnectionSuffix = stored
+        End Try
     End Sub
 
     ''' <summary>

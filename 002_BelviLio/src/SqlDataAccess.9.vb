@@ -61,9 +61,9 @@ Partial Module SqlDataAccess
         Return GetNextNumber(ProductID)
     End Function
 
-    ''' <summary>The digits of the text, in order; other characters are dropped.</summary>
+    ''' <summary>The last ten digits of the text, in order; other characters are dropped.</summary>
     Public Function ExtractDigits(ByVal value As String) As String
-        Return New String(If(value, "").Where(Function(c) Char.IsDigit(c)).ToArray())
+        Return Right(New String(If(value, "").Where(Function(c) Char.IsDigit(c)).ToArray()), 10)
     End Function
 
     ''' <summary>

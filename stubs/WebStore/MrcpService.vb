@@ -3,6 +3,8 @@
 ' command line.
 '   License always answers False: nothing is ever licensed here.
 '   Ping answers "Pong" (or the text of ping-reply.txt in the data folder).
+'   Version answers the text of version-reply.txt in the data folder, else nothing: no newer version
+'   is offered, and the version check, which needs "true", refuses.
 '   Logging appends the entry sent to logging.log; CustContactExportFileUpload keeps the file sent
 '   in uploads/ and notes it in uploads.log.
 Public Class MrcpService
@@ -20,8 +22,9 @@ Public Class MrcpService
             Case "License"
                 Return Reply(operation, "false")
             Case "Ping"
-                Dim answerFile As String = IO.Path.Combine(folder, "ping-reply.txt")
-                Return Reply(operation, If(File.Exists(answerFile), File.ReadAllText(answerFile).Trim(), "Pong"))
+                Return Reply(operation, FileAnswer("ping-reply.txt", "Pong"))
+            Case "Version"
+                Return Reply(operation, FileAnswer("version-reply.txt", ""))
             Case "Logging"
                 Dim values = request.Descendants().Where(Function(e) Not e.HasElements).Select(Function(e) e.Name.LocalName & "=" & e.Value)
                 File.AppendAllText(IO.Path.Combine(folder, "logging.log"), DateTime.UtcNow.ToString("o") & " " & String.Join(" | ", values) & Environment.NewLine)
@@ -37,6 +40,12 @@ Public Class MrcpService
             Case Else
                 Throw New Soap.ClientFault("unknown operation " & operation)
         End Select
+    End Function
+
+    ' The text of the answer file in the data folder, or the default when there is none.
+    Private Function FileAnswer(ByVal name As String, ByVal answer As String) As String
+        Dim answerFile As String = IO.Path.Combine(folder, name)
+        Return If(File.Exists(answerFile), File.ReadAllText(answerFile).Trim(), answer)
     End Function
 
 End Class

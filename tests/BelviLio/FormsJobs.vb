@@ -71,22 +71,49 @@ Public Class FormsJobs
         form.Dispose()
     End Sub
 
+    ''' <summary>Each dialog is saved and the settings read again (ctp), so each save must reach the file.</summary>
     <Fact>
-    Public Sub InvoiceOptionsSaveTheChosenVoucherTypes()
+    Public Sub SettingsDialogsAreSavedToTheFileAndLoadBack()
         UseNewSettingsFile()
-        Dim form As Object = New OptionsForm
-        form.Show()
-        Find(form, "cmb_InvoiceType").SelectedItem = "B"
-        Find(form, "cmb_tipoNotaCredito").SelectedItem = "C"
-        Find(form, "Label2").PerformClick()
-        form.Dispose()
-        Assert.Equal("FACTURAB", DataAccess2.Config.VoucherType)
-        Assert.Equal("FACTURAC", DataAccess2.Config.CreditNoteType)
+        Dim database As Object = New DatabaseConnectionForm
+        database.Show()
+        Find(database, "ServerComboBox").Text = "127.0.0.1,14330"
+        Find(database, "UserNameTextBox").Text = "sa"
+        Find(database, "DatabaseTextBox").Text = "shop"
+        Find(database, "PasswordTextBox").Text = "s3cret"
+        Find(database, "SaveButton").PerformClick()
+        database.Dispose()
+        DataAccess2.ctp()
+        Dim options As Object = New OptionsForm
+        options.Show()
+        Find(options, "cmb_InvoiceType").SelectedItem = "B"
+        Find(options, "cmb_tipoNotaCredito").SelectedItem = "C"
+        Find(options, "Label2").PerformClick()
+        options.Dispose()
+        DataAccess2.ctp()
+        Dim credentials As Object = New ConnectionSettingsForm
+        credentials.Show()
+        Find(credentials, "tbStoreLogin").Text = "store"
+        Find(credentials, "tbWebServiceKey").Text = "stand-in-key"
+        Find(credentials, "btTestConnection").PerformClick()
+        credentials.Dispose()
+        DataAccess2.ctp()
 
-        Dim reopened As Object = New OptionsForm
-        reopened.Show()
-        Assert.Equal("B", Find(reopened, "cmb_InvoiceType").SelectedItem)
-        reopened.Dispose()
+        database = New DatabaseConnectionForm
+        database.Show()
+        Assert.Equal("s3cret", Find(database, "PasswordTextBox").Text)
+        database.Dispose()
+        Assert.EndsWith("s3cret", DataAccess2.BuildConnectionString())
+        options = New OptionsForm
+        options.Show()
+        Assert.Equal("B", Find(options, "cmb_InvoiceType").SelectedItem)
+        Assert.Equal("C", Find(options, "cmb_tipoNotaCredito").SelectedItem)
+        options.Dispose()
+        credentials = New ConnectionSettingsForm
+        credentials.Show()
+        Assert.Equal("store", Find(credentials, "tbStoreLogin").Text)
+        Assert.Equal("stand-in-key", Find(credentials, "tbWebServiceKey").Text)
+        credentials.Dispose()
     End Sub
 
     <Fact>

@@ -9,7 +9,10 @@ Namespace Tests
     <Collection("WebStore")>
     Public Class FormsWebStore
 
+        Private ReadOnly standIns As WebStoreStandIns
+
         Public Sub New(ByVal standIns As WebStoreStandIns)
+            Me.standIns = standIns
             DataAccess2.Config = New AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-forms-" & Guid.NewGuid().ToString("N") & ".xml"))
         End Sub
 
@@ -29,6 +32,21 @@ Namespace Tests
             FormsJobs.Find(form, "btnPing").PerformClick()
             Assert.Equal("Pong", FormsJobs.Find(form, "lblPingReply").Text)
             form.Dispose()
+        End Sub
+
+        <Fact>
+        Public Sub UpdateCheckTakesTheServicesVersionAndIsRefused()
+            DataAccess2.LoadAssemblyInfo()
+            Dim reply As String = Path.Combine(standIns.MrcpFolder, "version-reply.txt")
+            File.WriteAllText(reply, "9.8.7.6")
+            Try
+                AppState.yi()
+                DataAccess2.CheckForUpdate()
+                Assert.False(AppState.CheckVersion(DataAccess2.LatestVersion))
+            Finally
+                File.Delete(reply)
+            End Try
+            Assert.Equal("9.8.7.6", DataAccess2.LatestVersion)
         End Sub
 
         <Fact>
