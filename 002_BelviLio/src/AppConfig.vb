@@ -6,8 +6,8 @@ Imports System.IO
 ''' loads that file into DataAccess2.ApiData, and every member below reads and writes its setting
 ''' there; a setting the Setup table holds no column for gets a text column of its name. The members
 ''' are the names the program's files call; names that differ only by a Get, Set or Save in front
-''' stand for the same setting, and a Save member also writes the file, as do SetParameters (the web
-''' service credentials) and the setters of the invoice options (OptionsForm), whose dialogs write no file.
+''' stand for the same setting, and a Save member also writes the file, as does SetParameters (the web
+''' service credentials); OptionsForm writes it once after setting the invoice options.
 ''' </summary>
 Public Class AppConfig
 
@@ -554,7 +554,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("creditnotetype", value)
-            WriteSettingsFile()
         End Set
     End Property
 
@@ -564,7 +563,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("creditnotetypecode", value)
-            WriteSettingsFile()
         End Set
     End Property
 
@@ -923,7 +921,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As Boolean)
             WriteSetting("impreso", value)
-            WriteSettingsFile()
         End Set
     End Property
 
@@ -933,7 +930,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("impresocode", value)
-            WriteSettingsFile()
         End Set
     End Property
 
@@ -1701,7 +1697,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("vouchertype", value)
-            WriteSettingsFile()
         End Set
     End Property
 
@@ -1711,7 +1706,6 @@ Public Class AppConfig
         End Get
         Set(ByVal value As String)
             WriteSetting("vouchertypecode", value)
-            WriteSettingsFile()
         End Set
     End Property
 

@@ -66,6 +66,7 @@ Public NotInheritable Class OptionsForm
         DataAccess2.Config.ImpresoCode = DataAccess2.Config.Impreso
         DataAccess2.Config.CreditNoteType = invoiceTypeNoteCredit
         DataAccess2.Config.CreditNoteTypeCode = invoiceTypeNoteCredit
+        DataAccess2.Config.WriteSettingsFile()
 
         Me.StatusLabel.Text = "Cambiado con éxito"
         Me.StatusLabel.Visible = True
