@@ -52,21 +52,16 @@ End Module
 ''' <summary>
 ''' The store's own gift cards: a card is valid when its number is on file, and it covers an
 ''' amount when its balance is at least that amount. The card query is not in this program, so no
-''' card is on file.
+''' card is on file: each check logs that and answers no.
 ''' </summary>
 Public Module GiftCardRules
-    Private Function CardBalance(ByVal cardNumber As String) As Object
-        DatabaseHelper.LogUnknownQuery("GiftCardRules")
-        Return Nothing
-    End Function
-
     Public Function IsValidCard(ByVal cardNumber As String) As Boolean
-        Return CardBalance(cardNumber) IsNot Nothing
+        DatabaseHelper.LogUnknownQuery("GiftCardRules")
+        Return False
     End Function
 
     Public Function HasBalance(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
-        Dim balance As Object = CardBalance(cardNumber)
-        Return balance IsNot Nothing AndAlso Not IsDBNull(balance) AndAlso CDec(balance) >= amount
+        Return IsValidCard(cardNumber)
     End Function
 
     Public Function fof(ByVal cardNumber As String) As Boolean
@@ -135,21 +130,16 @@ End Class
 ''' updates or removes later. The override queries are not in this program: each logs that.
 ''' </summary>
 Public Module PermissionGranter
-    Private Function Run(ByVal name As String) As Object
-        DatabaseHelper.LogUnknownQuery(name)
-        Return Nothing
-    End Function
-
     Public Sub AddOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        Run("AddOverride")
+        DatabaseHelper.LogUnknownQuery("AddOverride")
     End Sub
 
     Public Sub UpdateOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        Run("UpdateOverride")
+        DatabaseHelper.LogUnknownQuery("UpdateOverride")
     End Sub
 
     Public Sub RemoveOverride(ByVal key As String)
-        Run("RemoveOverride")
+        DatabaseHelper.LogUnknownQuery("RemoveOverride")
     End Sub
 
     Public Sub ClearOverride(ByVal key As String)
@@ -157,9 +147,8 @@ Public Module PermissionGranter
     End Sub
 
     Public Function GetOverrideAmount(ByVal key As String) As Decimal
-        Dim value As Object = Run("GetOverrideAmount")
-        If value Is Nothing OrElse IsDBNull(value) Then Return 0D
-        Return CDec(value)
+        DatabaseHelper.LogUnknownQuery("GetOverrideAmount")
+        Return 0D
     End Function
 End Module
 
