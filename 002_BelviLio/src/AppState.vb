@@ -56,27 +56,26 @@ Public Module AppState
         Return allowed
     End Function
 
-    ''' <summary>Writes a note of the given section to the log.</summary>
-    Public Sub AddNote(ByVal section As String, ByVal text As String)
+    ''' <summary>Writes one entry, dated now, of the level, source and message to the log.</summary>
+    Public Sub WriteLog(ByVal level As LogLevel, ByVal source As String, ByVal text As String)
         Dim entry As New Logger.LogEntry()
         entry.SetDate(Now)
-        entry.SetLevel(LogLevel.INFORMATIONAL)
-        entry.SetSource(section)
+        entry.SetLevel(level)
+        entry.SetSource(source)
         entry.SetMessage(text)
         Dim log As New Logger()
         log.Log(entry)
     End Sub
 
+    ''' <summary>Writes a note of the given section to the log.</summary>
+    Public Sub AddNote(ByVal section As String, ByVal text As String)
+        WriteLog(LogLevel.INFORMATIONAL, section, text)
+    End Sub
+
     ''' <summary>Records an imported order: one log entry that lists its fields.</summary>
     Public Sub RecordOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As String, ByVal chargeDate As String, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal status As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
         Dim fields() As String = {transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, taxAmount.ToString(), shippingAmount.ToString(), productAmount.ToString(), couponAmount.ToString(), totalAmount.ToString(), giftMessage, webStoreId, status, info, miscFeeAmount.ToString()}
-        Dim entry As New Logger.LogEntry()
-        entry.SetDate(Now)
-        entry.SetLevel(LogLevel.EVENTS)
-        entry.SetSource("AppState.RecordOrder")
-        entry.SetMessage(String.Join(vbTab, fields))
-        Dim log As New Logger()
-        log.Log(entry)
+        WriteLog(LogLevel.EVENTS, "AppState.RecordOrder", String.Join(vbTab, fields))
     End Sub
 
     Public Sub RecordImportedOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As String, ByVal chargeDate As String, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal status As String, ByVal info As String, ByVal miscFeeAmount As Decimal)

@@ -191,13 +191,7 @@ Public Module GiftCardValidator
         Try
             DataAccess2.START_POS_AUTO(1)
         Catch ex As Exception
-            Dim entry As New Logger.LogEntry()
-            entry.SetDate(Now)
-            entry.SetLevel(LogLevel.ERRORS)
-            entry.SetSource("GiftCardValidator.Execute")
-            entry.SetMessage(ex.Message)
-            Dim log As New Logger()
-            log.Log(entry)
+            AppState.WriteLog(LogLevel.ERRORS, "GiftCardValidator.Execute", ex.Message)
         End Try
     End Sub
 End Module

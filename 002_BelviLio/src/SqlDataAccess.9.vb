@@ -147,13 +147,7 @@ Partial Module SqlDataAccess
     ''' reported as not saved, so the order fails there.
     ''' </summary>
     Public Function SaveEntry(ByVal ticketId As Long, ByVal lineNumber As Integer, ByVal orderCode As String, ByVal description As String, ByVal serial As String, ByVal price As Decimal, ByVal status As String, ByVal sequence As Integer) As Boolean
-        Dim entry As New Logger.LogEntry()
-        entry.SetDate(Now)
-        entry.SetLevel(LogLevel.ERRORS)
-        entry.SetSource("SqlDataAccess.SaveEntry")
-        entry.SetMessage(ticketId.ToString() & dls & description & dls & serial & dls & price.ToString())
-        Dim log As New Logger()
-        log.Log(entry)
+        AppState.WriteLog(LogLevel.ERRORS, "SqlDataAccess.SaveEntry", ticketId.ToString() & dls & description & dls & serial & dls & price.ToString())
         Return False
     End Function
 
