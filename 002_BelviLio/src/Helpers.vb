@@ -116,11 +116,7 @@ Public Module ApiClient
         Dim settings As New JsonSerializerSettings()
         settings.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
         Dim data() As Byte = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(body, settings))
-        Dim reply As OrderModels3.ApiResult = InvoiceSync.SendRequest(New Uri(Trim(DataAccess2.Config.ApiHost) & "/" & Trim(apiType)), data, APP_JSON, "POST")
-        If reply Is Nothing Then
-            Return Nothing
-        End If
-        Return New ApiResponse With {.status = reply.status, .message = reply.message}
+        Return HttpClientHelper.PostData(New Uri(Trim(DataAccess2.Config.ApiHost) & "/" & Trim(apiType)), data, APP_JSON, "POST")
     End Function
 End Module
 
