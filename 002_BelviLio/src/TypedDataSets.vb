@@ -125,7 +125,7 @@ End Class
 
 ''' <summary>
 ''' The store configurations: one row for each Setup row of the settings file (CashDrawerSession.Load
-''' copies them), found by key name. The table is named DataTable1.
+''' copies them), found by key name, in the Setup columns of the same names. The table is named DataTable1.
 ''' </summary>
 Public Class StoreDataSet
     Inherits DataSet
@@ -152,7 +152,7 @@ Public Class StoreDataSet
     Public Class configDataTable
         Inherits TypedTable
 
-        Public Shared ReadOnly ColumnNames() As String = {"keyname", "cpstoreid", "cpstationid", "cpdrawerid", "cppayment", "cpliabilitypayment", "GcPayment", "SalesRep", "cpcurncycod", "cptaxcod", "cpinvloc", "prc_ovrd_code", "cpgiftcardcod"}
+        Public Shared ReadOnly ColumnNames() As String = {"keyname", "cpstoreid", "cpstationid", "cpdrawerid", "cppayment", "cpliabilitypayment", "CpgcPayment", "CpSlsRep", "cpcurncycod", "cptaxcod", "cpinvloc", "prc_ovrd_code", "cpgiftcardcod"}
 
         Public Sub New()
             MyBase.New("DataTable1")
@@ -220,12 +220,12 @@ Public Class StoreDataSet
         End Property
         Public ReadOnly Property GcPayment() As String
             Get
-                Return Text("GcPayment")
+                Return Text("CpgcPayment")
             End Get
         End Property
         Public ReadOnly Property SalesRep() As String
             Get
-                Return Text("SalesRep")
+                Return Text("CpSlsRep")
             End Get
         End Property
         Public ReadOnly Property cpcurncycod() As String
