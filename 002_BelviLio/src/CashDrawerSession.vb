@@ -18,9 +18,8 @@ Public Class CashDrawerSession
         For Each source As SetupDataSet.SetupRow In setup.Rows
             Dim row As DataRow = configs.NewRow()
             For Each name As String In StoreDataSet.configDataTable.ColumnNames
-                Dim column As String = If(name = "GcPayment", "CpgcPayment", If(name = "SalesRep", "CpSlsRep", name))
-                If setup.Columns.Contains(column) AndAlso Not source.IsNull(column) Then
-                    row(name) = CStr(source(column))
+                If setup.Columns.Contains(name) AndAlso Not source.IsNull(name) Then
+                    row(name) = CStr(source(name))
                 End If
             Next
             configs.Rows.Add(row)
