@@ -6,8 +6,9 @@ Imports System.IO
 ''' loads that file into DataAccess2.ApiData, and every member below reads and writes its setting
 ''' there; a setting the Setup table holds no column for gets a text column of its name. The members
 ''' are the names the program's files call; names that differ only by a Get, Set or Save in front
-''' stand for the same setting, and a Save member also writes the file, as does SetParameters (the web
-''' service credentials); OptionsForm writes it once after setting the invoice options.
+''' stand for the same setting, and a Save member also writes the file, as do SetParameters (the web
+''' service credentials), SetUseCustomOptions and SetPayCode (SettingsForm3's second and third writes); OptionsForm
+''' writes it once after setting the invoice options.
 ''' </summary>
 Public Class AppConfig
 
@@ -1342,6 +1343,7 @@ Public Class AppConfig
 
     Public Sub SetPayCode(ByVal value As String)
         WriteSetting("paycode", value)
+        WriteSettingsFile()
     End Sub
 
     Public Sub SetTransferMaxOnly(ByVal value As Boolean)
@@ -1350,6 +1352,7 @@ Public Class AppConfig
 
     Public Sub SetUseCustomOptions(ByVal value As Boolean)
         WriteSetting("usecustomoptions", value)
+        WriteSettingsFile()
     End Sub
 
     Public Sub SetUseHttps(ByVal value As Boolean)
