@@ -58,13 +58,15 @@ Public Module AddressFormatter
     End Function
 End Module
 
-''' <summary>Mails an import failure when mail on failure is set.</summary>
+''' <summary>
+''' Records an import failure whatever the mail settings are (its callers mail it themselves when
+''' mail on failure is set): an error entry of the log, as MiriLor's twin LogFile.AppendErrorLog
+''' appends it to its error log.
+''' </summary>
 Public Module ErrorNotifier
 
     Public Sub Notify(ByVal subject As String, ByVal body As String)
-        If DataAccess2.Config.MailEnabled And DataAccess2.Config.MailOnFailure Then
-            DataAccess2.SendMail(DataAccess2.Config.MailRecipient, DataAccess2.Config.MailSender, subject, body)
-        End If
+        AppState.WriteLog(LogLevel.ERRORS, subject, body)
     End Sub
 End Module
 
