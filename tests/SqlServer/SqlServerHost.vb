@@ -11,30 +11,12 @@ Namespace Tests
         Private ReadOnly server As Process
 
         Public Sub New()
-            Dim root = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            While root IsNot Nothing AndAlso Not File.Exists(Path.Combine(root.FullName, "db", "schema.sql"))
-                root = root.Parent
-            End While
-            Dim exe = Directory.GetFiles(Path.Combine(root.FullName, "stubs", "SqlServer", "bin"), "SqlServer.exe", SearchOption.AllDirectories).First()
             Dim probe As New TcpListener(IPAddress.Loopback, 0)
             probe.Start()
             Port = CType(probe.LocalEndpoint, IPEndPoint).Port
             probe.Stop()
             DataFile = Path.Combine(Path.GetTempPath(), "sqlserver-" & Guid.NewGuid().ToString("N") & ".sqlite")
-            Dim start As New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" ""{3}""", exe, Port, DataFile, Path.Combine(root.FullName, "db", "schema.sql")))
-            start.UseShellExecute = False
-            server = Process.Start(start)
-            For attempt = 1 To 100
-                Try
-                    Using client As New TcpClient("127.0.0.1", Port)
-                        Return
-                    End Using
-                Catch ex As SocketException
-                    If server.HasExited Then Exit For
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
-            Throw New InvalidOperationException("the SQL Server stand-in did not start: " & exe)
+            server = StandIn.Start("SqlServer", Port, String.Format("{0} ""{1}"" ""{2}""", Port, DataFile, Path.Combine(StandIn.Root(), "db", "schema.sql")))
         End Sub
 
         ' The server as the programs' settings name it.
@@ -49,8 +31,7 @@ Namespace Tests
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If Not server.HasExited Then server.Kill()
-            server.WaitForExit()
+            StandIn.Halt(server)
             File.Delete(DataFile)
         End Sub
     End Class

@@ -18,30 +18,13 @@ Namespace Tests
         Private ReadOnly server As Process
 
         Public Sub New()
-            Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-            While Not File.Exists(Path.Combine(root, "Program.slnx"))
-                root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar))
-            End While
-            Dim stubs As String = Path.Combine(root, "stubs", "WebStore")
-            sample = Path.Combine(stubs, "sample-store.xml")
+            sample = Path.Combine(StandIn.Root(), "stubs", "WebStore", "sample-store.xml")
             work = Path.Combine(Path.GetTempPath(), "webstore-tests-" & Guid.NewGuid().ToString("N"))
             Directory.CreateDirectory(work)
             DataFile = Path.Combine(work, "store.xml")
             MrcpFolder = Path.Combine(work, "mrcp")
             Reset()
-            Dim exe As String = Directory.GetFiles(Path.Combine(stubs, "bin"), "WebStore.exe", SearchOption.AllDirectories).First()
-            server = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" 18091 ""{1}"" 18092 ""{2}""", exe, DataFile, MrcpFolder)) With {.UseShellExecute = False})
-            For attempt As Integer = 1 To 100
-                Try
-                    Using probe As New Net.Sockets.TcpClient("127.0.0.1", 18092)
-                    End Using
-                    Return
-                Catch ex As Net.Sockets.SocketException
-                    If server.HasExited Then Exit For
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
-            Throw New InvalidOperationException("the web store stand-in did not start: " & exe)
+            server = StandIn.Start("WebStore", 18092, String.Format("18091 ""{0}"" 18092 ""{1}""", DataFile, MrcpFolder))
         End Sub
 
         ''' <summary>Puts the sample data back; the stand-in reads its data file for each request.</summary>
@@ -59,8 +42,7 @@ Namespace Tests
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If Not server.HasExited Then server.Kill()
-            server.WaitForExit()
+            StandIn.Halt(server)
             Directory.Delete(work, True)
         End Sub
 
