@@ -12,26 +12,14 @@ Public Class CoreStart
     Private ReadOnly folder As String
 
     Public Sub New()
-        Dim shipped As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(OrderWatchService).Assembly.CodeBase).LocalPath), "Setup.xml")
-        DatabaseHelper.Initialize()
-        folder = Path.Combine(Path.GetTempPath(), "mirilor-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        DatabaseHelper.AppPath = folder
-        DatabaseHelper.StartupFlagPath = Path.Combine(folder, "startup.flag")
         ' The shipped settings, with the database on a closed port.
-        File.WriteAllText(Path.Combine(folder, "Setup.xml"), File.ReadAllText(shipped).Replace("127.0.0.1,14330", "127.0.0.1,1"))
+        folder = Tests.JobsSettings.Write(Nothing)
     End Sub
 
     Private Function SettingsRow() As DataRow
         Dim data As New SetupDataSet
         data.ReadXml(Path.Combine(folder, "Setup.xml"), XmlReadMode.InferSchema)
         Return data.Tables(StringLookup.GetString(1624737651)).Rows(0)
-    End Function
-
-    Private Function LogText() As String
-        Dim logFile As String = Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log")
-        If Not File.Exists(logFile) Then Return String.Empty
-        Return File.ReadAllText(logFile)
     End Function
 
     <Fact>
@@ -68,14 +56,14 @@ Public Class CoreStart
         DatabaseHelper.ServiceAvailable = False
         Dim tick As Reflection.MethodInfo = GetType(OrderWatchService).GetMethod("RunServices", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         tick.Invoke(New OrderWatchService(), New Object() {Nothing, Nothing})
-        Assert.Contains("SERVICE IS NOT ENABLED TO DO DATA LOADS, IS SET TO:False", LogText())
+        Assert.Contains("SERVICE IS NOT ENABLED TO DO DATA LOADS, IS SET TO:False", Tests.JobsSettings.LogText())
     End Sub
 
     <Fact>
     Public Sub StartupTasksRefuseWithoutAValidClientAndLeaveNoFlag()
         DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
         DatabaseHelper.RunStartupTasks()
-        Assert.Contains("You must be a valid client to perform an upgrade.", LogText())
+        Assert.Contains("You must be a valid client to perform an upgrade.", Tests.JobsSettings.LogText())
         Assert.False(File.Exists(DatabaseHelper.StartupFlagPath))
     End Sub
 
@@ -84,7 +72,7 @@ Public Class CoreStart
         DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
         File.WriteAllText(DatabaseHelper.StartupFlagPath, String.Empty)
         DatabaseHelper.RunStartupTasks()
-        Assert.Contains("Upgrading is turned off.", LogText())
+        Assert.Contains("Upgrading is turned off.", Tests.JobsSettings.LogText())
         Assert.True(File.Exists(DatabaseHelper.StartupFlagPath))
     End Sub
 
@@ -92,8 +80,8 @@ Public Class CoreStart
     Public Sub LogPurgeKeepsYesterdayAndToday()
         Dim logger As New ActivityLogger
         logger.VerifyDatabase()
-        Dim old As String = Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.AddDays(-2).ToString("yyyyMMdd") & ".log")
-        Dim yesterday As String = Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.AddDays(-1).ToString("yyyyMMdd") & ".log")
+        Dim old As String = Tests.JobsSettings.LogFile(2)
+        Dim yesterday As String = Tests.JobsSettings.LogFile(1)
         File.WriteAllText(old, "x")
         File.WriteAllText(yesterday, "x")
         logger.PurgeOldEntries()

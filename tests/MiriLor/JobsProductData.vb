@@ -17,7 +17,7 @@ Namespace Tests
         Public Sub New()
             ' Log level 4 (debugging) and report pricing.
             JobsSettings.Load(host, "1624736337", "4", "UseReportPricing", "True")
-            File.Delete(Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log"))
+            File.Delete(JobsSettings.LogFile())
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

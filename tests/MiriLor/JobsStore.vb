@@ -13,6 +13,13 @@ Namespace Tests
     ''' </summary>
     Public NotInheritable Class JobsSettings
         Public Shared Function Load(ByVal host As SqlServerHost, ByVal ParamArray values() As String) As String
+            Dim folder As String = Write(host, values)
+            DatabaseHelper.LoadSettings()
+            Return folder
+        End Function
+
+        ' The same folder and file as the service finds them before its first start, not yet loaded.
+        Public Shared Function Write(ByVal host As SqlServerHost, ByVal ParamArray values() As String) As String
             Dim shipped As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(OrderWatchService).Assembly.CodeBase).LocalPath), "Setup.xml")
             DatabaseHelper.Initialize()
             Dim folder As String = Path.Combine(Path.GetTempPath(), "mirilor-jobs-" & Guid.NewGuid().ToString("N"))
@@ -27,7 +34,6 @@ Namespace Tests
                 row.SetElementValue(row.Name.Namespace + name, values(i + 1))
             Next
             settings.Save(Path.Combine(folder, "Setup.xml"))
-            DatabaseHelper.LoadSettings()
             Return folder
         End Function
 
@@ -39,9 +45,13 @@ Namespace Tests
             End Using
         End Sub
 
+        ' The service's log file of the day that many days back.
+        Public Shared Function LogFile(Optional ByVal daysBack As Integer = 0) As String
+            Return Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.AddDays(-daysBack).ToString("yyyyMMdd") & ".log")
+        End Function
+
         Public Shared Function LogText() As String
-            Dim logFile As String = Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log")
-            Return If(File.Exists(logFile), File.ReadAllText(logFile), String.Empty)
+            Return If(File.Exists(LogFile()), File.ReadAllText(LogFile()), String.Empty)
         End Function
     End Class
 

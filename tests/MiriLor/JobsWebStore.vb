@@ -24,7 +24,7 @@ Namespace Tests
             ' Log level 4, the store login, password and web service key, store 1, the customer
             ' table, and the mismatch report off.
             JobsSettings.Load(host, "1624736337", "4", "1624737383", "store", "1624737364", "secret", "1624737337", "stand-in-key", "1624737738", "1", "var_mrcpicustomer", "CMTCMF", "ReportMismatches", "False")
-            File.Delete(Path.Combine(ActivityLogger.LogFolder(), "MiriLor_" & Today.ToString("yyyyMMdd") & ".log"))
+            File.Delete(JobsSettings.LogFile())
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
