@@ -3,7 +3,8 @@ Imports BelviLio
 ''' <summary>The settings file and the rules the BelviLio jobs rest on that run without the back ends.</summary>
 Public Class CoreSettings
 
-    Private Shared Function TempFile() As String
+    ' A settings file of its own for a test, in the temporary folder.
+    Friend Shared Function TempFile() As String
         Return Path.Combine(Path.GetTempPath(), "belvilio-setup-" & Guid.NewGuid().ToString("N") & ".xml")
     End Function
 

@@ -23,7 +23,7 @@ Public Class CoreSync
 
     <Fact>
     Public Sub OrderImportWindowComesFromTheSetupFile()
-        Dim file As String = Path.Combine(Path.GetTempPath(), "belvilio-window-" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim file As String = CoreSettings.TempFile()
         Dim written As New SetupDataSet()
         Dim row As SetupDataSet.SetupRow = written.Setup.NewSetupRow()
         row(written.Setup.CommandObjectColumn) = "1"

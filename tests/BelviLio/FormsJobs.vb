@@ -8,8 +8,8 @@ Public Class FormsJobs
 
     Private Shared ReadOnly WindowsForms As Type = GetType(MainForm).BaseType.Assembly.GetType("System.Windows.Forms.Application")
 
-    Private Shared Sub UseNewSettingsFile()
-        DataAccess2.Config = New AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-forms-" & Guid.NewGuid().ToString("N") & ".xml"))
+    Friend Shared Sub UseNewSettingsFile()
+        DataAccess2.Config = New AppConfig(CoreSettings.TempFile())
         DataAccess2.IsActive = False
     End Sub
 

@@ -13,7 +13,7 @@ Namespace Tests
 
         Public Sub New(ByVal standIns As WebStoreStandIns)
             Me.standIns = standIns
-            DataAccess2.Config = New AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-forms-" & Guid.NewGuid().ToString("N") & ".xml"))
+            FormsJobs.UseNewSettingsFile()
         End Sub
 
         <Fact>

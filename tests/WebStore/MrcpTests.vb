@@ -31,7 +31,7 @@ Namespace Tests
 
         <Fact>
         Public Sub LogEntryGoesToTheServiceWhenItsPingAnswersOk()
-            BelviLio.DataAccess2.Config = New BelviLio.AppConfig(Path.Combine(Path.GetTempPath(), "belvilio-log-" & Guid.NewGuid().ToString("N") & ".xml"))
+            FormsJobs.UseNewSettingsFile()
             BelviLio.DataAccess2.Config.WriteSetting("loglevel", 4)
             BelviLio.DataAccess2.Config.WriteSetting("isremotelogenabled", "true")
             Dim entry As New BelviLio.Logger.LogEntry
