@@ -112,10 +112,20 @@ Public Class TdsSession
         Put(BitConverter.GetBytes(value))
     End Sub
     Private Sub PutBString(text As String)
-        Put(CByte(text.Length)) : Put(Encoding.Unicode.GetBytes(text))
+        Put(BString(text))
     End Sub
     Private Sub PutUsString(text As String)
         PutUShort(text.Length) : Put(Encoding.Unicode.GetBytes(text))
+    End Sub
+
+    ' A token whose body, written by writeBody, follows its two-byte length.
+    Private Sub PutToken(token As Byte, writeBody As Action)
+        Dim saved = output
+        output = New MemoryStream
+        writeBody()
+        Dim body = output.ToArray()
+        output = saved
+        Put(token) : PutUShort(body.Length) : Put(body)
     End Sub
 
     Private Sub WriteEnvChange(type As Byte, newValue As Byte(), oldValue As Byte())
@@ -139,12 +149,9 @@ Public Class TdsSession
     End Sub
 
     Private Sub WriteError(number As Integer, message As String)
-        Dim body As New MemoryStream
-        Dim saved = output
-        output = body
-        PutInt(number) : Put(1, 16) : PutUsString(message) : PutBString("127.0.0.1") : PutBString("") : PutInt(1)
-        output = saved
-        Put(&HAA) : PutUShort(CInt(body.Length)) : Put(body.ToArray())
+        PutToken(&HAA, Sub()
+                           PutInt(number) : Put(1, 16) : PutUsString(message) : PutBString("127.0.0.1") : PutBString("") : PutInt(1)
+                       End Sub)
     End Sub
 
     ' ---- PRELOGIN and LOGIN7 ----
@@ -163,12 +170,9 @@ Public Class TdsSession
         WriteEnvChange(1, BString(database), BString("master"))
         WriteEnvChange(7, BBytes(Collation), {0})
         WriteEnvChange(4, BString(packetSize.ToString()), BString("4096"))
-        Dim body As New MemoryStream
-        Dim saved = output
-        output = body
-        Put(1, &H74, 0, 0, 4) : PutBString("Microsoft SQL Server") : Put(12, 0, 0, 0)
-        output = saved
-        Put(&HAD) : PutUShort(CInt(body.Length)) : Put(body.ToArray())
+        PutToken(&HAD, Sub()
+                           Put(1, &H74, 0, 0, 4) : PutBString("Microsoft SQL Server") : Put(12, 0, 0, 0)
+                       End Sub)
         WriteDone(&HFD, 0, 0, 0)
     End Sub
 
