@@ -208,20 +208,13 @@ Public Class TdsSession
             reader.Byte()
             values.Add(reader.TypedValue())
         End While
+        ' sp_executesql's first two parameters are the statement and the parameters' declarations.
+        Dim executeSql = procName.ToLowerInvariant() = "sp_executesql"
         Dim parameters As New Dictionary(Of String, Object)
-        Dim results As List(Of StatementResult)
-        If procName.ToLowerInvariant() = "sp_executesql" Then
-            For i = 2 To names.Count - 1
-                parameters(names(i)) = values(i)
-            Next
-            results = runner.Execute(CStr(values(0)), parameters)
-        Else
-            For i = 0 To names.Count - 1
-                parameters(names(i)) = values(i)
-            Next
-            results = runner.ExecuteProcedure(procName, parameters)
-        End If
-        WriteResults(results, True)
+        For i = If(executeSql, 2, 0) To names.Count - 1
+            parameters(names(i)) = values(i)
+        Next
+        WriteResults(If(executeSql, runner.Execute(CStr(values(0)), parameters), runner.ExecuteProcedure(procName, parameters)), True)
     End Sub
 
     Private Sub TransactionRequest(data As Byte())
