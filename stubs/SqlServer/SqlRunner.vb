@@ -197,7 +197,7 @@ Public Class SqlRunner
             Case "int", "integer"
                 column.Kind = ColumnKind.Int
                 For Each row In rows
-                    If TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue) Then column.Kind = ColumnKind.BigInt
+                    If BeyondInt(row(index)) Then column.Kind = ColumnKind.BigInt
                     If TypeOf row(index) Is String OrElse TypeOf row(index) Is Double Then column.Kind = If(TypeOf row(index) Is Double, ColumnKind.Float, ColumnKind.Text) : Exit For
                 Next
             Case "bigint" : column.Kind = ColumnKind.BigInt
@@ -217,7 +217,7 @@ Public Class SqlRunner
                 If kinds.Count = 1 Then
                     Select Case kinds(0)
                         Case TypeCode.Int64, TypeCode.Int32, TypeCode.Int16, TypeCode.Byte
-                            column.Kind = If(rows.Any(Function(row) TypeOf row(index) Is Long AndAlso (CLng(row(index)) > Integer.MaxValue OrElse CLng(row(index)) < Integer.MinValue)), ColumnKind.BigInt, ColumnKind.Int)
+                            column.Kind = If(rows.Any(Function(row) BeyondInt(row(index))), ColumnKind.BigInt, ColumnKind.Int)
                         Case TypeCode.Double, TypeCode.Single : column.Kind = ColumnKind.Float
                         Case TypeCode.Decimal : column.Kind = ColumnKind.Decimal : column.Scale = 4
                         Case TypeCode.Boolean : column.Kind = ColumnKind.Bit
@@ -227,6 +227,11 @@ Public Class SqlRunner
                 End If
         End Select
         Return column
+    End Function
+
+    ' A whole number that an int column cannot hold.
+    Private Shared Function BeyondInt(value As Object) As Boolean
+        Return TypeOf value Is Long AndAlso (CLng(value) > Integer.MaxValue OrElse CLng(value) < Integer.MinValue)
     End Function
 
     Private Shared Function Convert(kind As ColumnKind, value As Object) As Object
