@@ -155,9 +155,9 @@ Public Module SqlRewriter
             Case "scope_identity", "ident_current" : Return "last_insert_rowid()"
             Case "newid" : Return "lower(hex(randomblob(16)))"
             Case "serverproperty" : Return If(args(0).Contains("Clustered"), "0", "'" & Environment.MachineName & "'")
-            Case "year" : Return "CAST(strftime('%Y', " & args(0) & ") AS INTEGER)"
-            Case "month" : Return "CAST(strftime('%m', " & args(0) & ") AS INTEGER)"
-            Case "day" : Return "CAST(strftime('%d', " & args(0) & ") AS INTEGER)"
+            Case "year" : Return DateNumber("%Y", args(0))
+            Case "month" : Return DateNumber("%m", args(0))
+            Case "day" : Return DateNumber("%d", args(0))
             Case "dateadd" : Return DateAdd(args(0), args(1), args(2))
             Case "datediff" : Return DateDiff(args(0), args(1), args(2))
             Case "cast"
@@ -213,14 +213,19 @@ Public Module SqlRewriter
 
     Private Function DateDiff(part As String, first As String, second As String) As String
         Select Case part.ToLowerInvariant()
-            Case "year", "yy", "yyyy" : Return "(CAST(strftime('%Y', " & second & ") AS INTEGER) - CAST(strftime('%Y', " & first & ") AS INTEGER))"
-            Case "month", "mm", "m" : Return "((CAST(strftime('%Y', " & second & ") AS INTEGER) - CAST(strftime('%Y', " & first & ") AS INTEGER)) * 12 + CAST(strftime('%m', " & second & ") AS INTEGER) - CAST(strftime('%m', " & first & ") AS INTEGER))"
+            Case "year", "yy", "yyyy" : Return "(" & DateNumber("%Y", second) & " - " & DateNumber("%Y", first) & ")"
+            Case "month", "mm", "m" : Return "((" & DateNumber("%Y", second) & " - " & DateNumber("%Y", first) & ") * 12 + " & DateNumber("%m", second) & " - " & DateNumber("%m", first) & ")"
             Case "hour", "hh" : Return Span("%Y-%m-%d %H:00:00", 24, first, second)
             Case "minute", "mi", "n" : Return Span("%Y-%m-%d %H:%M:00", 1440, first, second)
             Case "second", "ss", "s" : Return Span("%Y-%m-%d %H:%M:%S", 86400, first, second)
             Case "week", "wk", "ww" : Return "(" & Span("%Y-%m-%d", 1, first, second) & " / 7)"
             Case Else : Return Span("%Y-%m-%d", 1, first, second)
         End Select
+    End Function
+
+    ' A part of a date (strftime format) as a number: YEAR, MONTH and DAY, and DATEDIFF by years or months.
+    Private Function DateNumber(format As String, value As String) As String
+        Return "CAST(strftime('" & format & "', " & value & ") AS INTEGER)"
     End Function
 
     Private Function Span(format As String, perDay As Integer, first As String, second As String) As String
