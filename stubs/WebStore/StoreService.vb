@@ -136,10 +136,11 @@ Public Class StoreService
     ' "<key> stored".
     Private Shared Function Save(ByVal data As XDocument, ByVal name As String, ByVal items As List(Of XElement), ParamArray keys As String()) As List(Of String)
         Dim answers As New List(Of String)
+        Dim keyOf = Function(r As XElement) String.Join("/", keys.Select(Function(k) Field(r, k)))
         For Each item In items
             Dim record As XElement = Renamed(item, XNamespace.None)
-            Dim key As String = String.Join("/", keys.Select(Function(k) Field(record, k)))
-            Dim old As XElement = Section(data, name).Elements().FirstOrDefault(Function(r) String.Join("/", keys.Select(Function(k) Field(r, k))) = key)
+            Dim key As String = keyOf(record)
+            Dim old As XElement = Section(data, name).Elements().FirstOrDefault(Function(r) keyOf(r) = key)
             If old IsNot Nothing Then old.Remove()
             record.SetAttributeValue("storedAt", DateTime.UtcNow.ToString("o"))
             Section(data, name).Add(record)
