@@ -20,11 +20,12 @@ Public Class EvraNexMaintenanceJobs
 
     <Fact>
     Public Sub StartupTasksReleaseTheMarkersAnEarlierRunLeft()
-        For Each marker As String In {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+        Dim markers As String() = {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+        For Each marker As String In markers
             File.Create(marker).Dispose()
         Next
         Run("RunStartupTasks")
-        For Each marker As String In {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+        For Each marker As String In markers
             Assert.False(File.Exists(marker), marker)
         Next
     End Sub
