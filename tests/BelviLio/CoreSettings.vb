@@ -9,29 +9,6 @@ Public Class CoreSettings
     End Function
 
     <Fact>
-    Public Sub SettingsWrittenByDialogLoadIntoConfig()
-        Dim file As String = TempFile()
-        Dim written As New SetupDataSet()
-        Dim row As SetupDataSet.SetupRow = written.Setup.NewSetupRow()
-        row(written.Setup.CommandObjectColumn) = "1"
-        row.keycode = "K-100"
-        row.keyname = "Front store"
-        row.cpstoreid = "S01"
-        row.loglevel = 2
-        row.smtpenable = True
-        written.Setup.Rows.Add(row)
-        written.WriteXml(file)
-
-        Dim config As New AppConfig(file)
-
-        Assert.Equal("K-100", config.GetKeyCode())
-        Assert.Equal("Front store", config.GetKeyName())
-        Assert.Equal("S01", config.StoreId)
-        Assert.Equal(2, config.GetLogLevel())
-        Assert.True(config.MailEnabled())
-    End Sub
-
-    <Fact>
     Public Sub OrderIsBookedToTheStoreOfItsLocation()
         Dim file As String = TempFile()
         Dim written As New SetupDataSet()

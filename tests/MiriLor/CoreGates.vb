@@ -14,6 +14,7 @@ Namespace Tests
         <Fact>
         Public Sub GatesAskTheLicenceWithTheKeysAndStayClosed()
             JobsSettings.Load(Nothing, "1624737337", "web-key", "baa", "reg-key")
+            DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
             DatabaseHelper.ServiceAvailable = True
             Dim requests As New List(Of String)
             Dim listener As New Net.HttpListener()
@@ -40,6 +41,7 @@ Namespace Tests
 
             Assert.False(DatabaseHelper.ServiceAvailable)
             Assert.False(File.Exists(DatabaseHelper.StartupFlagPath))
+            Assert.Contains("You must be a valid client to perform an upgrade.", JobsSettings.LogText())
             Assert.Equal(2, requests.Count)
             Assert.All(requests, Sub(request) Assert.Matches("<License .*>web-key<.*>reg-key<", request))
         End Sub

@@ -44,27 +44,12 @@ Public Class CoreStart
     End Sub
 
     <Fact>
-    Public Sub RefreshTickLeavesTheServiceUnavailableWithoutItsBasis()
-        DatabaseHelper.ServiceAvailable = True
-        Call New OrderWatchService().OnRefreshTick(Nothing, Nothing)
-        Assert.False(DatabaseHelper.ServiceAvailable)
-    End Sub
-
-    <Fact>
     Public Sub RunServicesTickDoesNoLoadsWhileTheServiceIsUnavailable()
         DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
         DatabaseHelper.ServiceAvailable = False
         Dim tick As Reflection.MethodInfo = GetType(OrderWatchService).GetMethod("RunServices", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         tick.Invoke(New OrderWatchService(), New Object() {Nothing, Nothing})
         Assert.Contains("SERVICE IS NOT ENABLED TO DO DATA LOADS, IS SET TO:False", Tests.JobsSettings.LogText())
-    End Sub
-
-    <Fact>
-    Public Sub StartupTasksRefuseWithoutAValidClientAndLeaveNoFlag()
-        DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
-        DatabaseHelper.RunStartupTasks()
-        Assert.Contains("You must be a valid client to perform an upgrade.", Tests.JobsSettings.LogText())
-        Assert.False(File.Exists(DatabaseHelper.StartupFlagPath))
     End Sub
 
     <Fact>

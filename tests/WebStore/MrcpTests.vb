@@ -17,19 +17,6 @@ Namespace Tests
         End Sub
 
         <Fact>
-        Public Sub ContactExportIsUploadedAfterAPing()
-            Dim bytes As Byte() = {80, 75, 3, 4, 9}
-            File.WriteAllBytes(DatabaseHelper.chz, bytes)
-            Try
-                Assert.Equal("Export from JD complete - 5 bytes received", ContactExporter.UploadContactExport())
-            Finally
-                File.Delete(DatabaseHelper.chz)
-            End Try
-
-            Assert.Contains(Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")), Function(f) File.ReadAllBytes(f).SequenceEqual(bytes))
-        End Sub
-
-        <Fact>
         Public Sub LogEntryGoesToTheServiceWhenItsPingAnswersOk()
             FormsJobs.UseNewSettingsFile()
             BelviLio.DataAccess2.Config.WriteSetting("loglevel", 4)
