@@ -97,7 +97,7 @@ Module ContactExporter
     Public Sub WriteExportFile(Msg As DataSet)
         ' Rows are written by ItemArray position, so this header must keep the same column order
         ' as the Crm_exp table.
-        Dim sb As New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant")
+        Dim sb As New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant" & vbCrLf)
         For Each row As DataRow In Msg.Tables("Crm_exp").Rows
             Dim itemarray As Object()
             itemarray = row.ItemArray
@@ -124,7 +124,7 @@ Module ContactExporter
         ' this point: the export file, written inside it.
         DatabaseHelper.ClearDirectoryContents(filename)
         Directory.CreateDirectory(filename)
-        sb = New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant")
+        sb = New StringBuilder("Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant" & vbCrLf)
 
         For Each row As DataRow In Msg.Tables("Crm_exp").Rows
             Dim itemarray As Object()
