@@ -7,7 +7,7 @@
 
 -- logging and maintenance
 CREATE TABLE [LOG] ([ID] int IDENTITY(1,1) PRIMARY KEY, [LEVEL] nvarchar(50), [DAT] datetime, [SOURCE] nvarchar(255), [MESSAGE] nvarchar(255));
-CREATE TABLE [tbIntBOMTemp] ([Name] nvarchar(255), [FilesRecordID] nvarchar(50), [NcountTemp] int, [BULKID] nvarchar(50));
+CREATE TABLE [tbIntBOMTemp] ([Name] nvarchar(255), [FilesRecordID] nvarchar(50), [NcountTemp] decimal(18,2), [BULKID] nvarchar(50));
 CREATE TABLE [EventLog] ([ID] int IDENTITY(1,1) PRIMARY KEY, [Result] nvarchar(255), [Successful] bit);
 CREATE TABLE [WIZARD_USER] ([Setting] nvarchar(50), [Value] nvarchar(255));
 CREATE TABLE [JOB_ORDERTASK] ([OrderTaskID] nvarchar(50), [LastExportDate] datetime);

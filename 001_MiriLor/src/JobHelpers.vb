@@ -127,28 +127,55 @@ End Class
 
 ''' <summary>
 ''' Price overrides that the price check files when a limit is below the item's amount, and
-''' updates or removes later. The override queries are not in this program: each logs that.
+''' updates or removes later: rows of tbIntBOMTemp under the key (Name) with the item
+''' (FilesRecordID), the amount (NcountTemp) and the limit (BULKID). Each statement opens its own
+''' connection on the alternate connection string; a failure is logged and swallowed, and
+''' GetOverrideAmount then answers 0, as it does for a key with no row.
 ''' </summary>
 Public Module PermissionGranter
     Public Sub AddOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        DatabaseHelper.LogUnknownQuery("AddOverride")
+        RunOverrideStatement("AddOverride", "insert into tbIntBOMTemp (Name,FilesRecordID,NcountTemp,BULKID)values (@FileName,@RecordID,@RecordCount,@BulkID)", key, item, amount, limit)
     End Sub
 
+    ''' <summary>Every row filed under the key gets the new amount and limit; no row is added.</summary>
     Public Sub UpdateOverride(ByVal key As String, ByVal item As String, ByVal amount As Decimal, ByVal limit As Decimal)
-        DatabaseHelper.LogUnknownQuery("UpdateOverride")
+        RunOverrideStatement("UpdateOverride", "update tbIntBOMTemp set NcountTemp=@RecordCount,BULKID=@BulkID where Name=@FileName", key, item, amount, limit)
     End Sub
 
+    ''' <summary>Removes the rows filed under the key.</summary>
     Public Sub RemoveOverride(ByVal key As String)
-        DatabaseHelper.LogUnknownQuery("RemoveOverride")
+        RunOverrideStatement("RemoveOverride", "delete from tbIntBOMTemp where Name=@FileName", key)
     End Sub
 
+    ''' <summary>Removes the rows of the item, whatever key they are filed under.</summary>
     Public Sub ClearOverride(ByVal key As String)
-        RemoveOverride(key)
+        RunOverrideStatement("ClearOverride", "delete from tbIntBOMTemp where FilesRecordID=@RecordID", key, key)
     End Sub
 
     Public Function GetOverrideAmount(ByVal key As String) As Decimal
-        DatabaseHelper.LogUnknownQuery("GetOverrideAmount")
-        Return 0D
+        Return RunOverrideStatement("GetOverrideAmount", "select NcountTemp from tbIntBOMTemp where Name=@FileName", key)
+    End Function
+
+    Private Function RunOverrideStatement(ByVal source As String, ByVal sql As String, ByVal key As String, Optional ByVal item As String = "", Optional ByVal amount As Decimal = 0D, Optional ByVal limit As Decimal = 0D) As Decimal
+        Dim connection As New SqlClient.SqlConnection(DatabaseHelper.BuildAlternateConnectionString)
+        Dim command As New SqlClient.SqlCommand(sql, connection)
+        command.Parameters.AddWithValue("@FileName", key)
+        command.Parameters.AddWithValue("@RecordID", item)
+        command.Parameters.AddWithValue("@RecordCount", amount)
+        command.Parameters.AddWithValue("@BulkID", limit)
+        Dim result As Decimal = 0D
+        Try
+            connection.Open()
+            ' A statement that gives no value, or a key with no row, answers Nothing: 0.
+            result = CDec(command.ExecuteScalar())
+            connection.Close()
+        Catch ex As Exception
+            connection.Close()
+            result = 0D
+            DatabaseHelper.WriteLogEntry(LogLevel.ERRORS, source, ex.Message)
+        End Try
+        connection.Dispose()
+        Return result
     End Function
 End Module
 
