@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text.RegularExpressions
 
 Partial Module DataAccess2
 
@@ -116,9 +115,17 @@ Partial Module DataAccess2
         Return GetCountByKey(key)
     End Function
 
-    ''' <summary>True when the text has the form name@domain.tld.</summary>
+    ''' <summary>
+    ''' True when MailAddress can parse the text. Only a format error gives False: Nothing or an
+    ''' empty text throws.
+    ''' </summary>
     Public Function IsValidEmail(ByVal email As String) As Boolean
-        Return email IsNot Nothing AndAlso Regex.IsMatch(email, "^[^@\s]+@[^@\s]+\.[^@\s]+$")
+        Try
+            Dim address As New Net.Mail.MailAddress(email)
+            Return True
+        Catch fe As FormatException
+            Return False
+        End Try
     End Function
 
     Public Function MatchesPattern(ByVal email As String) As Boolean
@@ -133,28 +140,44 @@ Partial Module DataAccess2
         Return Math.Round(unitPrice * (lineAmount - Math.Abs(couponAmount)) / lineAmount, 2)
     End Function
 
-    ''' <summary>Deletes the file, trying again for a while when another process still holds it.</summary>
+    ''' <summary>
+    ''' Deletes the file when it exists: up to 20 attempts, 10 seconds apart. The last failure is
+    ''' logged as CRITICAL and the file stays; the caller is not told.
+    ''' </summary>
     Public Sub DeleteFileWithRetry(ByVal filePath As String)
-        For attempt As Integer = 1 To 20
-            Try
-                If File.Exists(filePath) Then
+        If File.Exists(filePath) Then
+            For attempt As Integer = 1 To 20
+                Try
                     File.Delete(filePath)
-                End If
-                Return
-            Catch ex As IOException
-                If attempt = 20 Then
-                    Throw
-                End If
-                Threading.Thread.Sleep(500)
-            End Try
-        Next
+                Catch ex As Exception
+                    If attempt = 20 Then
+                        AppState.WriteLog(LogLevel.CRITICAL, "DeleteFileWithRetry", "Could not delete file, " & filePath & ", Error Message = " & ex.Message)
+                    Else
+                        Threading.Thread.Sleep(10000)
+                    End If
+                    Continue For
+                End Try
+                Exit For
+            Next
+        End If
     End Sub
 
-    ''' <summary>Deletes every file in the folder; the folder itself stays.</summary>
+    ''' <summary>
+    ''' Deletes the files of the folder, then its empty sub-folders; the folder itself stays. The
+    ''' first file or sub-folder that can't be deleted ends the clear without notice.
+    ''' </summary>
     Public Sub ClearDirectory(ByVal folderPath As String)
-        For Each filePath As String In Directory.GetFiles(folderPath)
-            File.Delete(filePath)
-        Next
+        If Directory.Exists(folderPath) Then
+            Try
+                For Each filePath As String In Directory.GetFiles(folderPath)
+                    File.Delete(filePath)
+                Next
+                For Each subFolder As String In Directory.GetDirectories(folderPath)
+                    Directory.Delete(subFolder)
+                Next
+            Catch ex As Exception
+            End Try
+        End If
     End Sub
 
     ''' <summary>
