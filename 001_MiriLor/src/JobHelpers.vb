@@ -171,7 +171,6 @@ Public Module PermissionGranter
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            result = 0D
             DatabaseHelper.WriteLogEntry(LogLevel.ERRORS, source, ex.Message)
         End Try
         connection.Dispose()
