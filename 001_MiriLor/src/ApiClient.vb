@@ -29,7 +29,7 @@ Module ApiClient
         entry.SetDetail(DateAndTime.Now)
         entry.SetDetail(MiriLor.LogLevel.DEBUGGING)
         entry.SetDetail(StringLookup.GetString(1624658705))
-        entry.SetMessage(result.status)
+        entry.SetMessage(If(result IsNot Nothing, result.status, Nothing))
         logger.WriteEntry(entry)
         Return result
     End Function
@@ -51,25 +51,29 @@ Module ApiClient
         entry = New ActivityLogger.LogEntry
         entry.SetDetail(DateAndTime.Now)
         entry.SetDetail(StringLookup.GetString(1624658940))
-        ' The reader and stream are closed only on the success path.
         Try
-            Dim responseStream As System.IO.Stream = request.GetResponse().GetResponseStream()
-            Dim reader As New System.IO.StreamReader(responseStream)
-            Dim body As String = reader.ReadToEnd()
-            reader.Close()
-            responseStream.Close()
+            Dim body As String
+            Using responseStream As System.IO.Stream = request.GetResponse().GetResponseStream()
+                Using reader As New System.IO.StreamReader(responseStream)
+                    body = reader.ReadToEnd()
+                End Using
+            End Using
             result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(body)
-        Catch ex As WebException
+        Catch ex As WebException When ex.Status = WebExceptionStatus.ProtocolError
             ' A protocol error is a non-success HTTP status. Its error body is parsed into the
             ' same page type, so the API's own status and message reach the caller.
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errorResponse As WebResponse = ex.Response
+                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                            result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
+                        End Using
+                    End Using
 
                 Catch
                     ' A rethrow from inside a Catch is not caught by the sibling handler below, so
                     ' it leaves this function. Any other WebException status, such as a timeout,
-                    ' falls through and returns the empty page created above, with nothing logged.
+                    ' goes to the general handler below.
                     Throw ex
                 End Try
             End If
@@ -155,25 +159,41 @@ Module ApiClient
         Try
             ' Writing the body is inside the Try, so a failure to connect is handled here and not
             ' by the caller.
-            Dim requestStream As System.IO.Stream = request.GetRequestStream()
-            requestStream.Write(data, 0, data.Length)
-            requestStream.Close()
+            Using requestStream As System.IO.Stream = request.GetRequestStream()
+                requestStream.Write(data, 0, data.Length)
+                requestStream.Close()
+            End Using
 
-            Dim responseStream As System.IO.Stream = request.GetResponse().GetResponseStream()
-            Dim reader As New System.IO.StreamReader(responseStream)
-            Dim body As String = reader.ReadToEnd()
-            reader.Close()
-            responseStream.Close()
+            Dim body As String
+            Using responseStream As System.IO.Stream = request.GetResponse().GetResponseStream()
+                Using reader As New System.IO.StreamReader(responseStream)
+                    body = reader.ReadToEnd()
+                    reader.Close()
+                    responseStream.Close()
+                End Using
+            End Using
 
             result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(body)
 
         Catch ex As WebException
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errorResponse As WebResponse = ex.Response
+                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                            result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
+                        End Using
+                    End Using
                 Catch
                     Throw ex
                 End Try
+            Else
+                entry.SetDetail(DateAndTime.Now)
+                entry.SetDetail(MiriLor.LogLevel.ERRORS)
+                entry.SetMessage(ex.Message)
+                logger.WriteEntry(entry)
+
+                result.status = StringLookup.GetString(1624766874)
+                result.message = ex.Message
             End If
         Catch ex As Exception
             ex.Message.ToString()
