@@ -62,7 +62,7 @@ Module AuxiliaryServicesTasks
                 If existingrow Is Nothing Then
                     newmiscchrgrow = CType(DatabaseHelper.ItemCache.AR_LOY_PGM.NewRow, CacheItem.AR_LOY_PGMRow)
                     newmiscchrgrow.LOY_PGM_COD = loyaltyProgram.Id
-                    newmiscchrgrow.DESCR = loyaltyProgram.Name
+                    newmiscchrgrow.DESCR = loyaltyProgram.description
                     newmiscchrgrow.LOY_PT_RDM_VAL = loyaltyProgram.Rate
                     newmiscchrgrow.ENABLED = enabled
                     newmiscchrgrow.ROW_TS = rowts
@@ -74,7 +74,7 @@ Module AuxiliaryServicesTasks
                     If loyaltyProgram.Rate <> CDec(existingrow.Item(StringLookup.GetString(1624703420))) Then
                         CustomerSync.PingDatabase()
                     End If
-                    UserLoyaltyPrograms.UpdateProgramRow(loyaltyProgram.Id, loyaltyProgram.Name, enabled, loyaltyProgram.Rate, rowts)
+                    UserLoyaltyPrograms.UpdateProgramRow(loyaltyProgram.Id, loyaltyProgram.description, enabled, loyaltyProgram.Rate, rowts)
                     rowchanged = True
                 End If
                 If rowchanged Then
@@ -154,7 +154,11 @@ Module AuxiliaryServicesTasks
             webError = ex
             If webError.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    result = JsonConvert.DeserializeObject(Of LoyaltyRepository.ServiceResponse)(New StreamReader(webError.Response.GetResponseStream()).ReadToEnd())
+                    Using errorResponse As WebResponse = webError.Response
+                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                            result = JsonConvert.DeserializeObject(Of LoyaltyRepository.ServiceResponse)(errorReader.ReadToEnd())
+                        End Using
+                    End Using
                     If result Is Nothing Then
                         Throw webError
                     End If
@@ -165,6 +169,8 @@ Module AuxiliaryServicesTasks
                     log.log_text = innerEx.Message
                     logger.WriteEntry(log)
                 End Try
+            Else
+                result = Nothing
             End If
         Catch ex As Exception
             ex.Message.ToString()
