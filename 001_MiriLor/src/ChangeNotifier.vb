@@ -76,6 +76,7 @@ Module ChangeNotifier
                 log.log_level = LogLevel.ERRORS
                 log.log_text = expsap.Message
                 logger.WriteEntry(log)
+                Return
             End Try
             ProductAttributeSender.CallUpdateProductAttributes(Prodattributes)
 
@@ -191,7 +192,7 @@ Module ChangeNotifier
             prevtbl = swtabcur
             swrowcount += 1
         Next
-        Return swcollist & StringLookup.GetString(1624752464) & swjoinlist & StringLookup.GetString(1624677896) & filepath & StringLookup.GetString(1624767162)
+        Return swcollist & StringLookup.GetString(1624752464) & swjoinlist & StringLookup.GetString(1624677896) & filepath.Replace("'", "''") & StringLookup.GetString(1624767162)
     End Function
 
     Function HasEmptyRow() As Boolean

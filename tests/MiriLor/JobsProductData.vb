@@ -43,9 +43,9 @@ Namespace Tests
             ChangeNotifier.PushProductAttributes("ITEM-9", "ITEM-9")
 
             Dim log As String = JobsSettings.LogText()
-            ' The query built from the attribute row, refused by the stand-in, then the end.
+            ' The query built from the attribute row, refused by the stand-in; nothing is sent.
             Assert.Contains("IM_ITEM1624678276PROF_COD_11624678012Colour", log)
-            Assert.Contains("SOURCE{" & StringLookup.GetString(1624728301) & "} MESSAGE{[]}", log)
+            Assert.DoesNotContain("SOURCE{" & StringLookup.GetString(1624728301) & "}", log)
         End Sub
 
         ' With report pricing, the price comes from the report table; its query is hidden, so the
