@@ -218,6 +218,7 @@ Public NotInheritable Class CustomerRepository
         cmd.Parameters.AddWithValue("@PROF_DAT_1", cus.PROF_DAT_1)
         cmd.Parameters.AddWithValue("@PROF_DAT_2", cus.PROF_DAT_2)
         cmd.Parameters.AddWithValue("@PROF_DAT_3", cus.PROF_DAT_3)
+        cmd.Parameters.AddWithValue("@PROF_DAT_4", cus.PROF_DAT_4)
         cmd.Parameters.AddWithValue("@PROF_DAT_5", cus.PROF_DAT_5)
         cmd.Parameters.AddWithValue("@PROF_NO_1", cus.PROF_NO_1)
         cmd.Parameters.AddWithValue("@PROF_NO_2", cus.PROF_NO_2)
@@ -226,6 +227,9 @@ Public NotInheritable Class CustomerRepository
         cmd.Parameters.AddWithValue("@PROF_NO_5", cus.PROF_NO_5)
         ' The row updated is chosen by the configured customer number, not by cus.CUST_NO.
         cmd.Parameters.AddWithValue("@WHERE_CUST_NO", DatabaseHelper.Config.ReturnCustomerNumber)
+        For Each p As SqlParameter In cmd.Parameters
+            If p.Value Is Nothing Then p.Value = DBNull.Value
+        Next
 
         cmd.Connection = cn
         cmd.CommandText = "UPDATE CMTCMF SET NAM = @NAM, NAM_UPR = @NAM_UPR, FST_NAM = @FST_NAM, FST_NAM_UPR = @FST_NAM_UPR, LST_NAM = @LST_NAM, LST_NAM_UPR = @LST_NAM_UPR, CUST_TYP = @CUST_TYP," & _
@@ -234,7 +238,7 @@ Public NotInheritable Class CustomerRepository
 " EMAIL_STATEMENT = @EMAIL_STATEMENT, INCLUDE_IN_MARKETING_MAILOUTS = @INCLUDE_IN_MARKETING_MAILOUTS, SHIP_VIA_COD = @SHIP_VIA_COD, SHIP_ZONE_COD = @SHIP_ZONE_COD," & _
 " TERMS_COD = @TERMS_COD, PROF_ALPHA_1 = @PROF_ALPHA_1, PROF_ALPHA_2 = @PROF_ALPHA_2, PROF_ALPHA_3 = @PROF_ALPHA_3, PROF_ALPHA_4 = @PROF_ALPHA_4, PROF_ALPHA_5 = @PROF_ALPHA_5," & _
 " PROF_COD_1 = @PROF_COD_1, PROF_COD_2 = @PROF_COD_2, PROF_COD_3 = @PROF_COD_3, PROF_COD_4 = @PROF_COD_4, PROF_COD_5 = @PROF_COD_5, PROF_DAT_1 = @PROF_DAT_1," & _
-" PROF_DAT_2 = @PROF_DAT_2, PROF_DAT_3 = @PROF_DAT_3, PROF_DAT_5 = @PROF_DAT_5, PROF_NO_1 = @PROF_NO_1, PROF_NO_2 = @PROF_NO_2, PROF_NO_3 = @PROF_NO_3, PROF_NO_4 = @PROF_NO_4, PROF_NO_5 = @PROF_NO_5, AR_ACCT_NO = @AR_ACCT_NO " & _
+" PROF_DAT_2 = @PROF_DAT_2, PROF_DAT_3 = @PROF_DAT_3, PROF_DAT_4 = @PROF_DAT_4, PROF_DAT_5 = @PROF_DAT_5, PROF_NO_1 = @PROF_NO_1, PROF_NO_2 = @PROF_NO_2, PROF_NO_3 = @PROF_NO_3, PROF_NO_4 = @PROF_NO_4, PROF_NO_5 = @PROF_NO_5, AR_ACCT_NO = @AR_ACCT_NO " & _
 "WHERE CUST_NO = @WHERE_CUST_NO "
 
         ' The update gets up to 3 attempts. bErr becomes True only after the statement runs
