@@ -351,7 +351,7 @@ Module CustomerSync
     ''' SendRequest posts Content with the credential headers and returns the parsed ApiResult. An
     ''' HTTP error status (ProtocolError) has its body parsed as ApiResult, and if that parse fails
     ''' the WebException is thrown to the caller. Any other WebException status, such as a timeout
-    ''' or a name lookup failure, is caught and left as it is, so an empty ApiResult comes back.
+    ''' or a name lookup failure, is also thrown to the caller.
     ''' Every other exception sets status to MCIC4 and copies the message.
     ''' </summary>
     Function SendRequest(ByVal URL As Uri, ByVal Content As Byte(), ByVal ContentType As String, ByVal Method As String) As ApiResult
@@ -391,7 +391,9 @@ Module CustomerSync
         Catch exp
             If exp.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    Response = JsonConvert.DeserializeObject(Of ApiResult)(New StreamReader(exp.Response.GetResponseStream()).ReadToEnd())
+                    Using errorReader As New StreamReader(exp.Response.GetResponseStream())
+                        Response = JsonConvert.DeserializeObject(Of ApiResult)(errorReader.ReadToEnd())
+                    End Using
                 Catch
                     ' This propagates out of SendRequest, because a sibling Catch does not catch
                     ' what is thrown inside a Catch. PostCustomer does not catch it, so in
@@ -399,6 +401,8 @@ Module CustomerSync
                     ' customer.
                     Throw exp
                 End Try
+            Else
+                Throw
             End If
         Catch ex
             ex.Message.ToString()
@@ -416,7 +420,7 @@ Module CustomerSync
 
 
     ''' <summary>
-    ''' Follows the same request and error paths as SendRequest, but parses the response as
+    ''' Follows the same request and HTTP error paths as SendRequest, but parses the response as
     ''' LoyaltyRepository.ServiceResponse.
     ''' </summary>
     Function SendApiRequest(ByVal URL As Uri, ByVal Content As Byte(), ByVal ContentType As String, ByVal Method As String) As LoyaltyRepository.ServiceResponse
@@ -452,7 +456,9 @@ Module CustomerSync
         Catch exp
             If exp.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    Response = JsonConvert.DeserializeObject(Of LoyaltyRepository.ServiceResponse)(New StreamReader(exp.Response.GetResponseStream()).ReadToEnd())
+                    Using errorReader As New StreamReader(exp.Response.GetResponseStream())
+                        Response = JsonConvert.DeserializeObject(Of LoyaltyRepository.ServiceResponse)(errorReader.ReadToEnd())
+                    End Using
                 Catch
                     Throw exp
                 End Try
