@@ -412,7 +412,7 @@ Module CustomerSyncJob
 
                     logItemStore.Add(Now)
                     logItemStore.Add(LogLevel.ERRORS)
-                    logItemStore.AddMessage(StringLookup.GetString(1624730326) + webID + ", Count: " + email + StringLookup.GetString(1624730283))
+                    logItemStore.AddMessage(StringLookup.GetString(1624730326) + webID + ", Count: " + isNew.ToString() + StringLookup.GetString(1624730283))
 
                     log.WriteEntry(logItemStore)
 
@@ -632,7 +632,7 @@ Module CustomerSyncJob
                     logItemStore.Add(LogLevel.INFORMATIONAL)
                     ' A duplicate pending count is logged as informational in this pass, but as an
                     ' error in the pending pass.
-                    logItemStore.AddMessage(StringLookup.GetString(1624730326) + webID + ", Count: " + email + StringLookup.GetString(1624730283))
+                    logItemStore.AddMessage(StringLookup.GetString(1624730326) + webID + ", Count: " + isNew.ToString() + StringLookup.GetString(1624730283))
 
                     log.WriteEntry(logItemStore)
 
