@@ -57,8 +57,8 @@ Partial Module DatabaseHelper
 
         Catch ex As Exception
             connection.Close()
-            ' A failed query returns 0, which callers cannot tell apart from "no matching order".
-            count = 0
+            ' A failed query returns 987654321, not 0, so it cannot be read as "no matching order".
+            count = 987654321
 
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
@@ -126,7 +126,7 @@ Partial Module DatabaseHelper
         ' that start and end with it. With code "AB", "ABAB" and "AB12AB" match but "AB12" does
         ' not, because "%" may match nothing but both copies must be present.
         command.Parameters.AddWithValue("@PolicyPattern", code & "%" & code)
-        command.CommandText = "Select COUNT(*) FROM NewOrders WHERE OrderPolicyNum LIKE @PolicyPattern AND " & Config.GetPriceItemNumber() & "AND " & filter
+        command.CommandText = "Select COUNT(*) FROM NewOrders WHERE OrderPolicyNum LIKE @PolicyPattern AND OrderPolicyNum = " & Config.GetPriceItemNumber() & " AND " & filter
         Try
             connection.Open()
             result = CDec(command.ExecuteScalar)
@@ -210,7 +210,7 @@ Partial Module DatabaseHelper
         End Using
         ' Only the column name comes from the caller here. The value it is compared against is
         ' still bound through @OrderOwnerFirstName.
-        command.CommandText = "Select COUNT(*) FROM NewOrders WHERE OrderOwnerLastName = @OrderOwnerLastName AND " & quotedColumnName & " = @OrderOwnerFirstName AND OrderOwnerNamePrefix = @OrderOwnerNamePrefix AND " & Config.GetPriceItemNumber() & " AND " & filter
+        command.CommandText = "Select COUNT(*) FROM NewOrders WHERE OrderOwnerLastName = @OrderOwnerLastName AND " & quotedColumnName & " = @OrderOwnerFirstName AND OrderOwnerNamePrefix = @OrderOwnerNamePrefix AND OrderPolicyNum = " & Config.GetPriceItemNumber() & " AND " & filter
         Dim count As Integer
         Try
             connection.Open()
@@ -485,12 +485,15 @@ Partial Module DatabaseHelper
         Try
             ' The check passes only when the reply equals "Hello World" exactly. Any other reply
             ' returns False without logging, while an exception is logged and also returns False.
-            If client.HelloWorld(header) = "Hello World" Then
+            Dim reply As String = client.HelloWorld(header)
+            client.Close()
+            If reply = "Hello World" Then
                 Return True
             Else
                 Return False
             End If
         Catch ex As Exception
+            client.Abort()
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
             entry.LogDate = Now
