@@ -359,7 +359,7 @@ Partial Module DatabaseHelper
         Dim codeParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624702401), code)
         codeParameter.Direction = ParameterDirection.Input
         codeParameter.SqlDbType = SqlDbType.VarChar
-        Dim flagParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624743416), 0)
+        Dim flagParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624743416), flag)
         flagParameter.Direction = ParameterDirection.Input
         flagParameter.SqlDbType = SqlDbType.Bit
         Try
@@ -486,7 +486,7 @@ Partial Module DatabaseHelper
         Dim codeParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624702401), code)
         codeParameter.Direction = ParameterDirection.Input
         codeParameter.SqlDbType = SqlDbType.VarChar
-        Dim flagParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624743416), 0)
+        Dim flagParameter As SqlParameter = command.Parameters.AddWithValue(StringLookup.GetString(1624743416), flag)
         flagParameter.Direction = ParameterDirection.Input
         flagParameter.SqlDbType = SqlDbType.Bit
         Try
@@ -605,10 +605,15 @@ Partial Module DatabaseHelper
 
         timeWindowStart = New DateTime(Today.Year, Today.Month, Today.Day, startHour, startMinute, 0)
         ' For example, start "2200" and end "0200" give a window from 22:00 today to 02:00
-        ' tomorrow. When the hours are equal, the end stays on the same day.
+        ' tomorrow, or from 22:00 yesterday to 02:00 today when the current time is before
+        ' 02:00. When the hours are equal, the end stays on the same day.
         If endHour < startHour Then ' window ends on the next day
             timeWindowEnd = New DateTime(Today.Year, Today.Month, Today.Day, endHour, endMinute, 0)
-            timeWindowEnd = DateAdd(DateInterval.Day, 1, timeWindowEnd)
+            If Now() < timeWindowEnd Then
+                timeWindowStart = DateAdd(DateInterval.Day, -1, timeWindowStart)
+            Else
+                timeWindowEnd = DateAdd(DateInterval.Day, 1, timeWindowEnd)
+            End If
         Else
             timeWindowEnd = New DateTime(Today.Year, Today.Month, Today.Day, endHour, endMinute, 0)
         End If
