@@ -54,9 +54,9 @@ Partial Module DatabaseHelper
 
         ' A missing row makes ExecuteScalar return Nothing, which VB string comparison treats as
         ' equal to "". A failed query is set to "" as well.
-        If ls_uservalue = "1" And ls_passvalue = "1" Then
+        If Not String.IsNullOrEmpty(ls_uservalue) And Not String.IsNullOrEmpty(ls_passvalue) Then
             is_return = True
-        ElseIf ls_uservalue = "" And ls_passvalue = "0" Then
+        ElseIf Not String.IsNullOrEmpty(ls_uservalue) And ls_passvalue = "0" Then
             is_return = True
         Else
             is_return = False
@@ -425,9 +425,10 @@ Partial Module DatabaseHelper
         Dim as_result As New MiriLor.OrderTasks.GetNewTransactionsResponse()
 
         Try
-            Dim ii_stringreader As New StreamReader(as_filefullpath)
-            Dim in_arrayoforders As ArrayOfOrder = CType(by_xs.Deserialize(ii_stringreader), ArrayOfOrder)
-            ii_stringreader.Close()
+            Using ii_stringreader As New StreamReader(as_filefullpath)
+                Dim in_arrayoforders As ArrayOfOrder = CType(by_xs.Deserialize(ii_stringreader), ArrayOfOrder)
+                ii_stringreader.Close()
+            End Using
         Catch ex As Exception
             ' Read or parse failures are logged at error level instead of being thrown.
             by_ll_info.SetDetail(LogLevel.ERRORS)
@@ -448,6 +449,8 @@ Partial Module DatabaseHelper
             Dim no_mailaddress As New Net.Mail.MailAddress(as_emailaddress)
             Return True
         Catch fe As FormatException
+            Return False
+        Catch ae As ArgumentException
             Return False
         End Try
     End Function
