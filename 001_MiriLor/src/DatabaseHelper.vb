@@ -25,9 +25,10 @@ Partial Friend Module DatabaseHelper
             log.Level = MiriLor.LogLevel.INFORMATIONAL
             log.Message = StringLookup.GetString(1624670438)
             eventLog.WriteEntry(log)
-        Catch
+        Catch ex As Exception
             ' The second read and Terminate run only when the application directory is writable.
-            ' Otherwise execution goes on with the value CachedTables already holds.
+            ' Otherwise the error is logged and execution goes on with the value CachedTables
+            ' already holds; with none held, the error is rethrown.
             If DiagnosticsHelper.IsApplicationDirectoryWritable() Then
                 CachedTables = CType(Config.ReadConfiguration(), SetupDataSet)
                 log.EntryDate = Now
@@ -37,6 +38,12 @@ Partial Friend Module DatabaseHelper
                 ' Terminate is called after the EVENTS entry is written, so the entry is recorded
                 ' first.
                 OrderArchive.Terminate(0)
+            Else
+                log.EntryDate = Now
+                log.Level = MiriLor.LogLevel.ERRORS
+                log.Message = ex.ToString()
+                eventLog.WriteEntry(log)
+                If CachedTables Is Nothing Then Throw
             End If
         End Try
         ' The columns from here through Text12 are read without a Try. A missing row, a missing
