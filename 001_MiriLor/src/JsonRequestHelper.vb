@@ -48,8 +48,11 @@ Module JsonRequestHelper
 
         Try
             dataStream = request.GetRequestStream()
-            dataStream.Write(data, 0, data.Length)
-            dataStream.Close()
+            Try
+                dataStream.Write(data, 0, data.Length)
+            Finally
+                dataStream.Close()
+            End Try
 
             ' Gửi yêu cầu và nhận phản hồi
             Dim responses = request.GetResponse().GetResponseStream()
@@ -59,7 +62,7 @@ Module JsonRequestHelper
             responses.Close()
             response = JsonConvert.DeserializeObject(Of ApiResult)(responseContent)
 
-        Catch ex As Net.WebException
+        Catch ex As Net.WebException When ex.Status = Net.WebExceptionStatus.ProtocolError
             'kiem tra trong qua trinh response
             If ex.Status = Net.WebExceptionStatus.ProtocolError Then
                 ' Xử lý lỗi và đọc nội dung phản hồi lỗi
@@ -68,7 +71,11 @@ Module JsonRequestHelper
                     ' sent a body, which is parsed as an ApiResult. If that body cannot be parsed,
                     ' the WebException goes to the caller. The general Catch below does not handle
                     ' it because it was thrown inside a Catch block.
-                    response = JsonConvert.DeserializeObject(Of ApiResult)(New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errorResponse As WebResponse = ex.Response
+                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                            response = JsonConvert.DeserializeObject(Of ApiResult)(errorReader.ReadToEnd())
+                        End Using
+                    End Using
                 Catch exx As Exception
                     Throw ex
                 End Try
