@@ -161,7 +161,7 @@ Public NotInheritable Class LoyaltyRepository
         Dim totalAmount As Integer = GetPointCount(orderId)
         Dim trxType = GetProgramName(orderId)
         ' LookupValue gives "4" on a database error and Nothing when no row matches.
-        typeCode = LookupValue(trxType)
+        typeCode = LookupValue(orderId)
         Dim index As Integer = 0
         For index = 0 To batch.cco.Count - 1
             If batch.cco(index) IsNot Nothing Then
