@@ -216,6 +216,7 @@ Module OrderDataAccess
         TempCmd.Parameters.Add("@ONumber", SqlDbType.VarChar).Value = ONumber
         TempCmd.Parameters.Add("@OLineID", SqlDbType.VarChar).Value = OLineID
         TempCmd.Connection = cn
+        TempCmd.CommandType = Data.CommandType.StoredProcedure
         TempCmd.CommandText = "spSelectOrderJobHoldersForTrait"
         Try
             cn.Open()
@@ -795,6 +796,7 @@ Module OrderDataAccess
         cmd.Parameters.Add(StringLookup.Lookup(1624637417), SqlDbType.Decimal).Value = 0
         cmd.Parameters.Add(StringLookup.Lookup(1624637388), SqlDbType.Decimal).Value = 0
         cmd.Connection = cn
+        cmd.CommandType = Data.CommandType.StoredProcedure
         cmd.CommandText = "spInsertQuoteRequest"
         Try
             cn.Open()
@@ -818,6 +820,7 @@ Module OrderDataAccess
         cmd.Parameters.Add("@QuoteDetailID", SqlDbType.UniqueIdentifier).Value = FrontGuid
         cmd.Parameters.Add("@QuoteID", SqlDbType.UniqueIdentifier).Value = BackGuid
         cmd.Connection = cn
+        cmd.CommandType = Data.CommandType.StoredProcedure
         cmd.CommandText = "spDeleteNORRIFENInfoLock"
         Try
             cn.Open()
