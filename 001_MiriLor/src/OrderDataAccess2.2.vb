@@ -350,7 +350,7 @@ Partial Module OrderDataAccess2
             objSql.Close()
         Catch ex As Exception
             objSql.Close()
-            retVal = 1
+            retVal = 0
             DatabaseHelper.HadError = True
 
             logmsg.log_date = Now
@@ -375,7 +375,7 @@ Partial Module OrderDataAccess2
         logmsg.log_ex = rtnStr
         log.WriteEntry(logmsg)
 
-        If retVal = 0 Then
+        If retVal > 0 Then
             SaveCustomer = True
         Else
             SaveCustomer = False
@@ -469,20 +469,32 @@ Partial Module OrderDataAccess2
         Dim objCmd As SqlCommand = New SqlCommand
 
         objCmd.Connection = objSql
-        objCmd.CommandText = "UPDATE " + DatabaseHelper.Config.var_mrcpicustomer + " SET [CUST_NO] = " _
-                 + custNo + ", " _
-                 + name + ", " _
-                 + nameUpper + ", " _
-                 + firstName + ", " _
-                 + firstNameUpper + ", " _
-                 + lastName + ", " _
-                 + lastNameUpper + ", " _
-                 + custType + ", " _
-                 + address1 + ", " _
-                 + address2 + ", " _
-                 + city + ", " _
-                 + state + ", " _
-                 + zipCode + " WHERE [CUST_NO] = CUST_NO; SELECT @@ROWCOUNT"
+        objCmd.Parameters.AddWithValue("@CUST_NO", custNo)
+        objCmd.Parameters.AddWithValue("@NAM", name)
+        objCmd.Parameters.AddWithValue("@NAM_UPR", nameUpper)
+        objCmd.Parameters.AddWithValue("@FST_NAM", firstName)
+        objCmd.Parameters.AddWithValue("@FST_NAM_UPR", firstNameUpper)
+        objCmd.Parameters.AddWithValue("@LST_NAM", lastName)
+        objCmd.Parameters.AddWithValue("@LST_NAM_UPR", lastNameUpper)
+        objCmd.Parameters.AddWithValue("@CUST_TYP", custType)
+        objCmd.Parameters.AddWithValue("@ADRS_1", address1)
+        objCmd.Parameters.AddWithValue("@ADRS_2", address2)
+        objCmd.Parameters.AddWithValue("@CITY", city)
+        objCmd.Parameters.AddWithValue("@STATE", state)
+        objCmd.Parameters.AddWithValue("@ZIP_COD", zipCode)
+        objCmd.CommandText = "UPDATE " + DatabaseHelper.Config.var_mrcpicustomer + " SET [CUST_NO] = @CUST_NO, " _
+                 + "[NAM] = @NAM, " _
+                 + "[NAM_UPR] = @NAM_UPR, " _
+                 + "[FST_NAM] = @FST_NAM, " _
+                 + "[FST_NAM_UPR] = @FST_NAM_UPR, " _
+                 + "[LST_NAM] = @LST_NAM, " _
+                 + "[LST_NAM_UPR] = @LST_NAM_UPR, " _
+                 + "[CUST_TYP] = @CUST_TYP, " _
+                 + "[ADRS_1] = @ADRS_1, " _
+                 + "[ADRS_2] = @ADRS_2, " _
+                 + "[CITY] = @CITY, " _
+                 + "[STATE] = @STATE, " _
+                 + "[ZIP_COD] = @ZIP_COD WHERE [CUST_NO] = @CUST_NO; SELECT @@ROWCOUNT"
 
         Try
             objSql.Open()
@@ -507,7 +519,8 @@ Partial Module OrderDataAccess2
 
         objCmd.Connection = objSql
         objCmd.CommandText = "SELECT [NAM] FROM " + DatabaseHelper.Config.var_mrcpicustomer + " " _
-                           + "WHERE [NORRIFEN_ID] = 0"
+                           + "WHERE [CUST_NO] = @CUST_NO"
+        objCmd.Parameters.AddWithValue("@CUST_NO", CUST_NO)
         Try
             objSql.Open()
             GetLookupText = objCmd.ExecuteScalar()
@@ -535,7 +548,8 @@ Partial Module OrderDataAccess2
 
         objCmd.Connection = objSql
         objCmd.CommandText = "SELECT [FST_NAM] FROM " + DatabaseHelper.Config.var_mrcpicustomer + " " _
-                           + "WHERE [NORRIFEN_ID] = 0"
+                           + "WHERE [CUST_NO] = @CUST_NO"
+        objCmd.Parameters.AddWithValue("@CUST_NO", CUST_NO)
         Try
             objSql.Open()
             GetLookupTextSecond = objCmd.ExecuteScalar()
@@ -563,7 +577,8 @@ Partial Module OrderDataAccess2
 
         objCmd.Connection = objSql
         objCmd.CommandText = "SELECT [LST_NAM] FROM " + DatabaseHelper.Config.var_mrcpicustomer + " " _
-                           + "WHERE [NORRIFEN_ID] = 0"
+                           + "WHERE [CUST_NO] = @CUST_NO"
+        objCmd.Parameters.AddWithValue("@CUST_NO", CUST_NO)
         Try
             objSql.Open()
             GetLookupTextThird = objCmd.ExecuteScalar()
