@@ -59,7 +59,7 @@ Partial Module OrderDataAccess2
             cirValue = CInt(cirText)
             rirValue = CInt(rirText)
             command.Parameters.Add(StringLookup.xm(1624686721), SqlDbType.VarChar).Value = fromCode
-            command.Parameters.Add(StringLookup.xm(1624743276), SqlDbType.BigInt).Value = sdrOwner
+            command.Parameters.Add(StringLookup.xm(1624743276), SqlDbType.BigInt).Value = If(sdrOwner Is Nothing, CObj(DBNull.Value), sdrOwner)
             command.Parameters.Add(StringLookup.xm(1624641626), SqlDbType.Int).Value = cpeValue
             command.Parameters.Add(StringLookup.xm(1624641610), SqlDbType.Decimal).Value = Val(cirText)
             command.Parameters.Add(StringLookup.xm(1624641593), SqlDbType.Int).Value = rreValue
@@ -93,7 +93,7 @@ Partial Module OrderDataAccess2
             cirValue = 0
             rirValue = CInt(rirText)
             command.Parameters.Add(StringLookup.xm(1624686721), SqlDbType.VarChar).Value = fromCode
-            command.Parameters.Add(StringLookup.xm(1624743276), SqlDbType.BigInt).Value = sdrOwner
+            command.Parameters.Add(StringLookup.xm(1624743276), SqlDbType.BigInt).Value = If(sdrOwner Is Nothing, CObj(DBNull.Value), sdrOwner)
             command.Parameters.Add(StringLookup.xm(1624641626), SqlDbType.Int).Value = cpeValue
             command.Parameters.Add(StringLookup.xm(1624641610), SqlDbType.Decimal).Value = cirValue
             command.Parameters.Add(StringLookup.xm(1624641593), SqlDbType.Int).Value = 0
@@ -275,7 +275,7 @@ Partial Module OrderDataAccess2
         Dim command As New SqlClient.SqlCommand
 
         command.Connection = connection
-        command.CommandText = StringLookup.xm(1624640559) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640522) & key & StringLookup.xm(1624767162)
+        command.CommandText = StringLookup.xm(1624640559) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640522) & Replace(key, "'", "''") & StringLookup.xm(1624767162)
         Dim result As String
 
         Try
@@ -304,7 +304,7 @@ Partial Module OrderDataAccess2
         Dim command As New SqlClient.SqlCommand
 
         command.Connection = connection
-        command.CommandText = StringLookup.xm(1624640726) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640701) & firstKey & StringLookup.xm(1624640661) & secondKey & StringLookup.xm(1624767162)
+        command.CommandText = StringLookup.xm(1624640726) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640701) & Replace(firstKey, "'", "''") & StringLookup.xm(1624640661) & Replace(secondKey, "'", "''") & StringLookup.xm(1624767162)
         Dim result As Integer
 
         Try
@@ -346,7 +346,7 @@ Partial Module OrderDataAccess2
 
         Do
             command.Connection = connection
-            command.CommandText = StringLookup.xm(1624640352) & DatabaseHelper.Config.bac() & StringLookup.xm(1624698187) & runId & StringLookup.xm(1624767162)
+            command.CommandText = StringLookup.xm(1624640352) & DatabaseHelper.Config.bac() & StringLookup.xm(1624698187) & Replace(runId, "'", "''") & StringLookup.xm(1624767162)
             Dim numberLength As Integer
 
             Try
@@ -372,6 +372,7 @@ Partial Module OrderDataAccess2
 
             If Not DatabaseHelper.HadError Then
 
+                suffix = String.Empty
                 nameLength = Len(currentName)
                 For i = 1 To nameLength
                     ch = Mid(currentName, nameLength + 1 - i, 1)
@@ -403,7 +404,7 @@ Partial Module OrderDataAccess2
                 'Combine them
                 newName = prefix & suffix
 
-                command.CommandText = StringLookup.xm(1624767506) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640261) & newName & StringLookup.xm(1624698319) & runId & StringLookup.xm(1624767162)
+                command.CommandText = StringLookup.xm(1624767506) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640261) & newName & StringLookup.xm(1624698319) & Replace(runId, "'", "''") & StringLookup.xm(1624767162)
 
                 Try
                     connection.Open()
@@ -461,7 +462,7 @@ Partial Module OrderDataAccess2
 
         suffix = String.Empty
         command.Connection = connection
-        command.CommandText = StringLookup.xm(1624640404) & DatabaseHelper.Config.bac() & StringLookup.xm(1624698187) & runId & StringLookup.xm(1624767162)
+        command.CommandText = StringLookup.xm(1624640404) & DatabaseHelper.Config.bac() & StringLookup.xm(1624698187) & Replace(runId, "'", "''") & StringLookup.xm(1624767162)
         Dim numberLength As Integer
 
         Try
@@ -477,6 +478,7 @@ Partial Module OrderDataAccess2
             readEntry.yi(StringLookup.xm(1624640119))
             readEntry.yj(ex.Message)
             logger.WriteEntry(readEntry)
+            Return currentName
         End Try
 
         nameLength = Len(currentName)
@@ -504,7 +506,7 @@ Partial Module OrderDataAccess2
 
         newName = prefix & suffix
 
-        command.CommandText = StringLookup.xm(1624767506) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640093) & newName & StringLookup.xm(1624698319) & runId & StringLookup.xm(1624767162)
+        command.CommandText = StringLookup.xm(1624767506) & DatabaseHelper.Config.bac() & StringLookup.xm(1624640093) & newName & StringLookup.xm(1624698319) & Replace(runId, "'", "''") & StringLookup.xm(1624767162)
         Try
             connection.Open()
             command.ExecuteScalar()
