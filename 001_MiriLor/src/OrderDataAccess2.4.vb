@@ -84,7 +84,7 @@ Partial Module OrderDataAccess2
             If Val(value9) > 0 Then flag = StringLookup.GetString(1624750895)
             ' This must run before value8 and value9 are overwritten. Val reads the leading
             ' number, with "." as the decimal point, so "10" and "2.5" give value16 = "-12.5".
-            value16 = ((Val(value8) + Val(value9)) * -1).ToString
+            value16 = ((Val(value8) + Val(value9)) * -1).ToString(System.Globalization.CultureInfo.InvariantCulture)
             value8 = StringLookup.GetString(1624750895)
             value9 = StringLookup.GetString(1624750895)
             value10 = StringLookup.GetString(1624750895)
