@@ -311,10 +311,9 @@ Partial Module OrderDataAccess2
                 If RecordExists(str1, str3, returnString) = True Then
                     Exit For
                 Else
-                    ' This test is always false inside the Else above, so on a miss the stop
-                    ' character is dropped rather than kept. Later pieces are then joined without
-                    ' a separator, unlike TrimToDelimiter.
-                    If thischar <> DatabaseHelper.cgk Then
+                    ' On a miss the stop character is kept, as in TrimToDelimiter, so later pieces
+                    ' stay separated; the one right after str1 only starts the segment.
+                    If Len(returnString) > 0 Then
                         returnString = returnString & thischar
                     End If
                 End If
