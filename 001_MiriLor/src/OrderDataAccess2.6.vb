@@ -170,6 +170,10 @@ Partial Module OrderDataAccess2
 
                     attemptsLeft -= 1
                 Else
+                    entry.SetField(LogLevel.ERRORS)
+                    entry.SetField(Now())
+                    entry.SetMessage(sqlEx.Message)
+                    logger.WriteEntry(entry)
                     attemptsLeft = 0
                 End If
             Catch ex As Exception
@@ -221,6 +225,10 @@ Partial Module OrderDataAccess2
 
                     attemptsLeft -= 1
                 Else
+                    entry.SetField(LogLevel.ERRORS)
+                    entry.SetField(Now())
+                    entry.SetMessage(sqlEx.Message)
+                    logger.WriteEntry(entry)
                     attemptsLeft = 0
                 End If
             Catch ex As Exception
@@ -299,6 +307,10 @@ Partial Module OrderDataAccess2
 
                     attemptsLeft -= 1
                 Else
+                    entry.SetField(LogLevel.ERRORS)
+                    entry.SetField(Now())
+                    entry.SetMessage(sqlEx.Message)
+                    logger.WriteEntry(entry)
                     attemptsLeft = 0
                 End If
             Catch ex As Exception
@@ -393,7 +405,7 @@ Partial Module OrderDataAccess2
             command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = CStr(field4)
         End If
         If Len(field5) = 0 Then
-            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = field5
+            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = DBNull.Value
         Else
             command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = CStr(field5)
         End If
