@@ -280,7 +280,7 @@ Partial Module OrderDataAccess2
         shortRxParameter.Direction = ParameterDirection.Input
         shortRxParameter.SqlDbType = SqlDbType.VarChar
 
-        Dim flagParameter As SqlParameter = cmd.Parameters.AddWithValue("@param2", 0)
+        Dim flagParameter As SqlParameter = cmd.Parameters.AddWithValue("@param2", sendupdate)
         flagParameter.Direction = ParameterDirection.Input
         flagParameter.SqlDbType = SqlDbType.Bit
 
@@ -331,7 +331,7 @@ Partial Module OrderDataAccess2
         cmd.Parameters.AddWithValue("@eorder_no", eorderno).SqlDbType = SqlDbType.VarChar
         Dim parameter = cmd.Parameters.AddWithValue("@item_no", itemno)
         parameter.SqlDbType = SqlDbType.Int
-        cmd.Parameters.AddWithValue("@original_pc", originalpc)
+        parameter = cmd.Parameters.AddWithValue("@original_pc", originalpc)
         parameter.SqlDbType = SqlDbType.VarChar
         cmd.Parameters.AddWithValue("@eitem_qty", itemqty).SqlDbType = SqlDbType.Decimal
         ' Math.Round on a Decimal rounds half to even by default, so 2.345 is stored as 2.34 and
@@ -384,11 +384,11 @@ Partial Module OrderDataAccess2
             ' wins. With no match, rxfields stays String.Empty and the order is still filled and
             ' saved.
             While reader.Read()
-                chengid = reader.GetInt32(0)
+                chengid = reader.GetInt64(0)
                 rxfields = reader.GetString(1)
             End While
-            order.OrderReference(rxfields)
-            order.OriginalRxFields(QueryStringByKey(rxfields))
+            order.OrderReference(chengid.ToString())
+            order.OriginalRxFields(QueryStringByKey(originalrxno))
             ' SaveOrder opens its own connection, so it can run while this reader is still open; a
             ' second command on this connection would fail while the reader is open. Errors inside
             ' QueryStringByKey and SaveOrder are logged and flagged there and do not reach this
