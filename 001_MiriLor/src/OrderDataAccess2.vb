@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports MiriLor.OrderTasks
 Imports MiriLor.ProductTasks
 
@@ -39,8 +40,13 @@ Partial Module OrderDataAccess2
             confirmedTransaction = result.ConfirmTransactionsResult(0)
 
         Catch ex As Exception
-            ' The exception message is dropped and nothing is logged, so the failure text is the
-            ' only sign of an error.
+            ' The exception message is logged, and the caller gets the fixed failure text.
+            Dim flEvent As New ActivityLogger
+            Dim logEntry As New ActivityLogger.LogEntry
+            logEntry.yi(Now)
+            logEntry.yi(LogLevel.CRITICAL)
+            logEntry.yj(ex.Message)
+            flEvent.WriteEntry(logEntry)
             confirmedTransaction = StringLookup.xm(1624644698) 'order confirmation failure without exception message
         End Try
 
@@ -79,6 +85,12 @@ Partial Module OrderDataAccess2
 
             confirmedOrder = result.ConfirmOrdersResult(0)
         Catch ex As Exception
+            Dim flEvent As New ActivityLogger
+            Dim logEntry As New ActivityLogger.LogEntry
+            logEntry.yi(Now)
+            logEntry.yi(LogLevel.CRITICAL)
+            logEntry.yj(ex.Message)
+            flEvent.WriteEntry(logEntry)
             confirmedOrder = StringLookup.xm(1624644698) 'order confirmation failure without exception message
         End Try
 
@@ -108,27 +120,27 @@ Partial Module OrderDataAccess2
             POSProduct.Brand = brand
             POSProduct.Category = category
             POSProduct.Color = color
-            ' Decimal.ToString uses the current culture, so 12.5 becomes "12,5" under a culture
-            ' with a comma decimal separator.
-            POSProduct.Cost = cost.ToString
+            ' Decimal values are formatted with the invariant culture, so 12.5 is always sent as
+            ' "12.5".
+            POSProduct.Cost = cost.ToString(CultureInfo.InvariantCulture)
             POSProduct.CustomSKU = sku
 
             POSProduct.DisplayOrder = 0
             POSProduct.ItemIntegrationId = itemIntegrationId
-            POSProduct.ItemWeight = itemWeight.ToString
-            POSProduct.ListPrice = listPrice.ToString
+            POSProduct.ItemWeight = itemWeight.ToString(CultureInfo.InvariantCulture)
+            POSProduct.ListPrice = listPrice.ToString(CultureInfo.InvariantCulture)
             POSProduct.LongDescription = longdescription
             POSProduct.MPN = mpn
             POSProduct.ProductLevelId = productLevelID
             POSProduct.QuantityOnHand = quantityOnHand
             POSProduct.SaleEnd = saleEnd
-            POSProduct.SalePrice = salePrice.ToString
+            POSProduct.SalePrice = salePrice.ToString(CultureInfo.InvariantCulture)
 
             POSProduct.SaleStart = saleStart
             POSProduct.ShortDescription = shortDescription
             POSProduct.Size = size
             POSProduct.SKU = itemSku
-            POSProduct.SuggestedPrice = suggestedPrice.ToString
+            POSProduct.SuggestedPrice = suggestedPrice.ToString(CultureInfo.InvariantCulture)
             POSProduct.SupplierSKU = itemSku
             POSProduct.UPC = UPC
             POSProduct.optionAname = optionAName
@@ -141,12 +153,12 @@ Partial Module OrderDataAccess2
             ' This later assignment replaces the itemSku set above, so SupplierSKU reaches the
             ' service holding mpn.
             POSProduct.SupplierSKU = mpn
-            POSProduct.customprice1 = customprice1.ToString
-            POSProduct.customprice2 = customprice2.ToString
-            POSProduct.customprice3 = customprice3.ToString
-            POSProduct.customprice4 = customprice4.ToString
-            POSProduct.customprice5 = customprice5.ToString
-            POSProduct.customprice6 = customprice6.ToString
+            POSProduct.customprice1 = customprice1.ToString(CultureInfo.InvariantCulture)
+            POSProduct.customprice2 = customprice2.ToString(CultureInfo.InvariantCulture)
+            POSProduct.customprice3 = customprice3.ToString(CultureInfo.InvariantCulture)
+            POSProduct.customprice4 = customprice4.ToString(CultureInfo.InvariantCulture)
+            POSProduct.customprice5 = customprice5.ToString(CultureInfo.InvariantCulture)
+            POSProduct.customprice6 = customprice6.ToString(CultureInfo.InvariantCulture)
             POSProduct.Desc3 = desc3
             POSProduct.Desc4 = desc4
             POSProduct.custom01name = custom01name
