@@ -365,26 +365,33 @@ Module OrderImporter2
                 miscAmount = newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount
                 Dim loyaltyText As String = newOrders.GetNewOrdersResult(orderIndex).LoyaltyAmount
                 ' Val reads the leading number and gives 0 for empty text. CDec throws on empty or
-                ' non-numeric text, and nothing here catches it, so a bad amount ends the whole
-                ' call.
+                ' non-numeric text, so an order with a bad amount is logged and skipped.
                 taxValue = Val(taxAmount)
-                shippingTotal = CDec(shippingAmount)
-                productTotal = CDec(productAmount)
-                ' The coupon is forced negative whatever sign the store sends: "5" and "-5" both
-                ' become -5. Every later use relies on this sign, either adding
-                ' Math.Abs(couponAmount) back or adding couponAmount directly.
-                couponAmount = Math.Abs(CDec(couponAmountText)) * Decimal.MinusOne
-                ' Loyalty is forced positive, so it can only raise grandTotal and only be
-                ' subtracted from the card payment.
-                loyaltyAmount = Math.Abs(CDec(loyaltyText))
-                ' The store's total has the gift card and loyalty amounts added back, and
-                ' totalAmount is overwritten with the result. Example: total 40, gift card 10,
-                ' loyalty 5 gives 55. From here on totalAmount means the amount before those
-                ' tenders, and the card payment row later subtracts both again to get back to 40.
-                grandTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
-                totalAmount = grandTotal.ToString()
-                miscFee = CDec(miscAmount)
-                couponTotal = Math.Abs(couponAmount)
+                Try
+                    shippingTotal = CDec(shippingAmount)
+                    productTotal = CDec(productAmount)
+                    ' The coupon is forced negative whatever sign the store sends: "5" and "-5" both
+                    ' become -5. Every later use relies on this sign, either adding
+                    ' Math.Abs(couponAmount) back or adding couponAmount directly.
+                    couponAmount = Math.Abs(CDec(couponAmountText)) * Decimal.MinusOne
+                    ' Loyalty is forced positive, so it can only raise grandTotal and only be
+                    ' subtracted from the card payment.
+                    loyaltyAmount = Math.Abs(CDec(loyaltyText))
+                    ' The store's total has the gift card and loyalty amounts added back, and
+                    ' totalAmount is overwritten with the result. Example: total 40, gift card 10,
+                    ' loyalty 5 gives 55. From here on totalAmount means the amount before those
+                    ' tenders, and the card payment row later subtracts both again to get back to 40.
+                    grandTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
+                    totalAmount = grandTotal.ToString()
+                    miscFee = CDec(miscAmount)
+                    couponTotal = Math.Abs(couponAmount)
+                Catch ex As Exception
+                    entry.SetTime(Now)
+                    entry.SetLevel(LogLevel.ERRORS)
+                    entry.SetMessage(ex.Message)
+                    logger.WriteEntry(entry)
+                    Continue For
+                End Try
                 Dim orderKey As Long
                 Dim extraAmount1 As Decimal
                 Dim extraAmount2 As Decimal
@@ -852,6 +859,7 @@ Module OrderImporter2
 
                             confirmCustomers(0).email = email
                             confirmCustomers(0).IntegrationID = customerId
+                            confirmResponse.ConfirmCustomersResult = Nothing
                             Try
                                 confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
                             Catch ex As Exception
@@ -863,7 +871,7 @@ Module OrderImporter2
                             ' The store's reply is expected to be the email plus the lookup
                             ' suffix. A different reply is only logged at debug level and does not
                             ' stop the order.
-                            If confirmResponse.ConfirmCustomersResult(0) <> email + StringLookup.GetText(1624700510) Then
+                            If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> email + StringLookup.GetText(1624700510) Then
                                 entry.SetTime(Now)
                                 entry.SetLevel(LogLevel.DEBUGGING)
                                 entry.SetMessage(StringLookup.GetText(1624700488) + customerId + StringLookup.GetText(1624755181) + confirmResponse.ConfirmCustomersResult(0))
@@ -1020,11 +1028,14 @@ Module OrderImporter2
                             Else
                                 OrderDataAccess2.InsertAdjustedRecord(orderId, StringLookup.GetText(1624700813), StringLookup.GetText(1624700657), taxCode, StringLookup.GetText(1624700657), itemCount.ToString(), StringLookup.GetText(1624700657), StringLookup.GetText(1624700657), netProducts.ToString(), itemCount.ToString(), StringLookup.GetText(1624700657), (Val(shippingAmount) + Val(miscAmount)).ToString(), taxAmount, taxAmount, StringLookup.GetText(1624700657), StringLookup.GetText(1624700657), StringLookup.GetText(1624700657), StringLookup.GetText(1624700657), totalAmount, totalAmount, couponTotal.ToString(), StringLookup.GetText(1624700657), productTotalCopy.ToString())
                             End If
-                            ' Decimal division throws DivideByZeroException when productTotal is 0
-                            ' and a coupon is present. Example: coupon 6 on products 50 gives 12
-                            ' percent.
+                            ' A productTotal of 0 records a 0 percent discount. Example: coupon 6
+                            ' on products 50 gives 12 percent.
                             If couponAmount <> 0 Then
-                                discountPercent = couponTotal * 100 / productTotal
+                                If productTotal <> 0 Then
+                                    discountPercent = couponTotal * 100 / productTotal
+                                Else
+                                    discountPercent = 0
+                                End If
                                 ' The mirror order gets the discount row with zero amounts. Only
                                 ' the main order carries the coupon value and percent.
                                 If DatabaseHelper.Config.UseSecondaryCompany() Then
@@ -1082,9 +1093,12 @@ Module OrderImporter2
                             End If
                             If Len(dueDateText) > 0 Then
                                 ' CDate parses with the current culture and throws on text it
-                                ' cannot read. Nothing here catches that, so a bad due date ends
-                                ' the whole call.
-                                dueDate = CDate(dueDateText)
+                                ' cannot read. Such a due date is left unset.
+                                Try
+                                    dueDate = CDate(dueDateText)
+                                Catch ex As Exception
+                                    dueDate = Date.MinValue
+                                End Try
                             End If
                             ' Only salesRepCode and dueDate receive values in this block. The
                             ' other fields stay Nothing, 0 or MinValue, so the detail row is
@@ -1380,9 +1394,9 @@ Module OrderImporter2
                                     End If
                                     qtyPicked = quantity
                                     qtyBackordered = StringLookup.GetText(1624750895)
-                                    ' A failed line insert is logged only at debug level and does
-                                    ' not set HadError. The order continues and can still be
-                                    ' confirmed to the store.
+                                    ' A failed line insert is logged at debug level and sets
+                                    ' HadError, so the order is deleted and rejected to the
+                                    ' store.
                                     Try
                                         OrderDataAccess2.InsertOrderItem(orderId, (itemIndex + 1).ToString(), DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), ticketNumber, StringLookup.GetText(1624700813), gridKey, Math.Abs(CDec(unitPrice)).ToString(), itemCode, Math.Abs(CDec(unitPrice)).ToString(), String.Empty, Math.Abs(CDec(unitPrice)).ToString(), itemCost, itemLocation, Math.Abs(CDec(unitPrice)).ToString(), itemLocation, productName, OrderDataAccess2.LookupTextValue(itemCode), OrderDataAccess2.LookupNameValue(itemCode), OrderDataAccess2.LookupStringNoLog(itemCode), qtyOrdered, unitQuantity.ToString(), unitFactor.ToString(), unitCode, unitType, String.Empty, lineTotal.ToString(), OrderDataAccess2.RetryLookupValue(itemCode), drawerResult, glCode, String.Empty, itemVendor, Math.Abs(CDec(unitPrice)).ToString(), StringLookup.GetText(1624750895), StringLookup.GetText(1624750887), String.Empty, trackingFlag.ToString(), String.Empty, String.Empty, itemCategory, itemCategory, StringLookup.GetText(1624757429), String.Empty, stockUnit, String.Empty, qtyShipped, qtyCancelled, itemText, String.Empty, String.Empty, StringLookup.GetText(1624700657), StringLookup.GetText(1624700657), lineGuid.ToString(), String.Empty, segment1, segment2, segment3, OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1).ToString(), String.Empty, StringLookup.GetText(1624750895), StringLookup.GetText(1624753834), String.Empty, adjustedPrice, lineTotal.ToString(), String.Empty, StringLookup.GetText(1624753834), priceMode, DatabaseHelper.Config.GetPriceLevel(), priceNote, OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1).ToString(), StringLookup.GetText(1624750895), String.Empty, StringLookup.GetText(1624700657), StringLookup.GetText(1624699749), StringLookup.GetText(1624753834), adjustedPrice, itemValue, adjustedPrice, qtyAllocated, StringLookup.GetText(1624750895), StringLookup.GetText(1624750895), StringLookup.GetText(1624750895), StringLookup.GetText(1624750895), qtyPicked, qtyBackordered, String.Empty, itemTaxAmount, itemTaxAmount)
                                     Catch ex As Exception
@@ -1391,6 +1405,7 @@ Module OrderImporter2
                                         entry.SetSource(StringLookup.GetText(1624654587))
                                         entry.SetMessage(StringLookup.GetText(1624670031) + ex.Message)
                                         logger.WriteEntry(entry)
+                                        DatabaseHelper.HadError = True
                                     End Try
                                     ' Line sequence numbers are the web item position plus one.
                                     ' Every line either gets written or ends the loop, so the
@@ -1443,10 +1458,10 @@ Module OrderImporter2
                                         If DatabaseHelper.Config.UseSecondaryCompany() Then
                                             mirrorTransaction.SetSequence(itemIndex + 1)
                                             mirrorTransaction.SetBalance(0D)
-                                            mirrorTransaction.SetCode(balance.GetCode())
                                             If balance.GetCode() Is Nothing Or Len(balance.GetCode()) = 0 Then
                                                 balance.SetCode(StringLookup.GetText(1624753834))
                                             End If
+                                            mirrorTransaction.SetCode(balance.GetCode())
                                             mirrorTransaction.SetDescription(balance.GetDescription())
                                             mirrorTransaction.SetYear(balance.GetYear())
                                             mirrorTransaction.SetStatus(balance.GetStatus())
@@ -1461,10 +1476,10 @@ Module OrderImporter2
                                         End If
                                         transaction.SetSequence(itemIndex + 1)
                                         transaction.SetBalance(0D)
-                                        transaction.SetCode(balance.GetCode())
                                         If balance.GetCode() Is Nothing Or Len(balance.GetCode()) = 0 Then
                                             balance.SetCode(StringLookup.GetText(1624753834))
                                         End If
+                                        transaction.SetCode(balance.GetCode())
                                         transaction.SetDescription(balance.GetDescription())
                                         transaction.SetYear(balance.GetYear())
                                         transaction.SetStatus(balance.GetStatus())
@@ -1645,8 +1660,9 @@ Module OrderImporter2
                                     End If
                                 End If
                                 ' miscAmount is reset to a lookup text here. Later uses in this
-                                ' order, such as the archive call and the mismatch report, see the
-                                ' reset value rather than the store's fee.
+                                ' order, such as the mismatch report, see the reset value rather
+                                ' than the store's fee. The archive call reads the fee from the
+                                ' fetched order.
                                 miscAmount = StringLookup.GetText(1624750895)
                                 miscFee = 0
                                 shippingPercent = 0
@@ -1732,7 +1748,7 @@ Module OrderImporter2
                                     If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624699834), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624699816) + ticketNumber)
                                     End If
-                                    OrderArchive.ArchiveOrder(transactionId, transactionType, customerPONumber, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, errorMessage, info1, CDec(miscAmount))
+                                    OrderArchive.ArchiveOrder(transactionId, transactionType, customerPONumber, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, errorMessage, info1, CDec(newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount))
                                     entry.SetTime(Now)
                                     entry.SetLevel(LogLevel.EVENTS)
                                     entry.SetMessage(StringLookup.GetText(1624699512) + transactionId + StringLookup.GetText(1624699486) + errorMessage + StringLookup.GetText(1624699469) + transactionId + StringLookup.GetText(1624699447) + confirmResult)
@@ -1810,10 +1826,10 @@ Module OrderImporter2
                             entry.SetLevel(LogLevel.EVENTS)
                             entry.SetMessage(StringLookup.GetText(1624700805) + customerPONumber + StringLookup.GetText(1624699411))
                             logger.WriteEntry(entry)
-                            ' This replaces any earlier message when the default payment code is
-                            ' approved and the customer is not locked. An empty message falls back
-                            ' to the generic text below.
-                            If DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.GetDefaultPaymentCode()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
+                            ' When no earlier message was set, this sets one if the default payment
+                            ' code is approved and the customer is not locked. A still empty
+                            ' message falls back to the generic text below.
+                            If Len(errorMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.GetDefaultPaymentCode()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
                                 errorMessage = StringLookup.GetText(1624699570)
                             End If
                             If Len(errorMessage) = 0 Then
@@ -2009,6 +2025,16 @@ Module OrderImporter2
                 Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
             Next
         End If
+        Try
+            soapClient.Close()
+        Catch ex As Exception
+            soapClient.Abort()
+        End Try
+        Try
+            confirmClient.Close()
+        Catch ex As Exception
+            confirmClient.Abort()
+        End Try
         ' The result is always True. Failures show up only in the log, in emails and in rejections
         ' sent to the store.
         Return True
