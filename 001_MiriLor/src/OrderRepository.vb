@@ -48,6 +48,7 @@ Module OrderRepository
     Public Function SubmitOrder(ByVal orderId As String, ByVal orderText As String, ByVal amount As Decimal) As Boolean
         ' tätigt alle update anforderungen
         Dim orders As DataSet = FetchOrders()
+        If Not orders Is Nothing AndAlso orders.Tables(0).Rows.Count = 0 Then orders = Nothing
         Dim inserted As Boolean = False
         Dim paid As Boolean = False
         Dim itemsDone As Boolean = False
@@ -393,8 +394,8 @@ Module OrderRepository
     End Function
 
     ''' <summary>
-    ''' Returns True whenever the query runs without an exception. False only follows a logged
-    ''' error.
+    ''' Returns True when the query counts at least one row for orderId. A logged error also
+    ''' returns False.
     ''' </summary>
     Public Function OrderExists(ByVal orderId As String) As Boolean
         Dim logger As New ActivityLogger
@@ -404,6 +405,7 @@ Module OrderRepository
         ' --------------------------------------------------------------------------------
         command.Connection = connection
         command.CommandText = StringLookup.GetString(1624743446) + DatabaseHelper.Config.OrderTable + StringLookup.GetString(1624657965)
+        command.Parameters.AddWithValue(StringLookup.GetString(1624680636), orderId)
         ' --------------------------------------------------------------------------------
         Try
             connection.Open()
@@ -411,7 +413,7 @@ Module OrderRepository
             Dim rowCount As Integer = CInt(command.ExecuteScalar())
             ' --------------------------------------------
             connection.Close()
-            OrderExists = True
+            OrderExists = rowCount > 0
         Catch ex As Exception
             connection.Close()
             ' --------------------------------------------
