@@ -29,10 +29,10 @@ Module OrderSyncJob
 
             With reader
                 While .Read
+                    Try
                     Dim orderId As String = reader(StringLookup.GetString(1624716269)).ToString
-                    ' Only orders with a count of 0 are built and posted. GetOrderCount also
-                    ' returns 0 when its own query fails, so a failed lookup lets the order
-                    ' through as not yet synced.
+                    ' Only orders with a count of 0 are built and posted. GetOrderCount
+                    ' returns -1 when its own query fails, so a failed lookup skips the order.
                     If GetOrderCount(CLng(orderId)) = 0 Then
                         Dim order As New Order2
                         Dim invoiceNumber As String = reader(StringLookup.GetString(1624716218)).ToString
@@ -74,7 +74,7 @@ Module OrderSyncJob
                         ' billTo keeps Nothing in every field.
                         If reader(StringLookup.GetString(1624715839)).ToString <> Nothing And Len(reader(StringLookup.GetString(1624715839)).ToString) <> 0 Then
                             ' CByte accepts only address ids 0 to 255. A larger or non-numeric id
-                            ' throws, and the outer Catch then ends the whole run, not just this
+                            ' throws, and the Catch in the loop then logs it and skips this
                             ' order.
                             addressDb.FillByOrderAddress(bootstrapper.AddressTable, CLng(orderId), CByte(billingAddressId))
                             ' If several rows come back, the last row's values win. If no rows
@@ -165,9 +165,9 @@ Module OrderSyncJob
                             order.customer = customer
 
                             ' SendRequest can return Nothing after a WebException that is not a
-                            ' protocol error. Reading apiResult.status below would then throw, and
-                            ' the outer Catch ends the run.
+                            ' protocol error. The order is then left unmarked for a later run.
                             apiResult = PostOrder(order)
+                            If apiResult Is Nothing Then Continue While
 
                             entry.SetValue(Now)
                             entry.SetValue(MiriLor.LogLevel.EVENTS)
@@ -298,12 +298,24 @@ Module OrderSyncJob
                             MarkOrderSynced(CLng(orderId), Now)
                         End If
                     End If
+                    Catch orderEx As Exception
+                        entry.SetValue(Now)
+                        entry.SetValue(MiriLor.LogLevel.CRITICAL)
+                        entry.SetMessage(orderEx.Message)
+                        logger.WriteEntry(entry)
+                    End Try
                 End While
             End With
-        Catch ex As Exception
-            ' Any exception inside the read loop ends the whole run. The orders after the failing
-            ' row are left until a later run. The connection is closed only on this path.
+            reader.Close()
             connection.Close()
+        Catch ex As Exception
+            ' An exception outside the per-order Catch, such as a failed read, ends the whole run. The orders after the failing
+            ' row are left until a later run. On this path the connection is closed here.
+            connection.Close()
+            entry.SetValue(Now)
+            entry.SetValue(MiriLor.LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
+            logger.WriteEntry(entry)
         End Try
     End Sub
 
@@ -376,8 +388,10 @@ Module OrderSyncJob
                 Try
                     ' An error body in ApiResponse form becomes a normal result, so HTTP 4xx and
                     ' 5xx answers are logged with their own status and message.
-                    Dim errorJson As String = New IO.StreamReader(webError.Response.GetResponseStream()).ReadToEnd()
-                    apiResult = JsonConvert.DeserializeObject(Of ApiResponse)(errorJson)
+                    Using errorReader As New IO.StreamReader(webError.Response.GetResponseStream())
+                        Dim errorJson As String = errorReader.ReadToEnd()
+                        apiResult = JsonConvert.DeserializeObject(Of ApiResponse)(errorJson)
+                    End Using
                 Catch
                     Throw webError
                 End Try
@@ -479,7 +493,7 @@ Module OrderSyncJob
         Try
             connection.Open()
             ' VB converts Nothing (no rows) to 0. DBNull throws instead and ends in the Catch,
-            ' which also yields 0.
+            ' which yields -1.
             count = CInt(command.ExecuteScalar())
             connection.Close()
         Catch ex As Exception
@@ -491,8 +505,8 @@ Module OrderSyncJob
             entry.SetValue(MiriLor.LogLevel.CRITICAL)
             entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
-            ' A failed lookup reports 0, the same value as "not yet synced".
-            count = 0
+            ' A failed lookup reports -1, distinct from "not yet synced".
+            count = -1
         End Try
         Return count
     End Function
