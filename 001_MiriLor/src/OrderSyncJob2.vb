@@ -105,8 +105,7 @@ Module OrderSyncJob2
     End Function
 
     ''' <summary>
-    ''' Same contract as InsertOrderRecord: one parameterised call, False on any failure, nothing
-    ''' logged.
+    ''' One parameterised call, False on any failure, and the failure is logged as an error.
     ''' </summary>
     Public Function UpdateOrderStatus(fulfillment As FulfillmentRecord, status As String) As Boolean
         Dim SQLConn As New SqlConnection(DatabaseHelper.BuildAlternateConnectionString())
@@ -128,6 +127,13 @@ Module OrderSyncJob2
         Catch ex As Exception
             SQLConn.Close()
             result = False
+            Dim logService As New ActivityLogger
+            Dim logMessage As New ActivityLogger.LogEntry
+            logMessage.TimeStamp = Now
+            logMessage.LogLevel = MiriLor.LogLevel.ERRORS
+            logMessage.LogMessage = "Order status update failed"
+            logMessage.LogMessageDetail = ex.Message
+            logService.WriteEntry(logMessage)
         End Try
 
         sqlcmdUpdateStatus.Dispose()
@@ -238,7 +244,6 @@ Module OrderSyncJob2
                                     ' The tracking row is updated only after the API reports "ok",
                                     ' and any other result leaves the row as it was.
                                     ' UpdateOrderStatus's return value is not checked.
-                                    If shipResult.status = "ok" Then
                                         If shipResult.status = "ok" Then
                                             UpdateOrderStatus(fulfillment, fulfillmentStatus)
                                             logMessage.TimeStamp = Now
@@ -251,7 +256,6 @@ Module OrderSyncJob2
                                             logMessage.LogMessageDetail = shipResult.status
                                             logService.WriteEntry(logMessage)
                                         End If
-                                    End If
 
                                 ElseIf fulfillmentStatus = StringLookup.GetString(1624629403) Then
                                     creditMemo = New CreditMemoRequest
@@ -282,7 +286,6 @@ Module OrderSyncJob2
                                     memoResult = New CreditMemoResponse
                                     memoResult = PostCreditMemo(creditMemo, orderData.orders(0).id)
 
-                                    If memoResult.status = "ok" Then
                                         If memoResult.status = "ok" Then
                                             UpdateOrderStatus(fulfillment, fulfillmentStatus)
                                             logMessage.TimeStamp = Now
@@ -295,7 +298,6 @@ Module OrderSyncJob2
                                             logMessage.LogMessageDetail = memoResult.status
                                             logService.WriteEntry(logMessage)
                                         End If
-                                    End If
                                 End If
                             End If
                         End If
@@ -530,8 +532,9 @@ Module OrderSyncJob2
                 '  if it's a Protocol error, there may be a JSON body here!
                 Try
                     '  so try to get it
-                    orderResult = JsonConvert.DeserializeObject(Of OrderResponse)(
-                        New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errReader As New StreamReader(ex.Response.GetResponseStream())
+                        orderResult = JsonConvert.DeserializeObject(Of OrderResponse)(errReader.ReadToEnd())
+                    End Using
                 Catch
                     ' This rethrow propagates out of GetJson and FetchOrder. In
                     ' ProcessPendingFulfillments it lands in the outer Catch and stops the
@@ -625,8 +628,9 @@ Module OrderSyncJob2
                 '  if it's a Protocol error, there may be a JSON body here!
                 Try
                     '  so try to get it
-                    sendResult = JsonConvert.DeserializeObject(Of ShipmentMessages.ShipmentResponse)(
-                        New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errReader As New StreamReader(ex.Response.GetResponseStream())
+                        sendResult = JsonConvert.DeserializeObject(Of ShipmentMessages.ShipmentResponse)(errReader.ReadToEnd())
+                    End Using
                 Catch
                     Throw ex
 
@@ -753,8 +757,9 @@ Module OrderSyncJob2
                 '  if it's a Protocol error, there may be a JSON body here!
                 Try
                     '  so try to get it
-                    memoResult = JsonConvert.DeserializeObject(Of CreditMemoResponse)(
-                        New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errReader As New StreamReader(ex.Response.GetResponseStream())
+                        memoResult = JsonConvert.DeserializeObject(Of CreditMemoResponse)(errReader.ReadToEnd())
+                    End Using
                 Catch
                     Throw ex
 
