@@ -265,6 +265,7 @@ Module OrderSyncModule2
 
                     ord.items = New bk.InvoiceItem(numItems - 1) {}
                     Dim itemCount As Integer = 0
+                    Dim itemsLoaded As Boolean = True
 
                     Try
                         con.Open()
@@ -289,20 +290,25 @@ Module OrderSyncModule2
 
                     Catch ex As Exception
                         con.Close()
+                        itemsLoaded = False
                         newEntry.Level = MiriLor.LogLevel.ERRORS
                         newEntry.CreationDate = Now()
                         newEntry.Message = ex.Message
                         logger.WriteEntry(newEntry)
                     End Try
 
-                    Dim res As bk.ApiResponse = PostOrderToApi(ord)
+                    If itemsLoaded Then
+                        Dim res As bk.ApiResponse = PostOrderToApi(ord)
 
-                    newEntry.CreationDate = Now()
-                    newEntry.Level = MiriLor.LogLevel.EVENTS
-                    newEntry.Message = "Created Order #" + entry_id + " with Magento increment ID: " + actnum + ", response status: " + res.status + ", message: " + res.message
-                    logger.WriteEntry(newEntry)
+                        newEntry.CreationDate = Now()
+                        newEntry.Level = MiriLor.LogLevel.EVENTS
+                        newEntry.Message = "Created Order #" + entry_id + " with Magento increment ID: " + actnum + ", response status: " + res.status + ", message: " + res.message
+                        logger.WriteEntry(newEntry)
 
-                    MarkOrderSynced(CLng(entry_id), Now())
+                        If Not String.Equals(res.status, "ERROR", StringComparison.OrdinalIgnoreCase) Then
+                            MarkOrderSynced(CLng(entry_id), Now())
+                        End If
+                    End If
 
                 End While
             End With
@@ -354,16 +360,16 @@ Module OrderSyncModule2
         Dim newEntry As New ActivityLogger.LogEntry()
         newEntry.CreationDate = Now()
 
-        Dim datastream As IO.Stream = sc.GetRequestStream()
-        Dim postcontent() As Byte
-        postcontent = s1
-        datastream.Write(postcontent, 0, postcontent.Length)
-        datastream.Close()
         Dim result As bk.ApiResponse
         Dim webException As System.Net.WebException
 
         result = Nothing
         Try
+            Dim datastream As IO.Stream = sc.GetRequestStream()
+            Dim postcontent() As Byte
+            postcontent = s1
+            datastream.Write(postcontent, 0, postcontent.Length)
+            datastream.Close()
             Dim stream As IO.Stream = sc.GetResponse.GetResponseStream()
 
             Dim reader = New IO.StreamReader(stream)
@@ -377,13 +383,18 @@ Module OrderSyncModule2
             If webException.Status = System.Net.WebExceptionStatus.ProtocolError Then
 
                 Try
-                    Dim webResponse As System.IO.StreamReader = New System.IO.StreamReader(webException.Response.GetResponseStream())
-                    Dim responseContent As String = webResponse.ReadToEnd()
-                    result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of bk.ApiResponse)(responseContent)
+                    Using webResponse As System.IO.StreamReader = New System.IO.StreamReader(webException.Response.GetResponseStream())
+                        Dim responseContent As String = webResponse.ReadToEnd()
+                        result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of bk.ApiResponse)(responseContent)
+                    End Using
 
                 Catch parseError As Exception
                     Throw webException
                 End Try
+            Else
+                result = New bk.ApiResponse()
+                result.status = "ERROR"
+                result.message = ex.Message
             End If
         Catch ex As Exception
             Dim em As String = ex.Message.ToString()
@@ -644,14 +655,15 @@ Module OrderSyncModule2
                             newEntry.Message = "Order #" + tempstr + ", response status: " + t1.status + ", response status: " + t1.message
                             logger.WriteEntry(newEntry)
                         End If
+                        If Not String.Equals(t1.status, "ERROR", StringComparison.OrdinalIgnoreCase) Then
+                            MarkOrderProcessed(CLng(tempstr))
+                        End If
                     Catch ex As Exception
                         newEntry.CreationDate = Now()
                         newEntry.Level = MiriLor.LogLevel.ERRORS
                         newEntry.Message = ex.Message
                         logger.WriteEntry(newEntry)
                     End Try
-
-                    MarkOrderProcessed(CLng(tempstr))
                 End While
             End With
             connection.Close()
@@ -694,7 +706,7 @@ Module OrderSyncModule2
             connection.Close()
         Catch ex As Exception
             connection.Close()
-
+            Throw
         End Try
 
         Return ord
