@@ -55,6 +55,7 @@ Module OrderSyncProcessor
         Dim adjustedTotal, discountAmount, computedTotal As Decimal
         Dim orderInfo, itemInfo As String
         Dim locationError As Boolean
+        Dim locationMessage As String = Nothing
         Dim couponAmountText, giftMessage, billAddress1, billAddress2, billCity, billZip, billCountry, itemTypeCode As String
         Dim authHeader As New OrderTasks.AuthenticationHeader()
         Dim transactionCount As Integer
@@ -298,39 +299,47 @@ Module OrderSyncProcessor
                 webStoreId = response.GetNewTransactionsResult(tranIndex).webStoreID
                 orderLocationId = response.GetNewTransactionsResult(tranIndex).LocationID
                 giftCardAmount = response.GetNewTransactionsResult(tranIndex).GiftCardAmount
-                ' Kept as an absolute value, so the gift card always counts as a positive tender.
-                ' CDec throws on non-numeric text; nothing here catches it, so such a value leaves
-                ' this method with the exception.
-                giftCardAmount = Math.Abs(CDec(giftCardAmount)).ToString()
-                giftCardNumber = response.GetNewTransactionsResult(tranIndex).GiftCardNumber
-                orderInfo = response.GetNewTransactionsResult(tranIndex).info1
-                miscFeeAmount = response.GetNewTransactionsResult(tranIndex).miscFeeAmount
-                loyaltyAmountText = response.GetNewTransactionsResult(tranIndex).LoyaltyAmount
-                ' Tax, shipping, product, misc fee and loyalty amounts must be numeric text for
-                ' the same reason. Loyalty is made positive like the gift card.
-                taxValue = CDec(taxAmount)
-                shippingValue = CDec(shippingAmount)
-                productAmountValue = CDec(productAmount)
-                miscFeeValue = CDec(miscFeeAmount)
-                loyaltyAmount = Math.Abs(CDec(loyaltyAmountText))
-                ' The coupon is kept positive for the return-count type and negative for the
-                ' sale-count and gift-card-count types.
-                If transactionType = StringLookup.xm(1624700787) Then
-                    couponAmount = Math.Abs(CDec(couponAmountText))
-                    If couponAmount > 0 Then
-                        totalsMismatch = True
-                    Else
-                        totalsMismatch = False
+                Try
+                    ' Kept as an absolute value, so the gift card always counts as a positive tender.
+                    ' CDec throws on non-numeric text, so a transaction with a bad amount is logged
+                    ' and skipped.
+                    giftCardAmount = Math.Abs(CDec(giftCardAmount)).ToString()
+                    giftCardNumber = response.GetNewTransactionsResult(tranIndex).GiftCardNumber
+                    orderInfo = response.GetNewTransactionsResult(tranIndex).info1
+                    miscFeeAmount = response.GetNewTransactionsResult(tranIndex).miscFeeAmount
+                    loyaltyAmountText = response.GetNewTransactionsResult(tranIndex).LoyaltyAmount
+                    ' Tax, shipping, product, misc fee and loyalty amounts must be numeric text for
+                    ' the same reason. Loyalty is made positive like the gift card.
+                    taxValue = CDec(taxAmount)
+                    shippingValue = CDec(shippingAmount)
+                    productAmountValue = CDec(productAmount)
+                    miscFeeValue = CDec(miscFeeAmount)
+                    loyaltyAmount = Math.Abs(CDec(loyaltyAmountText))
+                    ' The coupon is kept positive for the return-count type and negative for the
+                    ' sale-count and gift-card-count types.
+                    If transactionType = StringLookup.xm(1624700787) Then
+                        couponAmount = Math.Abs(CDec(couponAmountText))
+                        If couponAmount > 0 Then
+                            totalsMismatch = True
+                        Else
+                            totalsMismatch = False
+                        End If
+                    ElseIf transactionType = StringLookup.xm(1624700780) Or transactionType = StringLookup.xm(1624654539) Then
+                        couponAmount = Math.Abs(CDec(couponAmountText)) * -1
                     End If
-                ElseIf transactionType = StringLookup.xm(1624700780) Or transactionType = StringLookup.xm(1624654539) Then
-                    couponAmount = Math.Abs(CDec(couponAmountText)) * -1
-                End If
-                ' Rebuilds the gross total by adding the gift-card and loyalty tenders back. From
-                ' here on totalAmount holds that gross figure: a total of 80 with gift card 15 and
-                ' loyalty 5 becomes 100. Every later use of totalAmount, including the payment
-                ' split, sees 100, not 80.
-                adjustedTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
-                totalAmount = adjustedTotal.ToString()
+                    ' Rebuilds the gross total by adding the gift-card and loyalty tenders back. From
+                    ' here on totalAmount holds that gross figure: a total of 80 with gift card 15 and
+                    ' loyalty 5 becomes 100. Every later use of totalAmount, including the payment
+                    ' split, sees 100, not 80.
+                    adjustedTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
+                    totalAmount = adjustedTotal.ToString()
+                Catch ex As Exception
+                    logEntry.yi(Now)
+                    logEntry.yi(LogLevel.ERRORS)
+                    logEntry.yj(ex.Message)
+                    logger.WriteEntry(logEntry)
+                    Continue For
+                End Try
                 discountAmount = Math.Abs(couponAmount)
                 productAmountForTotals = productAmountValue
                 ' couponAmount is negative for sales, so a product amount of 85 with a coupon of 5
@@ -828,6 +837,7 @@ Module OrderSyncProcessor
                             ' reply is logged at debug level and the order continues.
                             confirmCustomers(0).email = customerEmail
                             confirmCustomers(0).IntegrationID = customerNumber
+                            confirmResponse.ConfirmCustomersResult = Nothing
                             Try
                                 confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
                             Catch ex As Exception
@@ -836,7 +846,7 @@ Module OrderSyncProcessor
                                 logEntry.yj(StringLookup.xm(1624654271) & customerNumber)
                                 logger.WriteEntry(logEntry)
                             End Try
-                            If confirmResponse.ConfirmCustomersResult(0) <> customerEmail & StringLookup.xm(1624700510) Then
+                            If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> customerEmail & StringLookup.xm(1624700510) Then
                                 logEntry.yi(Now)
                                 logEntry.yi(LogLevel.DEBUGGING)
                                 logEntry.yj(StringLookup.xm(1624700488) & customerNumber & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
@@ -992,10 +1002,13 @@ Module OrderSyncProcessor
                                 StringLookup.xm(1624700657), (CDec(shippingAmount) + CDec(miscFeeAmount)).ToString(), taxAmount, taxAmount, debitAmount, creditAmount, StringLookup.xm(1624700657), StringLookup.xm(1624700657), totalAmount, StringLookup.xm(1624700657),
                                 discountAmount.ToString(), StringLookup.xm(1624700657), productAmountForTotals.ToString())
                             ' Order-level discount percent: 5 off a product amount of 85 gives
-                            ' about 5.88. productAmountValue must be non-zero whenever a coupon
-                            ' applies, since Decimal division by zero throws.
+                            ' about 5.88. A product amount of 0 records a 0 percent discount.
                             If couponAmount <> 0 Then
-                                discountPercent = discountAmount * 100 / productAmountValue
+                                If productAmountValue <> 0 Then
+                                    discountPercent = discountAmount * 100 / productAmountValue
+                                Else
+                                    discountPercent = 0
+                                End If
                                 priceSequence = OrderDataAccess2.GetNextSequenceNumber(documentId)
                                 OrderDataAccess2.InsertPriceRecord(documentId, priceSequence.ToString(), String.Empty, StringLookup.xm(1624700652), StringLookup.xm(1624700630), StringLookup.xm(1624743808), discountAmount, discountPercent, 0)
                             End If
@@ -1038,7 +1051,11 @@ Module OrderSyncProcessor
                                 detailReference1 = infoReference
                             End If
                             If Len(infoDate) > 0 Then
-                                detailDate1 = CDate(infoDate)
+                                Try
+                                    detailDate1 = CDate(infoDate)
+                                Catch ex As Exception
+                                    detailDate1 = Date.MinValue
+                                End Try
                             End If
                             If detailText1 <> Nothing Or detailText2 <> Nothing Or detailText3 <> Nothing Or detailText4 <> Nothing Or detailText5 <> Nothing Or detailAmount1 <> 0 Or detailAmount2 <> 0 Or detailAmount3 <> 0 Or detailAmount4 <> 0 Or detailAmount5 <> 0 Or detailReference1 <> Nothing Or detailReference2 <> Nothing Or detailReference3 <> Nothing Or detailReference4 <> Nothing Or detailReference5 <> Nothing Or detailDate1 <> DateTime.MinValue Or detailDate2 <> DateTime.MinValue Or detailDate3 <> DateTime.MinValue Or detailDate4 <> DateTime.MinValue Or detailDate5 <> DateTime.MinValue Then
                                 OrderDataAccess2.InsertOrderDetail(headerId, detailText1, detailText2, detailText3, detailText4, detailText5, detailAmount1, detailAmount2, detailAmount3, detailAmount4, detailAmount5, detailReference1, detailReference2, detailReference3, detailReference4, detailReference5, detailDate1, detailDate2, detailDate3, detailDate4, detailDate5)
@@ -1355,6 +1372,11 @@ Module OrderSyncProcessor
                                                 StringLookup.xm(1624750895), String.Empty, StringLookup.xm(1624700657), StringLookup.xm(1624699749), StringLookup.xm(1624753834), itemAdjustedPrice, itemValue, itemAdjustedPrice, lineQuantity3, StringLookup.xm(1624750895),
                                                 StringLookup.xm(1624750895), StringLookup.xm(1624750895), StringLookup.xm(1624750895), lineQuantity4, StringLookup.xm(1624750895), String.Empty, itemTaxAmount, itemTaxAmount)
                                         Catch ex As Exception
+                                            DatabaseHelper.HadError = True
+                                            logEntry.yi(Now)
+                                            logEntry.yi(LogLevel.CRITICAL)
+                                            logEntry.yj(ex.Message)
+                                            logger.WriteEntry(logEntry)
                                         End Try
                                         ' Order line numbers are item position plus one, and match
                                         ' the line insert above and the price records below.
@@ -1402,13 +1424,13 @@ Module OrderSyncProcessor
                                                 loyaltyTransaction.SetAmount(0)
                                             End If
                                             If loyaltyAmount > 0 Then
-                                                ' The redeemed share for the line works out to
-                                                ' adjusted price squared over product amount.
-                                                ' Adjusted 20 on a product amount of 80 gives
-                                                ' 20*100/80/100*20 = 5. productAmountValue must be
-                                                ' non-zero here, since Decimal division by zero
-                                                ' throws.
-                                                loyaltyTransaction.SetBalance(CDec(itemAdjustedPrice) * 100 / productAmountValue / 100 * CDec(itemAdjustedPrice))
+                                                ' The redeemed share for the line is the loyalty
+                                                ' amount in proportion to adjusted price over
+                                                ' product amount. Adjusted 20 on a product amount
+                                                ' of 80 with loyalty 5 gives 20*100/80/100*5 =
+                                                ' 1.25. productAmountValue must be non-zero here,
+                                                ' since Decimal division by zero throws.
+                                                loyaltyTransaction.SetBalance(CDec(itemAdjustedPrice) * 100 / productAmountValue / 100 * loyaltyAmount)
                                             Else
                                                 loyaltyTransaction.SetBalance(0)
                                             End If
@@ -1686,7 +1708,8 @@ Module OrderSyncProcessor
                                     End If
                                 End If
                                 ' Fee values are cleared once written, so with fkk on, the report
-                                ' below shows the cleared misc fee for written orders.
+                                ' below shows the cleared misc fee for written orders. The archive
+                                ' call reads the fee from the fetched transaction.
                                 miscFeeAmount = StringLookup.xm(1624750895)
                                 miscFeeValue = 0
                                 shippingPercent = 0
@@ -1784,6 +1807,11 @@ Module OrderSyncProcessor
                                                     loyaltyStore.InsertRecord(loyaltyBatch.cco()(loyaltyIndex).GetAccountId(), loyaltyBatch.cco()(loyaltyIndex).GetSequence(), loyaltyBatch.cco()(loyaltyIndex).GetAmount(), loyaltyBatch.cco()(loyaltyIndex).GetCode(), loyaltyBatch.cco()(loyaltyIndex).GetBalance(), loyaltyBatch.cco()(loyaltyIndex).GetDescription(), loyaltyBatch.cco()(loyaltyIndex).GetYear(), loyaltyBatch.cco()(loyaltyIndex).GetStatus(), loyaltyBatch.cco()(loyaltyIndex).GetRank())
                                                 End If
                                             Catch ex As Exception
+                                                DatabaseHelper.HadError = True
+                                                logEntry.yi(Now)
+                                                logEntry.yi(LogLevel.CRITICAL)
+                                                logEntry.yj(ex.Message)
+                                                logger.WriteEntry(logEntry)
                                             End Try
                                         Next
                                     End If
@@ -1827,7 +1855,7 @@ Module OrderSyncProcessor
                                     ' order: the archive entry, the fkv procedure, the flo
                                     ' procedure before SaveWithRetry, the fkw and audited flo
                                     ' procedures after it, then the customer event log.
-                                    OrderArchive.aou(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(miscFeeAmount))
+                                    OrderArchive.aou(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(response.GetNewTransactionsResult(tranIndex).miscFeeAmount))
                                     If DatabaseHelper.Config.fkv() Then
                                         OrderDataAccess2.ExecuteProcedureWithLog(CLng(documentId))
                                     End If
@@ -1873,14 +1901,14 @@ Module OrderSyncProcessor
                         Else
                             ' A failed order is rolled back: its document is deleted before the
                             ' rejection is sent. The IsRecordApproved/IsRecordLocked pair
-                            ' overrides the message, and an empty message gets
+                            ' sets the message when none was set, and a still empty message gets
                             ' StringLookup.xm(1624699544).
                             OrderDataAccess2.DeleteByKey(CLng(documentId))
                             logEntry.yi(Now)
                             logEntry.yi(LogLevel.EVENTS)
                             logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                             logger.WriteEntry(logEntry)
-                            If DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
+                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 statusMessage = StringLookup.xm(1624699570)
                             End If
                             If Len(statusMessage) = 0 Then
@@ -1917,6 +1945,7 @@ Module OrderSyncProcessor
                     End If
                 End If
 
+                locationMessage = statusMessage
                 ' With fkk the report is built for every transaction, valid or not. It is written
                 ' to the error file, mailed and sent as a rejection only for a real mismatch.
                 If totalsMismatch Or DatabaseHelper.Config.fkk() Then
@@ -2048,6 +2077,7 @@ Module OrderSyncProcessor
 
                 ' The message set during location resolution is sent back as the rejection.
                 If locationError Then
+                    statusMessage = locationMessage
                     If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
                         DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624668430), StringLookup.xm(1624698400) & statusMessage)
                     End If
@@ -2132,6 +2162,16 @@ Module OrderSyncProcessor
                 Threading.Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
             Next
         End If
+        Try
+            ordersClient.Close()
+        Catch ex As Exception
+            ordersClient.Abort()
+        End Try
+        Try
+            confirmClient.Close()
+        Catch ex As Exception
+            confirmClient.Abort()
+        End Try
         ' Always True: outcomes show only in the log, the confirmations and the e-mails.
         Return True
     End Function
