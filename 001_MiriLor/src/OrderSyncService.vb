@@ -354,6 +354,8 @@ Module OrderSyncService
 
             reader.Close()
 
+            connection.Close()
+
         Catch ex As Exception
 
             connection.Close()
@@ -498,7 +500,8 @@ Module OrderSyncService
                     httpResponse = JsonConvert.DeserializeObject(Of bk.ApiResponse)(New StreamReader(exception.Response.GetResponseStream()).ReadToEnd)
                 Catch
                     Throw exception
-
+                Finally
+                    exception.Response.Close()
                 End Try
 
             End If
@@ -690,9 +693,9 @@ Module OrderSyncService
     End Sub
 
     ''' <summary>
-    ''' On any failure this returns 0, and 0 is the value that makes ImportOrders build and post an
-    ''' invoice. ExecuteScalar returning Nothing also gives 0 through CInt, while a DBNull result
-    ''' throws and is caught here, which again gives 0.
+    ''' On any failure this returns -1, so ImportOrders only logs the order and does not post it.
+    ''' ExecuteScalar returning Nothing gives 0 through CInt, while a DBNull result throws and is
+    ''' caught here, which gives -1.
     ''' </summary>
     Public Function CountOrderLines(ByVal accountID As Long) As Integer
 
@@ -734,7 +737,7 @@ Module OrderSyncService
 
             logger.WriteEntry(logRecord)
 
-            result = 0
+            result = -1
 
         End Try
 
