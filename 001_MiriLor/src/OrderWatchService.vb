@@ -8,6 +8,8 @@ Partial Public NotInheritable Class OrderWatchService
     Inherits System.ServiceProcess.ServiceBase
 
     Private components As System.ComponentModel.IContainer
+    Private EmailDailyMailReport As System.Timers.Timer
+    Private DataLoadTimer As System.Timers.Timer
 
     Public Sub New()
         InitializeComponent()
@@ -62,7 +64,7 @@ Partial Public NotInheritable Class OrderWatchService
         'Starting Timer
 
         'Refreshing the service status every 3 hours
-        Dim EmailDailyMailReport As New System.Timers.Timer
+        EmailDailyMailReport = New System.Timers.Timer
         With EmailDailyMailReport
             ' This is three hours in milliseconds: 10,800,000.
             .Interval = 3 * 60 * 60 * (1000)
@@ -73,7 +75,7 @@ Partial Public NotInheritable Class OrderWatchService
         ' after enabling the timer loses no tick.
         AddHandler EmailDailyMailReport.Elapsed, AddressOf OnRefreshTick
 
-        Dim DataLoadTimer As New System.Timers.Timer
+        DataLoadTimer = New System.Timers.Timer
         With DataLoadTimer
             .Interval = DataLoadInterval
             .AutoReset = True   ' Do not set this property to false. Setting a Timer's Enabled property to false doesn't guarantee that the Timer will not raise the event.
@@ -95,6 +97,17 @@ Partial Public NotInheritable Class OrderWatchService
     End Sub
 
     Protected Overrides Sub OnStop()
+        If EmailDailyMailReport IsNot Nothing Then
+            EmailDailyMailReport.Stop()
+            EmailDailyMailReport.Dispose()
+            EmailDailyMailReport = Nothing
+        End If
+        If DataLoadTimer IsNot Nothing Then
+            DataLoadTimer.Stop()
+            DataLoadTimer.Dispose()
+            DataLoadTimer = Nothing
+        End If
+
         'set status to stop pending
         Dim serviceStatusE As ServiceStatus = New ServiceStatus
         ' Stop pending is reported before stopped, so the service control manager sees the states
@@ -238,13 +251,13 @@ Partial Public NotInheritable Class OrderWatchService
     ''' </summary>
     <StructLayout(LayoutKind.Sequential)>
     Public Structure ServiceStatus
-        Public ServiceType As Long
+        Public ServiceType As Integer
         Public CurrentState As ServiceState
-        Public AcceptedControls As Long
-        Public ExitCode As Long
-        Public SpecificExitCode As Long
-        Public CheckpointCounter As Long
-        Public WaitHintMs As Long
+        Public AcceptedControls As Integer
+        Public ExitCode As Integer
+        Public SpecificExitCode As Integer
+        Public CheckpointCounter As Integer
+        Public WaitHintMs As Integer
     End Structure
 
 End Class
