@@ -37,8 +37,8 @@ Module PaymentProcessor
         End If
 
         Dim logger As New ActivityLogger
-        ' One entry object is reused for every row. Its date detail is set once here, before the
-        ' loop.
+        ' One entry object is reused for every row. Its date detail is set here and refreshed
+        ' before each row entry is written.
         Dim entry As New ActivityLogger.LogEntry
 
         entry.SetDetail(DateAndTime.Now)
@@ -76,6 +76,7 @@ Module PaymentProcessor
                         Case StringLookup.GetString(1624735925)
                             payment.payment_type = StringLookup.GetString(1624623859)
                     End Select
+                    entry.SetDetail(DateAndTime.Now)
                     entry.SetDetail(MiriLor.LogLevel.DEBUGGING)
                     entry.SetMessage(StringLookup.GetString(1624623852) & payment.id & StringLookup.GetString(1624623831) & payment.payment_type)
 
@@ -88,6 +89,7 @@ Module PaymentProcessor
                     ' posted.
                     response = SendPaymentRecord(referenceKey, payment)
 
+                    entry.SetDetail(DateAndTime.Now)
                     entry.SetDetail(MiriLor.LogLevel.DEBUGGING)
                     entry.SetMessage(StringLookup.GetString(1624623852) & payment.id & StringLookup.GetString(1624752464) & response.status & StringLookup.GetString(1624755181) & response.message)
 
@@ -241,10 +243,20 @@ Module PaymentProcessor
         Catch ex As WebException
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(New StreamReader(ex.Response.GetResponseStream()).ReadToEnd())
+                    Using errorReader As New StreamReader(ex.Response.GetResponseStream())
+                        result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(errorReader.ReadToEnd())
+                    End Using
                 Catch
                     Throw ex
                 End Try
+            Else
+                entry.SetDetail(DateAndTime.Now)
+                entry.SetDetail(MiriLor.LogLevel.ERRORS)
+                entry.SetMessage(ex.Message)
+                logger.WriteEntry(entry)
+
+                result.status = StringLookup.GetString(1624766874)
+                result.message = ex.Message
             End If
         Catch ex As Exception
 
@@ -256,6 +268,9 @@ Module PaymentProcessor
             result.status = StringLookup.GetString(1624766874)
             result.message = ex.Message
         End Try
+        If result Is Nothing Then
+            result = New PaymentModels.PaymentResponse
+        End If
         Return result
 
     End Function
