@@ -74,8 +74,10 @@ Module ProductAttributeSender
             myConn.Open()
 
             reader = command.ExecuteReader()
-            ' Every pass overwrites every value, so only the values of the last row read are sent.
+            ' Every pass overwrites every value and restarts the count, so only the values of the
+            ' last row read are counted and sent.
             While reader.Read()
+                numAttributes = 0
 
                 Try
                     ' count holds the column ordinal here, not a tally. GetOrdinal throws when the
@@ -483,7 +485,7 @@ Module ProductAttributeSender
                 AttributeRow = -1
                 ' Attributes are sent in this fixed block order, whatever the column order in the
                 ' table.
-                If SolidColor <> Nothing Then
+                If Len(Trim(SolidColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -492,7 +494,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If AbstractColor <> Nothing Then
+                If Len(Trim(AbstractColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -501,7 +503,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If StripeColor <> Nothing Then
+                If Len(Trim(StripeColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -510,7 +512,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If WebText <> Nothing Then
+                If Len(Trim(WebText)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -519,7 +521,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If Message <> Nothing Then
+                If Len(Trim(Message)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -528,7 +530,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BackPrintColor <> Nothing Then
+                If Len(Trim(BackPrintColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -537,7 +539,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BrDate <> Nothing Then
+                If Len(Trim(BrDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -546,7 +548,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BrTime <> Nothing Then
+                If Len(Trim(BrTime)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -554,7 +556,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = BrTime
 
                 End If
-                If Brdetail <> Nothing Then
+                If Len(Trim(Brdetail)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -562,7 +564,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Brdetail
 
                 End If
-                If Datedetail <> Nothing Then
+                If Len(Trim(Datedetail)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -570,7 +572,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Datedetail
 
                 End If
-                If DayOfWeek <> Nothing Then
+                If Len(Trim(DayOfWeek)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -578,7 +580,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = DayOfWeek
 
                 End If
-                If GBDate <> Nothing Then
+                If Len(Trim(GBDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -586,7 +588,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GBDate
 
                 End If
-                If GCondition <> Nothing Then
+                If Len(Trim(GCondition)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -594,7 +596,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GCondition
 
                 End If
-                If GQuotemedo <> Nothing Then
+                If Len(Trim(GQuotemedo)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -602,7 +604,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GQuotemedo
 
                 End If
-                If MRDate <> Nothing Then
+                If Len(Trim(MRDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -610,7 +612,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MRDate
 
                 End If
-                If MRTime <> Nothing Then
+                If Len(Trim(MRTime)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -618,7 +620,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MRTime
 
                 End If
-                If MsgBack <> Nothing Then
+                If Len(Trim(MsgBack)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -626,7 +628,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MsgBack
 
                 End If
-                If MsgFront <> Nothing Then
+                If Len(Trim(MsgFront)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -634,7 +636,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MsgFront
 
                 End If
-                If SDteamcolor <> Nothing Then
+                If Len(Trim(SDteamcolor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -642,7 +644,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = SDteamcolor
 
                 End If
-                If GilTabode <> Nothing Then
+                If Len(Trim(GilTabode)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -650,7 +652,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GilTabode
 
                 End If
-                If TeamColor <> Nothing Then
+                If Len(Trim(TeamColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -658,7 +660,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = TeamColor
 
                 End If
-                If Sagment <> Nothing Then
+                If Len(Trim(Sagment)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -666,7 +668,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Sagment
 
                 End If
-                If Seletdesign <> Nothing Then
+                If Len(Trim(Seletdesign)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -674,7 +676,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Seletdesign
 
                 End If
-                If Sily <> Nothing Then
+                If Len(Trim(Sily)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -682,7 +684,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Sily
 
                 End If
-                If YLoc <> Nothing Then
+                If Len(Trim(YLoc)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -690,7 +692,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = YLoc
 
                 End If
-                If XLoc <> Nothing Then
+                If Len(Trim(XLoc)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -698,7 +700,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = XLoc
 
                 End If
-                If NumFront <> Nothing Then
+                If Len(Trim(NumFront)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -706,7 +708,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = NumFront
 
                 End If
-                If numBackFrontStr <> Nothing Then
+                If Len(Trim(numBackFrontStr)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -804,6 +806,7 @@ Module ProductAttributeSender
 
             reader = command.ExecuteReader()
             While reader.Read()
+                numAttributes = 0
 
                 ' Each column is handled as in SubmitProductAttributes: a missing column, a NULL
                 ' or a failed read leaves the value as Nothing.
@@ -1168,26 +1171,26 @@ Module ProductAttributeSender
                 If Not numBackFrontStr Is Nothing And Len(Trim(numBackFrontStr)) > 0 Then
                     numAttributes = numAttributes + 1
                 End If
-                ' The prices are counted inside the row loop, so they are counted once for each
-                ' row read and not at all when no row is read.
-                If numBack > -1 Then
-                    numAttributes = numAttributes + 1
-                End If
-                If numFront > -1 Then
-                    numAttributes = numAttributes + 1
-                End If
             End While
             reader = Nothing
             myConn.Close()
+            ' The prices are counted once, after the row loop, so they are counted even when no
+            ' row is read.
+            If numBack > -1 Then
+                numAttributes = numAttributes + 1
+            End If
+            If numFront > -1 Then
+                numAttributes = numAttributes + 1
+            End If
             ' The prices are tested against 0 here, but against -1 where they are counted and
             ' placed. With every column empty and both prices at 0, nothing is sent.
             If SolidColor <> Nothing Or AbstractColor <> Nothing Or StripeColor <> Nothing Or WebText <> Nothing Or Message <> Nothing Or BackPrintColor <> Nothing Or BrDate <> Nothing Or BrTime <> Nothing Or Brdetail <> Nothing Or Datedetail <> Nothing Or DayOfWeek <> Nothing Or GBDate <> Nothing Or GCondition <> Nothing Or GQuotemedo <> Nothing Or MRDate <> Nothing Or MRTime <> Nothing Or MsgBack <> Nothing Or MsgFront <> Nothing Or SDteamcolor <> Nothing Or GilTabode <> Nothing Or TeamColor <> Nothing Or Sagment <> Nothing Or Seletdesign <> Nothing Or Sily <> Nothing Or YLoc <> Nothing Or XLoc <> Nothing Or numBack <> 0 Or numFront <> 0 Or numBackFrontStr <> Nothing Then
                 ' The bounds are sized the same way as in SubmitProductAttributes, and here they
-                ' include the price slots counted in the loop.
+                ' include the price slots counted after the loop.
                 Dim attribs(0 To (numAttributes - 1)) As ProductTasks.ProductAttribute
                 AttributeRow = -1
 
-                If SolidColor <> Nothing Then
+                If Len(Trim(SolidColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1196,7 +1199,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If AbstractColor <> Nothing Then
+                If Len(Trim(AbstractColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1205,7 +1208,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If StripeColor <> Nothing Then
+                If Len(Trim(StripeColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1214,7 +1217,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If WebText <> Nothing Then
+                If Len(Trim(WebText)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1223,7 +1226,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If Message <> Nothing Then
+                If Len(Trim(Message)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1232,7 +1235,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BackPrintColor <> Nothing Then
+                If Len(Trim(BackPrintColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1241,7 +1244,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BrDate <> Nothing Then
+                If Len(Trim(BrDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1250,7 +1253,7 @@ Module ProductAttributeSender
 
                 End If
 
-                If BrTime <> Nothing Then
+                If Len(Trim(BrTime)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1258,7 +1261,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = BrTime
 
                 End If
-                If Brdetail <> Nothing Then
+                If Len(Trim(Brdetail)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1266,7 +1269,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Brdetail
 
                 End If
-                If Datedetail <> Nothing Then
+                If Len(Trim(Datedetail)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1274,7 +1277,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Datedetail
 
                 End If
-                If DayOfWeek <> Nothing Then
+                If Len(Trim(DayOfWeek)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1282,7 +1285,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = DayOfWeek
 
                 End If
-                If GBDate <> Nothing Then
+                If Len(Trim(GBDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1290,7 +1293,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GBDate
 
                 End If
-                If GCondition <> Nothing Then
+                If Len(Trim(GCondition)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1298,7 +1301,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GCondition
 
                 End If
-                If GQuotemedo <> Nothing Then
+                If Len(Trim(GQuotemedo)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1306,7 +1309,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GQuotemedo
 
                 End If
-                If MRDate <> Nothing Then
+                If Len(Trim(MRDate)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1314,7 +1317,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MRDate
 
                 End If
-                If MRTime <> Nothing Then
+                If Len(Trim(MRTime)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1322,7 +1325,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MRTime
 
                 End If
-                If MsgBack <> Nothing Then
+                If Len(Trim(MsgBack)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1330,7 +1333,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MsgBack
 
                 End If
-                If MsgFront <> Nothing Then
+                If Len(Trim(MsgFront)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1338,7 +1341,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = MsgFront
 
                 End If
-                If SDteamcolor <> Nothing Then
+                If Len(Trim(SDteamcolor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1346,7 +1349,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = SDteamcolor
 
                 End If
-                If GilTabode <> Nothing Then
+                If Len(Trim(GilTabode)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1354,7 +1357,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = GilTabode
 
                 End If
-                If TeamColor <> Nothing Then
+                If Len(Trim(TeamColor)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1362,7 +1365,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = TeamColor
 
                 End If
-                If Sagment <> Nothing Then
+                If Len(Trim(Sagment)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1370,7 +1373,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Sagment
 
                 End If
-                If Seletdesign <> Nothing Then
+                If Len(Trim(Seletdesign)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1378,7 +1381,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Seletdesign
 
                 End If
-                If Sily <> Nothing Then
+                If Len(Trim(Sily)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1386,7 +1389,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = Sily
 
                 End If
-                If YLoc <> Nothing Then
+                If Len(Trim(YLoc)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1394,7 +1397,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = YLoc
 
                 End If
-                If XLoc <> Nothing Then
+                If Len(Trim(XLoc)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1423,7 +1426,7 @@ Module ProductAttributeSender
                     attribs(AttributeRow).AttributeValue = numFront.ToString
 
                 End If
-                If numBackFrontStr <> Nothing Then
+                If Len(Trim(numBackFrontStr)) > 0 Then
                     AttributeRow = AttributeRow + 1
                     attribs(AttributeRow) = New ProductTasks.ProductAttribute
                     attribs(AttributeRow).ItemIntegrationId = ItemIntegrationId
@@ -1511,6 +1514,12 @@ Module ProductAttributeSender
             xml.Close()
             entry.AddDetailLine(xml.ToString())
             AL.WriteEntry(entry)
+        Finally
+            Try
+                ProductTasksInstance.Close()
+            Catch
+                ProductTasksInstance.Abort()
+            End Try
         End Try
 
     End Sub
