@@ -82,6 +82,7 @@ Module ProductOrderSync
         ' An upper bound of batchCount (0) gives one empty slot. It is only filled once the first
         ' product is accepted.
         Dim products(batchCount) As POSProduct
+        Dim productItemNos(batchCount) As String
 
         Dim results As String()
 
@@ -517,6 +518,8 @@ Module ProductOrderSync
                         ' batch shrinks the array back to one slot, so stale products from the
                         ' last batch are dropped.
                         ReDim Preserve products(batchCount - 1)
+                        ReDim Preserve productItemNos(batchCount - 1)
+                        productItemNos(batchCount - 1) = itemNo
                         products(batchCount - 1) = New POSProduct
                         ' Math.Floor drops the fractional quantity, so 4.7 is sent as 4 and -0.5
                         ' as -1.
@@ -544,7 +547,6 @@ Module ProductOrderSync
                         Try
                             results = OrderDataAccess2.UpdatePosProducts(products)
                         Catch ex As Exception
-                            connection.Close()
                             entry.SetValue(Now)
                             entry.SetValue(LogLevel.ERRORS)
                             entry.SetMessage(ex.Message)
@@ -590,7 +592,7 @@ Module ProductOrderSync
                                     End If
 
                                     If DatabaseHelper.Config.NotifyChangesEnabled And DatabaseHelper.CachedTables.ChangeTable.Rows.Count > 0 Then
-                                        ChangeNotifier.PushProductAttributes(itemNo, products(index).ItemIntegrationId)
+                                        ChangeNotifier.PushProductAttributes(productItemNos(index), products(index).ItemIntegrationId)
                                     End If
 
                                     If DatabaseHelper.Config.UpdateStockEnabled Then
@@ -667,7 +669,7 @@ Module ProductOrderSync
                             End If
 
                             If DatabaseHelper.Config.NotifyChangesEnabled And DatabaseHelper.CachedTables.ChangeTable.Rows.Count > 0 Then
-                                ChangeNotifier.PushProductAttributes(itemNo, products(index).ItemIntegrationId)
+                                ChangeNotifier.PushProductAttributes(productItemNos(index), products(index).ItemIntegrationId)
                             End If
 
                             If DatabaseHelper.Config.UpdateStockEnabled Then
@@ -679,7 +681,7 @@ Module ProductOrderSync
                             End If
 
                             DatabaseHelper.LogTimestampedEvent(products(index).CustomSKU)
-                            If index = (results.Count - 1) And batchCount <> rowCount Then
+                            If mode = DatabaseHelper.SyncMode.SingleItem And index = (results.Count - 1) And batchCount <> rowCount Then
                                 DatabaseHelper.ReadIntegerValue(products(index).CustomSKU)
                             Else
                                 DatabaseHelper.UpsertRecord(products(index).CustomSKU, products(index).CustomSKU)
