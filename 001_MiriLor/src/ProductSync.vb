@@ -875,8 +875,6 @@ Module ProductSync
                             aryRecordTags = Nothing
                             aryRecordTags = OrderDataAccess2.UpdatePosProducts(prodRecord)
                         Catch ex As Exception
-                            cnnDefault.Close()
-
                             TestLog.LogDateTime = Now
                             TestLog.Level = LogLevel.ERRORS
                             TestLog.Message = ItemIntegrationID & StringLookup.GetString(1624755181) & ex.Message
@@ -977,10 +975,8 @@ Module ProductSync
                             TestLog.Level = LogLevel.EVENTS
                             TestLog.Message = prodRecord(ix).ItemIntegrationId & StringLookup.GetString(1624573888) & DatabaseHelper.DefaultCode & StringLookup.GetString(1624573881) & Math.Floor(prodRecord(ix).QuantityOnHand).ToString & StringLookup.GetString(1624573869) & DatabaseHelper.Config.PriceLevel & StringLookup.GetString(1624755181) & prodRecord(ix).ListPrice & StringLookup.GetString(1624573851) & prodRecord(ix).SalePrice & StringLookup.GetString(1624573838) & prodRecord(ix).SaleStart.ToString & StringLookup.GetString(1624573559) & prodRecord(ix).SaleEnd.ToString & StringLookup.GetString(1624672402)
                             iar.WriteEntry(TestLog)
-                            ' In the final upload, bin update, timestamp and upsert run only for
-                            ' the first returned result. The other successful results get only the
-                            ' event log entry.
-                            If ix = 0 Then
+                            ' In the final upload, bin update, timestamp and upsert run for every
+                            ' successful result, as in the batch upload.
                                 strBin1 = OrderDataAccess2.LookupValue(prodRecord(ix).CustomSKU, DatabaseHelper.DefaultCode)
                                 strBin2 = OrderDataAccess2.LookupText(prodRecord(ix).CustomSKU, DatabaseHelper.DefaultCode)
                                 strBin3 = OrderDataAccess2.LookupCode(prodRecord(ix).CustomSKU, DatabaseHelper.DefaultCode)
@@ -1000,7 +996,6 @@ Module ProductSync
                                 Else
                                     DatabaseHelper.UpsertRecord(prodRecord(ix).CustomSKU, prodRecord(ix).CustomSKU)
                                 End If
-                            End If
                         Else
                             DatabaseHelper.ReadIntegerValue(prodRecord(ix).ItemIntegrationId)
                             TestLog.LogDateTime = Now
