@@ -148,7 +148,7 @@ Public NotInheritable Class SalesTableAdapter
         Me._adapter.DeleteCommand = New Global.System.Data.SqlClient.SqlCommand()
         Me._adapter.DeleteCommand.Connection = Me.Connection
         Me._adapter.DeleteCommand.CommandText = "DELETE FROM [dbo].[iExecutionComment] WHERE (([ExecutingUser] = @Original_Execut" & _
-            "ingUser) AND ([ReqNo] = @Original_ReqNo) AND ([xmin] = @Original_xmin))"
+            "ingUser) AND ((@Original_ReqNo = 1 AND [xmin] IS NULL) OR ([xmin] = @Original_xmin)))"
         Me._adapter.DeleteCommand.CommandType = Global.System.Data.CommandType.Text
         Me._adapter.DeleteCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@Original_ExecutingUser", Global.System.Data.SqlDbType.VarChar, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "ExecutingUser", Global.System.Data.DataRowVersion.Original, False, Nothing, "", "", ""))
         Me._adapter.DeleteCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@Original_ReqNo", Global.System.Data.SqlDbType.Int, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "xmin", Global.System.Data.DataRowVersion.Original, True, Nothing, "", "", ""))
@@ -158,10 +158,10 @@ Public NotInheritable Class SalesTableAdapter
         Me._adapter.InsertCommand.CommandText = "INSERT INTO [dbo].[iExecutionComment] ([ExecutingUser], [State], [Resource], [Line" & _
             "No], [Item], [Handler], [TimeComment], [User1], [User2], [Comment], [OutReqNo], " & _
             "[LeadName], [DocNo], [RefLineNo], [RefTblNo], [LastModified], " & _
-            "[TimeReceived], [OrderNo]) VALUES (@ExecutingUser, @State, @Resource, @LineNo, @" & _
+            "[TimeReceived], [OrderNo], [Deleted]) VALUES (@ExecutingUser, @State, @Resource, @LineNo, @" & _
             "Item, @Handler, @TimeComment, @User1, @User2, @Comment, @OutReqNo, @LeadName, @D" & _
             "ocNo, @RefLineNo, @RefTblNo, @LastModified, @TimeReceived, @Order" & _
-            "No)"
+            "No, @Deleted)"
         Me._adapter.InsertCommand.CommandType = Global.System.Data.CommandType.Text
         Me._adapter.InsertCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@ExecutingUser", Global.System.Data.SqlDbType.VarChar, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "ExecutingUser", Global.System.Data.DataRowVersion.Current, False, Nothing, "", "", ""))
         Me._adapter.InsertCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@State", Global.System.Data.SqlDbType.VarChar, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "State", Global.System.Data.DataRowVersion.Current, False, Nothing, "", "", ""))
@@ -190,8 +190,8 @@ Public NotInheritable Class SalesTableAdapter
             "mment] = @Comment, [OutReqNo] = @OutReqNo, [LeadName] = @LeadName, [DocNo] = @Do" & _
             "cNo, [RefLineNo] = @RefLineNo, [RefTblNo] = @RefTblNo" & _
             ", [LastModified] = @LastModified, [TimeReceived] = @TimeReceived, [OrderN" & _
-            "o] = @OrderNo WHERE (([ExecutingUser] = @Original_ExecutingUser) AND ([ReqNo] = " & _
-            "@Original_ReqNo) AND ([xmin] = @Original_xmin))"
+            "o] = @OrderNo, [Deleted] = @Deleted WHERE (([ExecutingUser] = @Original_ExecutingUser) AND ((@Original_ReqNo = 1 AND [xmin] IS NULL) OR " & _
+            "([xmin] = @Original_xmin)))"
         Me._adapter.UpdateCommand.CommandType = Global.System.Data.CommandType.Text
         Me._adapter.UpdateCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@ExecutingUser", Global.System.Data.SqlDbType.VarChar, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "ExecutingUser", Global.System.Data.DataRowVersion.Current, False, Nothing, "", "", ""))
         Me._adapter.UpdateCommand.Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@State", Global.System.Data.SqlDbType.VarChar, 0, Global.System.Data.ParameterDirection.Input, 0, 0, "State", Global.System.Data.DataRowVersion.Current, False, Nothing, "", "", ""))
