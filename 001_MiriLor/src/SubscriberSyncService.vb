@@ -71,6 +71,7 @@ Public NotInheritable Class SubscriberSyncService
                 ' This re-reads the customer by email. The result can be Nothing after a query
                 ' error, or an empty object when no row matches.
                 MailChimp = GetSubscriberInfo(email)
+                If MailChimp Is Nothing Then Continue Do
 
                 EmailToSend = New cz.OrderRequest
                 EmailToSend.email = MailChimp.Email
@@ -106,6 +107,7 @@ Public NotInheritable Class SubscriberSyncService
                         ' offset CDate produced.
                         MCSubRespones.source_pushed_at = Now.ToUniversalTime.ToString
                         Dim okay As Boolean = InsertSubscriber(MCSubRespones)
+                        MarkCustomerSent(email)
 
                     Else
                         li.Log_Level = LogLevel.CRITICAL
@@ -120,6 +122,19 @@ Public NotInheritable Class SubscriberSyncService
             li.Log_Level = LogLevel.CRITICAL
             li.Log_Message = ex.Message
             log.WriteEntry(li)
+        End Try
+    End Sub
+    Private Sub MarkCustomerSent(ByVal email As String)
+        Dim Cn As New SqlConnection(DatabaseHelper.BuildConnectionString())
+        Dim Cmd As New SqlCommand
+        Cmd.Connection = Cn
+        Cmd.Parameters.Add(New SqlParameter("@email", If(email, String.Empty)))
+        Cmd.CommandText = "UPDATE [dbo].[" + DatabaseHelper.Config.CustomerTable + "] Set [mailchimp] = 'T' where [email] = @email"
+        Try
+            Cn.Open()
+            Cmd.ExecuteNonQuery()
+        Finally
+            Cn.Close()
         End Try
     End Sub
     ''' <summary>
@@ -172,8 +187,8 @@ Public NotInheritable Class SubscriberSyncService
             ' New customers are created only when both the subscriber sync and customer create
             ' settings are on. With either one off, the whole page is read and ignored.
             If (DatabaseHelper.Config.SubscriberSyncEnabled = True) And (DatabaseHelper.Config.CustomerCreateEnabled = True) Then
-                ' Emails already in the subscriber table are skipped entirely here. Only emails
-                ' missing from it reach the create or update branches.
+                ' Emails missing from the subscriber table reach the create branch. Emails already
+                ' in it reach the update branch.
                 If IsEmailInSubscribers(sub_record.email) = False Then
                     ' This looks the email up in the [email_bak] column of the customer table, not
                     ' [email].
@@ -189,9 +204,9 @@ Public NotInheritable Class SubscriberSyncService
                             CRecord.NAM = sub_record.first_name + " " + sub_record.last_name
                             CRecord.NAM_UPR = CRecord.NAM.ToUpper
                             CRecord.FST_NAM = sub_record.first_name
-                            CRecord.FST_NAM_UPR = sub_record.first_name.ToUpper
+                            CRecord.FST_NAM_UPR = If(sub_record.first_name, String.Empty).ToUpper
                             CRecord.LST_NAM = sub_record.last_name
-                            CRecord.LST_NAM_UPR = sub_record.last_name.ToUpper()
+                            CRecord.LST_NAM_UPR = If(sub_record.last_name, String.Empty).ToUpper()
                             CRecord.EMAIL_ADRS_1 = sub_record.email
                             OrderDataAccess2.SaveCustomer(CRecord)
                             ' The service may not send a customer id. In that case it is looked up
@@ -207,8 +222,8 @@ Public NotInheritable Class SubscriberSyncService
                             If sub_record.source_pushed_at = Nothing Then sub_record.source_pushed_at = sub_record.source_updated_at
                             Dim success As Boolean = InsertSubscriber(sub_record)
                         End If
-
-                    Else
+                    End If
+                Else
                         Dim Cust_Old As New cz.SubscriberInfo
                         Cust_Old = GetSubscriberInfo(sub_record.email)
                         Dim Cust_New As New Subscriber
@@ -223,7 +238,6 @@ Public NotInheritable Class SubscriberSyncService
 
                             End If
                         End If
-                    End If
                 End If
             End If
 
@@ -485,7 +499,7 @@ Public NotInheritable Class SubscriberSyncService
         Cmd.CommandText = "UPDATE [dbo].[" + DatabaseHelper.Config.CustomerTable + "] Set [status] = @recieved  where [id] = @id"
         Try
             Cn.Open()
-            Dim cnt As Integer = Cmd.ExecuteScalar
+            Dim cnt As Integer = Cmd.ExecuteNonQuery
 
             Cn.Close()
             If cnt > 0 Then
@@ -585,9 +599,9 @@ Public NotInheritable Class SubscriberSyncService
                 CustomerSub.source_pushed_at = CDate(MC_Records("source_pushed_at")).ToString
 
                 Dim CRM_status As String
-                CRM_status = IsEmailActive(CustomerSub.customer_id).ToString
+                CRM_status = If(IsEmailActive(CustomerSub.customer_id), "subscribed", "unsubscribed")
                 If CustomerSub.status <> CRM_status Then
-                    If CRM_status = "Active" Then
+                    If CRM_status = "subscribed" Then
                         CustomerSub.status = "subscribed"
                     Else
                         CustomerSub.status = "unsubscribed"
