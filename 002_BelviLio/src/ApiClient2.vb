@@ -31,7 +31,7 @@ Module ApiClient2
         lp.addLogPart(Now())
         lp.addLogPart(LogLevel.DEBUGGING)
         lp.addLogPart("Get_SessionsSinceTime()")
-        lp.addLogPart(log.status)
+        lp.addLogPart(If(log IsNot Nothing, log.status, Nothing))
         lpl.Log(lp)
 
         Return log
@@ -54,25 +54,30 @@ Module ApiClient2
 
         Try
 
-            Dim sStream As Stream = pRequest.GetResponse().GetResponseStream
-            Dim sReader As StreamReader = New StreamReader(sStream)
-            Dim rReturn As String = sReader.ReadToEnd
+            Dim rReturn As String
+            Using sStream As Stream = pRequest.GetResponse().GetResponseStream
+                Using sReader As StreamReader = New StreamReader(sStream)
+                    rReturn = sReader.ReadToEnd
 
-            sReader.Close()
-            sStream.Close()
+                    sReader.Close()
+                    sStream.Close()
+                End Using
+            End Using
 
             JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(rReturn)
-        Catch webEx As WebException
+        Catch webEx As WebException When webEx.Status = WebExceptionStatus.ProtocolError
             ' ProtocolError means the server answered with an HTTP error status. Its body is
             ' parsed so the service's own error reply reaches the caller. If that body cannot be
             ' read or parsed, the original WebException is rethrown. Other WebException statuses
-            ' are not logged and return the default page.
+            ' go to the general handler below.
             If webEx.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    Dim webResponse As HttpWebResponse = webEx.Response
-                    Dim responseReader As StreamReader = New StreamReader(webResponse.GetResponseStream)
-                    Dim responseString As String = responseReader.ReadToEnd
-                    JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(responseString)
+                    Using webResponse As HttpWebResponse = webEx.Response
+                        Using responseReader As StreamReader = New StreamReader(webResponse.GetResponseStream)
+                            Dim responseString As String = responseReader.ReadToEnd
+                            JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(responseString)
+                        End Using
+                    End Using
                 Catch ex As Exception
                     Throw webEx
                 End Try
@@ -147,26 +152,30 @@ Module ApiClient2
 
         Try
             ' The body must be written and its stream closed before GetResponse sends the request.
-            Dim rStream As Stream = pRequest.GetRequestStream()
-            rStream.Write(data, 0, data.Length)
-            rStream.Close()
+            Using rStream As Stream = pRequest.GetRequestStream()
+                rStream.Write(data, 0, data.Length)
+            End Using
 
-            Dim sStream As Stream = pRequest.GetResponse().GetResponseStream
-            Dim sReader As StreamReader = New StreamReader(sStream)
-            Dim rReturn As String = sReader.ReadToEnd
-
-            sReader.Close()
-            sStream.Close()
+            Dim rReturn As String
+            Using sStream As Stream = pRequest.GetResponse().GetResponseStream
+                Using sReader As StreamReader = New StreamReader(sStream)
+                    rReturn = sReader.ReadToEnd
+                End Using
+            End Using
 
             JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(rReturn)
-        Catch webEx As WebException
+        Catch webEx As WebException When webEx.Status = WebExceptionStatus.ProtocolError
             ' ProtocolError means the server answered with an HTTP error status. Its body is
             ' parsed so the service's error reply reaches the caller. If parsing fails, the
-            ' original WebException is rethrown. Other WebException statuses are not logged and
-            ' return the default page.
+            ' original WebException is rethrown. Other WebException statuses go to the general
+            ' handler below.
             If webEx.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(New StreamReader(webEx.Response.GetResponseStream).ReadToEnd)
+                    Using errResponse As WebResponse = webEx.Response
+                        Using errReader As New StreamReader(errResponse.GetResponseStream)
+                            JsonS = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errReader.ReadToEnd)
+                        End Using
+                    End Using
                 Catch ex As Exception
                     Throw webEx
                 End Try
