@@ -539,6 +539,9 @@ Module ProductAttributeSync
                 Or installationServiceOow <> Nothing Or substituteReplacement <> Nothing Or lookingForSmallBusiness <> Nothing Or itemEnergyRating <> Nothing Then
                 ' In Visual Basic, String <> Nothing compares against the empty string. An empty
                 ' value therefore counts as absent, both in the test above and in each test below.
+                ' The count is taken again from the final values with the same test the blocks
+                ' below use, so each block that adds an attribute has a slot.
+                attributeCount = Array.FindAll(New String() {refurbished, displayOnWebsite, comingSoon, displayInCategory, personalizedProduct, exclusiveLine, comServPlan, planType, establishedDate, freeShippingGroundUsa, installation, packageDate, energyGuideDate, dateFirstReceived, dateLastCosted, summerSale, leaseToOwn, upsShipping, freeShipping, freeFinancing, shipsInOriginalContainer, shipsInAttachedBox, factoryBundleMount, installationServiceOffered, installationServiceOow, substituteReplacement, lookingForSmallBusiness, itemEnergyRating}, Function(v) v <> Nothing).Length
                 ' ReDim x(n - 1) gives n slots, so with 3 counted attributes the indices run from
                 ' 0 to 2.
                 ReDim updatedProductAttributes(attributeCount - 1)
@@ -1272,10 +1275,12 @@ Module ProductAttributeSync
                 Or installation <> Nothing Or packageDate <> Nothing Or energyGuideDate <> Nothing Or dateFirstReceived <> Nothing Or dateLastCosted <> Nothing _
                 Or summerSale <> Nothing Or leaseToOwn <> Nothing Or upsShipping <> Nothing Or freeShipping <> Nothing Or freeFinancing <> Nothing _
                 Or shipsInOriginalContainer <> Nothing Or shipsInAttachedBox <> Nothing Or factoryBundleMount <> Nothing Or installationServiceOffered <> Nothing _
-                Or installationServiceOow <> Nothing Or substituteReplacement <> Nothing Or firstPrice <> 0 Or secondPrice <> 0 _
+                Or installationServiceOow <> Nothing Or substituteReplacement <> Nothing Or firstPrice > -1 Or secondPrice > -1 _
                 Or itemEnergyRating <> Nothing Then
                 ' Besides the column values, the test above also passes when either price is
-                ' nonzero. The array size still comes only from attributeCount.
+                ' greater than -1. The array size still comes only from attributeCount.
+                attributeCount = Array.FindAll(New String() {refurbished, displayOnWebsite, comingSoon, displayInCategory, personalizedProduct, exclusiveLine, comServPlan, planType, establishedDate, freeShippingGroundUsa, installation, packageDate, energyGuideDate, dateFirstReceived, dateLastCosted, summerSale, leaseToOwn, upsShipping, freeShipping, freeFinancing, shipsInOriginalContainer, shipsInAttachedBox, factoryBundleMount, installationServiceOffered, installationServiceOow, substituteReplacement, itemEnergyRating}, Function(v) v <> Nothing).Length _
+                    + If(firstPrice > -1, 1, 0) + If(secondPrice > -1, 1, 0)
                 ReDim updatedProductAttributes(attributeCount - 1)
                 attributeIndex = -1
                 If refurbished <> Nothing Then
@@ -1570,12 +1575,18 @@ Module ProductAttributeSync
             writerA.Close()
             entry.ckm(writerA.ToString)
             logger.Log(entry)
+        Finally
+            If proxy.State = System.ServiceModel.CommunicationState.Faulted Then
+                proxy.Abort()
+            Else
+                proxy.Close()
+            End If
         End Try
     End Sub
     ''' <summary>
-    ''' Returns the ItemNo values from cp_ItemWork as one comma-separated string in ItemNo order.
-    ''' For example, rows A1 and B2 give "A1, B2". Returns Nothing when there are no rows or the
-    ''' query fails.
+    ''' Returns the ItemNo values of the cp_ItemWork rows that match itemNo as one comma-separated
+    ''' string in ItemNo order. For example, two matching rows A1 give "A1, A1". Returns Nothing
+    ''' when there are no rows or the query fails.
     ''' </summary>
     Public Function LoadAttributeValues(ByVal itemNo As String) As String
         '
@@ -1589,7 +1600,7 @@ Module ProductAttributeSync
         Dim ds As DataSet
         Dim row As DataRow
 
-        sqlText = "SELECT ItemNo, LastUpdate FROM cp_ItemWork" & DataAccess2.Config.bwo() & " ORDER BY ItemNo"
+        sqlText = "SELECT ItemNo, LastUpdate FROM " & DataAccess2.Config.bwo() & ".cp_ItemWork WHERE ItemNo = @p1 ORDER BY ItemNo"
         mySQLConnection = New SqlConnection(DataAccess2.BuildConnectionString())
         adpRS = New SqlDataAdapter(sqlText, mySQLConnection)
         ds = New DataSet()
