@@ -198,11 +198,13 @@ Module ConnectionHelper
 
         webRequest.ContentType = contentType
         webRequest.Method = httpVerb
-        webRequest.ContentLength = data.Length
+        If Not String.Equals(httpVerb, "GET", StringComparison.OrdinalIgnoreCase) Then
+            webRequest.ContentLength = data.Length
 
-        Dim requestStream As Stream = webRequest.GetRequestStream()
-        requestStream.Write(data, 0, data.Length)
-        requestStream.Close()
+            Dim requestStream As Stream = webRequest.GetRequestStream()
+            requestStream.Write(data, 0, data.Length)
+            requestStream.Close()
+        End If
 
         ' if an error is captured, we want to save off the error contents that came back from
         ' the web end-point.
@@ -210,23 +212,32 @@ Module ConnectionHelper
         Dim giftCardStatus As ServiceResponse = Nothing
 
         Try
-            Dim webResponseStream As Stream = webRequest.GetResponse().GetResponseStream()
-            Dim webResponseStreamReader As New StreamReader(webResponseStream)
-            Dim response As String = webResponseStreamReader.ReadToEnd()
-            webResponseStreamReader.Close()
-            webResponseStream.Close()
+            Using webResponseObject As WebResponse = webRequest.GetResponse()
+                Dim webResponseStream As Stream = webResponseObject.GetResponseStream()
+                Dim webResponseStreamReader As New StreamReader(webResponseStream)
+                Dim response As String = webResponseStreamReader.ReadToEnd()
+                webResponseStreamReader.Close()
+                webResponseStream.Close()
 
-            giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(response)
+                giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(response)
+            End Using
 
         Catch ex As WebException
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    Dim webResponseStreamReader As New StreamReader(ex.Response.GetResponseStream())
-                    giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(webResponseStreamReader.ReadToEnd())
+                    Using errorResponse As WebResponse = ex.Response
+                        Using webResponseStreamReader As New StreamReader(errorResponse.GetResponseStream())
+                            giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(webResponseStreamReader.ReadToEnd())
+                        End Using
+                    End Using
                 Catch
                     Throw ex
                 End Try
 
+            Else
+                giftCardStatus = New ServiceResponse()
+                giftCardStatus.status = "ERROR"
+                giftCardStatus.message = ex.Message
             End If
         Catch ex As Exception
             ex.Message.ToString()
