@@ -42,7 +42,7 @@ Partial Class ConnectionSettingsForm
         'lbStoreLogin
         '
         lbStoreLogin.AutoSize = True
-        lbStoreLogin.Location = New System.Drawing.Point(13, 66)
+        lbStoreLogin.Location = New System.Drawing.Point(13, 15)
         lbStoreLogin.Name = "lbStoreLogin"
         lbStoreLogin.Size = New System.Drawing.Size(87, 13)
         lbStoreLogin.TabIndex = 24
@@ -60,7 +60,7 @@ Partial Class ConnectionSettingsForm
         'lbWebServiceKey
         '
         lbWebServiceKey.AutoSize = True
-        lbWebServiceKey.Location = New System.Drawing.Point(50, 15)
+        lbWebServiceKey.Location = New System.Drawing.Point(50, 66)
         lbWebServiceKey.Name = "lbWebServiceKey"
         lbWebServiceKey.Size = New System.Drawing.Size(52, 13)
         lbWebServiceKey.TabIndex = 17
@@ -89,7 +89,7 @@ Partial Class ConnectionSettingsForm
         Me.cancelButton.Name = "btRegister"
         Me.cancelButton.Size = New System.Drawing.Size(75, 23)
         Me.cancelButton.TabIndex = 23
-        Me.cancelButton.Text = "Register"
+        Me.cancelButton.Text = "Cancel"
         Me.cancelButton.UseVisualStyleBackColor = True
         '
         'saveButton
@@ -98,7 +98,7 @@ Partial Class ConnectionSettingsForm
         Me.saveButton.Name = "btTestConnection"
         Me.saveButton.Size = New System.Drawing.Size(75, 23)
         Me.saveButton.TabIndex = 22
-        Me.saveButton.Text = "Test"
+        Me.saveButton.Text = "Save"
         Me.saveButton.UseVisualStyleBackColor = True
         '
         'testButton
@@ -107,7 +107,7 @@ Partial Class ConnectionSettingsForm
         Me.testButton.Name = "btSave"
         Me.testButton.Size = New System.Drawing.Size(75, 23)
         Me.testButton.TabIndex = 21
-        Me.testButton.Text = "Save"
+        Me.testButton.Text = "Test"
         Me.testButton.UseVisualStyleBackColor = True
         '
         'passwordBox
