@@ -5,7 +5,7 @@ Public Class ConnectionSettingsForm
         InitializeComponent()
     End Sub
 
-    Private Sub ConnectionSettingsForm_LocationChanged(sender As Object, e As EventArgs) Handles Me.LocationChanged
+    Private Sub ConnectionSettingsForm_LocationChanged(sender As Object, e As EventArgs) Handles Me.Load
         Me.loginBox.Text = DataAccess2.ApiSettings.RMSLogin
         Me.passwordBox.Text = DataAccess2.ApiSettings.RMSPass
         Me.webServiceKeyBox.Text = DataAccess2.ApiSettings.WebServiceKey
@@ -39,13 +39,14 @@ Public Class ConnectionSettingsForm
     Private Sub testButton_Click(sender As Object, e As EventArgs) Handles testButton.Click
         ' Testing stores the entered values first, so the header below carries the saved, trimmed
         ' values.
-        DataAccess2.ApiSettings.SetParameters(Trim(loginBox.Text), Trim(passwordBox.Text), Trim(webServiceKeyBox.Text))
-        Dim trh = New AuthenticationHeader
-        trh.StoreLogin = DataAccess2.ApiSettings.RMSLogin
-        trh.StorePassword = DataAccess2.ApiSettings.RMSPass
-        trh.WebServiceKey = DataAccess2.ApiSettings.WebServiceKey
-        Dim ws = New ProductTasksSoapClient
+        Dim ws As ProductTasksSoapClient = Nothing
         Try
+            DataAccess2.ApiSettings.SetParameters(Trim(loginBox.Text), Trim(passwordBox.Text), Trim(webServiceKeyBox.Text))
+            Dim trh = New AuthenticationHeader
+            trh.StoreLogin = DataAccess2.ApiSettings.RMSLogin
+            trh.StorePassword = DataAccess2.ApiSettings.RMSPass
+            trh.WebServiceKey = DataAccess2.ApiSettings.WebServiceKey
+            ws = New ProductTasksSoapClient
             statusLabel.Text = "Connection initializing..."
             statusLabel.ForeColor = Color.Green
             statusLabel.Visible = True
@@ -58,6 +59,14 @@ Public Class ConnectionSettingsForm
             statusLabel.Text = "An error occured while calling the method"
             statusLabel.ForeColor = Color.Red
             statusLabel.Visible = True
+        Finally
+            If ws IsNot Nothing Then
+                Try
+                    ws.Close()
+                Catch
+                    ws.Abort()
+                End Try
+            End If
         End Try
     End Sub
 End Class
