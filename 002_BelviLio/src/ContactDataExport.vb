@@ -25,7 +25,7 @@ Module ContactDataExport
 
         ' Table names come from the configured suffixes, and each result row pairs CLIENT.Acos
         ' with CUSTTABLE.ACCOUNTNUM.
-        cmdCrm.CommandText = "SELECT * FROM CLIENT" & DataAccess2.Config.ClientTableSuffix() & ", CUSTTABLE" & DataAccess2.Config.CustomerTableSuffix() & " WHERE (CLIENT.Acos = CUSTTABLE.ACCOUNTNUM)"
+        cmdCrm.CommandText = "SELECT * FROM CLIENT" & DataAccess2.Config.ClientTableSuffix() & ", CUSTTABLE" & DataAccess2.Config.CustomerTableSuffix() & " WHERE (CLIENT" & DataAccess2.Config.ClientTableSuffix() & ".Acos = CUSTTABLE" & DataAccess2.Config.CustomerTableSuffix() & ".ACCOUNTNUM)"
         Try
             cnCrm.Open()
             drCustomer = cmdCrm.ExecuteReader()
@@ -104,6 +104,7 @@ Module ContactDataExport
             lge.SetValue("GetCustomers")
             lge.SetMessage(myError.Message)
             errorLogger.Log(lge)
+            Throw
         End Try
 
         Return retVal
@@ -160,7 +161,8 @@ Module ContactDataExport
         ' deleted once the upload call returns.
         System.IO.Compression.ZipFile.CreateFromDirectory(sAPIExportPath, DataAccess2.CounterFilePath, System.IO.Compression.CompressionLevel.Optimal, False)
 
-        UploadZippedExport()
+        Dim sUpload As String = UploadZippedExport()
+        MessageBox.Show(If(sUpload, "Upload failed."))
 
         DataAccess2.DeleteFileWithRetry(DataAccess2.CounterFilePath)
     End Sub
@@ -238,13 +240,28 @@ Module ContactDataExport
                 lge.SetValue(LogLevel.ERRORS)
                 lge.SetMessage(myError.Message)
                 errorLogger.Log(lge)
+            Finally
+                CloseClient(client)
             End Try
         Else
+            CloseClient(client)
             sResult = "Server not reachable."
         End If
 
         Return sResult
     End Function
+
+    Private Sub CloseClient(client As MRCPIAPIV2SoapClient)
+        Try
+            If client.State = System.ServiceModel.CommunicationState.Faulted Then
+                client.Abort()
+            Else
+                client.Close()
+            End If
+        Catch
+            client.Abort()
+        End Try
+    End Sub
 
 
 End Module
