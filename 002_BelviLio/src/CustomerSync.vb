@@ -13,7 +13,7 @@ Module CustomerSync
         ' TOP limits how many rows one run handles; the remaining rows are left for later runs.
         ' Table name, enabled value and category column come from config and are placed directly
         ' into the SQL text; only the category value is a parameter.
-        commsct.CommandText = "SELECT TOP " & DataAccess2.Config.syncRows() & " con_num, is_enabled " &
+        commsct.CommandText = "SELECT TOP " & DataAccess2.Config.syncRows() & " * " &
                 " FROM " & DataAccess2.Config.erpTable() & "" &
                 " WHERE is_enabled =" & DataAccess2.Config.erpEnabled & " AND " & DataAccess2.Config.erpCategory & " = @category"
         commsct.Parameters.AddWithValue("@category", DataAccess2.Config.customerCategory())
@@ -198,7 +198,7 @@ Module CustomerSync
         Dim commsct As New SqlCommand
         Dim readersct As SqlDataReader
         commsct.Connection = cntrsct
-        commsct.CommandText = "SELECT TOP " & DataAccess2.Config.syncRows() & " con_num, is_enabled" _
+        commsct.CommandText = "SELECT TOP " & DataAccess2.Config.syncRows() & " *" _
                 & " FROM " & DataAccess2.Config.erpTable() & "" &
                 " WHERE is_enabled =" & DataAccess2.Config.erpEnabled & " AND " & DataAccess2.Config.erpCategory & " = @category AND con_num NOT IN (SELECT JN_CONCAT FROM " & DataAccess2.Config.erpTable() & ")"
         commsct.Parameters.AddWithValue("@category", DataAccess2.Config.customerCategory())
