@@ -472,17 +472,21 @@ Module CustomerSync2
             ' An HTTP error status still carries a body, which is parsed as ApiResponse so the
             ' caller gets the server's status and message. If the body cannot be read or parsed,
             ' the WebException goes to the caller, because the generic handler below does not
-            ' catch exceptions thrown inside this one. Other WebException statuses return the
-            ' empty ApiResponse created above without logging.
+            ' catch exceptions thrown inside this one. Other WebException statuses are also
+            ' thrown to the caller.
             If eResponse.Status = System.Net.WebExceptionStatus.ProtocolError Then
                 Try
-                    errResponse = New IO.StreamReader(eResponse.Response.GetResponseStream()).ReadToEnd()
+                    Using errReader As New IO.StreamReader(eResponse.Response.GetResponseStream())
+                        errResponse = errReader.ReadToEnd()
+                    End Using
 
                     res = Newtonsoft.Json.JsonConvert.DeserializeObject(Of ApiResponse)(errResponse)
 
                 Catch generatedExceptionName As Exception
                     Throw eResponse
                 End Try
+            Else
+                Throw
             End If
 
         Catch ex As Exception
@@ -546,7 +550,9 @@ Module CustomerSync2
             ' unparsable one sends the WebException to the caller.
             If eResponse.Status = System.Net.WebExceptionStatus.ProtocolError Then
                 Try
-                    errResponse = New IO.StreamReader(eResponse.Response.GetResponseStream()).ReadToEnd()
+                    Using errReader As New IO.StreamReader(eResponse.Response.GetResponseStream())
+                        errResponse = errReader.ReadToEnd()
+                    End Using
 
                     res = Newtonsoft.Json.JsonConvert.DeserializeObject(Of LoyaltyStore.ProgramResponse)(errResponse)
                 Catch generatedExceptionName As Exception
