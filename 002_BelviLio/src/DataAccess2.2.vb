@@ -270,9 +270,9 @@ Partial Module DataAccess2
         ConnectFaultDetails.SetValue(LogLevel.DEBUGGING)
 
         ConnectFaultDetails.SetValue(StringTable.GetString(-1303090815))
-        ' Milliseconds is only the millisecond component of the TimeSpan (0 to 999), not the
-        ' total. An open that takes 1.25 s logs 250.
-        ConnectFaultDetails.SetException(StringTable.GetString(-1303091074) & ServiceTS.Milliseconds.ToString)
+        ' TotalMilliseconds is the whole elapsed time in milliseconds, rounded to a whole number.
+        ' An open that takes 1.25 s logs 1250.
+        ConnectFaultDetails.SetException(StringTable.GetString(-1303091074) & CLng(ServiceTS.TotalMilliseconds).ToString)
 
         logcon.Log(ConnectFaultDetails)
         Return Success
