@@ -532,12 +532,16 @@ Partial Module DataAccess2
         Dim result As Integer
         Dim logWriter As Logger
         Dim entry As Logger.LogEntry
-        ' FindIdByKey returns 0 both when the key is absent and when its query fails, so a lookup
-        ' error sends this call down the insert branch.
+        ' FindIdByKey returns 0 when the key is absent and -1 when its query fails, so a lookup
+        ' error returns the failure value without inserting or updating.
         Dim existingId As Integer = FindIdByKey(key)
         ' The timestamp is taken once, before the lookup, and the same value is used for either
         ' the insert or the update.
         Dim timestamp As DateTime = Now
+
+        If existingId < 0 Then
+            Return 100
+        End If
 
         command.Connection = connection
 
@@ -645,9 +649,9 @@ Partial Module DataAccess2
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            ' 0 means both "not found" and "query failed". SaveOrUpdateRecord relies on 0 to
+            ' 0 means "not found" and -1 means "query failed". SaveOrUpdateRecord relies on 0 to
             ' choose the insert path.
-            result = 0
+            result = -1
             logWriter = New Logger
             entry = New Logger.LogEntry
             With entry
