@@ -543,7 +543,9 @@ Partial Friend Module DataAccess2
             Else
                 retValue = False
             End If
+            objproduct.Close()
         Catch ex As Exception
+            objproduct.Abort()
             Dim objLogger As New Logger()
             Logs = New Logger.LogEntry()
             Logs.ckl(Now)
