@@ -389,11 +389,22 @@ Partial Module DataAccess2
         Try
             'Execute SQL Statement
             connection.Open()
-            GetNextSequence = CInt(command.ExecuteScalar)
+            Dim scalar As Object = command.ExecuteScalar
+            If Not IsDBNull(scalar) Then GetNextSequence = CInt(scalar)
             connection.Close()
         Catch vnException As Exception
             GetNextSequence = 0
             connection.Close()
+
+            Dim vmLogEngine As New Logger
+            Dim logEntry As New Logger.LogEntry
+
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.ERRORS)
+            logEntry.SetValue("Get Next Sequence")
+            logEntry.SetMessage(vnException.Message)
+            vmLogEngine.Log(logEntry)
+            Throw
         End Try
 
         Return GetNextSequence + 1
@@ -413,11 +424,22 @@ Partial Module DataAccess2
         Try
             'Execute SQL Statement
             connection.Open()
-            GetNextIndex = CInt(command.ExecuteScalar)
+            Dim scalar As Object = command.ExecuteScalar
+            If Not IsDBNull(scalar) Then GetNextIndex = CInt(scalar)
             connection.Close()
         Catch vnException As Exception
             GetNextIndex = 0
             connection.Close()
+
+            Dim vmLogEngine As New Logger
+            Dim logEntry As New Logger.LogEntry
+
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.ERRORS)
+            logEntry.SetValue("Get Next Index")
+            logEntry.SetMessage(vnException.Message)
+            vmLogEngine.Log(logEntry)
+            Throw
         End Try
 
         Return GetNextIndex + 1
@@ -549,7 +571,7 @@ Partial Module DataAccess2
         command.Parameters.AddWithValue("@CompanyID", Config.CompanyId)
 
         'Create SQL Statement
-        command.CommandText = "SELECT * FROM " & Config.DatabaseName & ".dbo.eiLSCPOrderHeaderData WHERE RequestedPickDateTime IS NULL OR CONVERT(date, RequestedPickDateTime) > dbo.eiLSCPLookupPickDate(@InternalOrderStatus,@TimeZone) AND APISite=@APISite"
+        command.CommandText = "SELECT * FROM " & Config.DatabaseName & ".dbo.eiLSCPOrderHeaderData WHERE (RequestedPickDateTime IS NULL OR CONVERT(date, RequestedPickDateTime) > dbo.eiLSCPLookupPickDate(@InternalOrderStatus,@TimeZone)) AND APISite=@APISite"
 
         Try
             'Execute SQL Statement
@@ -570,6 +592,15 @@ Partial Module DataAccess2
 
             'Catch any error with the SQL Server Transaction
             connection.Close()
+
+            Dim vmLogEngine As New Logger
+            Dim logEntry As New Logger.LogEntry
+
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.ERRORS)
+            logEntry.SetValue("Process Pending Ids")
+            logEntry.SetMessage(vnException.Message)
+            vmLogEngine.Log(logEntry)
 
         End Try
 
@@ -615,7 +646,7 @@ Partial Module DataAccess2
     Public Function VerifyDatabase() As Boolean
 
         'Create Database Connection
-        Dim connection As New System.Data.SqlClient.SqlConnection(BuildAlternateConnectionString)
+        Dim connection As New System.Data.SqlClient.SqlConnection(BuildConnectionString)
         Dim command As New SqlCommand
 
         'Create SQL Statement
@@ -856,6 +887,9 @@ Partial Module DataAccess2
 
             SendMail = vnException.Message
         End Try
+
+        message.Dispose()
+        client.Dispose()
 
     End Function
 
