@@ -169,10 +169,17 @@ Partial Module DataAccess2
             LookupDescription = command.ExecuteScalar()
             connection.Close()
         Catch ex As Exception
-            ' No row and a failed query both return Nothing here, and the failure is not logged,
-            ' so callers cannot tell the two apart. LookupCode behaves the same way.
+            ' No row and a failed query both return Nothing here, so callers cannot tell the two
+            ' apart; only the failure is logged. LookupCode returns and logs the same way.
             LookupDescription = Nothing
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("LookupDescription")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
     End Function
 
@@ -193,6 +200,13 @@ Partial Module DataAccess2
         Catch ex As Exception
             LookupCode = Nothing
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("LookupCode")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
     End Function
 
@@ -293,11 +307,18 @@ Partial Module DataAccess2
         Catch ex As Exception
             result = String.Empty
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("IsActive2")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
 
 
         ' IsActive2 and IsEnabled2 send the same query and differ only in the text the result is
-        ' compared with. Neither logs a failed query.
+        ' compared with. Both log a failed query.
         If result = StringTable.GetString(-1303100975) Then
             IsActive2 = True
         Else
@@ -322,6 +343,13 @@ Partial Module DataAccess2
         Catch ex As Exception
             result = String.Empty
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("IsEnabled2")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
 
         ' IsApproved compares against this same text, though with its own query.
@@ -446,6 +474,13 @@ Partial Module DataAccess2
         Catch ex As Exception
             result = 0
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("ExecuteCountProc")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
         ExecuteCountProc = result
     End Function
@@ -508,6 +543,13 @@ Partial Module DataAccess2
         Catch ex As Exception
             result = 0
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("ExecuteDeleteProc")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
         ExecuteDeleteProc = result
     End Function
@@ -593,9 +635,16 @@ Partial Module DataAccess2
         Catch ex As Exception
             count = 0
             connection.Close()
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("HasRecords")
+            entry.SetMessage(ex.Message)
+            logWriter.Log(entry)
         End Try
 
-        ' Any positive count means True. A failure is not logged and reads as False.
+        ' Any positive count means True. A failure is logged and reads as False.
         If count > 0 Then
             HasRecords = True
         Else
