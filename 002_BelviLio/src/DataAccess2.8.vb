@@ -334,7 +334,7 @@ Partial Module DataAccess2
         Dim log As New Logger
         Dim entry As New Logger.LogEntry
         Dim conn As New SqlConnection(BuildConnectionString())
-        Dim Cmd As New SqlCommand("Execute " & procedureName & " " & "@item, @qty, @sold, @cc_flag", conn)
+        Dim Cmd As New SqlCommand(procedureName, conn)
         Cmd.CommandType = CommandType.StoredProcedure
         Dim RetIDParam As SqlParameter = Cmd.Parameters.AddWithValue("@item", quantity)
         RetIDParam.Direction = ParameterDirection.Input
@@ -344,7 +344,7 @@ Partial Module DataAccess2
         RetToParam.Direction = ParameterDirection.Input
         RetToParam.SqlDbType = SqlDbType.VarChar
 
-        Dim RetToParam1 As SqlParameter = Cmd.Parameters.AddWithValue("@cc_flag", 0)
+        Dim RetToParam1 As SqlParameter = Cmd.Parameters.AddWithValue("@cc_flag", flag)
         RetToParam1.Direction = ParameterDirection.Input
         RetToParam1.SqlDbType = SqlDbType.Bit
         Try
@@ -453,7 +453,7 @@ Partial Module DataAccess2
         Dim log As New Logger
         Dim entry As New Logger.LogEntry
         Dim conn As New SqlConnection(BuildConnectionString())
-        Dim Cmd As New SqlCommand("Execute " & procedureName & " " & "@item, @qty, @sold, @cc_flag", conn)
+        Dim Cmd As New SqlCommand(procedureName, conn)
         Cmd.CommandType = CommandType.StoredProcedure
         Dim RetIDParam As SqlParameter = Cmd.Parameters.AddWithValue("@item", quantity)
         RetIDParam.Direction = ParameterDirection.Input
@@ -463,7 +463,7 @@ Partial Module DataAccess2
         RetToParam.Direction = ParameterDirection.Input
         RetToParam.SqlDbType = SqlDbType.VarChar
 
-        Dim RetToParam1 As SqlParameter = Cmd.Parameters.AddWithValue("@cc_flag", 0)
+        Dim RetToParam1 As SqlParameter = Cmd.Parameters.AddWithValue("@cc_flag", flag)
         RetToParam1.Direction = ParameterDirection.Input
         RetToParam1.SqlDbType = SqlDbType.Bit
         Try
@@ -551,10 +551,14 @@ Partial Module DataAccess2
         Dim startTime As New DateTime(Today.Year, Today.Month, Today.Day, startHour, startMinute, 0)
         Dim endTime As DateTime
         ' Only the hours decide whether the window crosses midnight. For example, start 2200 and
-        ' end 0600 run from 22:00 today to 06:00 tomorrow.
+        ' end 0600 run from 22:00 on one day to 06:00 on the next.
         If endHour < startHour Then
             endTime = New DateTime(Today.Year, Today.Month, Today.Day, endHour, endMinute, 0)
-            endTime = DateAdd(DateInterval.Day, 1, endTime)
+            If Now < endTime Then
+                startTime = DateAdd(DateInterval.Day, -1, startTime)
+            Else
+                endTime = DateAdd(DateInterval.Day, 1, endTime)
+            End If
         Else
             endTime = New DateTime(Today.Year, Today.Month, Today.Day, endHour, endMinute, 0)
         End If
