@@ -160,7 +160,7 @@ Public NotInheritable Class DataSetTableAdapter
         Me._commandCollection = New Global.System.Data.SqlClient.SqlCommand(0) {}
         Me._commandCollection(0) = New Global.System.Data.SqlClient.SqlCommand()
         Me._commandCollection(0).Connection = Me.Connection
-        Me._commandCollection(0).CommandText = "SELECT * FROM [CustomerTempTable] WHERE ([AccountNum] LIKE @AccountNum + '%') AND "& _ 
+        Me._commandCollection(0).CommandText = "SELECT * FROM [CustomerTempTable] WHERE ([AccountNum] LIKE CAST(@AccountNum AS NVARCHAR(20)) + '%') AND "& _ 
             "([CustomerType] = @CustomerType)"
         Me._commandCollection(0).CommandType = Global.System.Data.CommandType.Text
         Me._commandCollection(0).Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@AccountNum", Global.System.Data.SqlDbType.BigInt, 8, Global.System.Data.ParameterDirection.Input, 0, 0, "AccountNum", Global.System.Data.DataRowVersion.Current, false, Nothing, "", "", ""))
