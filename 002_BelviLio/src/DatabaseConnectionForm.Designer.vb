@@ -129,7 +129,7 @@ Partial Class DatabaseConnectionForm
         Me.SaveButton.Name = "SaveButton"
         Me.SaveButton.Size = New System.Drawing.Size(75, 23)
         Me.SaveButton.TabIndex = 19
-        Me.SaveButton.Text = "Test conn."
+        Me.SaveButton.Text = "OK"
         Me.SaveButton.UseVisualStyleBackColor = True
         '
         'TestButton
@@ -138,7 +138,7 @@ Partial Class DatabaseConnectionForm
         Me.TestButton.Name = "TestButton"
         Me.TestButton.Size = New System.Drawing.Size(75, 23)
         Me.TestButton.TabIndex = 18
-        Me.TestButton.Text = "OK"
+        Me.TestButton.Text = "Test conn."
         Me.TestButton.UseVisualStyleBackColor = True
         '
         'HelpProvider
