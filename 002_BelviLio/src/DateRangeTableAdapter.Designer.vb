@@ -186,7 +186,7 @@ Public NotInheritable Class DateRangeTableAdapter
         Me._commandCollection = New Global.System.Data.SqlClient.SqlCommand(0) {}
         Me._commandCollection(0) = New Global.System.Data.SqlClient.SqlCommand()
         Me._commandCollection(0).Connection = Me.Connection
-        Me._commandCollection(0).CommandText = "EXEC p_GET_CONFIG_UPDXML @last_updated_time=?" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & ""
+        Me._commandCollection(0).CommandText = "EXEC p_GET_CONFIG_UPDXML @last_updated_time=@last_updated_time" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & ""
         Me._commandCollection(0).CommandType = Global.System.Data.CommandType.Text
         Me._commandCollection(0).Parameters.Add(New Global.System.Data.SqlClient.SqlParameter("@last_updated_time", Global.System.Data.SqlDbType.SmallDateTime, 4, Global.System.Data.ParameterDirection.Input, 0, 0, "cpstoreid", Global.System.Data.DataRowVersion.Current, false, Nothing, "", "", ""))
     End Sub
