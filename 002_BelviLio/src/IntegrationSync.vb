@@ -292,6 +292,11 @@ Module IntegrationSync
                                 infoCus = CustomerSync2.PostCustomerLogged(newCustomer)
                             Catch ex As Exception
                                 infoCus = Nothing
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.ERRORS)
+                                entry.SetMessage(StringTable.GetString(-1302878596) & newCustomer.Id & StringTable.GetString(-1302981299) & ex.Message)
+                                ActualData.Log(entry)
+                                Continue While
                             End Try
 
                             entry.SetValue(Now)
@@ -304,8 +309,8 @@ Module IntegrationSync
                             ' Same banker's rounding to two places as in SyncCustomers.
                             AccounToPay.value = Math.Round(valuewhWithTax, 2)
                             Dim infoWh As LoyaltyStore.ProgramResponse
-                            ' Exceptions from the submit or from the marking calls are swallowed
-                            ' here without a log entry, and the loop goes on to the next row.
+                            ' Exceptions from the submit or from the marking calls are logged
+                            ' here, and the loop goes on to the next row.
                             Try
                                 infoWh = CustomerSync2.SubmitPayload(AccounToPay, emailcustomer)
                                 ' A Nothing result skips both the log line and the marking for
@@ -331,6 +336,10 @@ Module IntegrationSync
                                 End If
                             Catch ex As Exception
                                 infoWh = Nothing
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.ERRORS)
+                                entry.SetMessage(StringTable.GetString(-1302878596) & newCustomer.Id & StringTable.GetString(-1303103164) & emailcustomer & StringTable.GetString(-1302981299) & ex.Message)
+                                ActualData.Log(entry)
                             End Try
                         Else
                             entry.SetValue(Now)
