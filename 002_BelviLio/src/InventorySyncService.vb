@@ -65,6 +65,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
@@ -142,6 +143,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
@@ -223,6 +225,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
@@ -305,6 +308,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
@@ -414,6 +418,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
@@ -524,6 +529,7 @@ Module InventorySyncService
                 entry.ckl(" - ")
                 entry.ckm(ex.Message)
                 logWriter.Log(entry)
+                Return
             End Try
 
             invbylocs(a) = New ProductTasks.InventoryByLocation
