@@ -48,7 +48,7 @@ Module InvoiceSync
         ' "INV001234-7" gives 1234. The cut point inside @invoicestart comes from the position of
         ' '-' in @invoiceprefix, not in @invoicestart. Every invoice_no the join can reach must
         ' contain '-' and digits there, or the whole query fails.
-        sql = "select o.order_id, o.invoice_no from cscart_orders as o inner join ocorder as b on o.invoice_no = b.invoice_no where cast(right(left( invoice_no, charindex('-', invoice_no)-1),6) as int)  >= cast(right(left( @invoicestart,charindex('-',@invoiceprefix)-1),6) as int) and invoice_date >= @navdate and cp_order_status_id = 0"
+        sql = "select o.order_id, o.invoice_no from cscart_orders as o inner join ocorder as b on o.invoice_no = b.invoice_no where cast(right(left( o.invoice_no, charindex('-', o.invoice_no)-1),6) as int)  >= cast(right(left( @invoicestart,charindex('-',@invoiceprefix)-1),6) as int) and invoice_date >= @navdate and cp_order_status_id = 0"
 
         command1.Connection = cn1
         command1.CommandText = sql
@@ -84,7 +84,7 @@ Module InvoiceSync
                 cpOrderId = dr1("order_id").ToString
                 cpTicketNumber = dr1("invoice_no").ToString
                 ' This holds the order_id that was found, not a count. ExecuteScalar gives Nothing
-                ' when no row matches, and CInt(Nothing) is 0; lookup errors also give 0. The
+                ' when no row matches, and CInt(Nothing) is 0; lookup errors give -1. The
                 ' invoice is built and posted only when this is 0.
                 Dim IntID As Integer = CountInvoiceRows(CLng(cpOrderId))
                 msg.Add(Date.Now)
@@ -220,9 +220,11 @@ Module InvoiceSync
                             item.postcode = cust.postcode
                             item.state = cust.state
                             item.street = New String(2) {}
-                            item.street(0) = cust.street(0)
-                            item.street(1) = cust.street(1)
-                            item.street(2) = cust.street(2)
+                            If cust.street IsNot Nothing Then
+                                item.street(0) = cust.street(0)
+                                item.street(1) = cust.street(1)
+                                item.street(2) = cust.street(2)
+                            End If
                             item.telephone = cust.telephone
 
                         End If
@@ -388,13 +390,17 @@ Module InvoiceSync
 
             ' A protocol error (an HTTP error status) still carries a body, and that body is read
             ' as an ApiResult. If the body cannot be parsed, the original WebException is
-            ' rethrown. Any other WebException status leaves the response as Nothing.
+            ' rethrown. Any other WebException status is rethrown as well.
             If wex.Status = WebExceptionStatus.ProtocolError Then
                 Try
-                    response = JsonConvert.DeserializeObject(Of OrderModels3.ApiResult)(New System.IO.StreamReader(wex.Response.GetResponseStream()).ReadToEnd())
+                    Using errReader As New System.IO.StreamReader(wex.Response.GetResponseStream())
+                        response = JsonConvert.DeserializeObject(Of OrderModels3.ApiResult)(errReader.ReadToEnd())
+                    End Using
                 Catch ex2 As Exception
                     Throw wex
                 End Try
+            Else
+                Throw
             End If
         Catch ex As Exception
             msg.Add(Date.Now)
@@ -548,7 +554,7 @@ Module InvoiceSync
     End Sub
 
     ''' <summary>
-    ''' The function returns the order_id found, or 0 when there is no row or the query fails.
+    ''' The function returns the order_id found, 0 when there is no row, or -1 when the query fails.
     ''' </summary>
     Function CountInvoiceRows(ByVal OrderID As Long) As Integer
 
@@ -582,7 +588,7 @@ Module InvoiceSync
             msg.AddMessage(ex.Message)
             logger.Log(msg)
 
-            CountInvoiceRows = 0
+            CountInvoiceRows = -1
 
         End Try
 
