@@ -88,6 +88,12 @@ Partial Public NotInheritable Class Logger
             End Try
         End If
 
+        Try
+            oService.Close()
+        Catch e As System.Exception
+            oService.Abort()
+        End Try
+
     End Sub
 
     'LOG TO DATABASE
