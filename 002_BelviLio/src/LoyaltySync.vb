@@ -93,7 +93,7 @@ Module LoyaltySync
                     If (datarow Is Nothing) Then
                         rec = DirectCast(DataAccess2.Manager.LoyaltyProgram.NewRow, LoyaltyProgramDataSet.AR_LOY_PGMRow)
                         rec.LOY_PGM_COD = wpg.ProgramId
-                        rec.DESCR = wpg.ProgramName
+                        rec.DESCR = wpg.description
                         rec.LOY_PT_RDM_VAL = wpg.Rate
                         rec.ENABLED = l_Active
                         rec.ROW_TS = l_rowNum
@@ -108,10 +108,10 @@ Module LoyaltySync
                         If l_rowNum = CInt(datarow("ROW_TS")) Then
                             'NOTHING HAPPENS
                         Else
-                            If wpg.Rate <> CDec(datarow("BONVAL")) Then
+                            If wpg.Rate <> CDec(datarow("LOY_PT_RDM_VAL")) Then
                                 CustomerSync2.PingDatabase()
                             End If
-                            cmd.UpdateProgramRow(wpg.ProgramId, wpg.ProgramName, l_Active, wpg.Rate, l_rowNum)
+                            cmd.UpdateProgramRow(wpg.ProgramId, wpg.description, l_Active, wpg.Rate, l_rowNum)
                             l_Changed = True
                         End If
                     End If
@@ -206,9 +206,9 @@ Module LoyaltySync
 
         Try
 
-            Dim requestStream As Stream = request.GetRequestStream()
-            requestStream.Write(postdata, 0, postdata.Length)
-            requestStream.Close()
+            Using requestStream As Stream = request.GetRequestStream()
+                requestStream.Write(postdata, 0, postdata.Length)
+            End Using
 
             Dim response As Stream
             Dim reader As StreamReader
@@ -234,7 +234,9 @@ Module LoyaltySync
                 ' success.
                 Try
 
-                    rp = JsonConvert.DeserializeObject(Of LoyaltyStore.ProgramResponse)(New IO.StreamReader(webex.Response.GetResponseStream()).ReadToEnd())
+                    Using errReader As New IO.StreamReader(webex.Response.GetResponseStream())
+                        rp = JsonConvert.DeserializeObject(Of LoyaltyStore.ProgramResponse)(errReader.ReadToEnd())
+                    End Using
                     If rp Is Nothing Then
                         ' This is caught just below, so it is logged and rp stays Nothing.
                         Throw webex
