@@ -304,13 +304,15 @@ Public NotInheritable Class MainForm
                     ' A new controller is made each pass so Status is read fresh. A reused
                     ' ServiceController keeps returning its first cached status until Refresh is
                     ' called.
-                    Dim myCpService As New ServiceController("MELRAVEX Simulator Service")
+                    Using myCpService As New ServiceController("MELRAVEX Simulator Service")
 
-                    ServiceStatus = "MELRAVEX Simulator Service is " & myCpService.Status.ToString
+                        ServiceStatus = "MELRAVEX Simulator Service is " & myCpService.Status.ToString
+
+                    End Using
 
                 ElseIf myService.ServiceName = "ZaldeVio Integrator" Then
 
-                    Dim myCpService As New ServiceController("ZaldeVio Integrator")
+                    Using myCpService As New ServiceController("ZaldeVio Integrator")
 
                     ' In krx mode the integrator status is blanked even when the service exists.
                     If Not DataAccess2.Config.krx() Then
@@ -320,6 +322,8 @@ Public NotInheritable Class MainForm
                         CPStatus = String.Empty
 
                     End If
+
+                    End Using
 
                 End If
 
