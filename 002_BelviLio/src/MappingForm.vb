@@ -19,6 +19,8 @@ Public Class MappingForm
         End Try
 
 
+        If TablesDataSet IsNot Nothing Then
+
         For x = 0 To TablesDataSet.TablesTable.Rows.Count - 1
 
             TableComboBox.Items.Add(TablesDataSet.TablesTable.Rows(x)("table_name"))
@@ -28,7 +30,11 @@ Public Class MappingForm
 
         ' Setting SelectedItem raises SelectedIndexChanged, which fills the field dropdown.
         ' Rows(0) requires at least one table row.
-        TableComboBox.SelectedItem = TablesDataSet.TablesTable.Rows(0)("table_name")
+        If TablesDataSet.TablesTable.Rows.Count > 0 Then
+            TableComboBox.SelectedItem = TablesDataSet.TablesTable.Rows(0)("table_name")
+        End If
+
+        End If
 
 
         ' Binds the grid to the shared dataset that add and remove edit, so their changes show
@@ -67,6 +73,9 @@ Public Class MappingForm
                 entry.Details = ex.Message
                 logger.Log(entry)
 
+                Call canAdd_canRemove()
+                Exit Sub
+
             End Try
 
             For x = 0 To FieldsDataSet.FieldsTable.Rows.Count - 1
@@ -78,7 +87,9 @@ Public Class MappingForm
 
             ' This raises the field dropdown's SelectedIndexChanged, which refreshes the Add and
             ' Remove buttons again.
-            FieldComboBox.SelectedItem = FieldsDataSet.FieldsTable.Rows(0)("field_name")
+            If FieldsDataSet.FieldsTable.Rows.Count > 0 Then
+                FieldComboBox.SelectedItem = FieldsDataSet.FieldsTable.Rows(0)("field_name")
+            End If
 
             Call canAdd_canRemove()
 
@@ -110,7 +121,17 @@ Public Class MappingForm
 
             MappingGrid.Refresh()
 
-        Catch
+        Catch ex As Exception
+
+            Dim logger As New Logger()
+            Dim entry As New Logger.LogEntry()
+            entry.LogDate = Now
+            entry.Level = BelviLio.LogLevel.ERRORS
+            entry.Message = "Could Not Save Optional Field Mapping"
+            entry.Details = ex.Message
+            logger.Log(entry)
+
+            MessageBox.Show("Could Not Save Optional Field Mapping: " & ex.Message)
 
         End Try
 
@@ -147,7 +168,7 @@ Public Class MappingForm
         ' decides.
         For x = 0 To mapping_count - 1
 
-            If DataAccess2.ApiData.CustomItemAttr(x).table_name = tablename And DataAccess2.ApiData.CustomItemAttr(x).field_name = fieldname Then
+            If DataAccess2.ApiData.CustomItemAttr(x).RowState <> DataRowState.Deleted AndAlso (DataAccess2.ApiData.CustomItemAttr(x).table_name = tablename And DataAccess2.ApiData.CustomItemAttr(x).field_name = fieldname) Then
 
                 AddButton.Enabled = False
                 DeleteButton.Enabled = True
@@ -173,7 +194,7 @@ Public Class MappingForm
 
         For x = 0 To mapping_count - 1
 
-            If DataAccess2.ApiData.CustomItemAttr(x).table_name = tablename And DataAccess2.ApiData.CustomItemAttr(x).field_name = fieldname Then
+            If DataAccess2.ApiData.CustomItemAttr(x).RowState <> DataRowState.Deleted AndAlso (DataAccess2.ApiData.CustomItemAttr(x).table_name = tablename And DataAccess2.ApiData.CustomItemAttr(x).field_name = fieldname) Then
 
                 DataAccess2.ApiData.CustomItemAttr(x).Delete()
 
