@@ -55,9 +55,9 @@ Public NotInheritable Class OptionsForm
     End Function
 
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
-        ' Both combos need a selection here, since SelectedItem is Nothing otherwise.
-        Dim invoiceType As String = sendtoTip(Me.FirstComboBox.SelectedItem.ToString())
-        Dim invoiceTypeNoteCredit As String = sendtoTip(Me.SecondComboBox.SelectedItem.ToString())
+        ' A combo with no selection keeps its stored value, since SelectedItem is Nothing then.
+        Dim invoiceType As String = If(Me.FirstComboBox.SelectedItem Is Nothing, DataAccess2.Config.VoucherType, sendtoTip(Me.FirstComboBox.SelectedItem.ToString()))
+        Dim invoiceTypeNoteCredit As String = If(Me.SecondComboBox.SelectedItem Is Nothing, DataAccess2.Config.CreditNoteType, sendtoTip(Me.SecondComboBox.SelectedItem.ToString()))
 
         DataAccess2.Config.VoucherType = invoiceType
         ' Each value and its Code field are set together so they stay equal.
