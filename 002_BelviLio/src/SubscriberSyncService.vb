@@ -58,6 +58,7 @@ Public NotInheritable Class SubscriberSyncService
 
                 svw = New SubscriberData.SubscriptionRecord
                 svw = FetchSourceSubscriber(custNo)
+                If svw Is Nothing Then Continue While
                 cpMr = New SubscriberData.Subscriber
                 cpMr.email = svw.Email
                 cpMr.first_name = svw.FirstName
@@ -165,9 +166,9 @@ Public NotInheritable Class SubscriberSyncService
                             addResp.Name = resp.first_name & StringTable.GetString(-1302981299) & resp.last_name
                             addResp.NameUpper = addResp.Name.ToUpper
                             addResp.FirstName = resp.first_name
-                            addResp.FirstNameUpper = resp.first_name.ToUpper
+                            addResp.FirstNameUpper = If(resp.first_name, String.Empty).ToUpper
                             addResp.LastName = resp.last_name
-                            addResp.LastNameUpper = resp.last_name.ToUpper
+                            addResp.LastNameUpper = If(resp.last_name, String.Empty).ToUpper
                             addResp.EMAIL_ADRS_1 = resp.email
                             SqlDataAccess.SaveCustomer(addResp)
                             If resp.customer_id = Nothing Then
@@ -181,7 +182,8 @@ Public NotInheritable Class SubscriberSyncService
                             End If
                             InsertSubscriber(resp)
                         End If
-                    Else    'in CP
+                    End If
+                Else    'in MR
 
                         Dim cp As New SubscriberData.SubscriptionRecord
                         cp = FetchSourceSubscriber(resp.email)
@@ -195,8 +197,6 @@ Public NotInheritable Class SubscriberSyncService
                                 UpdateSubscriber(resp)
                             End If
                         End If
-
-                    End If
 
                 End If
             End If
