@@ -101,6 +101,16 @@ Namespace Tests
             End Using
         End Sub
 
+        ' The adjusted summary reads the sale's stored type (5 keeps the points) by the order's id.
+        <Fact>
+        Public Sub AdjustedSummaryTakesThePointsOfTheOrdersStoredType()
+            JobsSettings.Run("insert into SALE (order_id, chto, trx_type) values ('1001', '0', 5)")
+
+            Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildAdjustedSummary(Batch(5, 2.5D, 2.5D), "1001", 10)
+            Assert.Equal(4, summary.cef())
+            Assert.Equal(8, summary.cek())
+        End Sub
+
         ' The customer check of the imports counts rows of the customer table; the template's
         ' defaults come from its row by position, and a saved customer is read back.
         <Fact>
