@@ -149,6 +149,20 @@ Namespace Tests
             End Using
         End Sub
 
+        ' The status check leaves a subscriber whose customer is still active as subscribed.
+        <Fact>
+        Public Sub StatusCheckKeepsASubscriberWhoseCustomerIsActive()
+            JobsSettings.Run("insert into customers (id, customer_id, email, first_name, last_name, status, row_ts, subscribers, mailchimp) values (1, 1, 'ann@example.com', 'Ann', 'Lee', 'Active', 5, 'T', 'T')")
+            JobsSettings.Run("insert into subscribers (email, first_name, last_name, status, customer_id, row_ts, subscriber_source, created_at, updated_at, source_updated_at, source_pushed_at) values ('ann@example.com', 'Ann', 'Lee', 'subscribed', 1, 5, 'importer', '2024-01-02', '2024-01-02', '2024-01-02', '2024-01-02')")
+
+            Call New SubscriberSyncService().ReconcileStatuses()
+
+            Using connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+                connection.Open()
+                Assert.Equal("subscribed", CStr(New SqlCommand("select status from subscribers where customer_id = 1", connection).ExecuteScalar()))
+            End Using
+        End Sub
+
         ' A missing table: the loyalty summary is refused, logged and flagged as the code says.
         <Fact>
         Public Sub SummaryIntoAMissingTableIsLoggedAndFlagged()
