@@ -4,7 +4,7 @@ Module InventoryUpdater
     ''' <summary>
     ''' This queries each location in the cached CurrentJobs table for one item, then sends all
     ''' locations to the store in a single SubmitInventoryByLocation call. One entry is built per
-    ''' job row, in table order, whether or not its query succeeded.
+    ''' job row, in table order; a failed query ends the call and nothing is submitted.
     ''' </summary>
     Public Sub LoadLocationStock(ByVal pStoreID As String, ByVal pItemIntegrationID As String)
         Dim work_log_table As New ActivityLogger
@@ -41,8 +41,8 @@ Module InventoryUpdater
             ' parameter names and the command would fail.
             SQLCommand.Parameters.Clear()
 
-            ' The counts are reset for each location so that a location with no matching row, or
-            ' whose query fails, reports zero rather than the previous location's counts.
+            ' The counts are reset for each location so that a location with no matching row
+            ' reports zero rather than the previous location's counts.
             current_qoh = 0
             current_qpo = 0
             current_qbo = 0
@@ -109,6 +109,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
 
             inventory_by_location(current_obj) = New ProductTasks.InventoryByLocation
@@ -217,6 +218,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
             inventory_by_location(current_obj) = New ProductTasks.InventoryByLocation
             inventory_by_location(current_obj).ItemIntegrationId = pItemIntegrationID
@@ -326,6 +328,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
             inventory_by_location(current_obj) = New ProductTasks.InventoryByLocation
             inventory_by_location(current_obj).ItemIntegrationId = pStoreID
@@ -433,6 +436,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
 
 
@@ -580,6 +584,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
 
             inventory_by_location(current_obj) = New ProductTasks.InventoryByLocation
@@ -719,6 +724,7 @@ Module InventoryUpdater
                 work_log_record.log_details = ex.Message
 
                 work_log_table.WriteEntry(work_log_record)
+                Return
             End Try
 
             inventory_by_location(current_obj) = New ProductTasks.InventoryByLocation
