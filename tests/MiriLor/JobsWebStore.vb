@@ -102,6 +102,22 @@ Namespace Tests
             ' The row of location 3 belongs to another store, so location 3 is sent with nothing.
             Assert.Equal({"3", "0"}, {"LocationID", "QOH"}.Select(Function(name) sent(1).Element(name).Value))
         End Sub
+
+        ' A location whose stock query fails sends nothing, rather than a stock of zero.
+        <Fact>
+        Public Sub StockIsNotSentWhenTheLocationQueryFails()
+            Dim file As String = Path.Combine(DatabaseHelper.AppPath, "Setup.xml")
+            Dim settings As XDocument = XDocument.Load(file)
+            Dim ns As XNamespace = settings.Root.Name.Namespace
+            settings.Root.Add(New XElement(ns + XmlConvert.EncodeLocalName(StringLookup.xm(1624750604)), New XElement(ns + "id", "2")))
+            settings.Save(file)
+            DatabaseHelper.LoadSettings()
+            JobsSettings.Run("drop table INVENTORYBYLOCATION")
+
+            InventoryUpdater.LoadLocationStock("ITEM-9", "ITEM-9")
+
+            Assert.Empty(store.Data().Root.Elements("InventoryByLoc").Elements())
+        End Sub
     End Class
 
 End Namespace
