@@ -118,6 +118,18 @@ Namespace Tests
 
             Assert.Empty(store.Data().Root.Elements("InventoryByLoc").Elements())
         End Sub
+
+        ' The product sync's attribute step: a column holding only spaces is not sent, and the
+        ' others are.
+        <Fact>
+        Public Sub AttributesAreSentWithoutTheBlankColumns()
+            JobsSettings.Run("insert into t_order_attribute_label_value (item_integration_id, SolidColor, WebText) values ('SKU-9', 'Red', '  ')")
+
+            ProductAttributeSender.SubmitProductAttributes("ITEM-9", "SKU-9")
+
+            Dim sent As XElement = store.Data().Root.Element("ProductAttributes").Elements().Single()
+            Assert.Equal({"ITEM-9", "SolidColor", "Red"}, {"ItemIntegrationId", "AttributeName", "AttributeValue"}.Select(Function(name) sent.Element(name).Value))
+        End Sub
     End Class
 
 End Namespace
