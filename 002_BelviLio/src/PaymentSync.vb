@@ -86,6 +86,7 @@ Module PaymentSync
 
                     End Select
 
+                    myLogRow.append(DateAndTime.Now)
                     myLogRow.append(BelviLio.LogLevel.DEBUGGING)
                     myLogRow.appendMessage("Payment: " + myCashPayment.id + " is " + myCashPayment.payment_type)
                     myLog.Log(myLogRow)
@@ -97,6 +98,7 @@ Module PaymentSync
                     ' One blocking HTTP request per row while the reader stays open.
                     myResponse = PostPaymentRecord(my_journal_id, myCashPayment)
 
+                    myLogRow.append(DateAndTime.Now)
                     myLogRow.append(BelviLio.LogLevel.DEBUGGING)
                     myLogRow.appendMessage("Payment: " + myCashPayment.id + " status is " + myResponse.status + "   " + myResponse.message)
                     myLog.Log(myLogRow)
@@ -270,13 +272,14 @@ Module PaymentSync
 
         Catch webex As WebException
 
-            ' Only a protocol error carries a response body. Other statuses return the empty
-            ' response created above.
+            ' Only a protocol error carries a response body. Other statuses are logged and
+            ' return the status "error".
             If webex.Status = WebExceptionStatus.ProtocolError Then
                 Try
                     Dim ResponseStream As Stream = webex.Response.GetResponseStream()
                     Dim ResponseReader As New StreamReader(ResponseStream)
                     Dim responseLine As String = ResponseReader.ReadToEnd
+                    ResponseReader.Close()
 
                     myCashReportResponse = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(responseLine)
 
@@ -288,6 +291,13 @@ Module PaymentSync
 
                 End Try
 
+            Else
+                myLogRowResponse.append(DateAndTime.Now)
+                myLogRowResponse.append(BelviLio.LogLevel.ERRORS)
+                myLogRowResponse.appendMessage(webex.Message)
+                myLogResponse.Log(myLogRowResponse)
+                myCashReportResponse.status = "error"
+                myCashReportResponse.message = webex.Message
             End If
         Catch ex As Exception
 
@@ -304,6 +314,7 @@ Module PaymentSync
 
         End Try
 
+        If myCashReportResponse Is Nothing Then myCashReportResponse = New PaymentModels.PaymentResponse
         Return myCashReportResponse
 
     End Function
