@@ -27,6 +27,12 @@ Try
 	socliresp.ConfirmTransactionsResult = socli.ConfirmTransactions(headerAuthO, confirm)
 	ips = socliresp.ConfirmTransactionsResult(0)
 Catch ex As Exception
+	Dim l As New Logger
+	Dim log As New Logger.LogEntry
+	log.SetField(Now())
+	log.SetField(LogLevel.CRITICAL)
+	log.SetDetail(ex.Message)
+	l.Log(log)
 	ips = "1854E712-9423-47DA-907B-B04CC52FCC62"
 End Try
 Return ips
@@ -56,6 +62,12 @@ Try
 	socliresp.ConfirmOrdersResult = socli.ConfirmOrders(headerAuthO, confirm)
 	ips = socliresp.ConfirmOrdersResult(0)
 Catch ex As Exception
+	Dim l As New Logger
+	Dim log As New Logger.LogEntry
+	log.SetField(Now())
+	log.SetField(LogLevel.CRITICAL)
+	log.SetDetail(ex.Message)
+	l.Log(log)
 	ips = "1854E712-9423-47DA-907B-B04CC52FCC62"
 End Try
 Return ips
@@ -63,9 +75,9 @@ End Function
 
 
 ''' <summary>
-''' Maps the arguments one-to-one onto a POSProduct. Decimals become text through ToString, which
-''' uses the current culture, so 12.5 may be sent as "12,5" on some machines. On an exception the
-''' partly filled product is still returned after logging.
+''' Maps the arguments one-to-one onto a POSProduct. Decimals become text in the invariant culture,
+''' so 12.5 is always sent as "12.5". On an exception the partly filled product is still returned
+''' after logging.
 ''' </summary>
 Function BuildPosProduct(ByVal customsku As String, ByVal quantityonhand As Decimal, ByVal mdl As String, ByVal id As String, ByVal itdsc As String, ByVal lgdsc As String, ByVal sku As String, ByVal wght As Decimal, ByVal cat As String, ByVal upc As String, ByVal saleprice As Decimal, ByVal salestart As DateTime, ByVal saleend As DateTime, ByVal sz As String, ByVal clr As String, ByVal optaname As String, ByVal opta As String, ByVal optbname As String, ByVal optb As String, ByVal optcname As String, ByVal optc As String, ByVal suggestedprice As Decimal, ByVal mpn As String, ByVal brand As String, ByVal cost As Decimal, ByVal customprice1 As Decimal, ByVal customprice2 As Decimal, ByVal customprice3 As Decimal, ByVal customprice4 As Decimal, ByVal customprice5 As Decimal, ByVal customprice6 As Decimal, ByVal desc3 As String, ByVal desc4 As String, ByVal custom01name As String, ByVal custom01value As String, ByVal listprice As Decimal, ByVal custom10name As String, ByVal custom10value As String, ByVal custom07name As String, ByVal custom07value As String, ByVal custom08name As String, ByVal custom08value As String, ByVal custom09name As String, ByVal custom09value As String, ByVal custom06name As String, ByVal custom06value As String, ByVal custom05name As String, ByVal custom05value As String) As ProductTasks.POSProduct
 	Dim itm As New ProductTasks.POSProduct
@@ -81,23 +93,23 @@ Function BuildPosProduct(ByVal customsku As String, ByVal quantityonhand As Deci
 	itm.Brand = brand
 	itm.Category = cat
 	itm.Color = clr
-	itm.Cost = cost.ToString
+	itm.Cost = cost.ToString(Globalization.CultureInfo.InvariantCulture)
 	itm.CustomSKU = customsku
 	itm.DisplayOrder = 0
 	itm.ItemIntegrationId = id
-	itm.ItemWeight = wght.ToString
-	itm.ListPrice = listprice.ToString
+	itm.ItemWeight = wght.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.ListPrice = listprice.ToString(Globalization.CultureInfo.InvariantCulture)
 	itm.LongDescription = lgdsc
 	itm.MPN = mpn
 	itm.ProductLevelId = mdl
 	itm.QuantityOnHand = quantityonhand
 	itm.SaleEnd = saleend
-	itm.SalePrice = saleprice.ToString
+	itm.SalePrice = saleprice.ToString(Globalization.CultureInfo.InvariantCulture)
 	itm.SaleStart = salestart
 	itm.ShortDescription = itdsc
 	itm.Size = sz
 	itm.SKU = sku
-	itm.SuggestedPrice = suggestedprice.ToString
+	itm.SuggestedPrice = suggestedprice.ToString(Globalization.CultureInfo.InvariantCulture)
 	itm.SupplierSKU = sku
 	itm.UPC = upc
 	itm.optionAname = optaname
@@ -108,12 +120,12 @@ Function BuildPosProduct(ByVal customsku As String, ByVal quantityonhand As Deci
 	itm.optionC = optc
 	' This second assignment wins, so SupplierSKU carries mpn, not the sku set above.
 	itm.SupplierSKU = mpn
-	itm.customprice1 = customprice1.ToString
-	itm.customprice2 = customprice2.ToString
-	itm.customprice3 = customprice3.ToString
-	itm.customprice4 = customprice4.ToString
-	itm.customprice5 = customprice5.ToString
-	itm.customprice6 = customprice6.ToString
+	itm.customprice1 = customprice1.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.customprice2 = customprice2.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.customprice3 = customprice3.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.customprice4 = customprice4.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.customprice5 = customprice5.ToString(Globalization.CultureInfo.InvariantCulture)
+	itm.customprice6 = customprice6.ToString(Globalization.CultureInfo.InvariantCulture)
 	itm.Desc3 = desc3
 	itm.Desc4 = desc4
 	itm.custom01name = custom01name
