@@ -139,7 +139,7 @@ Partial Module SqlDataAccess
             ' This must run before the three amount fields below are overwritten, because it reads
             ' the original discount and promotion. For example, discount "2.50" and promotion
             ' "1.00" give ReturnAmount "-3.5".
-            ReturnAmount = ((Val(DiscountAmount) + Val(PromotionAmount)) * -1).ToString()
+            ReturnAmount = ((Val(DiscountAmount) + Val(PromotionAmount)) * -1).ToString(Globalization.CultureInfo.InvariantCulture)
             DiscountAmount = StringTable.GetString(-1302975834)
             PromotionAmount = StringTable.GetString(-1302975834)
             MarkdownAmount = StringTable.GetString(-1302975834)
