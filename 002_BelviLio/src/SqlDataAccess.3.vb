@@ -458,6 +458,7 @@ Partial Module SqlDataAccess
                 'The information is obtained from the table
 
                 len1 = Len(newBatch)
+                valHold = String.Empty
 
                 ' Walks backward from the last character. With len1 = 6, idx 1 reads position 6
                 ' and idx 2 reads position 5.
@@ -608,11 +609,11 @@ Partial Module SqlDataAccess
             logMsg.AddToLogMessage(StringTable.GetString(-1303117434))
             logMsg.SetMessage(ex.Message)
             log.Log(logMsg)
-
+            Return newBatch
         End Try
 
-        ' The write always runs, whether or not the read succeeded. After a failed read newBatch
-        ' is empty, so the stored value is just the successor of an empty tail.
+        ' The write runs only after a successful read, so a failed read leaves the stored value
+        ' as it was.
         len1 = Len(newBatch)
 
         For idx = 1 To len1
