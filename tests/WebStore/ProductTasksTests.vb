@@ -39,6 +39,25 @@ Namespace Tests
             Assert.Equal("7", saved.Element("QuantityOnHand").Value)
         End Sub
 
+        ' A product built by the product syncs on a machine whose culture writes a decimal comma
+        ' still reaches the store with its price written with a point.
+        <Fact>
+        Public Sub ProductPricesAreSentWithAPointUnderACommaCulture()
+            Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Dim product As MiriLor.ProductTasks.POSProduct
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                product = OrderDataAccess2.BuildPosProduct("SKU-9", 7D, Nothing, "ITEM-9", Nothing, Nothing, "SKU-9", 0D, Nothing, Nothing, 0D, Today, Today, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, 0D, Nothing, Nothing, 0D, 0D, 0D, 0D, 0D, 0D, 0D, Nothing, Nothing, Nothing, Nothing, 12.5D, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
+
+            OrderDataAccess2.UpdatePosProducts({product})
+
+            Dim saved As XElement = store.Data().Root.Element("POSProducts").Elements("POSProduct").Single()
+            Assert.Equal("12.5", saved.Element("ListPrice").Value)
+        End Sub
+
     End Class
 
 End Namespace
