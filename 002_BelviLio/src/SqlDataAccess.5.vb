@@ -298,7 +298,7 @@ Partial Module SqlDataAccess
                     Exit For
                 End If
 
-                If character <> DataAccess2.DefaultName Then
+                If Len(segment) > 0 Then
                     segment &= character
                 End If
             End If
