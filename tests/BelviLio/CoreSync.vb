@@ -44,4 +44,15 @@ Public Class CoreSync
             Assert.True(DataAccess2.IsWithinDailyWindow())
         End If
     End Sub
+
+    ' A window across midnight (23:59 to an hour from now) holds the hours after midnight too.
+    <Fact>
+    Public Sub OrderImportWindowAcrossMidnightHoldsTheMorning()
+        DataAccess2.Config = New AppConfig(CoreSettings.TempFile())
+        DataAccess2.Config.WriteSetting("byj", "2359")
+        DataAccess2.Config.WriteSetting("byk", Now.AddHours(1).ToString("HHmm"))
+        If Now.Hour < 22 Then
+            Assert.True(DataAccess2.IsWithinDailyWindow())
+        End If
+    End Sub
 End Class
