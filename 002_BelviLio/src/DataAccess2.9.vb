@@ -116,14 +116,16 @@ Partial Module DataAccess2
     End Function
 
     ''' <summary>
-    ''' True when MailAddress can parse the text. Only a format error gives False: Nothing or an
-    ''' empty text throws.
+    ''' True when MailAddress can parse the text. A format error, Nothing or an empty text gives
+    ''' False.
     ''' </summary>
     Public Function IsValidEmail(ByVal email As String) As Boolean
         Try
             Dim address As New Net.Mail.MailAddress(email)
             Return True
         Catch fe As FormatException
+            Return False
+        Catch ae As ArgumentException
             Return False
         End Try
     End Function
