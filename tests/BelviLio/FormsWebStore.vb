@@ -35,6 +35,35 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub GiftCardPingSendsAGetAndReadsTheReply()
+            Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            probe.Start()
+            Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+            probe.Stop()
+            Dim listener As New Net.HttpListener()
+            listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+            listener.Start()
+            Dim answer As New Threading.Thread(Sub()
+                                                   Try
+                                                       Dim context As Net.HttpListenerContext = listener.GetContext()
+                                                       Dim body As Byte() = System.Text.Encoding.UTF8.GetBytes("{""status"":""" & context.Request.HttpMethod & """,""message"":""OK""}")
+                                                       context.Response.OutputStream.Write(body, 0, body.Length)
+                                                       context.Response.Close()
+                                                   Catch ex As Exception
+                                                   End Try
+                                               End Sub)
+            answer.Start()
+            Dim reply As ServiceResponse
+            Try
+                reply = ConnectionHelper.SendRequest(New Uri("http://127.0.0.1:" & port & "/merchants/1/vendors/v5"), System.Text.Encoding.UTF8.GetBytes("null"), "application/json;charset=utf-8", "GET")
+            Finally
+                listener.Close()
+            End Try
+            Assert.Equal("GET", reply.status)
+            Assert.Equal("OK", reply.message)
+        End Sub
+
+        <Fact>
         Public Sub UpdateCheckTakesTheServicesVersionAndIsRefused()
             DataAccess2.LoadAssemblyInfo()
             Dim reply As String = Path.Combine(standIns.MrcpFolder, "version-reply.txt")
