@@ -53,6 +53,13 @@ Public Class CoreStart
     End Sub
 
     <Fact>
+    Public Sub ScheduleWindowOverMidnightHoldsTheHoursAfterMidnight()
+        DatabaseHelper.Config.Text45 = "2300"
+        DatabaseHelper.Config.Text46 = (Now.Hour + 1).ToString("00") & "00"
+        If Now.Hour < 22 Then Assert.True(DatabaseHelper.IsWithinScheduleWindow())
+    End Sub
+
+    <Fact>
     Public Sub StartupTasksStayOffWhileTheFlagFileIsThere()
         DatabaseHelper.Config.LogLevel = LogLevel.DEBUGGING
         File.WriteAllText(DatabaseHelper.StartupFlagPath, String.Empty)
