@@ -50,6 +50,23 @@ Namespace Tests
             Assert.False(DatabaseHelper.HadError)
         End Sub
 
+        ' A transaction ahead of T2001 comes with an empty shipping amount: it is logged and left
+        ' unconfirmed, and T2001 is still fetched, checked and sent back.
+        <Fact>
+        Public Sub TransactionImportSkipsATransactionWithAnEmptyAmountAndGoesOn()
+            Dim data As XDocument = store.Data()
+            Dim first As New XElement(data.Root.Element("Transactions").Element("Order"))
+            first.Element("transactionID").Value = "T2000"
+            first.Element("shippingAmount").Value = ""
+            data.Root.Element("Transactions").AddFirst(first)
+            data.Save(store.DataFile)
+
+            OrderSyncProcessor.ProcessNewTransactions(DatabaseHelper.Config.CustomerHierarchy)
+
+            Assert.Null(Sent("Transactions", "T2000").Attribute("confirmed"))
+            Assert.Equal("true", Sent("Transactions", "T2001").Attribute("confirmed").Value)
+        End Sub
+
         ' The order is fetched, its customer looked up in the customer table, created through the
         ' hidden SQL and confirmed to the store; the default account has no rows here, so the
         ' order goes back with that error instead of an order number.
