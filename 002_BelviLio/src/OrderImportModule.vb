@@ -121,6 +121,7 @@ Module OrderImportModule
         Dim pointsRedeemed As Integer = 0
         Dim loyaltyLineCount As Integer = 0
         Dim locationError As Boolean = False
+        Dim locationText As String = Nothing
         Dim documentType As String = Nothing
         Dim userId As String = Nothing
         Dim discountPercent As Decimal = 0
@@ -753,6 +754,7 @@ Module OrderImportModule
                             ' and does not stop the import.
                             confirmCustomers(0).email = email
                             confirmCustomers(0).IntegrationID = customerNumber
+                            confirmResponse.ConfirmCustomersResult = Nothing
                             Try
                                 confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
                             Catch ex As Exception
@@ -762,7 +764,7 @@ Module OrderImportModule
                                 eventLog.Log(entry)
                             End Try
 
-                            If confirmResponse.ConfirmCustomersResult(0) <> email & StringTable.GetString(-1302915901) Then
+                            If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> email & StringTable.GetString(-1302915901) Then
                                 entry.Time = Now
                                 entry.Level = LogLevel.DEBUGGING
                                 entry.Message = StringTable.GetString(-1303096270) & customerNumber & StringTable.GetString(-1302978600) & confirmResponse.ConfirmCustomersResult(0)
@@ -1259,12 +1261,16 @@ Module OrderImportModule
                                             itemType = itemStatusCode
                                         End If
 
-                                        ' An exception from the line insert is discarded without
-                                        ' setting the error flag. The order still goes on to
-                                        ' payments and confirmation.
+                                        ' An exception from the line insert sets the error flag,
+                                        ' so the order is rejected.
                                         Try
                                             SqlDataAccess.InsertTicketLine(ticketDocId, (lineIndex + 1).ToString, DataAccess2.Config.StoreId, DataAccess2.Config.StationId, ticketNumber, lineKind, gridDescription, Math.Abs(CDec(unitPrice)).ToString, itemNumber, Math.Abs(CDec(unitPrice)).ToString, String.Empty, Math.Abs(CDec(unitPrice)).ToString, lineCost, lineLocation, Math.Abs(CDec(unitPrice)).ToString, lineLocation, productName, SqlDataAccess.QueryLabel(itemNumber), SqlDataAccess.QueryDescription(itemNumber), SqlDataAccess.QueryValueQuiet(itemNumber), lineQuantity, unitRatio.ToString, unitDivisor.ToString, sellUnit, unitNumber, String.Empty, lineTotal.ToString, SqlDataAccess.QueryNameWithRetry(itemNumber), userId, storeId, String.Empty, itemCategory, Math.Abs(CDec(unitPrice)).ToString, StringTable.GetString(-1302975834), StringTable.GetString(-1302975842), String.Empty, gridFlag.ToString, String.Empty, String.Empty, itemDescription, itemDescription, StringTable.GetString(-1302986592), String.Empty, itemType, String.Empty, orderedQuantity, backorderQuantity, itemCode, String.Empty, String.Empty, StringTable.GetString(-1303096099), StringTable.GetString(-1303096099), lineSessionId.ToString, String.Empty, gridDim1, gridDim2, gridDim3, SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, 1).ToString, String.Empty, StringTable.GetString(-1302975834), StringTable.GetString(-1302981981), String.Empty, adjustedPrice, lineTotal.ToString, String.Empty, StringTable.GetString(-1302981981), priceMode, DataAccess2.Config.PriceOverride, priceNote, SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, 1).ToString, StringTable.GetString(-1302975834), String.Empty, StringTable.GetString(-1303096099), StringTable.GetString(-1303107263), StringTable.GetString(-1302981981), adjustedPrice, itemStatus, adjustedPrice, shippedQuantity, StringTable.GetString(-1302975834), StringTable.GetString(-1302975834), StringTable.GetString(-1302975834), StringTable.GetString(-1302975834), soldQuantity, StringTable.GetString(-1302975834), String.Empty, lineTaxAmount, lineTaxAmount)
                                         Catch ex As Exception
+                                            DataAccess2.ErrorOccurred = True
+                                            entry.Time = Now
+                                            entry.Level = LogLevel.CRITICAL
+                                            entry.Message = ex.Message
+                                            eventLog.Log(entry)
                                         End Try
 
                                         ' Takes the service's original quantity and unit price,
@@ -1319,11 +1325,10 @@ Module OrderImportModule
                                                 loyaltyLine.Amount = 0
                                             End If
                                             If loyaltyAmount > 0 Then
-                                                ' Works out to adjustedPrice squared over
-                                                ' productTotal: 30 * 30 / 100 = 9. Decimal division
-                                                ' by a zero productTotal throws
-                                                ' DivideByZeroException.
-                                                loyaltyLine.Discount = ((CDec(adjustedPrice) * 100) / productTotal) / 100 * CDec(adjustedPrice)
+                                                ' The loyalty amount in proportion to adjustedPrice
+                                                ' over productTotal. Decimal division by a zero
+                                                ' productTotal throws DivideByZeroException.
+                                                loyaltyLine.Discount = ((CDec(adjustedPrice) * 100) / productTotal) / 100 * loyaltyAmount
                                             Else
                                                 loyaltyLine.Discount = 0
                                             End If
@@ -1675,12 +1680,17 @@ Module OrderImportModule
                                         loyaltyData.SaveTransactionTotals(batchTotals)
                                         For entryIndex = 0 To batch.Lines.Count() - 1
                                             Try
-                                                ' A failing loyalty record is skipped so the rest of
-                                                ' the batch is still saved.
+                                                ' A failing loyalty record is logged and fails the
+                                                ' order; the rest of the batch is still saved.
                                                 If batch.Lines(entryIndex) IsNot Nothing Then
                                                     loyaltyData.SaveLoyaltyRecord(batch.Lines(entryIndex).ReceiptId, batch.Lines(entryIndex).ItemCode, batch.Lines(entryIndex).Amount, batch.Lines(entryIndex).Description, batch.Lines(entryIndex).Discount, batch.Lines(entryIndex).Tag, batch.Lines(entryIndex).Units, batch.Lines(entryIndex).Category, batch.Lines(entryIndex).Rank)
                                                 End If
                                             Catch ex As Exception
+                                                DataAccess2.ErrorOccurred = True
+                                                entry.Time = Now
+                                                entry.Level = LogLevel.CRITICAL
+                                                entry.Message = ex.Message
+                                                eventLog.Log(entry)
                                             End Try
                                         Next
                                     End If
@@ -1816,6 +1826,7 @@ Module OrderImportModule
                     End If
                 End If
 
+                locationText = errorText
                 'report orders whose totals do not add up
                 If totalsMismatch Or DataAccess2.Config.ReportMismatches Then
                     If totalsMismatch Then
@@ -1940,6 +1951,7 @@ Module OrderImportModule
                 ' A location error is mailed and confirmed back with its error text. The error
                 ' flag is cleared at the top of the next order.
                 If locationError Then
+                    errorText = locationText
                     If DataAccess2.Config.MailEnabled And DataAccess2.Config.MailOnFailure Then
                         DataAccess2.SendMail(DataAccess2.Config.MailRecipient, DataAccess2.Config.MailSender, StringTable.GetString(-1303064349), StringTable.GetString(-1303106550) & errorText)
                     End If
@@ -2024,6 +2036,16 @@ Module OrderImportModule
                 Thread.Sleep(DataAccess2.GetSchemaVersion())
             Next
         End If
+        Try
+            orderClient.Close()
+        Catch ex As Exception
+            orderClient.Abort()
+        End Try
+        Try
+            confirmClient.Close()
+        Catch ex As Exception
+            confirmClient.Abort()
+        End Try
         Return True
     End Function
 
