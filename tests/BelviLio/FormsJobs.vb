@@ -117,6 +117,17 @@ Public Class FormsJobs
     End Sub
 
     <Fact>
+    Public Sub OptionsWithoutAStoredInvoiceTypeAreSaved()
+        UseNewSettingsFile()
+        Dim options As Object = New OptionsForm
+        options.Show()
+        Find(options, "cb_docImpreso").Checked = True
+        Find(options, "Label2").PerformClick()
+        options.Dispose()
+        Assert.True(DataAccess2.Config.Impreso)
+    End Sub
+
+    <Fact>
     Public Sub PriceOptionsWithoutALevelAreNotSaved()
         UseNewSettingsFile()
         Dim form As Object = New PriceOptionsForm
