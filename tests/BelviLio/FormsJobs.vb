@@ -128,6 +128,15 @@ Public Class FormsJobs
     End Sub
 
     <Fact>
+    Public Sub MappingOpensWithoutTablesWhenTheirQueryFails()
+        UseNewSettingsFile()
+        Dim form As Object = New MappingForm
+        form.Show()
+        Assert.Equal(0, Find(form, "dropdown_tablename").Items.Count)
+        form.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub PriceOptionsWithoutALevelAreNotSaved()
         UseNewSettingsFile()
         Dim form As Object = New PriceOptionsForm
