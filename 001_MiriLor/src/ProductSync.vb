@@ -915,9 +915,9 @@ Module ProductSync
                                         iar.WriteEntry(TestLog)
                                     End Try
                                     DatabaseHelper.LogTimestampedEvent(prodRecord(ix).CustomSKU)
-                                    ' For the last result in a batch, ReadIntegerValue runs
+                                    ' In Changed mode, for the last result, ReadIntegerValue runs
                                     ' instead of UpsertRecord unless index equals x.
-                                    If ix = aryRecordTags.Count - 1 And Not (index = x) Then
+                                    If nonRecursive = DatabaseHelper.SyncMode.Changed And ix = aryRecordTags.Count - 1 And Not (index = x) Then
                                         DatabaseHelper.ReadIntegerValue(prodRecord(ix).CustomSKU)
                                     Else
                                         DatabaseHelper.UpsertRecord(prodRecord(ix).CustomSKU, prodRecord(ix).CustomSKU)
@@ -991,7 +991,7 @@ Module ProductSync
                                     iar.WriteEntry(TestLog)
                                 End Try
                                 DatabaseHelper.LogTimestampedEvent(prodRecord(ix).CustomSKU)
-                                If ix = aryRecordTags.Count - 1 And Not (index = x) Then
+                                If nonRecursive = DatabaseHelper.SyncMode.Changed And ix = aryRecordTags.Count - 1 And Not (index = x) Then
                                     DatabaseHelper.ReadIntegerValue(prodRecord(ix).CustomSKU)
                                 Else
                                     DatabaseHelper.UpsertRecord(prodRecord(ix).CustomSKU, prodRecord(ix).CustomSKU)
