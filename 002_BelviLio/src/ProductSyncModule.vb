@@ -17,6 +17,7 @@ Module ProductSyncModule
         logEntry.Section = StringTable.GetString(-1303050504)
 
         Dim products() As ProductTasks.POSProduct
+        Dim productSkus() As String
         Dim itemIndex As Integer
         Dim resultIndex As Integer
         Dim rdr As SqlDataReader
@@ -132,6 +133,7 @@ Module ProductSyncModule
         ' slot 0. After a send resets productCount, the next Array.Resize shrinks the array back,
         ' so old entries are dropped.
         ReDim products(productCount)
+        ReDim productSkus(productCount)
 
         ' Both steps run before the reader is opened. Anytime mode over all items records a total.
         ' Anytime mode for specific items runs the update procedure for itemSKU first.
@@ -569,6 +571,8 @@ Module ProductSyncModule
                     ' rows are held at a time in anytime mode, and all exported rows in onDemand
                     ' mode.
                     Array.Resize(products, productCount)
+                    Array.Resize(productSkus, productCount)
+                    productSkus(productCount - 1) = sku
                     products(productCount - 1) = New ProductTasks.POSProduct
 
                     products(productCount - 1) = SqlDataAccess.BuildPosProduct(sku, _
@@ -642,10 +646,8 @@ Module ProductSyncModule
                     Try
                         results = SqlDataAccess.UpdatePosProducts(products)
                     Catch ex As Exception
-                        ' A failed send closes the connection and sets results to Nothing. The
-                        ' batch is then skipped without per-item handling, and later reads go
-                        ' against the closed connection.
-                        Sqlcon.Close()
+                        ' A failed send sets results to Nothing. The batch is then skipped without
+                        ' per-item handling, and reading goes on.
 
                         logEntry.Logtime = Now
                         logEntry.Loglvl = LogLevel.ERRORS
@@ -715,7 +717,7 @@ Module ProductSyncModule
                                 End If
 
                                 If DataAccess2.Config.SyncCategories = True And DataAccess2.ApiData.CategoryTable.Rows.Count > 0 Then
-                                    ProductQueries.SyncProductAttributes(sku, products(itemIndex).ItemIntegrationId)
+                                    ProductQueries.SyncProductAttributes(productSkus(itemIndex), products(itemIndex).ItemIntegrationId)
                                 End If
 
                                 If DataAccess2.Config.SyncInventory = True Then
@@ -829,7 +831,7 @@ Module ProductSyncModule
                             End If
 
                             If DataAccess2.Config.SyncCategories = True And DataAccess2.ApiData.CategoryTable.Rows.Count > 0 Then
-                                ProductQueries.SyncProductAttributes(sku, products(resultIndex).ItemIntegrationId)
+                                ProductQueries.SyncProductAttributes(productSkus(resultIndex), products(resultIndex).ItemIntegrationId)
                             End If
 
                             If DataAccess2.Config.SyncInventory = True Then
@@ -847,7 +849,7 @@ Module ProductSyncModule
 
                             DataAccess2.InsertAuditEntry(products(resultIndex).CustomSKU)
 
-                            If resultIndex = results.Count - 1 And Not (productCount = rowCount) Then
+                            If retrieval = DataAccess2.RunMode.onDemand And resultIndex = results.Count - 1 And Not (productCount = rowCount) Then
 
                                 DataAccess2.GetCountByKey2(products(resultIndex).CustomSKU)
 
