@@ -1027,10 +1027,6 @@ Module PriceUpdateJobs
                         strExportStore = Nothing
                         strExportStore = SqlDataAccess.UpdatePosProducts(arrProduct)
                     Catch ex As Exception
-                        ' Closing the connection here means the next Read on the open reader
-                        ' fails. Control then passes to the outer handler, so no further rows are
-                        ' read in this pass.
-                        connMSSQL.Close()
                         msg.setTime(Now)
                         msg.setMessageLogLevel(LogLevel.ERRORS)
                         msg.setMessageText(strItemIntegrationID & StringTable.GetText(-1302978600) & ex.Message)
@@ -1075,9 +1071,9 @@ Module PriceUpdateJobs
                                 DataAccess2.InsertAuditEntry(arrProduct(iCountLoop).CustomSKU)
 
                                 ' iCount counts every row read, while iCountProduct counts records
-                                ' in this batch. On the last reply entry, when the two differ,
-                                ' GetCountByKey2 is called in place of SaveOrUpdateRecord.
-                                If iCountLoop = (strExportStore.Count() - 1) And Not (iCountProduct = iCount) Then
+                                ' in this batch. In Update mode, on the last reply entry, when the
+                                ' two differ, GetCountByKey2 is called in place of SaveOrUpdateRecord.
+                                If iUpdateMode = DataAccess2.RunMode.Update And iCountLoop = (strExportStore.Count() - 1) And Not (iCountProduct = iCount) Then
                                     DataAccess2.GetCountByKey2(arrProduct(iCountLoop).CustomSKU)
                                 Else
                                     DataAccess2.SaveOrUpdateRecord(arrProduct(iCountLoop).CustomSKU, arrProduct(iCountLoop).CustomSKU)
@@ -1130,7 +1126,6 @@ Module PriceUpdateJobs
                                                StringTable.GetText(-1303050675) & DataAccess2.Config.sRMSDbType() & StringTable.GetText(-1302978600) & arrProduct(iCountLoop2).ListPrice & StringTable.GetText(-1303050681) & arrProduct(iCountLoop2).SalePrice & StringTable.GetText(-1303050712) & arrProduct(iCountLoop2).SaleStart.ToString() & StringTable.GetText(-1303050733) & arrProduct(iCountLoop2).SaleEnd.ToString() & StringTable.GetText(-1302887307))
                             rtLog.Log(msg)
 
-                            If iCountLoop2 = 0 Then
                                 strUOM_SHORT_CODE = SqlDataAccess.FetchValue(arrProduct(iCountLoop2).CustomSKU, DataAccess2.BackupFolder)
                                 strUOM_CONV_FACTOR = SqlDataAccess.FetchLabel(arrProduct(iCountLoop2).CustomSKU, DataAccess2.BackupFolder)
                                 strUOM_PRICING_BY = SqlDataAccess.FetchCaption(arrProduct(iCountLoop2).CustomSKU, DataAccess2.BackupFolder)
@@ -1148,12 +1143,11 @@ Module PriceUpdateJobs
 
                                 DataAccess2.InsertAuditEntry(arrProduct(iCountLoop2).CustomSKU)
 
-                                If iCountLoop2 = (strExportStore.Count() - 1) And Not (iCountProduct = iCount) Then
+                                If iUpdateMode = DataAccess2.RunMode.Update And iCountLoop2 = (strExportStore.Count() - 1) And Not (iCountProduct = iCount) Then
                                     DataAccess2.GetCountByKey2(arrProduct(iCountLoop2).CustomSKU)
                                 Else
                                     DataAccess2.SaveOrUpdateRecord(arrProduct(iCountLoop2).CustomSKU, arrProduct(iCountLoop2).CustomSKU)
                                 End If
-                            End If
                         Else
                             ' The failure path matches the in-loop send: the item ID goes to
                             ' GetCountByKey2 and the reply is logged.
