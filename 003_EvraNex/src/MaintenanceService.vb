@@ -19,16 +19,16 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     <StructLayout(LayoutKind.Sequential)> _
     Public Structure ServiceStatusRecord
-        Public ServiceType As Long
+        Public ServiceType As Integer
         Public CurrentState As ServiceState
-        Public ControlsAccepted As Long
-        Public CheckPoint As Long
-        Public Win32ExitCode As Long
-        Public ServiceSpecificExitCode As Long
-        Public WaitHint As Long
+        Public ControlsAccepted As Integer
+        Public CheckPoint As Integer
+        Public Win32ExitCode As Integer
+        Public ServiceSpecificExitCode As Integer
+        Public WaitHint As Integer
     End Structure
 
-    Public Enum ServiceState As Long
+    Public Enum ServiceState As Integer
         SERVICE_STOPPED = &H1
         SERVICE_START_PENDING = &H2
         SERVICE_STOP_PENDING = &H3
