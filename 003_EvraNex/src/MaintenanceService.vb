@@ -12,6 +12,7 @@ Public NotInheritable Class MaintenanceService
     Public _isWorkerCheckRunning As Boolean = False
 
     Private components As System.ComponentModel.IContainer
+    Private startedTimers As New List(Of Timers.Timer)
 
     ''' <summary>
     ''' Passed ByRef to SetServiceStatus. Sequential layout keeps the declared field order for the
@@ -213,6 +214,7 @@ Public NotInheritable Class MaintenanceService
         TimeritemTops_CleanOldEntries.AutoReset = True
         TimeritemTops_CleanOldEntries.Enabled = True
         AddHandler TimeritemTops_CleanOldEntries.Elapsed, AddressOf OnBatchTimerElapsed
+        startedTimers.AddRange({timeLogCleaning, HeartBeatTimer, HeartBeatTimer2, MemoryCleanTimer, DdbbNotificationCheck1Timer, DdbbNotificationCheck2Timer, DdbbNotificationCheck3Timer, DdbbNotificationCheck4Timer, DdbbNotificationCheck5Timer, RefreshItemsStateTimer1, RefreshItemsStateTimer2, RefreshItemsStateTimer3, RefreshItemsStateTimer4, DdbbNotificationCheckInfoMessagesTimer1, DdbbNotificationCheckInfoMessagesTimer2, TimerCheckNotificationNotSentFromForDeletionAboutSMS_A, TimeritemTops_CleanOldEntries})
 
 
         newEntry.yj(Now)
@@ -233,6 +235,11 @@ Public NotInheritable Class MaintenanceService
     ''' Reports stop-pending and then stopped to the service control manager, then logs.
     ''' </summary>
     Protected Overrides Sub OnStop()
+        For Each startedTimer As Timers.Timer In startedTimers
+            startedTimer.Stop()
+            startedTimer.Dispose()
+        Next
+        startedTimers.Clear()
 
         Dim serviceStatus As New ServiceStatusRecord()
         serviceStatus.CurrentState = ServiceState.SERVICE_STOP_PENDING
