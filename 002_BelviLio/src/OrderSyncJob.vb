@@ -202,6 +202,7 @@ Module OrderSyncJob
 
                     ' The post happens whatever the address and item steps produced.
                     Dim order_response As OrderModels3.ApiResult = PostOrder(order)
+                    If order_response Is Nothing Then Continue While
 
                     'Log order creation event: Success or Failure
                     logmsg.ts = DateAndTime.Now
@@ -215,6 +216,8 @@ Module OrderSyncJob
                     SetOrderSyncDate(order_id, DateAndTime.Now)
                 End While
             End With
+            reader.Close()
+            CONN.Close()
 
         Catch ex As Exception
 
@@ -309,9 +312,10 @@ Module OrderSyncJob
             Select Case ex.Status
                 Case WebExceptionStatus.ProtocolError
                     Try
-                        Dim sr As New StreamReader(ex.Response.GetResponseStream())
-                        Dim content As String = sr.ReadToEnd()
-                        response = JsonConvert.DeserializeObject(Of OrderModels3.ApiResult)(content)
+                        Using sr As New StreamReader(ex.Response.GetResponseStream())
+                            Dim content As String = sr.ReadToEnd()
+                            response = JsonConvert.DeserializeObject(Of OrderModels3.ApiResult)(content)
+                        End Using
                     Catch
                         ' If the error body is not valid JSON, the WebException is rethrown. The
                         ' sibling Catch below does not handle it, so it reaches the caller.
