@@ -88,9 +88,8 @@ Module ContactExporter
                 .yj(ex.Message)
             End With
             proj.WriteEntry(oject)
+            Throw
         End Try
-        ' On a query error this returns whatever rows were added before the failure, possibly
-        ' none.
         Return ds
     End Function
 
@@ -140,7 +139,7 @@ Module ContactExporter
         ' Passing False zips the folder's contents without the folder itself. CreateFromDirectory
         ' throws if the archive already exists.
         ZipFile.CreateFromDirectory(filename, DatabaseHelper.chz, CompressionLevel.Optimal, False)
-        UploadContactExport()
+        DatabaseHelper.WriteLogEntry(MiriLor.LogLevel.INFORMATIONAL, "ExportAndUploadArchive", If(UploadContactExport(), "Upload failed."))
         ' Deleting the archive after upload lets the next run create it again.
         DatabaseHelper.DeleteFileWithRetry(DatabaseHelper.chz)
     End Sub
@@ -217,6 +216,11 @@ Module ContactExporter
             result = "Export from JD failed"
 
         End If
+        Try
+            ae.Close()
+        Catch ex As Exception
+            ae.Abort()
+        End Try
 
         Return result
     End Function
