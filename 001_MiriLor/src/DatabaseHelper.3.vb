@@ -259,9 +259,11 @@ Partial Module DatabaseHelper
             connection.Open()
             count = command.ExecuteScalar
             connection.Close()
-        Catch
+        Catch ex As Exception
             count = 0
             connection.Close()
+            WriteLogEntry(LogLevel.ERRORS, "GetNextSequenceNumber()", ex.Message)
+            Throw
         End Try
         Return count + 1
     End Function
@@ -277,9 +279,11 @@ Partial Module DatabaseHelper
             connection.Open()
             count = command.ExecuteScalar
             connection.Close()
-        Catch
+        Catch ex As Exception
             count = 0
             connection.Close()
+            WriteLogEntry(LogLevel.ERRORS, "GetNextCounterValue()", ex.Message)
+            Throw
         End Try
         Return count + 1
     End Function
@@ -382,8 +386,9 @@ Partial Module DatabaseHelper
                 OrderDataAccess2.DeleteByKey(CLng(Val(CLng(reader.GetSqlInt64(0)))))
             End While
             connection.Close()
-        Catch
+        Catch ex As Exception
             connection.Close()
+            WriteLogEntry(LogLevel.ERRORS, "ProcessPendingRecords()", ex.Message)
         End Try
     End Sub
 
@@ -579,6 +584,9 @@ Partial Module DatabaseHelper
             entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
             Return ex.Message
+        Finally
+            message.Dispose()
+            client.Dispose()
         End Try
     End Function
 
