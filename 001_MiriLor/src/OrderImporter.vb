@@ -232,15 +232,24 @@ Module OrderImporter
                 info = response.GetNewOrdersResult(orderIndex).info1
                 miscFeeAmount = response.GetNewOrdersResult(orderIndex).miscFeeAmount
 
-                ' convert tax, shipping, product and order total to numeric
-                taxTotal = CDec(taxAmount)
-                shippingTotal = CDec(shippingAmount)
-                productTotal = CDec(productAmount)
-                ' Convert the coupon amount into a negative number.
-                couponValue = System.Math.Abs(Val(couponAmount)) * -1
-                orderTotal = CDec(totalAmount)
-                miscFee = CDec(miscFeeAmount)
-                couponAmountAbs = System.Math.Abs(couponValue)
+                ' convert tax, shipping, product and order total to numeric; an order with an
+                ' amount that CDec cannot read is logged and skipped
+                Try
+                    taxTotal = CDec(taxAmount)
+                    shippingTotal = CDec(shippingAmount)
+                    productTotal = CDec(productAmount)
+                    ' Convert the coupon amount into a negative number.
+                    couponValue = System.Math.Abs(Val(couponAmount)) * -1
+                    orderTotal = CDec(totalAmount)
+                    miscFee = CDec(miscFeeAmount)
+                    couponAmountAbs = System.Math.Abs(couponValue)
+                Catch ex As Exception
+                    entry.yi(Now)
+                    entry.yi(LogLevel.ERRORS)
+                    entry.yj(ex.Message)
+                    logger.WriteEntry(entry)
+                    Continue For
+                End Try
 
                 Dim productTotalValue As Decimal = productTotal
                 ' Product amount after the coupon, e.g. 90 + (-5) = 85. It is stored with the
@@ -679,8 +688,12 @@ Module OrderImporter
 
                         If Len(dateText) > 0 Then
                             ' dateText must parse as a date under the current culture; otherwise
-                            ' CDate raises.
-                            detailDate1 = CDate(dateText)
+                            ' the date is left unset.
+                            Try
+                                detailDate1 = CDate(dateText)
+                            Catch ex As Exception
+                                detailDate1 = DateTime.MinValue
+                            End Try
                         End If
 
                         ' Strings equal to Nothing include empty ones, so the detail row is
@@ -1045,7 +1058,7 @@ Module OrderImporter
 
                                     ' The archive row is written only for orders the service
                                     ' confirmed.
-                                    OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmount), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(miscFeeAmount))
+                                    OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmount), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
                                     entry.yi(Now)
                                     entry.yi(LogLevel.EVENTS)
@@ -1099,9 +1112,9 @@ Module OrderImporter
                             entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                             logger.WriteEntry(entry)
 
-                            ' This status replaces any earlier one when the check on bao passes
-                            ' and the customer is not locked.
-                            If DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
+                            ' When no earlier status was set, this one is set when the check on
+                            ' bao passes and the customer is not locked.
+                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
                                 statusMessage = StringLookup.xm(1624699570)
                             End If
 
@@ -1317,6 +1330,16 @@ Module OrderImporter
 
         End If
 
+        Try
+            client.Close()
+        Catch ex As Exception
+            client.Abort()
+        End Try
+        Try
+            confirmClient.Close()
+        Catch ex As Exception
+            confirmClient.Abort()
+        End Try
         ' Returns True in every path; failures show only in the log, the e-mails and the statuses
         ' sent to the service.
         Return True
