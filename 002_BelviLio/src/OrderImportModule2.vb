@@ -242,17 +242,25 @@ Module OrderImportModule2
                 info1 = newOrders.GetNewOrdersResult(orderIndex).info1
                 miscFeeAmount = newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount
 
-                ' CDec throws on empty or non-numeric text, and nothing at this level catches it,
-                ' so these amount fields must hold numbers.
-                taxTotal = CDec(taxAmount)
-                shippingTotal = CDec(shippingAmount)
-                productTotal = CDec(productAmount)
-                ' Abs followed by * -1 makes the coupon zero or negative whatever sign the service
-                ' sends, so "5" and "-5" both give -5. Val reads only the leading numeric part, so
-                ' non-numeric text gives 0 instead of throwing as CDec does on the other amounts.
-                couponDiscount = CDec(Math.Abs(Val(couponAmount)) * -1)
-                orderTotal = CDec(totalAmount)
-                miscFee = CDec(miscFeeAmount)
+                ' CDec throws on empty or non-numeric text, so an order whose amount fields do not
+                ' hold numbers is logged and skipped.
+                Try
+                    taxTotal = CDec(taxAmount)
+                    shippingTotal = CDec(shippingAmount)
+                    productTotal = CDec(productAmount)
+                    ' Abs followed by * -1 makes the coupon zero or negative whatever sign the service
+                    ' sends, so "5" and "-5" both give -5. Val reads only the leading numeric part, so
+                    ' non-numeric text gives 0 instead of throwing as CDec does on the other amounts.
+                    couponDiscount = CDec(Math.Abs(Val(couponAmount)) * -1)
+                    orderTotal = CDec(totalAmount)
+                    miscFee = CDec(miscFeeAmount)
+                Catch ex As Exception
+                    entry.Add(Now)
+                    entry.Add(LogLevel.ERRORS)
+                    entry.SetMessage(ex.Message)
+                    orderLog.Log(entry)
+                    Continue For
+                End Try
                 discountAmount = Math.Abs(couponDiscount)
                 originalProductTotal = productTotal
                 ' Example: productAmount 100 and coupon 5 give 95. The transaction row at 542
@@ -708,8 +716,12 @@ Module OrderImportModule2
 
                         If Len(deliveryDateText) > 0 Then
                             ' CDate parses with the current culture and throws on text it cannot
-                            ' read. Nothing at this level catches it.
-                            extraDate1 = CDate(deliveryDateText)
+                            ' read. Such a date is left unset.
+                            Try
+                                extraDate1 = CDate(deliveryDateText)
+                            Catch ex As Exception
+                                extraDate1 = DateTime.MinValue
+                            End Try
                         End If
 
                         ' With String operands, VB compares Nothing as an empty string, so an
@@ -1104,7 +1116,7 @@ Module OrderImportModule2
 
                                     AppState.RecordOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType,
                                                          CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmount), CDec(totalAmount),
-                                                         giftMessage, webStoreId, statusMessage, info1, CDec(miscFeeAmount))
+                                                         giftMessage, webStoreId, statusMessage, info1, CDec(newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
                                     entry.Add(Now)
                                     entry.Add(LogLevel.EVENTS)
@@ -1159,9 +1171,9 @@ Module OrderImportModule2
                             entry.SetMessage(StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303107333))
                             orderLog.Log(entry)
 
-                            ' An approval failure replaces any error status set earlier for this
-                            ' order.
-                            If DataAccess2.IsEnabled2(DataAccess2.Config.GetApprovalKey()) And Not DataAccess2.IsApproved(customerId) Then
+                            ' An approval failure sets the status when no error status was set
+                            ' earlier for this order.
+                            If Len(statusMessage) = 0 AndAlso DataAccess2.IsEnabled2(DataAccess2.Config.GetApprovalKey()) And Not DataAccess2.IsApproved(customerId) Then
                                 statusMessage = StringTable.GetString(-1303107432)
                             End If
 
@@ -1358,6 +1370,16 @@ Module OrderImportModule2
             Next
 
         End If
+        Try
+            orderClient.Close()
+        Catch ex As Exception
+            orderClient.Abort()
+        End Try
+        Try
+            confirmClient.Close()
+        Catch ex As Exception
+            confirmClient.Abort()
+        End Try
         Return True
     End Function
 
