@@ -394,24 +394,31 @@ Module OrderImporter
                 ' Tax is parsed with Val. Val reads a leading number with a period as the decimal
                 ' point and ignores the rest, so "12.5x" gives 12.5 and an empty string gives 0.
                 ' The other amounts use CDec, which follows the current culture and throws on an
-                ' empty or non-numeric string. No Try surrounds these lines, so such a value ends
-                ' the whole import run rather than just this order.
+                ' empty or non-numeric string. Such an order is logged and skipped.
                 dblTaxAmount = Val(strTaxAmount)
-                decShipAmount = CDec(strShipAmount)
-                decProductAmount = CDec(strProductAmount)
-                ' The coupon is always stored as a negative amount, whatever sign the web shop
-                ' sends: "5" and "-5" both become −5. decDiscountAmount below holds the same value
-                ' as a positive number, and the net product amount is the product amount plus this
-                ' negative coupon.
-                decCouponAmount = Math.Abs(CDec(strCouponAmount)) * -1D
-                decLoyaltyAmount = Math.Abs(CDec(strLoyaltyAmount))
-                ' The gift card and loyalty amounts are added back onto the web total. Every later
-                ' check, and the total that gets written, then use the full order value. Example:
-                ' total 80, gift card 15 and loyalty 5 give 100. strTotalAmount is overwritten as
-                ' well, so from here on it no longer holds the web shop's own figure.
-                decTotalAmount = CDec(strTotalAmount) + CDec(strGiftCardAmount) + decLoyaltyAmount
-                strTotalAmount = decTotalAmount.ToString()
-                decMiscFee = CDec(strMiscFee)
+                Try
+                    decShipAmount = CDec(strShipAmount)
+                    decProductAmount = CDec(strProductAmount)
+                    ' The coupon is always stored as a negative amount, whatever sign the web shop
+                    ' sends: "5" and "-5" both become −5. decDiscountAmount below holds the same value
+                    ' as a positive number, and the net product amount is the product amount plus this
+                    ' negative coupon.
+                    decCouponAmount = Math.Abs(CDec(strCouponAmount)) * -1D
+                    decLoyaltyAmount = Math.Abs(CDec(strLoyaltyAmount))
+                    ' The gift card and loyalty amounts are added back onto the web total. Every later
+                    ' check, and the total that gets written, then use the full order value. Example:
+                    ' total 80, gift card 15 and loyalty 5 give 100. strTotalAmount is overwritten as
+                    ' well, so from here on it no longer holds the web shop's own figure.
+                    decTotalAmount = CDec(strTotalAmount) + CDec(strGiftCardAmount) + decLoyaltyAmount
+                    strTotalAmount = decTotalAmount.ToString()
+                    decMiscFee = CDec(strMiscFee)
+                Catch ex As Exception
+                    logEntry.Timestamp = Now
+                    logEntry.Level = LogLevel.ERRORS
+                    logEntry.Message = ex.Message
+                    integrationLog.Log(logEntry)
+                    Continue For
+                End Try
                 decDiscountAmount = Math.Abs(decCouponAmount)
                 decOriginalProductAmount = decProductAmount
                 decNetProductAmount = decProductAmount + decCouponAmount
@@ -877,6 +884,7 @@ Module OrderImporter
                             ' logged only at debug level, and the import carries on.
                             confirmCustomers(0).email = strEmail
                             confirmCustomers(0).IntegrationID = strCustomerNumber
+                            confirmResponse.ConfirmCustomersResult = Nothing
                             Try
                                 confirmResponse.ConfirmCustomersResult = wsConfirm.ConfirmCustomers(AuthHeader, confirmCustomers)
                             Catch ex As Exception
@@ -888,7 +896,7 @@ Module OrderImporter
                             ' The confirmation counts as accepted only when the result equals the
                             ' email followed by the fixed suffix. Any other answer is logged at
                             ' debug level and does not stop the import.
-                            If confirmResponse.ConfirmCustomersResult(0) <> strEmail & StringTable.GetString(-1302915901) Then
+                            If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> strEmail & StringTable.GetString(-1302915901) Then
                                 logEntry.Timestamp = Now
                                 logEntry.Level = LogLevel.DEBUGGING
                                 logEntry.Message = StringTable.GetString(-1303096270) & strCustomerNumber & StringTable.GetString(-1302978600) & confirmResponse.ConfirmCustomersResult(0)
@@ -1062,12 +1070,15 @@ Module OrderImporter
                             End If
 
                             ' The order-level discount percentage is the coupon over the product
-                            ' amount: a coupon of 5 on a product amount of 100 gives 5. The
-                            ' product amount must be nonzero here, because Decimal division by
-                            ' zero throws and nothing catches it at this point. In dual mode the
+                            ' amount: a coupon of 5 on a product amount of 100 gives 5. A product
+                            ' amount of 0 records a 0 percent discount. In dual mode the
                             ' mirror document gets the same discount line with zero amounts.
                             If decCouponAmount <> 0 Then
-                                decDiscountPct = decDiscountAmount * 100D / decProductAmount
+                                If decProductAmount <> 0 Then
+                                    decDiscountPct = decDiscountAmount * 100D / decProductAmount
+                                Else
+                                    decDiscountPct = 0
+                                End If
                                 If DataAccess2.Config.DualDocumentMode Then
                                     iDetailNumber = SqlDataAccess.GetNextNumber(strMirrorDocumentId)
                                     SqlDataAccess.InsertDetailRecord(strMirrorDocumentId, iDetailNumber.ToString(), String.Empty, StringTable.GetString(-1303096106), StringTable.GetString(-1303096132), StringTable.GetString(-1302960420), 0D, 0D, 0D)
@@ -1132,9 +1143,12 @@ Module OrderImporter
                             End If
                             If Len(strInfoShipDate) > 0 Then
                                 ' CDate parses with the current culture and throws on a date it
-                                ' cannot read. No Try surrounds it, so the exception leaves the
-                                ' import.
-                                dtExtShipDate = CDate(strInfoShipDate)
+                                ' cannot read. Such a date is left unset.
+                                Try
+                                    dtExtShipDate = CDate(strInfoShipDate)
+                                Catch ex As Exception
+                                    dtExtShipDate = Date.MinValue
+                                End Try
                             End If
                             If strExtText1 <> Nothing Or strExtText2 <> Nothing Or strExtText3 <> Nothing Or strExtText4 <> Nothing Or strExtText5 <> Nothing Or
                                 decExtAmount1 <> 0 Or decExtAmount2 <> 0 Or decExtAmount3 <> 0 Or decExtAmount4 <> 0 Or decExtAmount5 <> 0 Or
@@ -1460,6 +1474,7 @@ Module OrderImporter
                                         logEntry.Source = StringTable.GetString(-1303062050)
                                         logEntry.Message = StringTable.GetString(-1303060958) & ex.Message
                                         integrationLog.Log(logEntry)
+                                        DataAccess2.ErrorOccurred = True
                                     End Try
                                     SqlDataAccess.SaveRecord(strDocumentId, (iItem + 1).ToString(), StringTable.GetString(-1302962915), String.Empty, String.Empty, String.Empty, StringTable.GetString(-1303107263), StringTable.GetString(-1303107271), StringTable.GetString(-1303107280), StringTable.GetString(-1302965345), strProdQty, strProdUnitPrice, strGridDim1, strGridDim2, strGridDim3)
                                     If DataAccess2.ExecuteWithRetryAudit(strItemLookup) Then
@@ -1512,10 +1527,10 @@ Module OrderImporter
                                         If DataAccess2.Config.DualDocumentMode Then
                                             mirrorSaleLine.ItemCode = iItem + 1
                                             mirrorSaleLine.Discount = 0D
-                                            mirrorSaleLine.Description = priceLine.Status
                                             If priceLine.Status Is Nothing Or Len(priceLine.Status) = 0 Then
                                                 priceLine.Status = StringTable.GetString(-1302981981)
                                             End If
+                                            mirrorSaleLine.Description = priceLine.Status
                                             mirrorSaleLine.Tag = priceLine.Category
                                             mirrorSaleLine.Units = priceLine.Department
                                             mirrorSaleLine.Category = priceLine.Comment
@@ -1527,10 +1542,10 @@ Module OrderImporter
                                         End If
                                         saleLine.ItemCode = iItem + 1
                                         saleLine.Discount = 0D
-                                        saleLine.Description = priceLine.Status
                                         If priceLine.Status Is Nothing Or Len(priceLine.Status) = 0 Then
                                             priceLine.Status = StringTable.GetString(-1302981981)
                                         End If
+                                        saleLine.Description = priceLine.Status
                                         saleLine.Tag = priceLine.Category
                                         saleLine.Units = priceLine.Department
                                         saleLine.Category = priceLine.Comment
@@ -1713,7 +1728,8 @@ Module OrderImporter
                                 End If
                                 ' From here on the misc fee variables no longer hold the web
                                 ' shop's value. Later uses in this pass see the reset values,
-                                ' including the imported-order record and the reject report.
+                                ' including the reject report. The imported-order record reads
+                                ' the fee from the fetched order.
                                 strMiscFee = StringTable.GetString(-1302975834)
                                 decMiscFee = 0
                                 decShippingPct = 0
@@ -1798,7 +1814,7 @@ Module OrderImporter
                                     If DataAccess2.Config.EmailEnabled And DataAccess2.Config.EmailOnSuccess Then
                                         DataAccess2.SendMail(DataAccess2.Config.EmailFrom, DataAccess2.Config.EmailTo, StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303107168), StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303107182) & strDocumentNumber)
                                     End If
-                                    AppState.RecordImportedOrder(strOrderTransactionID, strTransactionType, strOrderID, strCustOrdID, strStoreID, strOrderDate, strChargeDate, strShipMethod, strCardType, CDec(strTaxAmount), CDec(strShipAmount), CDec(strProductAmount), CDec(strCouponAmount), CDec(strTotalAmount), strGiftMessage, strWebStoreID, strOrderStatus, strInfo, CDec(strMiscFee))
+                                    AppState.RecordImportedOrder(strOrderTransactionID, strTransactionType, strOrderID, strCustOrdID, strStoreID, strOrderDate, strChargeDate, strShipMethod, strCardType, CDec(strTaxAmount), CDec(strShipAmount), CDec(strProductAmount), CDec(strCouponAmount), CDec(strTotalAmount), strGiftMessage, strWebStoreID, strOrderStatus, strInfo, CDec(vGetNewOrdersResponse.GetNewOrdersResult(iLoop).miscFeeAmount))
                                     logEntry.Timestamp = Now
                                     logEntry.Level = LogLevel.EVENTS
                                     logEntry.Message = StringTable.GetString(-1303107486) & strOrderTransactionID & StringTable.GetString(-1303107516) & strOrderStatus & StringTable.GetString(-1303107543) & strOrderTransactionID & StringTable.GetString(-1303107553) & strConfirmResult
@@ -1877,8 +1893,9 @@ Module OrderImporter
                             logEntry.Message = StringTable.GetString(-1303096225) & strOrderID & StringTable.GetString(-1303107333)
                             integrationLog.Log(logEntry)
                             ' The approval check here uses the default payment code, even when a
-                            ' mapped code applied to the order.
-                            If DataAccess2.IsEnabled2(DataAccess2.Config.DefaultPaymentCode) And Not DataAccess2.IsApproved(strCustomerNumber) Then
+                            ' mapped code applied to the order. It sets the status only when no
+                            ' earlier status was set.
+                            If Len(strOrderStatus) = 0 AndAlso DataAccess2.IsEnabled2(DataAccess2.Config.DefaultPaymentCode) And Not DataAccess2.IsApproved(strCustomerNumber) Then
                                 strOrderStatus = StringTable.GetString(-1303107432)
                             End If
                             If Len(strOrderStatus) = 0 Then
@@ -2070,6 +2087,16 @@ Module OrderImporter
             Next
         End If
 
+        Try
+            ws.Close()
+        Catch ex As Exception
+            ws.Abort()
+        End Try
+        Try
+            wsConfirm.Close()
+        Catch ex As Exception
+            wsConfirm.Abort()
+        End Try
         ' The function always returns True; failures are only logged and confirmed back to the web
         ' shop.
         Return True
