@@ -219,35 +219,44 @@ Module OrderImportModule
                 webStoreId = response.GetNewTransactionsResult(orderIndex).webStoreID
                 orderLocation = response.GetNewTransactionsResult(orderIndex).LocationID
                 Dim giftCardAmount As String = response.GetNewTransactionsResult(orderIndex).GiftCardAmount
-                ' The gift card amount is kept as an absolute value from here on. CDec throws on
-                ' text that is not a number, and these conversions are not inside a Try.
-                giftCardAmount = Math.Abs(CDec(giftCardAmount)).ToString
-                giftCardNumber = response.GetNewTransactionsResult(orderIndex).GiftCardNumber
-                orderInfo = response.GetNewTransactionsResult(orderIndex).info1
-                miscFeeAmount = response.GetNewTransactionsResult(orderIndex).miscFeeAmount
-                Dim loyaltyText As String = response.GetNewTransactionsResult(orderIndex).LoyaltyAmount
-                taxTotal = CDec(taxAmount)
-                shippingTotal = CDec(shippingAmount)
-                productTotal = CDec(productAmount)
-                miscFee = CDec(miscFeeAmount)
-                loyaltyAmount = Math.Abs(CDec(loyaltyText))
-                ' The coupon is positive for quotes and negative for sales and returns.
-                If orderType = StringTable.GetString(-1303096023) Then
-                    couponAmount = Math.Abs(CDec(couponAmountText))
-                    If couponAmount > 0 Then
-                        totalsMismatch = True
-                    Else
-                        totalsMismatch = False
+                Try
+                    ' The gift card amount is kept as an absolute value from here on. CDec throws on
+                    ' text that is not a number, so a transaction with a bad amount is logged and
+                    ' skipped.
+                    giftCardAmount = Math.Abs(CDec(giftCardAmount)).ToString
+                    giftCardNumber = response.GetNewTransactionsResult(orderIndex).GiftCardNumber
+                    orderInfo = response.GetNewTransactionsResult(orderIndex).info1
+                    miscFeeAmount = response.GetNewTransactionsResult(orderIndex).miscFeeAmount
+                    Dim loyaltyText As String = response.GetNewTransactionsResult(orderIndex).LoyaltyAmount
+                    taxTotal = CDec(taxAmount)
+                    shippingTotal = CDec(shippingAmount)
+                    productTotal = CDec(productAmount)
+                    miscFee = CDec(miscFeeAmount)
+                    loyaltyAmount = Math.Abs(CDec(loyaltyText))
+                    ' The coupon is positive for quotes and negative for sales and returns.
+                    If orderType = StringTable.GetString(-1303096023) Then
+                        couponAmount = Math.Abs(CDec(couponAmountText))
+                        If couponAmount > 0 Then
+                            totalsMismatch = True
+                        Else
+                            totalsMismatch = False
+                        End If
+                    ElseIf orderType = StringTable.GetString(-1303096028) Or orderType = StringTable.GetString(-1303062098) Then
+                        couponAmount = Math.Abs(CDec(couponAmountText)) * -1
                     End If
-                ElseIf orderType = StringTable.GetString(-1303096028) Or orderType = StringTable.GetString(-1303062098) Then
-                    couponAmount = Math.Abs(CDec(couponAmountText)) * -1
-                End If
-                grandTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
-                ' From here totalAmount holds the gross grandTotal, not the figure the service
-                ' sent. The payment step subtracts gift card and loyalty again to get the
-                ' remaining charge. For example, a service total of 80 with gift card 15 and
-                ' loyalty 5 gives 100 here and an 80 payment line.
-                totalAmount = grandTotal.ToString
+                    grandTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
+                    ' From here totalAmount holds the gross grandTotal, not the figure the service
+                    ' sent. The payment step subtracts gift card and loyalty again to get the
+                    ' remaining charge. For example, a service total of 80 with gift card 15 and
+                    ' loyalty 5 gives 100 here and an 80 payment line.
+                    totalAmount = grandTotal.ToString
+                Catch ex As Exception
+                    entry.Time = Now
+                    entry.Level = LogLevel.ERRORS
+                    entry.Message = ex.Message
+                    eventLog.Log(entry)
+                    Continue For
+                End Try
                 discountAmount = Math.Abs(couponAmount)
                 productSubtotal = productTotal
                 ' With a negative coupon this is the product amount after discount: 50 + (-5) =
@@ -915,9 +924,12 @@ Module OrderImportModule
                             SqlDataAccess.InsertTransaction(ticketDocId, StringTable.GetString(-1303097311), StringTable.GetString(-1303096099), StringTable.GetString(-1303107263), StringTable.GetString(-1303096099), itemCount.ToString, returnTotal.ToString, StringTable.GetString(-1303096099), netProductAmount.ToString, StringTable.GetString(-1302975834), StringTable.GetString(-1303096099), (CDec(shippingAmount) + CDec(miscFeeAmount)).ToString, taxAmount, taxAmount, amountDue, amountRefund, StringTable.GetString(-1303096099), StringTable.GetString(-1303096099), totalAmount, StringTable.GetString(-1303096099), discountAmount.ToString, StringTable.GetString(-1303096099), productSubtotal.ToString)
                             If couponAmount <> 0 Then
                                 ' Discount percent against productTotal: 5 * 100 / 85 is about
-                                ' 5.88. A zero productTotal with a coupon throws
-                                ' DivideByZeroException, which is not caught here.
-                                discountPercent = (discountAmount * 100) / productTotal
+                                ' 5.88. A zero productTotal records a 0 percent discount.
+                                If productTotal <> 0 Then
+                                    discountPercent = (discountAmount * 100) / productTotal
+                                Else
+                                    discountPercent = 0
+                                End If
                                 detailNumber = SqlDataAccess.GetNextNumber(ticketDocId)
                                 SqlDataAccess.InsertDetailRecord(ticketDocId, detailNumber.ToString, String.Empty, StringTable.GetString(-1303096106), StringTable.GetString(-1303096132), StringTable.GetString(-1302960420), discountAmount, discountPercent, 0)
                             End If
@@ -961,8 +973,12 @@ Module OrderImportModule
                             End If
                             If Len(dateOverride) > 0 Then
                                 ' CDate parses with the current culture and throws on text it
-                                ' cannot read.
-                                referenceDate = CDate(dateOverride)
+                                ' cannot read. Such a date is left unset.
+                                Try
+                                    referenceDate = CDate(dateOverride)
+                                Catch ex As Exception
+                                    referenceDate = Date.MinValue
+                                End Try
                             End If
                             If extraText1 <> Nothing Or extraText2 <> Nothing Or extraText3 <> Nothing Or extraText4 <> Nothing Or extraText5 <> Nothing Or extraAmount1 <> 0 Or extraAmount2 <> 0 Or extraAmount3 <> 0 Or extraAmount4 <> 0 Or extraAmount5 <> 0 Or referenceValue <> Nothing Or extraCode1 <> Nothing Or extraCode2 <> Nothing Or extraCode3 <> Nothing Or extraCode4 <> Nothing Or referenceDate <> Date.MinValue Or extraDate1 <> Date.MinValue Or extraDate2 <> Date.MinValue Or extraDate3 <> Date.MinValue Or extraDate4 <> Date.MinValue Then
                                 SqlDataAccess.InsertTransactionReturningCode(ticketKey, extraText1, extraText2, extraText3, extraText4, extraText5, extraAmount1, extraAmount2, extraAmount3, extraAmount4, extraAmount5, referenceValue, extraCode1, extraCode2, extraCode3, extraCode4, referenceDate, extraDate1, extraDate2, extraDate3, extraDate4)
@@ -1730,7 +1746,7 @@ Module OrderImportModule
                                     End If
                                     ' RecordOrder receives the coupon text as sent by the service,
                                     ' with its original sign, not the adjusted couponAmount.
-                                    AppState.RecordOrder(transactionId, orderType, orderId, customerOrderId, siteStoreId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, ticketNumber, orderInfo, CDec(miscFeeAmount))
+                                    AppState.RecordOrder(transactionId, orderType, orderId, customerOrderId, siteStoreId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, ticketNumber, orderInfo, CDec(response.GetNewTransactionsResult(orderIndex).miscFeeAmount))
                                     If DataAccess2.Config.PostTickets Then
                                         SqlDataAccess.ProcessRecord(CLng(ticketDocId))
                                     End If
@@ -1785,9 +1801,9 @@ Module OrderImportModule
                             entry.Level = LogLevel.EVENTS
                             entry.Message = StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303107333)
                             eventLog.Log(entry)
-                            ' The approval message takes priority over any earlier error text, and
-                            ' an empty text gets the generic message.
-                            If DataAccess2.IsEnabled2(DataAccess2.Config.DefaultPaymentCode) And Not DataAccess2.IsApproved(customerNumber) Then
+                            ' The approval message is set when no earlier error text was set, and
+                            ' a still empty text gets the generic message.
+                            If Len(errorText) = 0 AndAlso DataAccess2.IsEnabled2(DataAccess2.Config.DefaultPaymentCode) And Not DataAccess2.IsApproved(customerNumber) Then
                                 errorText = StringTable.GetString(-1303107432)
                             End If
                             If Len(errorText) = 0 Then
