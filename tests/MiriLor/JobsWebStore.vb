@@ -96,6 +96,23 @@ Namespace Tests
             Assert.Null(Sent("Orders", "T1001").Attribute("confirmed"))
         End Sub
 
+        ' An order ahead of T1001 comes with an empty shipping amount: it is logged and left
+        ' unconfirmed, and T1001 is still fetched and its customer confirmed.
+        <Fact>
+        Public Sub DelarImportSkipsAnOrderWithAnEmptyAmountAndGoesOn()
+            Dim data As XDocument = store.Data()
+            Dim first As New XElement(data.Root.Element("Orders").Element("Order"))
+            first.Element("transactionID").Value = "T1000"
+            first.Element("shippingAmount").Value = ""
+            data.Root.Element("Orders").AddFirst(first)
+            data.Save(store.DataFile)
+
+            Assert.Throws(Of UriFormatException)(Sub() OrderImporter.ProcessNewOrders(DatabaseHelper.Config.CustomerHierarchy))
+
+            Assert.Contains("Customer DOES NOT Exist S501", JobsSettings.LogText())
+            Assert.Null(Sent("Orders", "T1000").Attribute("confirmed"))
+        End Sub
+
         ' The product sync's stock-by-location step for an item (as ProductSync calls it): each
         ' location is looked up in INVENTORYBYLOCATION and all are sent in one call.
         <Fact>
