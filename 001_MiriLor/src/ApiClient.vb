@@ -175,26 +175,16 @@ Module ApiClient
 
             result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(body)
 
-        Catch ex As WebException
-            If ex.Status = WebExceptionStatus.ProtocolError Then
-                Try
-                    Using errorResponse As WebResponse = ex.Response
-                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
-                            result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
-                        End Using
+        Catch ex As WebException When ex.Status = WebExceptionStatus.ProtocolError
+            Try
+                Using errorResponse As WebResponse = ex.Response
+                    Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                        result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
                     End Using
-                Catch
-                    Throw ex
-                End Try
-            Else
-                entry.SetDetail(DateAndTime.Now)
-                entry.SetDetail(MiriLor.LogLevel.ERRORS)
-                entry.SetMessage(ex.Message)
-                logger.WriteEntry(entry)
-
-                result.status = StringLookup.GetString(1624766874)
-                result.message = ex.Message
-            End If
+                End Using
+            Catch
+                Throw ex
+            End Try
         Catch ex As Exception
             ex.Message.ToString()
             entry.SetDetail(DateAndTime.Now)

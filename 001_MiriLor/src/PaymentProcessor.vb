@@ -240,24 +240,14 @@ Module PaymentProcessor
             responseStream.Close()
 
             result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(body)
-        Catch ex As WebException
-            If ex.Status = WebExceptionStatus.ProtocolError Then
-                Try
-                    Using errorReader As New StreamReader(ex.Response.GetResponseStream())
-                        result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(errorReader.ReadToEnd())
-                    End Using
-                Catch
-                    Throw ex
-                End Try
-            Else
-                entry.SetDetail(DateAndTime.Now)
-                entry.SetDetail(MiriLor.LogLevel.ERRORS)
-                entry.SetMessage(ex.Message)
-                logger.WriteEntry(entry)
-
-                result.status = StringLookup.GetString(1624766874)
-                result.message = ex.Message
-            End If
+        Catch ex As WebException When ex.Status = WebExceptionStatus.ProtocolError
+            Try
+                Using errorReader As New StreamReader(ex.Response.GetResponseStream())
+                    result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(errorReader.ReadToEnd())
+                End Using
+            Catch
+                Throw ex
+            End Try
         Catch ex As Exception
 
             entry.SetDetail(DateAndTime.Now)

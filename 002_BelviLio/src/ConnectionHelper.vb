@@ -222,23 +222,17 @@ Module ConnectionHelper
                 giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(response)
             End Using
 
-        Catch ex As WebException
-            If ex.Status = WebExceptionStatus.ProtocolError Then
-                Try
-                    Using errorResponse As WebResponse = ex.Response
-                        Using webResponseStreamReader As New StreamReader(errorResponse.GetResponseStream())
-                            giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(webResponseStreamReader.ReadToEnd())
-                        End Using
+        Catch ex As WebException When ex.Status = WebExceptionStatus.ProtocolError
+            Try
+                Using errorResponse As WebResponse = ex.Response
+                    Using webResponseStreamReader As New StreamReader(errorResponse.GetResponseStream())
+                        giftCardStatus = JsonConvert.DeserializeObject(Of ServiceResponse)(webResponseStreamReader.ReadToEnd())
                     End Using
-                Catch
-                    Throw ex
-                End Try
+                End Using
+            Catch
+                Throw ex
+            End Try
 
-            Else
-                giftCardStatus = New ServiceResponse()
-                giftCardStatus.status = "ERROR"
-                giftCardStatus.message = ex.Message
-            End If
         Catch ex As Exception
             ex.Message.ToString()
             If giftCardStatus Is Nothing Then giftCardStatus = New ServiceResponse()

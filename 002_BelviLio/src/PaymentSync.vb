@@ -270,35 +270,26 @@ Module PaymentSync
 
             myCashReportResponse = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(ResponseTxt)
 
-        Catch webex As WebException
+        Catch webex As WebException When webex.Status = WebExceptionStatus.ProtocolError
 
-            ' Only a protocol error carries a response body. Other statuses are logged and
-            ' return the status "error".
-            If webex.Status = WebExceptionStatus.ProtocolError Then
-                Try
-                    Dim ResponseStream As Stream = webex.Response.GetResponseStream()
-                    Dim ResponseReader As New StreamReader(ResponseStream)
-                    Dim responseLine As String = ResponseReader.ReadToEnd
-                    ResponseReader.Close()
+            ' Only a protocol error carries a response body. Other statuses go to the Catch
+            ' below, which logs them and returns the status "error".
+            Try
+                Dim ResponseStream As Stream = webex.Response.GetResponseStream()
+                Dim ResponseReader As New StreamReader(ResponseStream)
+                Dim responseLine As String = ResponseReader.ReadToEnd
+                ResponseReader.Close()
 
-                    myCashReportResponse = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(responseLine)
+                myCashReportResponse = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(responseLine)
 
-                Catch
+            Catch
 
-                    ' This rethrows out of SendRequest. The sibling Catch below does not handle
-                    ' it.
-                    Throw webex
+                ' This rethrows out of SendRequest. The sibling Catch below does not handle
+                ' it.
+                Throw webex
 
-                End Try
+            End Try
 
-            Else
-                myLogRowResponse.append(DateAndTime.Now)
-                myLogRowResponse.append(BelviLio.LogLevel.ERRORS)
-                myLogRowResponse.appendMessage(webex.Message)
-                myLogResponse.Log(myLogRowResponse)
-                myCashReportResponse.status = "error"
-                myCashReportResponse.message = webex.Message
-            End If
         Catch ex As Exception
 
             'Here to log Exeption
