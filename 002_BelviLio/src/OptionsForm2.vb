@@ -140,13 +140,13 @@ Public NotInheritable Class OptionsForm2
 
         ' This is written to Config before the combined save, so it stays set even if that save
         ' throws.
-        DataAccess2.Config.OptionValue = Me.OptionCombo.SelectedItem.ToString()
+        DataAccess2.Config.OptionValue = Convert.ToString(Me.OptionCombo.SelectedItem)
         Dim inventoryEnabled As Boolean = Me.EnableCheck.Checked
-        Dim branchCode As String = Me.BranchCombo.SelectedValue.ToString()
-        Dim ownerCode As String = Me.OwnerCombo.SelectedValue.ToString()
-        Dim accountCode As String = Me.AccountCombo.SelectedValue.ToString()
-        Dim providerCode As String = Me.ProviderCombo.SelectedValue.ToString()
-        Dim rateCode As String = Me.RateCombo.SelectedValue.ToString()
+        Dim branchCode As String = Convert.ToString(Me.BranchCombo.SelectedValue)
+        Dim ownerCode As String = Convert.ToString(Me.OwnerCombo.SelectedValue)
+        Dim accountCode As String = Convert.ToString(Me.AccountCombo.SelectedValue)
+        Dim providerCode As String = Convert.ToString(Me.ProviderCombo.SelectedValue)
+        Dim rateCode As String = Convert.ToString(Me.RateCombo.SelectedValue)
         Dim termsCode As String
         ' With no selection, SelectedValue is Nothing and ToString throws. This field,
         ' PrimaryCombo, TaxCombo and SupplierCombo save an empty string instead.
@@ -156,8 +156,8 @@ Public NotInheritable Class OptionsForm2
             termsCode = String.Empty
         End Try
 
-        Dim channelCode As String = Me.ChannelCombo.SelectedValue.ToString()
-        Dim optionValue As String = Me.OptionCombo.SelectedItem.ToString()
+        Dim channelCode As String = Convert.ToString(Me.ChannelCombo.SelectedValue)
+        Dim optionValue As String = Convert.ToString(Me.OptionCombo.SelectedItem)
         Dim flagEnabled As Boolean = Me.FlagCheck.Checked
         Dim secondFlagEnabled As Boolean = Me.SecondFlagCheck.Checked
 
@@ -168,7 +168,7 @@ Public NotInheritable Class OptionsForm2
         Catch
             primaryCode = String.Empty
         End Try
-        Dim ledgerCode As String = Me.LedgerCombo.SelectedValue.ToString()
+        Dim ledgerCode As String = Convert.ToString(Me.LedgerCombo.SelectedValue)
         Dim taxCode As String
         Try
             taxCode = Me.TaxCombo.SelectedValue.ToString()
