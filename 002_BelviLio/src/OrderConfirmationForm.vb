@@ -42,7 +42,15 @@ Public Class OrderConfirmationForm
             ConfirmOrders(0).IntegrationID = ordId
             ConfirmOrders(0).POSorderID = TrID
             ConfirmOrders(0).transactionID = ordId
-            myConfirmTransactionsResponse.ConfirmTransactionsResult = port.ConfirmTransactions(AHeaders0, ConfirmOrders)
+            Try
+                myConfirmTransactionsResponse.ConfirmTransactionsResult = port.ConfirmTransactions(AHeaders0, ConfirmOrders)
+            Finally
+                Try
+                    port.Close()
+                Catch
+                    port.Abort()
+                End Try
+            End Try
             ' The order counts as confirmed only when reply element 0 is exactly the order ID
             ' followed by " Confirmed". Any other reply leaves the local row in place.
             If myConfirmTransactionsResponse.ConfirmTransactionsResult(0) = TrID & " Confirmed" Then
