@@ -53,7 +53,7 @@ Module OrderSyncModule
                     rtd.Reference(sdr(StringTable.GetString(-1302899350)).ToString)
                     rtd.Id(CDate(sdr(StringTable.GetString(-1302958587))))
 
-                    ' InsertRecord returns False on failure without logging or throwing, so this
+                    ' InsertRecord logs a failure and returns False without throwing, so this
                     ' loop carries on with the next row.
                     InsertRecord(rtd)
 
@@ -82,7 +82,7 @@ Module OrderSyncModule
 
     ''' <summary>
     ''' Inserts one imported row through the alternate connection. Returns True when the command
-    ''' ran, and False on any exception, which is neither logged nor rethrown. Dispose runs on both
+    ''' ran, and False on any exception, which is logged but not rethrown. Dispose runs on both
     ''' paths because it sits after the Try.
     ''' </summary>
     Public Function InsertRecord(rtd As SyncModels.ImportRecord) As Boolean
@@ -109,6 +109,12 @@ Module OrderSyncModule
         Catch ex As Exception
             cn.Close()
             InsertRecord = False
+            Dim rvds As Logger = New Logger
+            Dim rvdata As Logger.LogEntry = New Logger.LogEntry
+            rvdata.SetDetail(Now)
+            rvdata.SetDetail(LogLevel.ERRORS)
+            rvdata.SetMessage(ex.Message)
+            rvds.Log(rvdata)
         End Try
 
         cmd.Dispose()
@@ -146,6 +152,12 @@ Module OrderSyncModule
         Catch ex As Exception
             cn.Close()
             InsertStatusRecord = False
+            Dim rvds As Logger = New Logger
+            Dim rvdata As Logger.LogEntry = New Logger.LogEntry
+            rvdata.SetDetail(Now)
+            rvdata.SetDetail(LogLevel.ERRORS)
+            rvdata.SetMessage(ex.Message)
+            rvds.Log(rvdata)
         End Try
 
         cmd.Dispose()
@@ -271,7 +283,7 @@ Module OrderSyncModule
 
                                         shipmentResult = SubmitShipment(shipment, orderList.orders(0).id)
 
-                                        If shipmentResult.status = StringTable.GetString(-1302980951) Then
+                                        If shipmentResult IsNot Nothing Then
 
                                             If shipmentResult.status = StringTable.GetString(-1302980951) Then
 
@@ -331,7 +343,7 @@ Module OrderSyncModule
 
                                         memoResult = SubmitCreditMemo(creditMemo, orderList.orders(0).id)
 
-                                        If memoResult.status = StringTable.GetString(-1302980951) Then
+                                        If memoResult IsNot Nothing Then
 
                                             If memoResult.status = StringTable.GetString(-1302980951) Then
 
@@ -619,6 +631,7 @@ Module OrderSyncModule
                 Try
                     Dim errorReader As IO.StreamReader = New IO.StreamReader(webEx.Response.GetResponseStream)
                     result = JsonConvert.DeserializeObject(Of OrderApiModels.OrderListResponse)(errorReader.ReadToEnd)
+                    errorReader.Close()
                 Catch
                     Throw webEx
                 End Try
@@ -716,6 +729,7 @@ Module OrderSyncModule
                     Dim errorReader As IO.StreamReader = New IO.StreamReader(webEx.Response.GetResponseStream)
                     Dim errorBody As String
                     errorBody = errorReader.ReadToEnd
+                    errorReader.Close()
 
                     result = JsonConvert.DeserializeObject(Of SyncModels.ApiModels.ApiResponse)(errorBody)
 
@@ -859,6 +873,7 @@ Module OrderSyncModule
                     Dim errorReader As IO.StreamReader = New IO.StreamReader(webEx.Response.GetResponseStream)
                     Dim errorBody As String
                     errorBody = errorReader.ReadToEnd
+                    errorReader.Close()
 
                     result = JsonConvert.DeserializeObject(Of OrderModels4.OrderResponse)(errorBody)
 
