@@ -39,6 +39,7 @@ Public NotInheritable Class PageEditorForm
         Dim nr As DataRow
         Dim selectedId As String
         Dim nrall As Integer
+        If PageSelector.SelectedValue Is Nothing Then Return
         selectedId = PageSelector.SelectedValue.ToString()
         nr = DataAccess2.ApiData.TableCollection("Upload").NewRow()
         nrall = DataAccess2.ApiData.PayCode.Rows.Count
@@ -63,6 +64,7 @@ Public NotInheritable Class PageEditorForm
         Dim rw As Integer
         Dim selectedId As String
         nrall = DataAccess2.ApiData.PayCode.Rows.Count
+        If PageSelector.SelectedValue Is Nothing Then Return
         selectedId = PageSelector.SelectedValue.ToString
         For rw = 0 To nrall - 1
             If DataAccess2.ApiData.PayCode(rw).id = selectedId Then
