@@ -16,6 +16,14 @@ Partial Class PingForm
             ' dialog open.
             Me.lblPingReply.Text = Ex.Message
 
+        Finally
+
+            Try
+                bad.Close()
+            Catch
+                bad.Abort()
+            End Try
+
         End Try
 
         Me.lblPingReply.Visible = True
