@@ -65,6 +65,7 @@ Public NotInheritable Class PriceOptionsForm
             If primaryPriceBox.SelectedItem.ToString = "3rd Special Price" Then setuprow.cpprice = "specialprice3" : DataAccess2.Config.cpaddtlreg = "specialprice3"
             If primaryPriceBox.SelectedItem.ToString = "Promotional Price" Then setuprow.cpprice = "cpplanning" : DataAccess2.Config.cpaddtlreg = "cpplanning"
 
+            If secondaryPriceBox.SelectedItem IsNot Nothing Then
             If secondaryPriceBox.SelectedItem.ToString = "Selling Price" Then setuprow.CpSlsPrice = "cpprice" : DataAccess2.Config.cpaddtlsale = "cpprice"
             If secondaryPriceBox.SelectedItem.ToString = "2nd Selling Price" Then setuprow.CpSlsPrice = "alternatesellingprice" : DataAccess2.Config.cpaddtlsale = "alternatesellingprice"
             If secondaryPriceBox.SelectedItem.ToString = "3rd Selling Price" Then setuprow.CpSlsPrice = "alternatesellingprice2" : DataAccess2.Config.cpaddtlsale = "alternatesellingprice2"
@@ -72,6 +73,7 @@ Public NotInheritable Class PriceOptionsForm
             If secondaryPriceBox.SelectedItem.ToString = "2nd Special Price" Then setuprow.CpSlsPrice = "specialprice2" : DataAccess2.Config.cpaddtlsale = "specialprice2"
             If secondaryPriceBox.SelectedItem.ToString = "3rd Special Price" Then setuprow.CpSlsPrice = "specialprice3" : DataAccess2.Config.cpaddtlsale = "specialprice3"
             If secondaryPriceBox.SelectedItem.ToString = "Promotional Price" Then setuprow.CpSlsPrice = "cpplanning" : DataAccess2.Config.cpaddtlsale = "cpplanning"
+            End If
 
             If priceCheckBox.Checked = True Then
                 setuprow.PriceCheck_enabled = True
