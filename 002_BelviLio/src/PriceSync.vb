@@ -40,7 +40,7 @@ Module PriceSync
     End Function
     ''' <summary>
     ''' Runs the record procedure for one batch and session pair and copies its outputs into a
-    ''' SalesLine. If the call fails, the SalesLine keeps its defaults for everything not yet read.
+    ''' SalesLine. If the call fails, it is logged and sets ErrorOccurred, so the caller fails the order.
     ''' </summary>
     Public Function LoadPriceRecord(ByVal batchId As Guid, ByVal sessionId As Guid, ByVal withCodes As Boolean) As SalesLine
         Dim record As New SalesLine
@@ -117,8 +117,7 @@ Module PriceSync
             connection.Open()
             command.ExecuteNonQuery()
             ' CDec and CInt throw on a DBNull output. The first one that does jumps to the Catch,
-            ' so every field after it keeps its SalesLine default while the fields before it keep
-            ' what was read.
+            ' which logs it and sets ErrorOccurred.
             record.Amount = CDec(command.Parameters(StringTable.GetString(-1303034608)).Value)
             record.Tax = CDec(command.Parameters(StringTable.GetString(-1303034621)).Value)
             record.Discount = CDec(command.Parameters(StringTable.GetString(-1303034381)).Value)
@@ -154,12 +153,18 @@ Module PriceSync
             If record.Comment = Nothing Then record.Comment = String.Empty
             record.Index = CInt(command.Parameters(StringTable.GetString(-1303028740)).Value)
             connection.Close()
-        Catch
+        Catch ex As Exception
             connection.Close()
+            DataAccess2.ErrorOccurred = True
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.EntryDate = Now
+            entry.Level = LogLevel.CRITICAL
+            entry.Message = ex.Message
+            logWriter.Log(entry)
         End Try
-        ' This runs whether or not the read above succeeded, because the Catch swallows every
-        ' error. The rows staged for this batch and session pair are removed either way, so a
-        ' later call with new GUIDs never sees them.
+        ' This runs whether or not the read above succeeded. The rows staged for this batch and
+        ' session pair are removed either way, so a later call with new GUIDs never sees them.
         DeletePriceEntry(batchId, sessionId)
         Return record
     End Function
