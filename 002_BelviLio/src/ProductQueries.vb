@@ -83,7 +83,11 @@ Module ProductQueries
                 entry.Level = LogLevel.ERRORS
                 entry.Message = ex.Message
                 logWriter.Log(entry)
+                Exit Sub
             End Try
+            If index <> count Then
+                Exit Sub
+            End If
             ProductAttributeSync.SendProductAttributes(attributes)
             entry.LogDate = Now
             entry.Level = LogLevel.DEBUGGING
