@@ -37,7 +37,6 @@ Partial Public NotInheritable Class SettingsForm2
         DataAccess2.Config.SetUseHttps(Me.EnabledCheckBox.Checked)
         DataAccess2.Config.SaveUseHttps(DataAccess2.Config.UseHttps())
 
-        Me.SavedLabel.Visible = True
         ' Commits the edit still open in the grid, so the row being typed in is among the rows
         ' copied below.
         Me.ComboBindingSource.EndEdit()
@@ -61,6 +60,7 @@ Partial Public NotInheritable Class SettingsForm2
         Next
 
         DataAccess2.ApiData.WriteXml(DataAccess2.Config.DataFilePath)
+        Me.SavedLabel.Visible = True
 
     End Sub
 
