@@ -479,7 +479,8 @@ Partial Module SqlDataAccess
         ' The row is chosen by the latest load_dt and, within that day, the latest load_tm. If two
         ' rows share both values, TOP 1 may return either one.
         cmd_get_file_from_archive.CommandText = "select top 1 file_name from " & DataAccess2.Config.DatabaseName() &
-            ".cst_text_file_ar where load_dt = (select max(load_dt) from cst_text_file_ar) order by load_tm desc"
+            ".cst_text_file_ar where load_dt = (select max(load_dt) from " & DataAccess2.Config.DatabaseName() &
+            ".cst_text_file_ar) order by load_tm desc"
 
         Dim str_file_name As String
 
@@ -519,7 +520,8 @@ Partial Module SqlDataAccess
 
 
         cmd_get_create_time_from_archive.CommandText = "select top 1 create_tm from " & DataAccess2.Config.DatabaseName() &
-            ".cst_text_file_ar where load_dt = (select max(load_dt) from cst_text_file_ar) order by load_tm desc"
+            ".cst_text_file_ar where load_dt = (select max(load_dt) from " & DataAccess2.Config.DatabaseName() &
+            ".cst_text_file_ar) order by load_tm desc"
         Dim str_create_tm As String
 
         Try
@@ -551,7 +553,8 @@ Partial Module SqlDataAccess
 
 
         cmd__get_create_dt_time_from_archive.CommandText = "select top 1 create_dt from " & DataAccess2.Config.DatabaseName() &
-            ".cst_text_file_ar where load_dt = (select max(load_dt) from cst_text_file_ar) order by load_tm desc"
+            ".cst_text_file_ar where load_dt = (select max(load_dt) from " & DataAccess2.Config.DatabaseName() &
+            ".cst_text_file_ar) order by load_tm desc"
 
         Dim str_create_dt As String
 
