@@ -400,7 +400,7 @@ Partial Friend Module SqlDataAccess
 
 		command.Connection = connection
 
-		command.CommandText = StringTable.GetString(-1303097218) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & key & StringTable.GetString(-1302925628)
+		command.CommandText = StringTable.GetString(-1303097218) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & Replace(key, "'", "''") & StringTable.GetString(-1302925628)
 
 		Try
 			connection.Open()
@@ -426,7 +426,7 @@ Partial Friend Module SqlDataAccess
 		Dim command As New SqlClient.SqlCommand
 
 		command.Connection = connection
-		command.CommandText = StringTable.GetString(-1303115395) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & key & StringTable.GetString(-1302925628)
+		command.CommandText = StringTable.GetString(-1303115395) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & Replace(key, "'", "''") & StringTable.GetString(-1302925628)
 
 		Try
 			connection.Open()
@@ -451,7 +451,7 @@ Partial Friend Module SqlDataAccess
 		Dim command As New SqlClient.SqlCommand
 
 		command.Connection = connection
-		command.CommandText = StringTable.GetString(-1303059740) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & key & StringTable.GetString(-1302925628)
+		command.CommandText = StringTable.GetString(-1303059740) & DataAccess2.Config.PrimarySchema() & StringTable.GetString(-1303087978) & Replace(key, "'", "''") & StringTable.GetString(-1302925628)
 
 		Try
 			connection.Open()
