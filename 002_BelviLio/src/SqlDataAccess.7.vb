@@ -315,6 +315,7 @@ Partial Friend Module SqlDataAccess
             logev.Log(eveargs)
         Catch exc As Exception
             Try
+                conn.Close()
                 Threading.Thread.Sleep(3000)
                 conn.Open()
                 cmd.ExecuteNonQuery()
@@ -351,7 +352,7 @@ Partial Friend Module SqlDataAccess
         cmd.Parameters.AddWithValue(StringTable.GetString(-1303116356), CompanyArea).SqlDbType = SqlDbType.VarChar
         Dim p1 As SqlParameter = cmd.Parameters.AddWithValue(StringTable.GetString(-1303059283), Status)
         p1.SqlDbType = SqlDbType.Int
-        cmd.Parameters.AddWithValue(StringTable.GetString(-1303059311), MatchCode)
+        p1 = cmd.Parameters.AddWithValue(StringTable.GetString(-1303059311), MatchCode)
         p1.SqlDbType = SqlDbType.VarChar
         cmd.Parameters.AddWithValue(StringTable.GetString(-1303059327), AmountPaid).SqlDbType = SqlDbType.[Decimal]
         ' Only Dec_ is rounded, to 2 places. Math.Round defaults to banker's rounding, so 2.345
