@@ -178,19 +178,26 @@ Partial Module SqlDataAccess
 
         Try
             conn.Open()
-            ' A missing row gives Nothing, which becomes 0. A DBNull result cannot convert to
-            ' Integer, so it lands in the Catch.
-            Strseq = cmd.ExecuteScalar
+            ' A missing row gives Nothing, which becomes 0. A DBNull result (an empty sequence)
+            ' is skipped and leaves 0 as well.
+            Dim scalar As Object = cmd.ExecuteScalar
+            If Not IsDBNull(scalar) Then Strseq = scalar
             conn.Close()
         Catch ex As Exception
             conn.Close()
             Strseq = 0
-
+            DataAccess2.ErrorOccurred = True
+            Dim log As New Logger
+            Dim logitem As New Logger.LogEntry
+            logitem.Add(Now)
+            logitem.Add(LogLevel.CRITICAL)
+            logitem.SetMessage(ex.Message)
+            log.Log(logitem)
 
         End Try
 
         ' Every failure leaves Strseq at 0, so the result is 1, the same as for an empty sequence.
-        ' This method neither logs nor sets ErrorOccurred. Example: a stored value of 41 returns
+        ' A failure is logged and sets ErrorOccurred. Example: a stored value of 41 returns
         ' 42.
         Return Strseq + 1
 
@@ -536,8 +543,8 @@ Partial Module SqlDataAccess
     End Function
 
     ''' <summary>
-    ''' Same contract as GetNextNumber, except it uses the alternate connection and does log
-    ''' failures. It still leaves ErrorOccurred unchanged, and a failure yields 1.
+    ''' Same contract as GetNextNumber, except it uses the alternate connection. Failures are
+    ''' logged and set ErrorOccurred, and a failure yields 1.
     ''' </summary>
     Public Function GetNextCode(ByVal ProductID As String) As Integer
 
@@ -555,11 +562,13 @@ Partial Module SqlDataAccess
 
         Try
             conn.Open()
-            Strseq = cmd.ExecuteScalar
+            Dim scalar As Object = cmd.ExecuteScalar
+            If Not IsDBNull(scalar) Then Strseq = scalar
             conn.Close()
         Catch ex As Exception
             conn.Close()
             Strseq = 0
+            DataAccess2.ErrorOccurred = True
 
             Dim log As New Logger
             Dim logitem As New Logger.LogEntry
