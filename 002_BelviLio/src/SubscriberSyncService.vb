@@ -570,14 +570,16 @@ Public NotInheritable Class SubscriberSyncService
 
                 'check cp for status
                 Dim getCp As String = IsStatusActive(respMr.customer_id).ToString
-                If respMr.status <> getCp Then
+                Dim cpStatus As String
+                If getCp = StringTable.GetString(-1302960720) Then
+                    cpStatus = StringTable.GetString(-1302965345)
+                Else
+                    cpStatus = StringTable.GetString(-1302975834)
+                End If
+                If respMr.status <> cpStatus Then
                     'get status from cp and compare to mr - if different update mr and mr status overrides
 
-                    If getCp = StringTable.GetString(-1302960720) Then
-                        respMr.status = StringTable.GetString(-1302965345)
-                    Else
-                        respMr.status = StringTable.GetString(-1302975834)
-                    End If
+                    respMr.status = cpStatus
 
                     respMr.row_ts = GetRowTimestamp(respMr.customer_id)
 
