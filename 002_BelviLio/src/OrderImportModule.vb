@@ -177,6 +177,7 @@ Module OrderImportModule
                     hasNewOrders = True
                 End If
             Next
+            writer.Close()
         End If
 
         'Process each order
@@ -299,9 +300,8 @@ Module OrderImportModule
                     If lineType = StringTable.GetString(-1303096023) Then
                         quoteLines = quoteLines + 1
                         quoteLineTotal = quoteLineTotal + CDec(adjustedPrice)
-                        ' CInt rounds a fractional quantity to the nearest even integer, so the
-                        ' list total counts 2.5 units as 2.
-                        quoteListTotal = quoteListTotal + CDec(unitPrice) * CInt(quantity)
+                        ' A fractional quantity counts as it is, so 2.5 units count as 2.5.
+                        quoteListTotal = quoteListTotal + CDec(unitPrice) * CDec(quantity)
                     ElseIf lineType = StringTable.GetString(-1303096028) Then
                         saleLines = saleLines + 1
                         saleLineTotal = saleLineTotal + CDec(adjustedPrice)
@@ -608,7 +608,7 @@ Module OrderImportModule
                         ' The document row exists from here on. Every path that sets the error
                         ' flag after this point ends in DeleteRecord for this id, and so does a
                         ' confirmation reply that does not match.
-                        ticketDocId = SqlDataAccess.InsertRecordAndGetId(SqlDataAccess.GetIntValueByKey(DataAccess2.Config.StoreId), SqlDataAccess.GetIntValueByKeys(DataAccess2.Config.StationId, DataAccess2.Config.StationId), StringTable.GetString(-1303114138), Now, 3)
+                        ticketDocId = SqlDataAccess.InsertRecordAndGetId(SqlDataAccess.GetIntValueByKey(DataAccess2.Config.StoreId), SqlDataAccess.GetIntValueByKeys(DataAccess2.Config.StoreId, DataAccess2.Config.StationId), StringTable.GetString(-1303114138), Now, 3)
                         sessionId = DataAccess2.CreateSessionId()
                         ' Ticket numbers come from the store's sequence unless UseWebTicketNumbers
                         ' is set. In that case the transaction id is used, with a fixed prefix for
@@ -1194,7 +1194,7 @@ Module OrderImportModule
 
                                         'spread order level discounts over the line prices
                                         If lineType = StringTable.GetString(-1303096023) Then
-                                            If Math.Abs(CDec(unitPrice)) > 0 And CInt(quantity) > 0 Then
+                                            If Math.Abs(CDec(unitPrice)) > 0 And CDec(quantity) > 0 Then
                                                 ' A quote line gets the quote discount rate applied
                                                 ' to its list price: unit 20 at 10 percent gives 18.
                                                 ' A zero price or a quantity that is not positive
@@ -1215,12 +1215,11 @@ Module OrderImportModule
                                             ' The discounted unit price is rounded to cents with
                                             ' halves away from zero before it is multiplied by
                                             ' quantity. For example, 17.995 becomes 18.00, and
-                                            ' three units give 54.00. CInt rounds a fractional
-                                            ' quantity to the nearest even integer, so 2.5 counts
-                                            ' as 2.
-                                            lineTotal = Math.Round(CDec(discountPrice), 2, MidpointRounding.AwayFromZero) * CInt(quantity)
+                                            ' three units give 54.00. A fractional quantity is
+                                            ' kept, so 2.5 counts as 2.5.
+                                            lineTotal = Math.Round(CDec(discountPrice), 2, MidpointRounding.AwayFromZero) * CDec(quantity)
                                         Else
-                                            lineTotal = CDec(unitPrice) * CInt(quantity)
+                                            lineTotal = CDec(unitPrice) * CDec(quantity)
                                         End If
                                         'the last line takes up the rounding remainder
                                         remainder = Math.Abs(CDec(productAmount)) - Math.Abs(couponAmount) - (Math.Abs(allocatedTotal) + Math.Abs(lineTotal))
@@ -1238,7 +1237,7 @@ Module OrderImportModule
                                             If SqlDataAccess.QueryText(itemNumber) = StringTable.GetString(-1302981981) Then
                                                 lineCost = SqlDataAccess.GetPercentageAmount(itemNumber, lineLocation, lineTotal).ToString
                                             Else
-                                                lineCost = SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, CInt(quantity)).ToString
+                                                lineCost = (SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, 1) * CDec(quantity)).ToString
                                             End If
                                             lineQuantity = quantity
                                             orderedQuantity = quantity
@@ -1246,7 +1245,7 @@ Module OrderImportModule
                                             soldQuantity = quantity
                                         ElseIf lineType = StringTable.GetString(-1303096023) Then
                                             lineKind = StringTable.GetString(-1303116340)
-                                            lineCost = SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, CInt(quantity)).ToString
+                                            lineCost = (SqlDataAccess.GetScaledAmount(itemNumber, lineLocation, 1) * CDec(quantity)).ToString
                                             lineCost = (Val(lineCost) * -1).ToString
                                             lineQuantity = (Val(quantity) * -1).ToString
                                             orderedQuantity = (Val(quantity) * -1).ToString
@@ -1262,7 +1261,7 @@ Module OrderImportModule
                                         If lineType = StringTable.GetString(-1303096023) Then
                                             lineTotal = Math.Abs(lineTotal) * -1
                                             adjustedPrice = (Math.Abs(CDec(adjustedPrice)) * -1).ToString
-                                            lineQuantity = (Math.Abs(CInt(lineQuantity)) * -1).ToString
+                                            lineQuantity = (Math.Abs(CDec(lineQuantity)) * -1).ToString
                                         Else
                                             adjustedPrice = Math.Abs(CDec(adjustedPrice)).ToString
                                         End If
@@ -1710,12 +1709,12 @@ Module OrderImportModule
                                             End Try
                                         Next
                                     End If
-                                    ' Redeemed loyalty is written as its own payment carrying the
-                                    ' points count.
-                                    If loyaltyAmount <> 0 And DataAccess2.Config.RedeemLoyaltyPoints Then
-                                        SqlDataAccess.InsertFullRecord(ticketDocId, DataAccess2.GetNextSequence(ticketDocId).ToString, String.Empty, SqlDataAccess.QueryTextFiltered(DataAccess2.Config.LoyaltyPaymentCode), loyaltyAmount.ToString, DataAccess2.Config.StoreId, StringTable.GetString(-1302981981), DataAccess2.Config.StationId, StringTable.GetString(-1302981981), ticketNumber, StringTable.GetString(-1302981981), StringTable.GetString(-1303114138), DataAccess2.Config.LoyaltyPaymentCode, SqlDataAccess.FetchLastDate(orderDate).ToShortDateString, StringTable.GetString(-1302981981), loyaltyAmount.ToString, StringTable.GetString(-1303096099), StringTable.GetString(-1302981981), String.Empty, SqlDataAccess.QueryNameFiltered(DataAccess2.Config.LoyaltyPaymentCode), StringTable.GetString(-1303096217), DataAccess2.Config.CurrencyCode, String.Empty, StringTable.GetString(-1303060748), StringTable.GetString(-1303060748), pointsRedeemed.ToString, String.Empty, String.Empty, String.Empty)
-                                        SqlDataAccess.InsertRecord(ticketDocId, DataAccess2.GetNextIndex(ticketDocId).ToString, StringTable.GetString(-1303097311), loyaltyAmount.ToString, loyaltyAmount.ToString, StringTable.GetString(-1302975834))
-                                    End If
+                                End If
+                                ' Redeemed loyalty is written as its own payment carrying the
+                                ' points count, also when loyalty records are off.
+                                If loyaltyAmount <> 0 And DataAccess2.Config.RedeemLoyaltyPoints And orderType <> StringTable.GetString(-1303062098) Then
+                                    SqlDataAccess.InsertFullRecord(ticketDocId, DataAccess2.GetNextSequence(ticketDocId).ToString, String.Empty, SqlDataAccess.QueryTextFiltered(DataAccess2.Config.LoyaltyPaymentCode), loyaltyAmount.ToString, DataAccess2.Config.StoreId, StringTable.GetString(-1302981981), DataAccess2.Config.StationId, StringTable.GetString(-1302981981), ticketNumber, StringTable.GetString(-1302981981), StringTable.GetString(-1303114138), DataAccess2.Config.LoyaltyPaymentCode, SqlDataAccess.FetchLastDate(orderDate).ToShortDateString, StringTable.GetString(-1302981981), loyaltyAmount.ToString, StringTable.GetString(-1303096099), StringTable.GetString(-1302981981), String.Empty, SqlDataAccess.QueryNameFiltered(DataAccess2.Config.LoyaltyPaymentCode), StringTable.GetString(-1303096217), DataAccess2.Config.CurrencyCode, String.Empty, StringTable.GetString(-1303060748), StringTable.GetString(-1303060748), pointsRedeemed.ToString, String.Empty, String.Empty, String.Empty)
+                                    SqlDataAccess.InsertRecord(ticketDocId, DataAccess2.GetNextIndex(ticketDocId).ToString, StringTable.GetString(-1303097311), loyaltyAmount.ToString, loyaltyAmount.ToString, StringTable.GetString(-1302975834))
                                 End If
                             Catch ex As Exception
                                 ' Any exception in payments, charges, totals or loyalty fails the
@@ -1845,6 +1844,7 @@ Module OrderImportModule
                 locationText = errorText
                 'report orders whose totals do not add up
                 If totalsMismatch Or DataAccess2.Config.ReportMismatches Then
+                    mismatchReport = String.Empty
                     If totalsMismatch Then
                         entry.Time = Now
                         entry.Level = LogLevel.EVENTS
@@ -1901,8 +1901,8 @@ Module OrderImportModule
                     AppState.AddNote(StringTable.GetString(-1303064499), StringTable.GetString(-1303106208) & productAmount)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106217) & couponAmountText & StringTable.GetString(-1302925885)
                     AppState.AddNote(StringTable.GetString(-1303064499), StringTable.GetString(-1303106217) & couponAmountText)
-                    mismatchReport = mismatchReport & StringTable.GetString(-1303106245) & miscFeeAmount & StringTable.GetString(-1302925885)
-                    AppState.AddNote(StringTable.GetString(-1303064499), StringTable.GetString(-1303106245) & miscFeeAmount)
+                    mismatchReport = mismatchReport & StringTable.GetString(-1303106245) & response.GetNewTransactionsResult(orderIndex).miscFeeAmount & StringTable.GetString(-1302925885)
+                    AppState.AddNote(StringTable.GetString(-1303064499), StringTable.GetString(-1303106245) & response.GetNewTransactionsResult(orderIndex).miscFeeAmount)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106258) & totalAmount & StringTable.GetString(-1302925885)
                     AppState.AddNote(StringTable.GetString(-1303064499), StringTable.GetString(-1303106258) & totalAmount)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303064514) & giftCardAmount & StringTable.GetString(-1302925885)
