@@ -762,7 +762,7 @@ Module OrderImporter
                             ' milliseconds as GetSchemaVersion returns. The same pause comes
                             ' before the header inserts and at the end of every order.
                             Threading.Thread.Sleep(DataAccess2.GetSchemaVersion())
-                            strDocumentId = SqlDataAccess.InsertRecordAndGetId(SqlDataAccess.GetIntValueByKey(DataAccess2.Config.StoreId), SqlDataAccess.GetIntValueByKeys(DataAccess2.Config.StationId, DataAccess2.Config.StationId), StringTable.GetString(-1303096217), Now, 3)
+                            strDocumentId = SqlDataAccess.InsertRecordAndGetId(SqlDataAccess.GetIntValueByKey(DataAccess2.Config.StoreId), SqlDataAccess.GetIntValueByKeys(DataAccess2.Config.StoreId, DataAccess2.Config.StationId), StringTable.GetString(-1303096217), Now, 3)
                             documentSessionId = DataAccess2.CreateSessionId()
                             ' With UseTransactionIdAsNumber, the web transaction id becomes the
                             ' document number. For the one store id matched below it gets a fixed
@@ -1405,13 +1405,12 @@ Module OrderImporter
                                     End If
                                     If CDec(strProductDiscountPrice) > 0 Then
                                         ' The discounted unit price is rounded to two places, away
-                                        ' from zero, before it is multiplied by the quantity. CInt
-                                        ' rounds a fractional quantity to the nearest whole
-                                        ' number, with ties going to even, so "2.5" counts as 2
-                                        ' and "3.5" as 4.
-                                        decLineAmount = Math.Round(CDec(strProductDiscountPrice), 2, MidpointRounding.AwayFromZero) * CInt(strProdQty)
+                                        ' from zero, before it is multiplied by the quantity. A
+                                        ' fractional quantity is kept as it is, so "2.5" counts
+                                        ' as 2.5.
+                                        decLineAmount = Math.Round(CDec(strProductDiscountPrice), 2, MidpointRounding.AwayFromZero) * CDec(strProdQty)
                                     Else
-                                        decLineAmount = CDec(strProdUnitPrice) * CInt(strProdQty)
+                                        decLineAmount = CDec(strProdUnitPrice) * CDec(strProdQty)
                                     End If
                                     ' The last written line takes up the rounding difference, so
                                     ' the line amounts add up exactly to product amount minus
@@ -1426,12 +1425,12 @@ Module OrderImporter
                                     End If
                                     decLinesTotal = decLinesTotal + decLineAmount
                                     ' Cost is either a percentage of the line amount or a per-unit
-                                    ' cost scaled by the whole-number quantity. Which one applies
+                                    ' cost scaled by the quantity. Which one applies
                                     ' depends on the item's flag.
                                     If SqlDataAccess.QueryText(strItemLookup) = StringTable.GetString(-1302981981) Then
                                         strItemCost = SqlDataAccess.GetPercentageAmount(strItemLookup, strItemLocation, decLineAmount).ToString()
                                     Else
-                                        strItemCost = SqlDataAccess.GetScaledAmount(strItemLookup, strItemLocation, CInt(strProdQty)).ToString()
+                                        strItemCost = (SqlDataAccess.GetScaledAmount(strItemLookup, strItemLocation, 1) * CDec(strProdQty)).ToString()
                                     End If
                                     ' decCostTotal holds only this line's cost. It is posted with
                                     ' UpdateBalance and cleared straight after.
@@ -1445,8 +1444,8 @@ Module OrderImporter
                                     End If
                                     strQtyRequested = strProdQty
                                     strQtyReturned = StringTable.GetString(-1302975834)
-                                    ' A failed line insert is logged only at debug level and does
-                                    ' not set the error flag, so the order continues. Line numbers
+                                    ' A failed line insert is logged and sets the error flag, so
+                                    ' the order ends on the delete-and-reject path. Line numbers
                                     ' are the item's position in the web order plus one. The
                                     ' follow-up records and discount lines use the same numbers.
                                     Try
@@ -1470,7 +1469,7 @@ Module OrderImporter
                                             String.Empty, strOrderItemTaxAmt, strOrderItemTaxAmt)
                                     Catch ex As Exception
                                         logEntry.Timestamp = Now
-                                        logEntry.Level = LogLevel.DEBUGGING
+                                        logEntry.Level = LogLevel.ERRORS
                                         logEntry.Source = StringTable.GetString(-1303062050)
                                         logEntry.Message = StringTable.GetString(-1303060958) & ex.Message
                                         integrationLog.Log(logEntry)
@@ -1727,9 +1726,8 @@ Module OrderImporter
                                     End If
                                 End If
                                 ' From here on the misc fee variables no longer hold the web
-                                ' shop's value. Later uses in this pass see the reset values,
-                                ' including the reject report. The imported-order record reads
-                                ' the fee from the fetched order.
+                                ' shop's value. The imported-order record and the reject report
+                                ' read the fee from the fetched order.
                                 strMiscFee = StringTable.GetString(-1302975834)
                                 decMiscFee = 0
                                 decShippingPct = 0
@@ -1875,11 +1873,11 @@ Module OrderImporter
                                 End If
                             Else
                                 If DataAccess2.Config.EmailEnabled And DataAccess2.Config.EmailOnSuccess Then
-                                    DataAccess2.SendMail(DataAccess2.Config.EmailFrom, DataAccess2.Config.EmailTo, StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303107168), StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303061068) & strMirrorDocumentNumber)
+                                    DataAccess2.SendMail(DataAccess2.Config.EmailFrom, DataAccess2.Config.EmailTo, StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303107168), StringTable.GetString(-1303107141) & strOrderID & StringTable.GetString(-1303061068) & If(DataAccess2.Config.DualDocumentMode, strMirrorDocumentNumber, strDocumentNumber))
                                 End If
                                 logEntry.Timestamp = Now
                                 logEntry.Level = LogLevel.EVENTS
-                                logEntry.Message = StringTable.GetString(-1303096225) & strOrderID & StringTable.GetString(-1303107387) & strMirrorDocumentNumber
+                                logEntry.Message = StringTable.GetString(-1303096225) & strOrderID & StringTable.GetString(-1303107387) & If(DataAccess2.Config.DualDocumentMode, strMirrorDocumentNumber, strDocumentNumber)
                                 integrationLog.Log(logEntry)
                             End If
                         Else
@@ -1937,6 +1935,7 @@ Module OrderImporter
                 ' check overwrites strRejectDetails, so only the text of the last failing check
                 ' heads the report.
                 If (blnTotalsMismatch Or DataAccess2.Config.ReportRejectedOrders) And strTransactionType <> StringTable.GetString(-1303096023) And Not DataAccess2.Config.ForceImport Then
+                    strRejectDetails = String.Empty
                     If blnTotalsMismatch Then
                         logEntry.Timestamp = Now
                         logEntry.Level = LogLevel.EVENTS
@@ -1982,7 +1981,7 @@ Module OrderImporter
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106182) & strShipAmount & StringTable.GetString(-1302925885)
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106208) & strProductAmount & StringTable.GetString(-1302925885)
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106217) & strCouponAmount & StringTable.GetString(-1302925885)
-                    strRejectDetails = strRejectDetails & StringTable.GetString(-1303106245) & strMiscFee & StringTable.GetString(-1302925885)
+                    strRejectDetails = strRejectDetails & StringTable.GetString(-1303106245) & vGetNewOrdersResponse.GetNewOrdersResult(iLoop).miscFeeAmount & StringTable.GetString(-1302925885)
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106258) & strTotalAmount & StringTable.GetString(-1302925885)
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106285) & strGiftMessage & StringTable.GetString(-1302925885)
                     strRejectDetails = strRejectDetails & StringTable.GetString(-1303106300) & strWebStoreID & StringTable.GetString(-1302925885)
