@@ -745,7 +745,7 @@ Module OrderImporter2
                             ' before the order id is allocated and again before each batch of
                             ' inserts.
                             Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
-                            orderId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.GetCompanyId()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.GetStationId(), DatabaseHelper.Config.GetStationId()), StringLookup.GetText(1624700813), Now, 3)
+                            orderId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.GetCompanyId()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId()), StringLookup.GetText(1624700813), Now, 3)
                             orderGuid = DatabaseHelper.CreateTrackingId()
                             ' The ticket is either a newly allocated code or the transaction id
                             ' itself. For the matching store id, a prefix is added and
@@ -1356,14 +1356,14 @@ Module OrderImporter2
                                         discountPrice = StringLookup.GetText(1624750895)
                                     End If
                                     If CDec(discountPrice) > 0 Then
-                                        ' CInt rounds half to even, so a quantity of 2.5 counts as
-                                        ' 2. The price is rounded away from zero first. Example:
-                                        ' 3.335 becomes 3.34, times 3 gives 10.02.
-                                        lineTotal = Math.Round(CDec(discountPrice), 2, MidpointRounding.AwayFromZero) * CInt(quantity)
+                                        ' A quantity of 2.5 counts as 2.5. The price is rounded
+                                        ' away from zero first. Example: 3.335 becomes 3.34, times
+                                        ' 3 gives 10.02.
+                                        lineTotal = Math.Round(CDec(discountPrice), 2, MidpointRounding.AwayFromZero) * CDec(quantity)
                                     Else
                                         ' Without a positive discounted price, the line total is
-                                        ' the unrounded unit price times the rounded quantity.
-                                        lineTotal = CDec(unitPrice) * CInt(quantity)
+                                        ' the unrounded unit price times the quantity.
+                                        lineTotal = CDec(unitPrice) * CDec(quantity)
                                     End If
                                     remainder = CDec(productAmount) - Math.Abs(couponAmount) - (allocatedTotal + lineTotal)
                                     ' The correction happens only if the last line actually
@@ -1375,11 +1375,11 @@ Module OrderImporter2
                                     allocatedTotal = allocatedTotal + lineTotal
                                     ' Items matching the lookup text are costed as a percentage of
                                     ' the line total. All others are costed per unit times the
-                                    ' rounded quantity.
+                                    ' quantity.
                                     If OrderDataAccess2.LookupStringValue(itemCode) = StringLookup.GetText(1624753834) Then
                                         itemCost = OrderDataAccess2.GetPercentOfValue(itemCode, itemLocation, lineTotal).ToString()
                                     Else
-                                        itemCost = OrderDataAccess2.GetScaledValue(itemCode, itemLocation, CInt(quantity)).ToString()
+                                        itemCost = (OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1) * CDec(quantity)).ToString()
                                     End If
                                     ' orderCost holds only this line's cost, because it is reset
                                     ' to 0 right after the amount row is written. Each amount row
@@ -1659,10 +1659,8 @@ Module OrderImporter2
                                         OrderDataAccess2.InsertItem(CLng(orderId), StringLookup.GetText(1624700813), CInt(DatabaseHelper.Config.GetMiscChargeCode()), StringLookup.GetText(1624743808), CDec(miscAmount), miscPercent, 0D)
                                     End If
                                 End If
-                                ' miscAmount is reset to a lookup text here. Later uses in this
-                                ' order, such as the mismatch report, see the reset value rather
-                                ' than the store's fee. The archive call reads the fee from the
-                                ' fetched order.
+                                ' miscAmount is reset to a lookup text here. The archive call and
+                                ' the mismatch report read the fee from the fetched order.
                                 miscAmount = StringLookup.GetText(1624750895)
                                 miscFee = 0
                                 shippingPercent = 0
@@ -1810,11 +1808,11 @@ Module OrderImporter2
                                 End If
                             Else
                                 If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
-                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624699834), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624669917) + mirrorCustomerId)
+                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624699834), StringLookup.GetText(1624699859) + customerPONumber + StringLookup.GetText(1624669917) + If(DatabaseHelper.Config.UseSecondaryCompany(), mirrorCustomerId, ticketNumber))
                                 End If
                                 entry.SetTime(Now)
                                 entry.SetLevel(LogLevel.EVENTS)
-                                entry.SetMessage(StringLookup.GetText(1624700805) + customerPONumber + StringLookup.GetText(1624699609) + mirrorCustomerId)
+                                entry.SetMessage(StringLookup.GetText(1624700805) + customerPONumber + StringLookup.GetText(1624699609) + If(DatabaseHelper.Config.UseSecondaryCompany(), mirrorCustomerId, ticketNumber))
                                 logger.WriteEntry(entry)
                             End If
                         Else
@@ -1872,6 +1870,7 @@ Module OrderImporter2
                 ' The report is built on a mismatch, or for every order when ReportMismatches() is
                 ' on. The excluded transaction type and ignored validation suppress it.
                 If (totalsMismatch Or DatabaseHelper.Config.ReportMismatches()) And transactionType <> StringLookup.GetText(1624700787) And Not DatabaseHelper.Config.IgnoreValidation() Then
+                    mismatchReport = String.Empty
                     If totalsMismatch Then
                         entry.SetTime(Now)
                         entry.SetLevel(LogLevel.EVENTS)
@@ -1919,7 +1918,7 @@ Module OrderImporter2
                     mismatchReport = mismatchReport + StringLookup.GetText(1624699024) + shippingAmount + StringLookup.GetText(1624766919)
                     mismatchReport = mismatchReport + StringLookup.GetText(1624698746) + productAmount + StringLookup.GetText(1624766919)
                     mismatchReport = mismatchReport + StringLookup.GetText(1624698735) + couponAmountText + StringLookup.GetText(1624766919)
-                    mismatchReport = mismatchReport + StringLookup.GetText(1624698707) + miscAmount + StringLookup.GetText(1624766919)
+                    mismatchReport = mismatchReport + StringLookup.GetText(1624698707) + newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount + StringLookup.GetText(1624766919)
                     mismatchReport = mismatchReport + StringLookup.GetText(1624698692) + totalAmount + StringLookup.GetText(1624766919)
                     mismatchReport = mismatchReport + StringLookup.GetText(1624698667) + giftMessage + StringLookup.GetText(1624766919)
                     mismatchReport = mismatchReport + StringLookup.GetText(1624698654) + webStoreId + StringLookup.GetText(1624766919)
