@@ -385,9 +385,9 @@ Module OrderSyncProcessor
                         returnCount = returnCount + 1
                         returnAdjustedTotal = returnAdjustedTotal + CDec(itemAdjustedPrice)
                         ' List value of the returned units: list price 12.50 times quantity 2 adds
-                        ' 25. CInt rounds .5 to the nearest even integer and throws on non-numeric
+                        ' 25. A fractional quantity counts as it is; CDec throws on non-numeric
                         ' text.
-                        returnListTotal = returnListTotal + CDec(itemUnitPrice) * CInt(itemQuantity)
+                        returnListTotal = returnListTotal + CDec(itemUnitPrice) * CDec(itemQuantity)
                     ElseIf itemTransactionType = StringLookup.xm(1624700780) Then
                         saleCount = saleCount + 1
                         saleAdjustedTotal = saleAdjustedTotal + CDec(itemAdjustedPrice)
@@ -683,7 +683,7 @@ Module OrderSyncProcessor
                         ' The document is created before the checks that follow it. Every later
                         ' rejection deletes it by documentId, which must be text that CLng
                         ' accepts.
-                        documentId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.baf()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.bam(), DatabaseHelper.Config.bam()), StringLookup.xm(1624641634), Now, 3)
+                        documentId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.baf()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam()), StringLookup.xm(1624641634), Now, 3)
                         trackingId = DatabaseHelper.CreateTrackingId()
                         ' The order number is the next sequence value, unless fka is on. Then the
                         ' transaction id is used, prefixed with StringLookup.xm(1624669242) for
@@ -1284,7 +1284,7 @@ Module OrderSyncProcessor
                                         itemText = OrderDataAccess2.RetryLookupText(itemCode)
                                         lineTrackingId = DatabaseHelper.CreateTrackingId()
                                         If itemTransactionType = StringLookup.xm(1624700787) Then
-                                            If Math.Abs(CDec(itemUnitPrice)) > 0 And CInt(itemQuantity) > 0 Then
+                                            If Math.Abs(CDec(itemUnitPrice)) > 0 And CDec(itemQuantity) > 0 Then
                                                 ' Returned unit price less the return discount
                                                 ' percent: 12.50 at 20 gives 10.00.
                                                 itemDiscountPrice = (Math.Abs(CDec(itemUnitPrice)) - returnDiscountPercent * Math.Abs(CDec(itemUnitPrice)) / 100).ToString()
@@ -1300,9 +1300,9 @@ Module OrderSyncProcessor
                                             ' A positive discount price is rounded to cents, away
                                             ' from zero, before multiplying: 3.335 becomes 3.34,
                                             ' and times 3 gives 10.02.
-                                            itemExtendedAmount = Math.Round(CDec(itemDiscountPrice), 2, MidpointRounding.AwayFromZero) * CInt(itemQuantity)
+                                            itemExtendedAmount = Math.Round(CDec(itemDiscountPrice), 2, MidpointRounding.AwayFromZero) * CDec(itemQuantity)
                                         Else
-                                            itemExtendedAmount = CDec(itemUnitPrice) * CInt(itemQuantity)
+                                            itemExtendedAmount = CDec(itemUnitPrice) * CDec(itemQuantity)
                                         End If
                                         remainder = Math.Abs(CDec(productAmount)) - Math.Abs(couponAmount) - (Math.Abs(allocatedTotal) + Math.Abs(itemExtendedAmount))
                                         If itemIndex = itemCount - 1 And Math.Abs(remainder) > 0 Then
@@ -1321,7 +1321,7 @@ Module OrderSyncProcessor
                                             If OrderDataAccess2.LookupStringValue(itemCode) = StringLookup.xm(1624753834) Then
                                                 itemCost = OrderDataAccess2.GetPercentOfValue(itemCode, itemLocation, itemExtendedAmount).ToString()
                                             Else
-                                                itemCost = OrderDataAccess2.GetScaledValue(itemCode, itemLocation, CInt(itemQuantity)).ToString()
+                                                itemCost = (OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1) * CDec(itemQuantity)).ToString()
                                             End If
                                             lineQuantity = itemQuantity
                                             lineQuantity2 = itemQuantity
@@ -1329,7 +1329,7 @@ Module OrderSyncProcessor
                                             lineQuantity4 = itemQuantity
                                         ElseIf itemTransactionType = StringLookup.xm(1624700787) Then
                                             lineType = StringLookup.xm(1624639048)
-                                            itemCost = OrderDataAccess2.GetScaledValue(itemCode, itemLocation, CInt(itemQuantity)).ToString()
+                                            itemCost = (OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1) * CDec(itemQuantity)).ToString()
                                             itemCost = (Val(itemCost) * -1).ToString()
                                             ' Return quantities are written as negatives.
                                             ' lineQuantity5 and lineQuantity3 are set to
@@ -1345,7 +1345,7 @@ Module OrderSyncProcessor
                                         If itemTransactionType = StringLookup.xm(1624700787) Then
                                             itemExtendedAmount = Math.Abs(itemExtendedAmount) * -1
                                             itemAdjustedPrice = (Math.Abs(CDec(itemAdjustedPrice)) * -1).ToString()
-                                            lineQuantity = (Math.Abs(CInt(lineQuantity)) * -1).ToString()
+                                            lineQuantity = (Math.Abs(CDec(lineQuantity)) * -1).ToString()
                                         Else
                                             itemAdjustedPrice = Math.Abs(CDec(itemAdjustedPrice)).ToString()
                                         End If
@@ -1707,9 +1707,8 @@ Module OrderSyncProcessor
                                         OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.bbi()), StringLookup.xm(1624743808), CDec(miscFeeAmount), miscFeePercent, 0)
                                     End If
                                 End If
-                                ' Fee values are cleared once written, so with fkk on, the report
-                                ' below shows the cleared misc fee for written orders. The archive
-                                ' call reads the fee from the fetched transaction.
+                                ' Fee values are cleared once written. The archive call and the
+                                ' report below read the fee from the fetched transaction.
                                 miscFeeAmount = StringLookup.xm(1624750895)
                                 miscFeeValue = 0
                                 shippingPercent = 0
@@ -1815,14 +1814,14 @@ Module OrderSyncProcessor
                                             End Try
                                         Next
                                     End If
-                                    ' Nested under flk, so this needs both flk and flp. The tender
-                                    ' carries the loyalty amount together with the points.
-                                    If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
-                                            StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbv(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbv()),
-                                            StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
-                                        OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), loyaltyAmount.ToString(), loyaltyAmount.ToString(), StringLookup.xm(1624750895))
-                                    End If
+                                End If
+                                ' With flp, also without flk, the tender carries the loyalty
+                                ' amount together with the points.
+                                If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() And transactionType <> StringLookup.xm(1624654539) Then
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbv(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbv()),
+                                        StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
+                                    OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), loyaltyAmount.ToString(), loyaltyAmount.ToString(), StringLookup.xm(1624750895))
                                 End If
                             Catch ex As Exception
                                 ' Any exception while writing tenders, charges, totals or loyalty
@@ -1949,6 +1948,7 @@ Module OrderSyncProcessor
                 ' With fkk the report is built for every transaction, valid or not. It is written
                 ' to the error file, mailed and sent as a rejection only for a real mismatch.
                 If totalsMismatch Or DatabaseHelper.Config.fkk() Then
+                    mismatchDetails = String.Empty
                     If totalsMismatch Then
                         logEntry.yi(Now)
                         logEntry.yi(LogLevel.EVENTS)
@@ -2010,8 +2010,8 @@ Module OrderSyncProcessor
                     OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698746) & productAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698735) & couponAmountText & StringLookup.xm(1624766919)
                     OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698735) & couponAmountText)
-                    mismatchDetails = mismatchDetails & StringLookup.xm(1624698707) & miscFeeAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698707) & miscFeeAmount)
+                    mismatchDetails = mismatchDetails & StringLookup.xm(1624698707) & response.GetNewTransactionsResult(tranIndex).miscFeeAmount & StringLookup.xm(1624766919)
+                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698707) & response.GetNewTransactionsResult(tranIndex).miscFeeAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698692) & totalAmount & StringLookup.xm(1624766919)
                     OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698692) & totalAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624668507) & giftCardAmount & StringLookup.xm(1624766919)
