@@ -67,6 +67,31 @@ Namespace Tests
             Assert.Equal("true", Sent("Transactions", "T2001").Attribute("confirmed").Value)
         End Sub
 
+        ' After T2001, T2002 adds up but its gift card is above its total, a mismatch that no
+        ' specific reason names: its report in the error log holds its own transaction only.
+        <Fact>
+        Public Sub TransactionMismatchReportHoldsOnlyItsOwnTransaction()
+            Dim data As XDocument = store.Data()
+            Dim second As New XElement(data.Root.Element("Transactions").Element("Order"))
+            second.Element("transactionID").Value = "T2002"
+            second.Element("taxAmount").Value = "0"
+            second.Element("shippingAmount").Value = "0"
+            second.Element("productAmount").Value = "4.00"
+            second.Element("totalAmount").Value = "-1.00"
+            second.Element("LocationID").AddBeforeSelf(New XElement("GiftCardAmount", "5.00"))
+            second.Add(New XElement("OrderItems", New XElement("OrderItem", New XElement("transactionID", "T2002"), New XElement("transactionType", StringLookup.xm(1624700780)), New XElement("IntegrationID", "ITEM-1"), New XElement("sku", "SKU-1"), New XElement("productName", "Widget"), New XElement("quantity", "1"), New XElement("discountPrice", "4.00"), New XElement("adjustedPrice", "4.00"), New XElement("listPrice", "4.00"))))
+            data.Root.Element("Transactions").Add(second)
+            data.Save(store.DataFile)
+            DatabaseHelper.ErrorLogPath = Path.Combine(DatabaseHelper.AppPath, "error.log")
+
+            OrderSyncProcessor.ProcessNewTransactions(DatabaseHelper.Config.CustomerHierarchy)
+
+            Dim errors As String = File.ReadAllText(DatabaseHelper.ErrorLogPath)
+            Assert.Equal(2, errors.Split({StringLookup.xm(1624698953) & "T2001"}, StringSplitOptions.None).Length)
+            Assert.Equal(2, errors.Split({StringLookup.xm(1624698953) & "T2002"}, StringSplitOptions.None).Length)
+            Assert.Equal(StringLookup.xm(1624699544), Sent("Transactions", "T2002").Attribute("POSorderID").Value)
+        End Sub
+
         ' The order is fetched, its customer looked up in the customer table, created through the
         ' hidden SQL and confirmed to the store; the default account has no rows here, so the
         ' order goes back with that error instead of an order number.
