@@ -200,11 +200,13 @@ Module OrderImportModule2
 
         If orderCount > 0 And hasNewOrders Then
             For orderIndex = 0 To orderCount - 1
-                ' ErrorOccurred is per order and is cleared here before any check can set it.
+                ' ErrorOccurred and statusMessage are per order and are cleared here before any check
+                ' can set them.
                 DataAccess2.ErrorOccurred = False
+                statusMessage = String.Empty
                 Try
                     ' When OrderItems is Nothing, itemCount is 0 and both item loops do nothing.
-                    ' With a coupon, the division at 556 then throws.
+                    ' With a coupon, the split at 556 then leaves both shares at 0.
                     itemCount = newOrders.GetNewOrdersResult(orderIndex).OrderItems.Count()
                 Catch
                     itemCount = 0
@@ -659,10 +661,14 @@ Module OrderImportModule2
                             ' and itemCount 3 give -3.333…, rounded to -3.33, so discountPerItem
                             ' is 3.33 and lastItemDiscount is 10 - 3.33 × 2 = 3.34, summing to 10.
                             ' itemCount includes every item, whatever its type. When itemCount is
-                            ' 0 this Decimal division throws, and nothing in this function catches
-                            ' it.
-                            discountPerItem = Math.Abs(Math.Round(couponDiscount / itemCount, 2))
-                            lastItemDiscount = Math.Abs(couponDiscount) - discountPerItem * (itemCount - 1)
+                            ' 0 there is nothing to split across, so both shares stay 0.
+                            If itemCount > 0 Then
+                                discountPerItem = Math.Abs(Math.Round(couponDiscount / itemCount, 2))
+                                lastItemDiscount = Math.Abs(couponDiscount) - discountPerItem * (itemCount - 1)
+                            Else
+                                discountPerItem = 0
+                                lastItemDiscount = 0
+                            End If
                         Else
                             discountPerItem = 0
                             lastItemDiscount = 0
@@ -886,9 +892,7 @@ Module OrderImportModule2
                                 itemStatusCode = SqlDataAccess.QueryCodeWithRetry(itemCode)
                                 lineSessionId = DataAccess2.CreateSessionId()
                                 DataAccess2.CreateSessionId()
-                                ' CInt rounds a fractional quantity to the nearest even integer at
-                                ' .5, so 2.5 gives 2, and it throws on non-numeric text.
-                                scaledQuantity = SqlDataAccess.GetScaledAmount(itemCode, itemLocation, CInt(quantity)).ToString()
+                                scaledQuantity = (SqlDataAccess.GetScaledAmount(itemCode, itemLocation, 1) * CDec(quantity)).ToString()
                                 quantityText1 = quantity
                                 quantityText2 = quantity
                                 lineQuantity = quantity
@@ -1115,7 +1119,7 @@ Module OrderImportModule2
                                     End If
 
                                     AppState.RecordOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType,
-                                                         CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmount), CDec(totalAmount),
+                                                         CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(Val(couponAmount)), CDec(totalAmount),
                                                          giftMessage, webStoreId, statusMessage, info1, CDec(newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
                                     entry.Add(Now)
@@ -1231,6 +1235,7 @@ Module OrderImportModule2
                 ' Runs for every mismatched order and, with ReportAllOrders set, for every order
                 ' including imported ones. Void-type orders never reach it.
                 If (totalsMismatch Or DataAccess2.Config.ReportAllOrders()) And transactionType <> StringTable.GetString(-1303096023) Then
+                    mismatchReport = String.Empty
                     If totalsMismatch Then
                         entry.Add(Now)
                         entry.Add(LogLevel.EVENTS)
@@ -1282,7 +1287,7 @@ Module OrderImportModule2
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106182) & shippingAmount & StringTable.GetString(-1302925885)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106208) & productAmount & StringTable.GetString(-1302925885)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106217) & couponAmount & StringTable.GetString(-1302925885)
-                    mismatchReport = mismatchReport & StringTable.GetString(-1303106245) & miscFeeAmount & StringTable.GetString(-1302925885)
+                    mismatchReport = mismatchReport & StringTable.GetString(-1303106245) & newOrders.GetNewOrdersResult(orderIndex).miscFeeAmount & StringTable.GetString(-1302925885)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106258) & totalAmount & StringTable.GetString(-1302925885)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106285) & giftMessage & StringTable.GetString(-1302925885)
                     mismatchReport = mismatchReport & StringTable.GetString(-1303106300) & webStoreId & StringTable.GetString(-1302925885)
@@ -1314,18 +1319,18 @@ Module OrderImportModule2
                         If DataAccess2.Config.MailEnabled() And DataAccess2.Config.MailOnFailure() Then
                             DataAccess2.SendMail(DataAccess2.Config.GetMailSender(), DataAccess2.Config.GetMailRecipient(), StringTable.GetString(-1303106519),
                                                  mismatchReport & StringTable.GetString(-1303106550) & statusMessage)
-                            confirmResult = SqlDataAccess.ConfirmOrders(transactionId, statusMessage, transactionId)
-                            If confirmResult = statusMessage & StringTable.GetString(-1302915901) Then
-                                entry.Add(Now)
-                                entry.Add(LogLevel.EVENTS)
-                                entry.SetMessage(StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303105716) & salesOrderNumber)
-                                orderLog.Log(entry)
-                            Else
-                                entry.Add(Now)
-                                entry.Add(LogLevel.EVENTS)
-                                entry.SetMessage(StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303105750) & salesOrderNumber)
-                                orderLog.Log(entry)
-                            End If
+                        End If
+                        confirmResult = SqlDataAccess.ConfirmOrders(transactionId, statusMessage, transactionId)
+                        If confirmResult = statusMessage & StringTable.GetString(-1302915901) Then
+                            entry.Add(Now)
+                            entry.Add(LogLevel.EVENTS)
+                            entry.SetMessage(StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303105716) & salesOrderNumber)
+                            orderLog.Log(entry)
+                        Else
+                            entry.Add(Now)
+                            entry.Add(LogLevel.EVENTS)
+                            entry.SetMessage(StringTable.GetString(-1303096225) & orderId & StringTable.GetString(-1303105750) & salesOrderNumber)
+                            orderLog.Log(entry)
                         End If
                     End If
 
@@ -1422,7 +1427,7 @@ Module OrderImportModule2
         Try
             connection.Open()
             ' When there is no row, the result has no characters and Len reports 0. Any exception
-            ' here is logged, and the method carries on with currentValue still empty.
+            ' here is logged, and the method returns the empty value without writing back.
             currentValue = CStr(command.ExecuteScalar())
             connection.Close()
         Catch ex As Exception
@@ -1431,6 +1436,7 @@ Module OrderImportModule2
             entry.Add(LogLevel.CRITICAL)
             entry.SetMessage(ex.Message)
             sequenceLog.Log(entry)
+            Return currentValue
         End Try
 
         valueLength = Len(currentValue)
@@ -1494,7 +1500,7 @@ Module OrderImportModule2
 
         ' Returns the value read before the update, not newValue. The table now holds the
         ' incremented value, which the next caller receives. If the read failed, the empty value
-        ' is returned and the update still writes the value computed from it.
+        ' is returned earlier and no update is made.
         Return currentValue
     End Function
 
