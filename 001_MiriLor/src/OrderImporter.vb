@@ -192,9 +192,10 @@ Module OrderImporter
         If orderCount > 0 And hasNewOrders Then
             For orderIndex = 0 To orderCount - 1
 
-                ' HadError is shared state set by many helpers. It is cleared for each order so
-                ' one failed order does not block the next.
+                ' HadError is shared state set by many helpers. It and statusMessage are cleared
+                ' for each order so one order's error or status does not reach the next.
                 DatabaseHelper.HadError = False
+                statusMessage = String.Empty
 
                 Try
                     itemCount = response.GetNewOrdersResult(orderIndex).OrderItems.Count()
@@ -626,10 +627,15 @@ Module OrderImporter
                             ' Splits the coupon into equal two-decimal shares and puts the
                             ' remainder on the last line, so the shares add up to the full coupon.
                             ' Example: a 10.00 coupon over 3 lines gives 3.33, 3.33 and 3.34.
-                            ' Math.Round rounds halves to even. itemCount must be above zero,
-                            ' because Decimal division by zero raises.
-                            couponPerLine = System.Math.Abs(Math.Round(couponValue / itemCount, 2))
-                            couponLastLine = System.Math.Abs(couponValue) - couponPerLine * (itemCount - 1)
+                            ' Math.Round rounds halves to even. With no lines there is nothing
+                            ' to split across, so both shares stay 0.
+                            If itemCount > 0 Then
+                                couponPerLine = System.Math.Abs(Math.Round(couponValue / itemCount, 2))
+                                couponLastLine = System.Math.Abs(couponValue) - couponPerLine * (itemCount - 1)
+                            Else
+                                couponPerLine = 0
+                                couponLastLine = 0
+                            End If
                         Else
                             couponPerLine = 0
                             couponLastLine = 0
@@ -854,9 +860,7 @@ Module OrderImporter
                                 Dim lineTrackingId As Guid = DatabaseHelper.CreateTrackingId()
                                 DatabaseHelper.CreateTrackingId()
 
-                                ' CInt rounds fractional text to the nearest even integer, e.g.
-                                ' "2.5" gives 2, so quantity is expected to be whole.
-                                availableQuantity = OrderDataAccess2.GetScaledValue(itemCode, locationId, CInt(quantity)).ToString()
+                                availableQuantity = (OrderDataAccess2.GetScaledValue(itemCode, locationId, 1) * CDec(quantity)).ToString()
                                 orderedQuantity = quantity
                                 shippedQuantity = quantity
                                 lineQuantity = quantity
@@ -1058,7 +1062,7 @@ Module OrderImporter
 
                                     ' The archive row is written only for orders the service
                                     ' confirmed.
-                                    OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmount), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
+                                    OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(Val(couponAmount)), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
                                     entry.yi(Now)
                                     entry.yi(LogLevel.EVENTS)
@@ -1170,6 +1174,7 @@ Module OrderImporter
 
                 ' Totals do not match: report the order
                 If (totalsMismatch Or DatabaseHelper.Config.fkk()) And orderTransactionType <> StringLookup.xm(1624700787) Then
+                    errorReport = String.Empty
 
                     If totalsMismatch Then
                         entry.yi(Now)
@@ -1222,7 +1227,7 @@ Module OrderImporter
                     errorReport = errorReport & StringLookup.xm(1624699024) & shippingAmount & StringLookup.xm(1624766919)
                     errorReport = errorReport & StringLookup.xm(1624698746) & productAmount & StringLookup.xm(1624766919)
                     errorReport = errorReport & StringLookup.xm(1624698735) & couponAmount & StringLookup.xm(1624766919)
-                    errorReport = errorReport & StringLookup.xm(1624698707) & miscFeeAmount & StringLookup.xm(1624766919)
+                    errorReport = errorReport & StringLookup.xm(1624698707) & response.GetNewOrdersResult(orderIndex).miscFeeAmount & StringLookup.xm(1624766919)
                     errorReport = errorReport & StringLookup.xm(1624698692) & totalAmount & StringLookup.xm(1624766919)
                     errorReport = errorReport & StringLookup.xm(1624698667) & giftMessage & StringLookup.xm(1624766919)
                     errorReport = errorReport & StringLookup.xm(1624698654) & webStoreId & StringLookup.xm(1624766919)
@@ -1254,8 +1259,8 @@ Module OrderImporter
 
                     Next
 
-                    ' Without fkg and fki, a mismatch is only written to the error log and the
-                    ' order is not confirmed back to the service.
+                    ' A mismatch is written to the error log, mailed only with fkg and fki, and
+                    ' confirmed back to the service with its status either way.
                     If totalsMismatch Then
 
                         LogFile.AppendErrorLog(StringLookup.xm(1624698458), errorReport & StringLookup.xm(1624766919))
@@ -1264,20 +1269,20 @@ Module OrderImporter
 
                             DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624698445), errorReport & StringLookup.xm(1624698400) & statusMessage)
 
-                            confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
+                        End If
 
-                            If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                                entry.yi(Now)
-                                entry.yi(LogLevel.EVENTS)
-                                entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
-                                logger.WriteEntry(entry)
-                            Else
-                                entry.yi(Now)
-                                entry.yi(LogLevel.EVENTS)
-                                entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
-                                logger.WriteEntry(entry)
-                            End If
+                        confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
 
+                        If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
+                            entry.yi(Now)
+                            entry.yi(LogLevel.EVENTS)
+                            entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
+                            logger.WriteEntry(entry)
+                        Else
+                            entry.yi(Now)
+                            entry.yi(LogLevel.EVENTS)
+                            entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
+                            logger.WriteEntry(entry)
                         End If
 
                     End If
@@ -1382,8 +1387,7 @@ Module OrderImporter
 
         Try
             con.Open()
-            ' If the read raises, queryStr stays empty, so the update stores "1" and the function
-            ' returns an empty string.
+            ' If the read raises, the function returns an empty string without writing back.
             queryStr = CStr(cmd.ExecuteScalar())
             con.Close()
         Catch ex As Exception
@@ -1392,6 +1396,7 @@ Module OrderImporter
             entry.yi(LogLevel.CRITICAL)
             entry.yj(ex.Message)
             log.WriteEntry(entry)
+            Return queryStr
         End Try
 
         'Initialize
