@@ -138,6 +138,25 @@ Namespace Tests
             Assert.Null(Sent("Orders", "T1000").Attribute("confirmed"))
         End Sub
 
+        ' In the integration mode that checks the totals against the sale lines, T1001's line is of
+        ' no sale type, so its totals mismatch; with failure mail off it is still sent back with the
+        ' mismatch status.
+        <Fact>
+        Public Sub DelarImportSendsAMismatchedOrderBackWithMailOff()
+            Dim file As String = Path.Combine(DatabaseHelper.AppPath, "Setup.xml")
+            Dim settings As XDocument = XDocument.Load(file)
+            Dim row As XElement = settings.Root.Elements().First()
+            row.SetElementValue(row.Name.Namespace + "GetIntegrationMode", StringLookup.xm(1624737068))
+            settings.Save(file)
+            DatabaseHelper.LoadSettings()
+
+            OrderImporter.ProcessNewOrders(DatabaseHelper.Config.CustomerHierarchy)
+
+            Dim order As XElement = Sent("Orders", "T1001")
+            Assert.Equal("true", order.Attribute("confirmed").Value)
+            Assert.Equal(StringLookup.xm(1624699328), order.Attribute("POSorderID").Value)
+        End Sub
+
         ' The product sync's stock-by-location step for an item (as ProductSync calls it): each
         ' location is looked up in INVENTORYBYLOCATION and all are sent in one call.
         <Fact>
