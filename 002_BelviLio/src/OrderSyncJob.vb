@@ -27,7 +27,7 @@ Module OrderSyncJob
         Dim CONN As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim CMD As New SqlClient.SqlCommand
         CMD.Connection = CONN
-        ' This selects orders with no row in the environment's processed table. Orders with a null
+        ' This selects orders with no row in the processed table. Orders with a null
         ' account_id are skipped. The left join keeps orders that have no shipping row, and those
         ' arrive with null contact ids.
         CMD.CommandText = "select " &
@@ -46,7 +46,7 @@ Module OrderSyncJob
                           " where	o.id not in " &
                           " ( " &
                           " select	order_id " &
-                          " from	" & DataAccess2.Config.DatabaseName & ".dbo.integrator_orders_processed_" & DataAccess2.Config.Environment &
+                          " from	" & DataAccess2.Config.DatabaseName & ".dbo.integrator_orders_processed" &
                           " ) " &
                           " and o.account_id is not null "
 
@@ -187,9 +187,11 @@ Module OrderSyncJob
                                 x = x + 1
                             End While
                         End With
+                        reader3.Close()
+                        CONN3.Close()
                     Catch ex As Exception
 
-                        CONN.Close()
+                        CONN3.Close()
 
                         ' A failure while reading items is only logged. The order is still posted
                         ' below, and any unfilled item slots stay Nothing.
