@@ -115,6 +115,9 @@ Module PaymentSync
 
             End With
 
+            myReader.Close()
+            mySqlConection.Close()
+
         Catch ex As Exception
 
             ' Rows not yet read when the exception happened are skipped until the next run.
