@@ -51,8 +51,8 @@ Module OrderSyncJob2
                     orderRecord.OrderDate = CDate(orderReader.Item(StringLookup.GetString(1624706175)))
 
                     ' The same orderRecord is overwritten for every row, so InsertOrderRecord must
-                    ' finish with it before the next Read. A failed insert only returns False,
-                    ' which is ignored here, and the loop moves on.
+                    ' finish with it before the next Read. A failed insert is logged and returns
+                    ' False, which is ignored here, and the loop moves on.
                     InsertOrderRecord(orderRecord)
                 End While
             End If
@@ -74,7 +74,7 @@ Module OrderSyncJob2
     End Sub
 
     ''' <summary>
-    ''' Returns False on any failure without logging, and the exception is discarded.
+    ''' Returns False on any failure, and the failure is logged as an error.
     ''' </summary>
     Public Function InsertOrderRecord(order As OrderRecord) As Boolean
         Dim SQLConn As New SqlConnection(DatabaseHelper.BuildAlternateConnectionString())
@@ -97,6 +97,12 @@ Module OrderSyncJob2
         Catch ex As Exception
             SQLConn.Close()
             result = False
+            Dim logService As New ActivityLogger
+            Dim logMessage As New ActivityLogger.LogEntry
+            logMessage.TimeStamp = Now
+            logMessage.LogLevel = MiriLor.LogLevel.ERRORS
+            logMessage.LogMessageDetail = ex.Message
+            logService.WriteEntry(logMessage)
         End Try
 
         sqlcmdInsertOrder.Dispose()
@@ -244,6 +250,7 @@ Module OrderSyncJob2
                                     ' The tracking row is updated only after the API reports "ok",
                                     ' and any other result leaves the row as it was.
                                     ' UpdateOrderStatus's return value is not checked.
+                                    If shipResult IsNot Nothing Then
                                         If shipResult.status = "ok" Then
                                             UpdateOrderStatus(fulfillment, fulfillmentStatus)
                                             logMessage.TimeStamp = Now
@@ -256,6 +263,7 @@ Module OrderSyncJob2
                                             logMessage.LogMessageDetail = shipResult.status
                                             logService.WriteEntry(logMessage)
                                         End If
+                                    End If
 
                                 ElseIf fulfillmentStatus = StringLookup.GetString(1624629403) Then
                                     creditMemo = New CreditMemoRequest
@@ -286,6 +294,7 @@ Module OrderSyncJob2
                                     memoResult = New CreditMemoResponse
                                     memoResult = PostCreditMemo(creditMemo, orderData.orders(0).id)
 
+                                    If memoResult IsNot Nothing Then
                                         If memoResult.status = "ok" Then
                                             UpdateOrderStatus(fulfillment, fulfillmentStatus)
                                             logMessage.TimeStamp = Now
@@ -298,6 +307,7 @@ Module OrderSyncJob2
                                             logMessage.LogMessageDetail = memoResult.status
                                             logService.WriteEntry(logMessage)
                                         End If
+                                    End If
                                 End If
                             End If
                         End If
