@@ -143,6 +143,7 @@ Module OrderSyncModule
                         ' becomes 37.44, and 37.455 becomes 37.46.
                         ovad1x.value = Math.Round(dcalc, 2)
                         vst = CustomerSync.SendCustomerUpdate(ovad1x, isales)
+                        If vst Is Nothing Then vst = New LoyaltyRepository.ServiceResponse
                         osend.SetValue(Now)
                         osend.SetValue(LogLevel.EVENTS)
                         osend.SetMessage(" CLI: " & ods1xcustomer.id & " - " & isales & " Total:" & ovad1x.value.ToString & " STATUS: " & vst.status & " STATUS: " & vst.message)
@@ -173,6 +174,8 @@ Module OrderSyncModule
                     End If
                 End While
             End With
+            oreader.Close()
+            oconnection.Close()
         Catch ex As Exception
             ' Any exception stops the loop. Remaining rows keep their flags and are selected again
             ' on the next run.
@@ -291,7 +294,7 @@ Module OrderSyncModule
                             Try
                                 ivist = CustomerSync.PostCustomerLogged(ods1xcustomer)
                             Catch
-                                ivist = Nothing
+                                ivist = New ApiResult
                             End Try
                             osend.SetValue(Now)
                             osend.SetValue(LogLevel.INFORMATIONAL)
@@ -345,6 +348,8 @@ Module OrderSyncModule
                     End If
                 End While
             End With
+            oreader.Close()
+            oconnection.Close()
         Catch ex As Exception
             oconnection.Close()
             osend.SetValue(Now)
