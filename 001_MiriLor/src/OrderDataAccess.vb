@@ -40,7 +40,7 @@ Module OrderDataAccess
     ''' <summary>
     ''' Runs the lookup procedure for the GUID pair, copies its 25 output parameters into a
     ''' BalanceInfo and then removes the lock for the same pair. The lock removal runs on the
-    ''' success path and on the failure path.
+    ''' success path and on the failure path. A failure is logged and sets HadError.
     ''' </summary>
     Public Function LoadRecord(ByVal FrontGuid As Guid, ByVal BackGuid As Guid, ByVal LockRecord As Boolean) As BalanceInfo
         Dim OInfo As New BalanceInfo
@@ -146,8 +146,7 @@ Module OrderDataAccess
             cn.Open()
             cmd.ExecuteNonQuery()
             ' Each CType below throws InvalidCastException when its output comes back as DBNull.
-            ' The first one to do so ends the load in the Catch, so a NULL in @DB_FrontColors also
-            ' leaves every later field unset.
+            ' The first one to do so ends the load in the Catch, which logs it and sets HadError.
             OInfo.SetFrontPrice(CType(cmd.Parameters.Item("@DB_FrontPrice").Value, Decimal))
             OInfo.SetBackPrice(CType(cmd.Parameters.Item("@DB_BackPrice").Value, Decimal))
             OInfo.SetInitialFrontPrice(CType(cmd.Parameters.Item("@DB_InitialFrontPrice").Value, Decimal))
@@ -193,6 +192,13 @@ Module OrderDataAccess
             cn.Close()
         Catch ex As Exception
             cn.Close()
+            DatabaseHelper.HadError = True
+            Dim Logger As New ActivityLogger
+            Dim Entry As New LogEntry
+            Entry.SetTimestamp(Now)
+            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
+            Entry.SetMessage(ex.Message)
+            Logger.WriteEntry(Entry)
         End Try
         'Now whether this call was successful or not, delete the lock
         RemoveRecord(FrontGuid, BackGuid)
