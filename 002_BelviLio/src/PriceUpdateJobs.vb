@@ -333,14 +333,17 @@ Module PriceUpdateJobs
 
                 Try
                     ' The price from GetItemPrice wins. Column 6 is read only when that price is
-                    ' exactly 0. If GetItemPrice throws, the price becomes 0 and column 6 is not
-                    ' tried.
+                    ' exactly 0, or when GetItemPrice throws.
                     decPrice = DataAccess2.GetItemPrice(strItemIntegrationID, DataAccess2.BackupFolder, StringTable.GetText(-1302914103), StringTable.GetText(-1302914103), StringTable.GetText(-1302914103), DataAccess2.Config.sRMSDbType())
                     If decPrice = 0 Then
                         decPrice = drDataReader.GetDecimal(6)
                     End If
                 Catch
-                    decPrice = Nothing
+                    Try
+                        decPrice = drDataReader.GetDecimal(6)
+                    Catch
+                        decPrice = Nothing
+                    End Try
                 End Try
                 ' Math.Round with no mode uses round-half-to-even: 2.345 becomes 2.34 and 2.355
                 ' becomes 2.36. Only this base price is rounded. The variant prices fetched
