@@ -317,8 +317,8 @@ Module ProductSyncModule
                 End Try
 
                 Try
-                    ' The price comes from GetPriceByCodes first. A result of zero falls back to
-                    ' column 9. Any exception in either step leaves the price at 0.
+                    ' The price comes from GetPriceByCodes first. A result of zero, or an
+                    ' exception from it, falls back to column 9.
                     price = DataAccess2.GetPriceByCodes(sku, DataAccess2.BackupFolder, attrValue1, attrValue2, attrValue3, DataAccess2.Config.WarehouseCode)
 
                     If price = 0 Then
@@ -328,7 +328,11 @@ Module ProductSyncModule
                     End If
 
                 Catch
-                    price = 0
+                    Try
+                        price = rdr.GetDecimal(9)
+                    Catch
+                        price = 0
+                    End Try
                 End Try
                 ' Math.Round on a Decimal rounds halves to even. For example, 12.345 becomes 12.34
                 ' and 12.355 becomes 12.36.
