@@ -289,12 +289,16 @@ Module ProductSync
                 End Try
 
                 Try
-                    ' A cost of zero from the price-level lookup falls back to column 6. An
-                    ' exception from either source leaves 0.
+                    ' A cost of zero from the price-level lookup, or an exception from it,
+                    ' falls back to column 6.
                     UnitCost = DatabaseHelper.FindDecimalValue(ItemIntegrationID, DatabaseHelper.DefaultCode, StringLookup.GetString(1624675020), StringLookup.GetString(1624675020), StringLookup.GetString(1624675020), DatabaseHelper.Config.PriceLevel)
                     If UnitCost = 0 Then UnitCost = dataReaderIAR.GetDecimal(6)
                 Catch
-                    UnitCost = 0
+                    Try
+                        UnitCost = dataReaderIAR.GetDecimal(6)
+                    Catch
+                        UnitCost = 0
+                    End Try
                 End Try
 
                 ' Decimal Math.Round uses banker's rounding by default: 12.345 becomes 12.34 and
