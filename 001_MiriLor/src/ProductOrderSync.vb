@@ -262,14 +262,18 @@ Module ProductOrderSync
 
                     Dim price As Decimal
                     Try
-                        ' The looked-up price wins. A zero result falls back to column 9, and any
-                        ' exception leaves the price at 0 without registering a read error.
+                        ' The looked-up price wins. A zero result, or an exception from the
+                        ' lookup, falls back to column 9.
                         price = DatabaseHelper.FindDecimalValue(itemNo, DatabaseHelper.DefaultCode, variant1, variant2, variant3, DatabaseHelper.Config.GetChannelName())
                         If price = 0 Then
                             price = .GetDecimal(9)
                         End If
                     Catch
-                        price = 0
+                        Try
+                            price = .GetDecimal(9)
+                        Catch
+                            price = 0
+                        End Try
                     End Try
                     ' Math.Round uses banker's rounding by default, so 2.345 becomes 2.34 and
                     ' 2.355 becomes 2.36. The rounded value is also the fallback for regularPrice.
