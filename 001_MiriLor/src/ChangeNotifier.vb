@@ -78,6 +78,9 @@ Module ChangeNotifier
                 logger.WriteEntry(log)
                 Return
             End Try
+            If attribcount <> itemcounter Then
+                Return
+            End If
             ProductAttributeSender.CallUpdateProductAttributes(Prodattributes)
 
             log.log_datetime = Now
