@@ -56,6 +56,19 @@ Namespace Tests
             Assert.Equal(0D, result.GetSalePrice())
             Assert.True(result.GetSaleEnd() < Now)
         End Sub
+
+        ' The price record that the imports read for an order line comes from a stored procedure
+        ' the database here lacks: the failure is logged and sets the error flag, so the order
+        ' fails instead of going on with an empty record.
+        <Fact>
+        Public Sub PriceRecordWhoseProcedureFailsSetsTheErrorFlag()
+            DatabaseHelper.HadError = False
+
+            OrderDataAccess.CreateRecord("C1", "1", "ITEM1", 1D, "EA", "1", Today, "1")
+
+            Assert.True(DatabaseHelper.HadError)
+            Assert.Contains("Could not find stored procedure 'spSelectNORRIFENInfoFromDB'", JobsSettings.LogText())
+        End Sub
     End Class
 
 End Namespace
