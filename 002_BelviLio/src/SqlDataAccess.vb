@@ -25,8 +25,10 @@ confirm(0).transactionID = transactionID
 Try
 	' An empty reply array makes the indexing below throw, which also ends in the marker string.
 	socliresp.ConfirmTransactionsResult = socli.ConfirmTransactions(headerAuthO, confirm)
+	socli.Close()
 	ips = socliresp.ConfirmTransactionsResult(0)
 Catch ex As Exception
+	socli.Abort()
 	Dim l As New Logger
 	Dim log As New Logger.LogEntry
 	log.SetField(Now())
@@ -60,8 +62,10 @@ confirm(0).POSorderID = POSorderID
 confirm(0).transactionID = transactionID
 Try
 	socliresp.ConfirmOrdersResult = socli.ConfirmOrders(headerAuthO, confirm)
+	socli.Close()
 	ips = socliresp.ConfirmOrdersResult(0)
 Catch ex As Exception
+	socli.Abort()
 	Dim l As New Logger
 	Dim log As New Logger.LogEntry
 	log.SetField(Now())
@@ -172,7 +176,9 @@ Function UpdatePosProducts(ByVal poses As ProductTasks.POSProduct()) As String()
 
 	Try
 		soresp.UpdatePOSProductsResult = so.UpdatePOSProducts(headerAuth, poses)
+		so.Close()
 	Catch ex As Exception
+		so.Abort()
 		log.SetField(Now())
 		log.SetDetail(ex.Message)
 		l.Log(log)
@@ -203,8 +209,10 @@ Function UpdateProductBinLocation(ByVal itemcustskstring As String, ByVal binloc
 
 	Try
 		sopcresp.UpdateProdBinLocResult = sopc.UpdateProdBinLoc(headerAuth, imbl)
+		sopc.Close()
 
 	Catch ex As Exception
+		sopc.Abort()
 		' The logger and entry are created only on the failure path.
 		Dim logs As New Logger
 		log = New Logger.LogEntry
@@ -292,7 +300,6 @@ Function SaveProductRecordWithNote(ByVal iscustom1 As String, ByVal pbcustom6 As
 	cmd.Parameters.AddWithValue("@custom06value", custom06)
 	cmd.Parameters.AddWithValue("@custom05value", custom05)
 	cmd.Parameters.AddWithValue("@custom04value", custom04)
-	cmd.Parameters.AddWithValue("", "")
 	Dim apisql As String
 	' Text of the bound values for the debug log only; it is never executed. The + operator treats
 	' a Nothing string as empty here.
@@ -321,6 +328,7 @@ Function SaveProductRecordWithNote(ByVal iscustom1 As String, ByVal pbcustom6 As
 	' Three-part name, so the database named in config is used whatever database the connection
 	' string opens.
 	cmd.CommandText = String.Format("{0}.dbo.ERPPOSAPI_updatePoslocationscustom", DataAccess2.Config.ERPDBName())
+	cmd.CommandType = System.Data.CommandType.StoredProcedure
 	Dim isrecordupd As Integer
 	Try
 		conn.Open()
@@ -423,7 +431,6 @@ Function SaveProductRecordWithPriceSchedule(ByVal iscustom1 As String, ByVal pbc
 	cmd.Parameters.AddWithValue("@custom06value", custom06)
 	cmd.Parameters.AddWithValue("@custom05value", custom05)
 	cmd.Parameters.AddWithValue("@custom04value", custom04)
-	cmd.Parameters.AddWithValue("", "")
 	cmd.Parameters.AddWithValue("@masterpricesched", pricesched)
 	Dim apisql As String
 	apisql = "@iscustom1value=" + iscustom1 + ","
@@ -452,6 +459,7 @@ Function SaveProductRecordWithPriceSchedule(ByVal iscustom1 As String, ByVal pbc
 
 	cmd.Connection = conn
 	cmd.CommandText = String.Format("{0}.dbo.ERPPOSAPI_updatePoslocationscustom", DataAccess2.Config.ERPDBName())
+	cmd.CommandType = System.Data.CommandType.StoredProcedure
 	Dim isrecordupd As Integer
 	Try
 		conn.Open()
