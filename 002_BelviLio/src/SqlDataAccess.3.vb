@@ -36,11 +36,8 @@ Partial Module SqlDataAccess
         cmd.Parameters.Add(StringTable.GetString(-1303095223), SqlDbType.VarChar).Value = alu
         cmd.Parameters.Add(StringTable.GetString(-1303114122), SqlDbType.VarChar).Value = alternateCode
 
-        ' Or evaluates both sides, so maxQtyText must convert to an integer for every kind, not
-        ' just Standard. Any kind with maxQty above zero lands in this branch. For example, a
-        ' Limit row with maxQtyText "5" comes here and also fills firstQty and amount, so the
-        ' Limit branch below only sees a maxQty of zero or less.
-        If kind = RecordKind.Standard Or CInt(maxQtyText) > 0 Then
+        ' Only Standard rows take this branch. Each kind below converts just the texts it uses.
+        If kind = RecordKind.Standard Then
 
             typeCode = StringTable.GetString(-1303114138)
             modeCode = StringTable.GetString(-1302981981)
@@ -50,7 +47,7 @@ Partial Module SqlDataAccess
             amount = CInt(amountText)
             maxQty = CInt(maxQtyText)
             cmd.Parameters.Add(StringTable.GetString(-1303093773), SqlDbType.VarChar).Value = typeCode
-            cmd.Parameters.Add(StringTable.GetString(-1302960694), SqlDbType.BigInt).Value = parentId
+            cmd.Parameters.Add(StringTable.GetString(-1302960694), SqlDbType.BigInt).Value = If(CObj(parentId), DBNull.Value)
             cmd.Parameters.Add(StringTable.GetString(-1303114146), SqlDbType.Int).Value = firstQty
             ' The Decimal parameter gets Val(amountText), which keeps any fraction. The amount
             ' variable, which is what gets logged, holds the CInt result. CInt uses banker's
@@ -91,11 +88,10 @@ Partial Module SqlDataAccess
             thirdQty = 0
             firstQty = 0
             amount = 0
-            ' Because the first branch takes every positive maxQty, maxQty here is zero or
-            ' negative. Limit carries only that value, the parent and the date.
+            ' Limit carries only the max quantity, the parent and the date.
             maxQty = CInt(maxQtyText)
             cmd.Parameters.Add(StringTable.GetString(-1303093773), SqlDbType.VarChar).Value = typeCode
-            cmd.Parameters.Add(StringTable.GetString(-1302960694), SqlDbType.BigInt).Value = parentId
+            cmd.Parameters.Add(StringTable.GetString(-1302960694), SqlDbType.BigInt).Value = If(CObj(parentId), DBNull.Value)
             cmd.Parameters.Add(StringTable.GetString(-1303114146), SqlDbType.Int).Value = firstQty
             cmd.Parameters.Add(StringTable.GetString(-1303114162), SqlDbType.Decimal).Value = amount
             cmd.Parameters.Add(StringTable.GetString(-1303114189), SqlDbType.Int).Value = 0
@@ -337,7 +333,7 @@ Partial Module SqlDataAccess
             result = CStr(cmd.ExecuteScalar())
             conn.Close()
         Catch ex As Exception
-            result = String.Empty
+            result = "0"
             conn.Close()
 
             Dim log As Logger = New Logger()
