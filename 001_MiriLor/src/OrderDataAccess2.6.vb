@@ -445,7 +445,7 @@ Partial Module OrderDataAccess2
         Dim command As New SqlCommand
         Dim result As String = String.Empty
         command.Connection = connection
-        command.CommandText = StringLookup.GetString(1624701882) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & key & StringLookup.GetString(1624767162)
+        command.CommandText = StringLookup.GetString(1624701882) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & Replace(key, "'", "''") & StringLookup.GetString(1624767162)
 
         Try
             connection.Open()
@@ -471,7 +471,7 @@ Partial Module OrderDataAccess2
         command.Connection = connection
 
         Dim result As String
-        command.CommandText = StringLookup.GetString(1624642695) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & key & StringLookup.GetString(1624767162)
+        command.CommandText = StringLookup.GetString(1624642695) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & Replace(key, "'", "''") & StringLookup.GetString(1624767162)
 
         Try
             connection.Open()
@@ -498,7 +498,7 @@ Partial Module OrderDataAccess2
         command.Connection = connection
 
         Dim result As String
-        command.CommandText = StringLookup.GetString(1624648544) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & key & StringLookup.GetString(1624767162)
+        command.CommandText = StringLookup.GetString(1624648544) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624692299) & Replace(key, "'", "''") & StringLookup.GetString(1624767162)
 
         Try
             connection.Open()
