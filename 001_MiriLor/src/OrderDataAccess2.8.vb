@@ -166,8 +166,8 @@ Partial Friend Module OrderDataAccess2
     End Sub
 
     ''' <summary>
-    ''' Returns one more than the query's value, so 4 gives 5. No row or any failure gives 1, and
-    ''' this method neither logs nor sets HadError.
+    ''' Returns one more than the query's value, so 4 gives 5. No row or any failure gives 1; a
+    ''' failure is logged and sets HadError.
     ''' </summary>
     Public Function GetNextSequenceNumber(ByVal iSTATAccountNumber As String) As Integer
 
@@ -181,15 +181,22 @@ Partial Friend Module OrderDataAccess2
 
         Try
             iConn.Open()
-            ' Nothing converts to 0 here. A DBNull value throws and lands in the Catch, so it also
-            ' yields 1.
-            AttemptNo = iCmd.ExecuteScalar
+            ' Nothing converts to 0 here. A DBNull value (an empty sequence) is skipped, so it
+            ' also yields 1.
+            Dim scalar As Object = iCmd.ExecuteScalar
+            If Not IsDBNull(scalar) Then AttemptNo = scalar
             iConn.Close()
 
         Catch ex As Exception
-            ' The failure is swallowed here without a log entry.
             iConn.Close()
             AttemptNo = 0
+            DatabaseHelper.HadError = True
+            Dim iLog As New ActivityLogger
+            Dim File As New ActivityLogger.LogEntry
+            File.Add_LOG_INFO(Now) 'Time of Error
+            File.Add_LOG_INFO(LogLevel.CRITICAL) 'Error Level
+            File.Add_LOG_MESSAGE(ex.Message) 'Error Message
+            iLog.WriteEntry(File)
         End Try
 
         Return AttemptNo + 1
@@ -518,7 +525,7 @@ Partial Friend Module OrderDataAccess2
 
     ''' <summary>
     ''' Works like GetNextSequenceNumber: the query value plus one, or 1 when there is no row or the
-    ''' call fails. Failures are logged, but HadError is not set.
+    ''' call fails. Failures are logged and set HadError.
     ''' </summary>
     Public Function GetNextOrderNumber(ByVal sSTATAccountNumber As String) As Integer
 
@@ -534,12 +541,14 @@ Partial Friend Module OrderDataAccess2
         Try
 
             iConn.Open()
-            iAccession = icmd.ExecuteScalar()
+            Dim scalar As Object = icmd.ExecuteScalar()
+            If Not IsDBNull(scalar) Then iAccession = scalar
             iConn.Close()
 
         Catch ex As Exception
             iConn.Close()
             iAccession = 0
+            DatabaseHelper.HadError = True
             Dim iLog As New ActivityLogger
             Dim File As New ActivityLogger.LogEntry
             File.Add_LOG_INFO(Now) 'Time of Error
