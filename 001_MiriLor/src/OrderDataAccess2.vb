@@ -35,11 +35,13 @@ Partial Module OrderDataAccess2
         Try
 
             result.ConfirmTransactionsResult = orderTasksClient.ConfirmTransactions(authHeader, ordersRequest)
+            orderTasksClient.Close()
             ' An empty or missing result array throws here, and the catch below turns that into
             ' the failure text like any other error.
             confirmedTransaction = result.ConfirmTransactionsResult(0)
 
         Catch ex As Exception
+            orderTasksClient.Abort()
             ' The exception message is logged, and the caller gets the fixed failure text.
             Dim flEvent As New ActivityLogger
             Dim logEntry As New ActivityLogger.LogEntry
@@ -81,10 +83,12 @@ Partial Module OrderDataAccess2
         Try
 
             result.ConfirmOrdersResult = orderTasksClient.ConfirmOrders(authHeader, ordersRequest)
+            orderTasksClient.Close()
 
 
             confirmedOrder = result.ConfirmOrdersResult(0)
         Catch ex As Exception
+            orderTasksClient.Abort()
             Dim flEvent As New ActivityLogger
             Dim logEntry As New ActivityLogger.LogEntry
             logEntry.yi(Now)
@@ -209,9 +213,11 @@ Partial Module OrderDataAccess2
             ' The response field is assigned only when the call succeeds. After a failure callers
             ' must not count on getting a filled array back.
             postResults.UpdatePOSProductsResult = productTaskClient.UpdatePOSProducts(authHeader, products)
+            productTaskClient.Close()
 
 
         Catch ex As Exception
+            productTaskClient.Abort()
             ' Only the time and message are added here. The level and title were already set
             ' before the call.
             logEntry.yi(Now)
@@ -247,8 +253,10 @@ Partial Module OrderDataAccess2
 
         Try
             binLocResults.UpdateProdBinLocResult = productTaskClient.UpdateProdBinLoc(authHeader, iBinLoc)
+            productTaskClient.Close()
 
         Catch ex As Exception
+            productTaskClient.Abort()
             ' The logger and entry are created only on failure, so a successful update writes
             ' nothing to the log.
             Dim flEvent As New ActivityLogger
