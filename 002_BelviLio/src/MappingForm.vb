@@ -100,6 +100,7 @@ Public Class MappingForm
 
     Private Sub add_button_Click(sender As Object, e As EventArgs) Handles AddButton.Click
 
+        If TableComboBox.SelectedItem Is Nothing Or FieldComboBox.SelectedItem Is Nothing Then Exit Sub
         Dim tablename As String = TableComboBox.SelectedItem.ToString
         Dim fieldname As String = FieldComboBox.SelectedItem.ToString
 
@@ -188,6 +189,7 @@ Public Class MappingForm
 
     Private Sub delete_button_Click(sender As Object, e As EventArgs) Handles DeleteButton.Click
 
+        If TableComboBox.SelectedItem Is Nothing Or FieldComboBox.SelectedItem Is Nothing Then Exit Sub
         Dim mapping_count As Integer = DataAccess2.ApiData.CustomItemAttr.Rows.Count
         Dim tablename As String = TableComboBox.SelectedItem.ToString
         Dim fieldname As String = FieldComboBox.SelectedItem.ToString
