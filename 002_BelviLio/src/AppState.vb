@@ -9,10 +9,24 @@ Public Module AppState
         Return New MRCPAPIV2.MRCPIAPIV2SoapClient()
     End Function
 
+    ''' <summary>Makes one call on a new client, then closes the client (aborts it when it cannot close).</summary>
+    Private Function Ask(Of T)(ByVal request As Func(Of MRCPAPIV2.MRCPIAPIV2SoapClient, T)) As T
+        Dim client As MRCPAPIV2.MRCPIAPIV2SoapClient = NewClient()
+        Try
+            Return request(client)
+        Finally
+            Try
+                client.Close()
+            Catch
+                client.Abort()
+            End Try
+        End Try
+    End Function
+
     ''' <summary>True when the service answers a ping.</summary>
     Public Function Ping() As Boolean
         Try
-            Return Not String.IsNullOrEmpty(NewClient().Ping(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm()))
+            Return Not String.IsNullOrEmpty(Ask(Function(c) c.Ping(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm())))
         Catch ex As Exception
             Return False
         End Try
@@ -39,7 +53,7 @@ Public Module AppState
 
     ''' <summary>Asks the service for the latest version of the program and keeps it in LatestVersion.</summary>
     Public Sub yi()
-        Dim reply As String = NewClient().Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), DataAccess2.VersionText)
+        Dim reply As String = Ask(Function(c) c.Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), DataAccess2.VersionText))
         If Not String.IsNullOrEmpty(reply) Then
             DataAccess2.LatestVersion = reply
         End If
@@ -49,7 +63,7 @@ Public Module AppState
     Public Function CheckVersion(ByVal version As String) As Boolean
         Dim allowed As Boolean = False
         Try
-            Boolean.TryParse(NewClient().Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), version), allowed)
+            Boolean.TryParse(Ask(Function(c) c.Version(DataAccess2.SettingsFilePath, DataAccess2.Config.bwm(), version)), allowed)
         Catch ex As Exception
             allowed = False
         End Try
