@@ -146,4 +146,19 @@ Public Class FormsJobs
         form.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub PriceOptionsWithAnUnknownSalesLevelAreSaved()
+        UseNewSettingsFile()
+        DataAccess2.Config.cpaddtlreg = "cpprice"
+        DataAccess2.Config.cpaddtlsale = "retired"
+        Dim form As Object = New PriceOptionsForm
+        form.Show()
+        Find(form, "cmbRegPrice").SelectedItem = "Promotional Price"
+        Find(form, "btnSave").PerformClick()
+        Assert.Equal("Setup Saved", Find(form, "lblError").Text)
+        Assert.Equal("cpplanning", DataAccess2.Config.cpaddtlreg)
+        Assert.Equal("retired", DataAccess2.Config.cpaddtlsale)
+        form.Dispose()
+    End Sub
+
 End Class
