@@ -137,6 +137,17 @@ Public Class FormsJobs
     End Sub
 
     <Fact>
+    Public Sub MappingAddWithoutATableAddsNothing()
+        UseNewSettingsFile()
+        Dim form As Object = New MappingForm
+        form.Show()
+        Dim mappings As Integer = DataAccess2.ApiData.CustomItemAttr.Rows.Count
+        Find(form, "add_button").PerformClick()
+        Assert.Equal(mappings, DataAccess2.ApiData.CustomItemAttr.Rows.Count)
+        form.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub PriceOptionsWithoutALevelAreNotSaved()
         UseNewSettingsFile()
         Dim form As Object = New PriceOptionsForm
