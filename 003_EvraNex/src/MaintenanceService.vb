@@ -607,10 +607,11 @@ Public NotInheritable Class MaintenanceService
             For YX As Integer = 0 To ItemTable.Tables(ah.xn(1838439421)).Rows.Count - 1
                 identificador = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838437825))
                 ItemPath = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439398))
+                Dim currentItemPath As String = ItemPath
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
                 If cjj(ItemPath) Then
-                    Dim HeartBeatThread As New Threading.Thread(Sub() hx.cay(ItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() hx.cay(currentItemPath, 1, chq.flu))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     HeartBeatThread.IsBackground = True
@@ -625,7 +626,7 @@ Public NotInheritable Class MaintenanceService
 
                 Else
 
-                    Dim HeartBeatThread As New Threading.Thread(Sub() fy.blr(ItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() fy.blr(currentItemPath, 1, chq.flu))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
                         Threading.Thread.Sleep(frd)
@@ -855,7 +856,7 @@ Public NotInheritable Class MaintenanceService
 
             ' The marker must exist before the thread starts, because the timer tests it to avoid
             ' starting this import twice.
-            File.Create(cis)
+            File.Create(cis).Dispose()
             newEntry.yj(Now)
             newEntry.yk(ah.xn(1838439253))
             m_Logging.yb(newEntry)
@@ -908,7 +909,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(cit)
+            File.Create(cit).Dispose()
             newEntry.yj(Now)
             newEntry.yk(ah.xn(1838439206))
             m_Logging.yb(newEntry)
@@ -999,7 +1000,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(ciu)
+            File.Create(ciu).Dispose()
             newEntry.yj(Now)
             newEntry.yk(ah.xn(1838438615))
             m_Logging.yb(newEntry)
@@ -1050,7 +1051,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(civ)
+            File.Create(civ).Dispose()
             newEntry.yj(Now)
             newEntry.yk(ah.xn(1838438560))
             m_Logging.yb(newEntry)
