@@ -48,10 +48,17 @@ Public Module OrderArchive
     ''' <summary>The version check of the self-update: True when the service allows this version to be installed.</summary>
     Public Function CheckValue(ByVal version As String) As Boolean
         Dim allowed As Boolean = False
+        Dim client As New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient()
         Try
-            Boolean.TryParse(New BelviLio.MRCPAPIV2.MRCPIAPIV2SoapClient().Version(DatabaseHelper.cgr, DatabaseHelper.Config.baa, version), allowed)
+            Boolean.TryParse(client.Version(DatabaseHelper.cgr, DatabaseHelper.Config.baa, version), allowed)
         Catch ex As Exception
             allowed = False
+        Finally
+            Try
+                client.Close()
+            Catch
+                client.Abort()
+            End Try
         End Try
         Return allowed
     End Function
