@@ -199,7 +199,7 @@ Module ProductQueries
             previousTable = tableName
             index += 1
         Next
-        Return selectPart & StringTable.GetString(-1302981299) & joinPart & StringTable.GetString(-1302875188) & itemKey & StringTable.GetString(-1302925628)
+        Return selectPart & StringTable.GetString(-1302981299) & joinPart & StringTable.GetString(-1302875188) & Replace(itemKey, "'", "''") & StringTable.GetString(-1302925628)
     End Function
 
     Public Function HasMissingAttribute() As Boolean
