@@ -216,11 +216,7 @@ Module ContactExporter
             result = "Export from JD failed"
 
         End If
-        Try
-            ae.Close()
-        Catch ex As Exception
-            ae.Abort()
-        End Try
+        BelviLio.AppState.CloseClient(ae)
 
         Return result
     End Function

@@ -54,11 +54,7 @@ Public Module OrderArchive
         Catch ex As Exception
             allowed = False
         Finally
-            Try
-                client.Close()
-            Catch
-                client.Abort()
-            End Try
+            BelviLio.AppState.CloseClient(client)
         End Try
         Return allowed
     End Function

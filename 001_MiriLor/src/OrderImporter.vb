@@ -1335,16 +1335,8 @@ Module OrderImporter
 
         End If
 
-        Try
-            client.Close()
-        Catch ex As Exception
-            client.Abort()
-        End Try
-        Try
-            confirmClient.Close()
-        Catch ex As Exception
-            confirmClient.Abort()
-        End Try
+        BelviLio.AppState.CloseClient(client)
+        BelviLio.AppState.CloseClient(confirmClient)
         ' Returns True in every path; failures show only in the log, the e-mails and the statuses
         ' sent to the service.
         Return True

@@ -2024,16 +2024,8 @@ Module OrderImporter2
                 Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
             Next
         End If
-        Try
-            soapClient.Close()
-        Catch ex As Exception
-            soapClient.Abort()
-        End Try
-        Try
-            confirmClient.Close()
-        Catch ex As Exception
-            confirmClient.Abort()
-        End Try
+        BelviLio.AppState.CloseClient(soapClient)
+        BelviLio.AppState.CloseClient(confirmClient)
         ' The result is always True. Failures show up only in the log, in emails and in rejections
         ' sent to the store.
         Return True

@@ -2162,16 +2162,8 @@ Module OrderSyncProcessor
                 Threading.Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
             Next
         End If
-        Try
-            ordersClient.Close()
-        Catch ex As Exception
-            ordersClient.Abort()
-        End Try
-        Try
-            confirmClient.Close()
-        Catch ex As Exception
-            confirmClient.Abort()
-        End Try
+        BelviLio.AppState.CloseClient(ordersClient)
+        BelviLio.AppState.CloseClient(confirmClient)
         ' Always True: outcomes show only in the log, the confirmations and the e-mails.
         Return True
     End Function

@@ -1515,11 +1515,7 @@ Module ProductAttributeSender
             entry.AddDetailLine(xml.ToString())
             AL.WriteEntry(entry)
         Finally
-            Try
-                ProductTasksInstance.Close()
-            Catch
-                ProductTasksInstance.Abort()
-            End Try
+            BelviLio.AppState.CloseClient(ProductTasksInstance)
         End Try
 
     End Sub

@@ -9,17 +9,26 @@ Public Module AppState
         Return New MRCPAPIV2.MRCPIAPIV2SoapClient()
     End Function
 
+    ''' <summary>Closes a service client, or aborts it when it is faulted or cannot close.</summary>
+    Public Sub CloseClient(ByVal client As System.ServiceModel.ICommunicationObject)
+        Try
+            If client.State = System.ServiceModel.CommunicationState.Faulted Then
+                client.Abort()
+            Else
+                client.Close()
+            End If
+        Catch
+            client.Abort()
+        End Try
+    End Sub
+
     ''' <summary>Makes one call on a new client, then closes the client (aborts it when it cannot close).</summary>
     Private Function Ask(Of T)(ByVal request As Func(Of MRCPAPIV2.MRCPIAPIV2SoapClient, T)) As T
         Dim client As MRCPAPIV2.MRCPIAPIV2SoapClient = NewClient()
         Try
             Return request(client)
         Finally
-            Try
-                client.Close()
-            Catch
-                client.Abort()
-            End Try
+            CloseClient(client)
         End Try
     End Function
 

@@ -61,11 +61,7 @@ Public Class ConnectionSettingsForm
             statusLabel.Visible = True
         Finally
             If ws IsNot Nothing Then
-                Try
-                    ws.Close()
-                Catch
-                    ws.Abort()
-                End Try
+                CloseClient(ws)
             End If
         End Try
     End Sub

@@ -251,17 +251,5 @@ Module ContactDataExport
         Return sResult
     End Function
 
-    Private Sub CloseClient(client As MRCPIAPIV2SoapClient)
-        Try
-            If client.State = System.ServiceModel.CommunicationState.Faulted Then
-                client.Abort()
-            Else
-                client.Close()
-            End If
-        Catch
-            client.Abort()
-        End Try
-    End Sub
-
 
 End Module

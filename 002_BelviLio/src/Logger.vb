@@ -88,11 +88,7 @@ Partial Public NotInheritable Class Logger
             End Try
         End If
 
-        Try
-            oService.Close()
-        Catch e As System.Exception
-            oService.Abort()
-        End Try
+        CloseClient(oService)
 
     End Sub
 

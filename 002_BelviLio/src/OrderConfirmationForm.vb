@@ -45,11 +45,7 @@ Public Class OrderConfirmationForm
             Try
                 myConfirmTransactionsResponse.ConfirmTransactionsResult = port.ConfirmTransactions(AHeaders0, ConfirmOrders)
             Finally
-                Try
-                    port.Close()
-                Catch
-                    port.Abort()
-                End Try
+                CloseClient(port)
             End Try
             ' The order counts as confirmed only when reply element 0 is exactly the order ID
             ' followed by " Confirmed". Any other reply leaves the local row in place.

@@ -2052,16 +2052,8 @@ Module OrderImportModule
                 Thread.Sleep(DataAccess2.GetSchemaVersion())
             Next
         End If
-        Try
-            orderClient.Close()
-        Catch ex As Exception
-            orderClient.Abort()
-        End Try
-        Try
-            confirmClient.Close()
-        Catch ex As Exception
-            confirmClient.Abort()
-        End Try
+        CloseClient(orderClient)
+        CloseClient(confirmClient)
         Return True
     End Function
 

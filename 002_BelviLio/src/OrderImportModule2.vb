@@ -1375,16 +1375,8 @@ Module OrderImportModule2
             Next
 
         End If
-        Try
-            orderClient.Close()
-        Catch ex As Exception
-            orderClient.Abort()
-        End Try
-        Try
-            confirmClient.Close()
-        Catch ex As Exception
-            confirmClient.Abort()
-        End Try
+        CloseClient(orderClient)
+        CloseClient(confirmClient)
         Return True
     End Function
 

@@ -2086,16 +2086,8 @@ Module OrderImporter
             Next
         End If
 
-        Try
-            ws.Close()
-        Catch ex As Exception
-            ws.Abort()
-        End Try
-        Try
-            wsConfirm.Close()
-        Catch ex As Exception
-            wsConfirm.Abort()
-        End Try
+        CloseClient(ws)
+        CloseClient(wsConfirm)
         ' The function always returns True; failures are only logged and confirmed back to the web
         ' shop.
         Return True

@@ -18,11 +18,7 @@ Partial Class PingForm
 
         Finally
 
-            Try
-                bad.Close()
-            Catch
-                bad.Abort()
-            End Try
+            CloseClient(bad)
 
         End Try
 
