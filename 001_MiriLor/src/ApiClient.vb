@@ -61,22 +61,20 @@ Module ApiClient
             result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(body)
         Catch ex As WebException When ex.Status = WebExceptionStatus.ProtocolError
             ' A protocol error is a non-success HTTP status. Its error body is parsed into the
-            ' same page type, so the API's own status and message reach the caller.
-            If ex.Status = WebExceptionStatus.ProtocolError Then
-                Try
-                    Using errorResponse As WebResponse = ex.Response
-                        Using errorReader As New StreamReader(errorResponse.GetResponseStream())
-                            result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
-                        End Using
+            ' same page type, so the API's own status and message reach the caller. Any other
+            ' WebException status, such as a timeout, goes to the general handler below.
+            Try
+                Using errorResponse As WebResponse = ex.Response
+                    Using errorReader As New StreamReader(errorResponse.GetResponseStream())
+                        result = JsonConvert.DeserializeObject(Of SubscriberSyncService.SubscriberPage)(errorReader.ReadToEnd())
                     End Using
+                End Using
 
-                Catch
-                    ' A rethrow from inside a Catch is not caught by the sibling handler below, so
-                    ' it leaves this function. Any other WebException status, such as a timeout,
-                    ' goes to the general handler below.
-                    Throw ex
-                End Try
-            End If
+            Catch
+                ' A rethrow from inside a Catch is not caught by the sibling handler below, so
+                ' it leaves this function.
+                Throw ex
+            End Try
         Catch ex As Exception
             ex.Message.ToString()
             entry.SetDetail(DateAndTime.Now)
