@@ -108,15 +108,6 @@ Public NotInheritable Class ActivityLogger
         End Property
 
         ' Other names of the setters above.
-        Public Sub yi(ByVal value As Date)
-            SetValue(value)
-        End Sub
-        Public Sub yi(ByVal value As MiriLor.LogLevel)
-            SetValue(value)
-        End Sub
-        Public Sub yi(ByVal value As String)
-            SetValue(value)
-        End Sub
         Public Sub Add(ByVal value As Date)
             SetValue(value)
         End Sub
@@ -191,9 +182,6 @@ Public NotInheritable Class ActivityLogger
         End Sub
         Public Sub SetSource(ByVal value As String)
             SetValue(value)
-        End Sub
-        Public Sub yj(ByVal value As String)
-            SetMessage(value)
         End Sub
         Public Sub AddMessage(ByVal value As String)
             SetMessage(value)

@@ -81,11 +81,11 @@ Module ContactExporter
             Dim proj As New ActivityLogger
             oject = New ActivityLogger.LogEntry
             With oject
-                .yi(DateAndTime.Now)
-                .yi(MiriLor.LogLevel.ERRORS)
-                .yi("MiriLor.Order_Import.Execute_Query")
+                .SetValue(DateAndTime.Now)
+                .SetValue(MiriLor.LogLevel.ERRORS)
+                .SetValue("MiriLor.Order_Import.Execute_Query")
 
-                .yj(ex.Message)
+                .SetMessage(ex.Message)
             End With
             proj.WriteEntry(oject)
             Throw
@@ -160,10 +160,10 @@ Module ContactExporter
             Dim proj As New ActivityLogger
             obgect = New ActivityLogger.LogEntry
             With obgect
-                .yi(DateAndTime.Now)
-                .yi("fmi Creating Sales Manager Customer File")
-                .yi(MiriLor.LogLevel.ERRORS)
-                .yj(ex.Message)
+                .SetValue(DateAndTime.Now)
+                .SetValue("fmi Creating Sales Manager Customer File")
+                .SetValue(MiriLor.LogLevel.ERRORS)
+                .SetMessage(ex.Message)
             End With
             proj.WriteEntry(obgect)
 
@@ -204,10 +204,10 @@ Module ContactExporter
                 Dim proj As New ActivityLogger
                 obgect = New ActivityLogger.LogEntry
                 With obgect
-                    .yi(DateAndTime.Now)
-                    .yi("fmi Creating Sales Manager Customer File")
-                    .yi(MiriLor.LogLevel.ERRORS)
-                    .yj(ex.Message)
+                    .SetValue(DateAndTime.Now)
+                    .SetValue("fmi Creating Sales Manager Customer File")
+                    .SetValue(MiriLor.LogLevel.ERRORS)
+                    .SetMessage(ex.Message)
                 End With
                 proj.WriteEntry(obgect)
 

@@ -170,10 +170,10 @@ Partial Module DatabaseHelper
             connection.Close()
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yi(StringLookup.xm(1624687714))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue(StringLookup.xm(1624687714))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Return table
@@ -332,10 +332,10 @@ Partial Module DatabaseHelper
             connection.Close()
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yi(StringLookup.xm(1624687625))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue(StringLookup.xm(1624687625))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Return table
@@ -420,10 +420,10 @@ Partial Module DatabaseHelper
             count = 0
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yi(StringLookup.xm(1624687400))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue(StringLookup.xm(1624687400))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         If count = 0 Then
@@ -431,10 +431,10 @@ Partial Module DatabaseHelper
         Else
             Dim infoLogger As New ActivityLogger
             Dim infoEntry As New ActivityLogger.LogEntry
-            infoEntry.yi(Now)
-            infoEntry.yi(LogLevel.INFORMATIONAL)
-            infoEntry.yi(StringLookup.xm(1624687400))
-            infoEntry.yj(StringLookup.xm(1624690042) & key & StringLookup.xm(1624671637))
+            infoEntry.SetValue(Now)
+            infoEntry.SetValue(LogLevel.INFORMATIONAL)
+            infoEntry.SetValue(StringLookup.xm(1624687400))
+            infoEntry.SetMessage(StringLookup.xm(1624690042) & key & StringLookup.xm(1624671637))
             infoLogger.WriteEntry(infoEntry)
             Return True
         End If
@@ -464,10 +464,10 @@ Partial Module DatabaseHelper
         Catch ex As Exception
             count = 0
             connection.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yi(StringLookup.xm(1624687573))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue(StringLookup.xm(1624687573))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Dim result As Boolean
@@ -503,10 +503,10 @@ Partial Module DatabaseHelper
         Catch ex As Exception
             count = 0
             connection.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yi(StringLookup.xm(1624687492))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue(StringLookup.xm(1624687492))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Dim result As Boolean
@@ -536,10 +536,10 @@ Partial Module DatabaseHelper
         Catch ex As Exception
             Dim logger As New ActivityLogger
             Dim entry As New ActivityLogger.LogEntry
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yi(StringLookup.xm(1624687106))
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue(StringLookup.xm(1624687106))
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Return result

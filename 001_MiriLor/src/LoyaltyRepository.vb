@@ -19,8 +19,8 @@ Public NotInheritable Class LoyaltyRepository
         Dim logger As New ActivityLogger
         Dim entry As New ActivityLogger.LogEntry
         Dim succeeded As Boolean
-        entry.yi(Now)
-        entry.yi("Insert sale")
+        entry.SetValue(Now)
+        entry.SetValue("Insert sale")
 
         Dim con As New SqlConnection(DatabaseHelper.BuildConnectionString)
         Dim cmd As New SqlCommand
@@ -52,9 +52,9 @@ Public NotInheritable Class LoyaltyRepository
             succeeded = True
         Catch ex As Exception
             con.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
             Throw New Exception(ex.Message)
         End Try
@@ -71,8 +71,8 @@ Public NotInheritable Class LoyaltyRepository
         Dim logger As New ActivityLogger
         Dim entry As New ActivityLogger.LogEntry
         Dim succeeded As Boolean
-        entry.yi(Now)
-        entry.yi("Insert sale CRM")
+        entry.SetValue(Now)
+        entry.SetValue("Insert sale CRM")
         Dim con As New SqlConnection(DatabaseHelper.BuildConnectionString)
         Dim cmd As New SqlCommand
         cmd.Parameters.AddWithValue("order_id", record.cee)
@@ -95,9 +95,9 @@ Public NotInheritable Class LoyaltyRepository
             succeeded = True
         Catch ex As Exception
             con.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
             DatabaseHelper.HadError = True
             succeeded = False
@@ -248,16 +248,16 @@ Public NotInheritable Class LoyaltyRepository
     Public Function LoadDataSet() As DataSet
         Dim logger As New ActivityLogger
         Dim entry As New ActivityLogger.LogEntry
-        entry.yi("read xml file io.ry")
+        entry.SetValue("read xml file io.ry")
         Dim data As New CacheItem
         Try
             ' IgnoreSchema skips any inline schema and drops data that does not fit the CacheItem
             ' schema.
             data.ReadXml(XmlPath, XmlReadMode.IgnoreSchema)
         Catch ex As Exception
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
         Return data

@@ -252,10 +252,10 @@ Partial Module OrderDataAccess2
             conn.Close()
             Dim l As New ActivityLogger
             Dim le As New ActivityLogger.LogEntry
-            le.yi(Now)
-            le.yi(MiriLor.LogLevel.CRITICAL)
-            le.yi(StringLookup.xm(1624650660))
-            le.yj(ex.Message)
+            le.SetValue(Now)
+            le.SetValue(MiriLor.LogLevel.CRITICAL)
+            le.SetValue(StringLookup.xm(1624650660))
+            le.SetMessage(ex.Message)
             l.WriteEntry(le)
         End Try
     End Sub
@@ -345,10 +345,10 @@ Partial Module OrderDataAccess2
             count = 0
             Dim l As New ActivityLogger
             Dim le As New ActivityLogger.LogEntry
-            le.yi(Now)
-            le.yi(MiriLor.LogLevel.CRITICAL)
-            le.yi(StringLookup.xm(1624650278))
-            le.yj(ex.Message)
+            le.SetValue(Now)
+            le.SetValue(MiriLor.LogLevel.CRITICAL)
+            le.SetValue(StringLookup.xm(1624650278))
+            le.SetMessage(ex.Message)
             l.WriteEntry(le)
         End Try
         If count > 0 Then
@@ -380,10 +380,10 @@ Partial Module OrderDataAccess2
             count = 0
             Dim l As New ActivityLogger
             Dim le As New ActivityLogger.LogEntry
-            le.yi(Now)
-            le.yi(MiriLor.LogLevel.CRITICAL)
-            le.yi(StringLookup.xm(1624650375))
-            le.yj(ex.Message)
+            le.SetValue(Now)
+            le.SetValue(MiriLor.LogLevel.CRITICAL)
+            le.SetValue(StringLookup.xm(1624650375))
+            le.SetMessage(ex.Message)
             l.WriteEntry(le)
         End Try
         If count > 0 Then
@@ -460,10 +460,10 @@ Partial Module OrderDataAccess2
             FeeCost = 0
             Dim l As New ActivityLogger
             Dim le As New ActivityLogger.LogEntry
-            le.yi(Now)
-            le.yi(MiriLor.LogLevel.ERRORS)
-            le.yi(StringLookup.xm(1624650013))
-            le.yj(ex.Message)
+            le.SetValue(Now)
+            le.SetValue(MiriLor.LogLevel.ERRORS)
+            le.SetValue(StringLookup.xm(1624650013))
+            le.SetMessage(ex.Message)
             l.WriteEntry(le)
         End Try
         ' Returning 0 on failure means a lookup error cannot be told apart from a zero fee.
@@ -491,10 +491,10 @@ Partial Module OrderDataAccess2
             FeeCost = 0
             Dim l As New ActivityLogger
             Dim le As New ActivityLogger.LogEntry
-            le.yi(Now)
-            le.yi(MiriLor.LogLevel.ERRORS)
-            le.yi(StringLookup.xm(1624650202))
-            le.yj(ex.Message)
+            le.SetValue(Now)
+            le.SetValue(MiriLor.LogLevel.ERRORS)
+            le.SetValue(StringLookup.xm(1624650202))
+            le.SetMessage(ex.Message)
             l.WriteEntry(le)
         End Try
         Return FeeCost * FeeValue / 100

@@ -45,9 +45,9 @@ Partial Module OrderDataAccess2
             ' The exception message is logged, and the caller gets the fixed failure text.
             Dim flEvent As New ActivityLogger
             Dim logEntry As New ActivityLogger.LogEntry
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.CRITICAL)
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.CRITICAL)
+            logEntry.SetMessage(ex.Message)
             flEvent.WriteEntry(logEntry)
             confirmedTransaction = StringLookup.xm(1624644698) 'order confirmation failure without exception message
         End Try
@@ -91,9 +91,9 @@ Partial Module OrderDataAccess2
             orderTasksClient.Abort()
             Dim flEvent As New ActivityLogger
             Dim logEntry As New ActivityLogger.LogEntry
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.CRITICAL)
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.CRITICAL)
+            logEntry.SetMessage(ex.Message)
             flEvent.WriteEntry(logEntry)
             confirmedOrder = StringLookup.xm(1624644698) 'order confirmation failure without exception message
         End Try
@@ -115,9 +115,9 @@ Partial Module OrderDataAccess2
         Dim logEntry As New ActivityLogger.LogEntry
 
         ' This entry is written only from the catch block, so a successful build logs nothing.
-        logEntry.yi(Now)
-        logEntry.yi(LogLevel.CRITICAL)
-        logEntry.yi(StringLookup.xm(1624644681)) 'Create POSProduct Object
+        logEntry.SetValue(Now)
+        logEntry.SetValue(LogLevel.CRITICAL)
+        logEntry.SetValue(StringLookup.xm(1624644681)) 'Create POSProduct Object
         Try
             ' Area is always sent empty and DisplayOrder always 0, whatever the caller has.
             POSProduct.Area = String.Empty
@@ -182,9 +182,9 @@ Partial Module OrderDataAccess2
         Catch ex As Exception
             ' On failure the same entry gets a second timestamp and level before the message is
             ' added and written.
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.CRITICAL)
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.CRITICAL)
+            logEntry.SetMessage(ex.Message)
             fl.WriteEntry(logEntry)
         End Try
         Return POSProduct
@@ -201,9 +201,9 @@ Partial Module OrderDataAccess2
         Dim postResults As New UpdatePOSProductsResponse
         Dim fl As New ActivityLogger
         logEntry = New ActivityLogger.LogEntry
-        logEntry.yi(Now)
-        logEntry.yi(LogLevel.CRITICAL)
-        logEntry.yi(StringLookup.xm(1624644669)) 'Update POS Product
+        logEntry.SetValue(Now)
+        logEntry.SetValue(LogLevel.CRITICAL)
+        logEntry.SetValue(StringLookup.xm(1624644669)) 'Update POS Product
         'Populate Authentication  Header
         authHeader.StoreLogin = DatabaseHelper.Config.baj()
         authHeader.StorePassword = DatabaseHelper.Config.bak()
@@ -220,8 +220,8 @@ Partial Module OrderDataAccess2
             productTaskClient.Abort()
             ' Only the time and message are added here. The level and title were already set
             ' before the call.
-            logEntry.yi(Now)
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetMessage(ex.Message)
             fl.WriteEntry(logEntry)
         End Try
         Return postResults.UpdatePOSProductsResult
@@ -261,10 +261,10 @@ Partial Module OrderDataAccess2
             ' nothing to the log.
             Dim flEvent As New ActivityLogger
             logEntry = New ActivityLogger.LogEntry
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.CRITICAL)
-            logEntry.yi(StringLookup.xm(1624644637)) 'Update Inventory Bin Location
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.CRITICAL)
+            logEntry.SetValue(StringLookup.xm(1624644637)) 'Update Inventory Bin Location
+            logEntry.SetMessage(ex.Message)
             flEvent.WriteEntry(logEntry)
         End Try
         ' After a failure this returns whatever the new response object holds, because the call
@@ -404,20 +404,20 @@ Partial Module OrderDataAccess2
                 ' here.
                 result = 1
                 DatabaseHelper.HadError = True
-                eLog.yi(Now)
-                eLog.yi(LogLevel.CRITICAL)
-                eLog.yi(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
-                eLog.yj(ex.Message)
+                eLog.SetValue(Now)
+                eLog.SetValue(LogLevel.CRITICAL)
+                eLog.SetValue(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
+                eLog.SetMessage(ex.Message)
                 fl.WriteEntry(eLog)
 
             End Try
         End With
         ' The debug entry is written on every call, success or failure. It reuses eLog, which may
         ' already carry the critical entry from the catch.
-        eLog.yi(Now)
-        eLog.yi(LogLevel.DEBUGGING)
-        eLog.yi(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
-        eLog.yj(sQuery)
+        eLog.SetValue(Now)
+        eLog.SetValue(LogLevel.DEBUGGING)
+        eLog.SetValue(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
+        eLog.SetMessage(sQuery)
         fl.WriteEntry(eLog)
         ' Any nonzero scalar from the command also returns False.
         If result = 0 Then
@@ -547,18 +547,18 @@ Partial Module OrderDataAccess2
                 conn.Close()
                 result = 1
                 DatabaseHelper.HadError = True
-                eLog.yi(Now)
-                eLog.yi(LogLevel.CRITICAL)
-                eLog.yi(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
-                eLog.yj(ex.Message)
+                eLog.SetValue(Now)
+                eLog.SetValue(LogLevel.CRITICAL)
+                eLog.SetValue(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
+                eLog.SetMessage(ex.Message)
                 fl.WriteEntry(eLog)
 
             End Try
         End With
-        eLog.yi(Now)
-        eLog.yi(LogLevel.DEBUGGING)
-        eLog.yi(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
-        eLog.yj(sQuery)
+        eLog.SetValue(Now)
+        eLog.SetValue(LogLevel.DEBUGGING)
+        eLog.SetValue(StringLookup.xm(1624644273)) 'Add Item Event to Queue MiscService Event
+        eLog.SetMessage(sQuery)
         fl.WriteEntry(eLog)
         If result = 0 Then
             Return True

@@ -138,8 +138,8 @@ Module OrderImporter
         ' One logger and one entry object serve every log write in this function.
         logger = New ActivityLogger
         entry = New ActivityLogger.LogEntry
-        entry.yi(Now)
-        entry.yi(StringLookup.xm(1624700962))
+        entry.SetValue(Now)
+        entry.SetValue(StringLookup.xm(1624700962))
 
         confirmCustomers(0) = New OrderTasks.ConfirmCustomer
 
@@ -153,9 +153,9 @@ Module OrderImporter
         Try
             response.GetNewOrdersResult = client.GetNewOrders(authHeader)
         Catch ex As Exception
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             logger.WriteEntry(entry)
         End Try
 
@@ -164,15 +164,15 @@ Module OrderImporter
             orderCount = response.GetNewOrdersResult.Count()
         Catch ex As Exception
             orderCount = 0
-            entry.yi(Now)
-            entry.yi(LogLevel.ERRORS)
-            entry.yj(StringLookup.xm(1624700938))
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetMessage(StringLookup.xm(1624700938))
             logger.WriteEntry(entry)
         End Try
 
-        entry.yi(Now)
-        entry.yi(LogLevel.EVENTS)
-        entry.yj(StringLookup.xm(1624701159) & storeCode & StringLookup.xm(1624701151) & orderCount.ToString() & StringLookup.xm(1624701134))
+        entry.SetValue(Now)
+        entry.SetValue(LogLevel.EVENTS)
+        entry.SetMessage(StringLookup.xm(1624701159) & storeCode & StringLookup.xm(1624701151) & orderCount.ToString() & StringLookup.xm(1624701134))
         logger.WriteEntry(entry)
 
         hasNewOrders = False
@@ -201,9 +201,9 @@ Module OrderImporter
                     itemCount = response.GetNewOrdersResult(orderIndex).OrderItems.Count()
                 Catch ex As Exception
                     itemCount = 0
-                    entry.yi(Now)
-                    entry.yi(LogLevel.ERRORS)
-                    entry.yj(StringLookup.xm(1624701108))
+                    entry.SetValue(Now)
+                    entry.SetValue(LogLevel.ERRORS)
+                    entry.SetMessage(StringLookup.xm(1624701108))
                     logger.WriteEntry(entry)
                 End Try
 
@@ -245,9 +245,9 @@ Module OrderImporter
                     miscFee = CDec(miscFeeAmount)
                     couponAmountAbs = System.Math.Abs(couponValue)
                 Catch ex As Exception
-                    entry.yi(Now)
-                    entry.yi(LogLevel.ERRORS)
-                    entry.yj(ex.Message)
+                    entry.SetValue(Now)
+                    entry.SetValue(LogLevel.ERRORS)
+                    entry.SetMessage(ex.Message)
                     logger.WriteEntry(entry)
                     Continue For
                 End Try
@@ -369,9 +369,9 @@ Module OrderImporter
                             End Select
                         Next
 
-                        entry.yi(Now)
-                        entry.yi(LogLevel.DEBUGGING)
-                        entry.yj(info)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.DEBUGGING)
+                        entry.SetMessage(info)
                         logger.WriteEntry(entry)
 
                     End If
@@ -379,9 +379,9 @@ Module OrderImporter
                     ' With flc, the order id replaces any reference number taken from info.
                     If DatabaseHelper.Config.flc() Then
                         referenceNumber = orderId
-                        entry.yi(Now)
-                        entry.yi(LogLevel.DEBUGGING)
-                        entry.yj(StringLookup.xm(1624700904) & referenceNumber)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.DEBUGGING)
+                        entry.SetMessage(StringLookup.xm(1624700904) & referenceNumber)
                         logger.WriteEntry(entry)
                     End If
 
@@ -397,9 +397,9 @@ Module OrderImporter
                     If Not DatabaseHelper.HasRowsForKey(accountCode) Then
                         DatabaseHelper.HadError = True
                         statusMessage = StringLookup.xm(1624700867) & accountCode
-                        entry.yi(Now)
-                        entry.yi(LogLevel.CRITICAL)
-                        entry.yj(StringLookup.xm(1624700844) & accountCode)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.CRITICAL)
+                        entry.SetMessage(StringLookup.xm(1624700844) & accountCode)
                         logger.WriteEntry(entry)
                     End If
 
@@ -506,9 +506,9 @@ Module OrderImporter
                         salesOrderNumber = salesOrderNumber.ToUpper()
                         reference = referenceNumber
 
-                        entry.yi(Now)
-                        entry.yi(LogLevel.EVENTS)
-                        entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624700521) & salesOrderNumber)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.EVENTS)
+                        entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624700521) & salesOrderNumber)
                         logger.WriteEntry(entry)
 
                         customerId = shopperId
@@ -554,9 +554,9 @@ Module OrderImporter
                         confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
 
                         If confirmResponse.ConfirmCustomersResult(0) <> email & StringLookup.xm(1624700510) Then
-                            entry.yi(Now)
-                            entry.yi(LogLevel.INFORMATIONAL)
-                            entry.yj(StringLookup.xm(1624700488) & customerId & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
+                            entry.SetValue(Now)
+                            entry.SetValue(LogLevel.INFORMATIONAL)
+                            entry.SetMessage(StringLookup.xm(1624700488) & customerId & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
                             logger.WriteEntry(entry)
                         End If
 
@@ -566,9 +566,9 @@ Module OrderImporter
                         ' The result of this post is only logged.
                         customerApiResult = JsonRequestHelper.PostJson(email, payload)
 
-                        entry.yi(Now)
-                        entry.yi(LogLevel.DEBUGGING)
-                        entry.yj(StringLookup.xm(1624700449) & customerApiResult.status & StringLookup.xm(1624755181) & customerApiResult.message)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.DEBUGGING)
+                        entry.SetMessage(StringLookup.xm(1624700449) & customerApiResult.status & StringLookup.xm(1624755181) & customerApiResult.message)
                         logger.WriteEntry(entry)
 
                         ' Val gives 0 for unreadable text, so a non-numeric tax amount selects the
@@ -741,9 +741,9 @@ Module OrderImporter
                             ElseIf Not DatabaseHelper.HasPositiveCount(locationId) Then
                                 DatabaseHelper.HadError = True
                                 statusMessage = StringLookup.xm(1624700573) & locationId
-                                entry.yi(Now)
-                                entry.yi(LogLevel.CRITICAL)
-                                entry.yj(StringLookup.xm(1624700275) & locationId)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.CRITICAL)
+                                entry.SetMessage(StringLookup.xm(1624700275) & locationId)
                                 logger.WriteEntry(entry)
                             End If
 
@@ -756,15 +756,15 @@ Module OrderImporter
                             If DatabaseHelper.Config.flt() Then
                                 If DatabaseHelper.Config.flt() And Len(integrationId) > 0 And Len(integrationId) < 21 And OrderDataAccess2.ClassifyOrderType(integrationId) = OrderDataAccess2.OrderType.NORMAL Then
                                     If Not DatabaseHelper.HasRecordWithRetry(integrationId) And DatabaseHelper.Config.flt() AndAlso Not OrderRepository.SubmitOrder(integrationId, productName, Decimal.Parse(unitPrice)) Then
-                                        entry.yi(Now)
-                                        entry.yi(LogLevel.EVENTS)
-                                        entry.yj(StringLookup.xm(1624700253) & integrationId)
+                                        entry.SetValue(Now)
+                                        entry.SetValue(LogLevel.EVENTS)
+                                        entry.SetMessage(StringLookup.xm(1624700253) & integrationId)
                                         logger.WriteEntry(entry)
                                     End If
                                 ElseIf Not DatabaseHelper.HasRecordWithRetry(integrationId) Then
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.EVENTS)
-                                    entry.yj(StringLookup.xm(1624700222) & integrationId & StringLookup.xm(1624700184))
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.EVENTS)
+                                    entry.SetMessage(StringLookup.xm(1624700222) & integrationId & StringLookup.xm(1624700184))
                                     logger.WriteEntry(entry)
                                 End If
                             End If
@@ -774,9 +774,9 @@ Module OrderImporter
                             If Len(integrationId) = 0 Then
                                 DatabaseHelper.HadError = True
                                 statusMessage = StringLookup.xm(1624700363)
-                                entry.yi(Now)
-                                entry.yi(LogLevel.ERRORS)
-                                entry.yj(StringLookup.xm(1624700341) & orderId)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.ERRORS)
+                                entry.SetMessage(StringLookup.xm(1624700341) & orderId)
                                 logger.WriteEntry(entry)
                             Else
                                 itemType = OrderDataAccess2.ClassifyOrderType(integrationId)
@@ -785,18 +785,18 @@ Module OrderImporter
                                 ' needs an entry for its base code. Either breach fails the order.
                                 If itemType = OrderDataAccess2.OrderType.NORMAL And DatabaseHelper.HasEntryWithRetry(integrationId) Then
                                     DatabaseHelper.HadError = True
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.ERRORS)
-                                    entry.yj(StringLookup.xm(1624700295) & integrationId & StringLookup.xm(1624699990) & itemType.ToString())
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.ERRORS)
+                                    entry.SetMessage(StringLookup.xm(1624700295) & integrationId & StringLookup.xm(1624699990) & itemType.ToString())
                                     logger.WriteEntry(entry)
                                     statusMessage = StringLookup.xm(1624699954)
                                 End If
 
                                 If itemType = OrderDataAccess2.OrderType.GRIDDED And Not DatabaseHelper.HasEntryWithRetry(OrderDataAccess2.TrimToDelimiter(integrationId)) Then
                                     DatabaseHelper.HadError = True
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.ERRORS)
-                                    entry.yj(StringLookup.xm(1624699926) & integrationId & StringLookup.xm(1624699990) & itemType.ToString())
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.ERRORS)
+                                    entry.SetMessage(StringLookup.xm(1624699926) & integrationId & StringLookup.xm(1624699990) & itemType.ToString())
                                     logger.WriteEntry(entry)
                                     statusMessage = StringLookup.xm(1624700129)
                                 End If
@@ -834,9 +834,9 @@ Module OrderImporter
                                             variantText = segment1 & StringLookup.xm(1624700101) & segment2 & StringLookup.xm(1624700101) & segment3
                                             If Not DatabaseHelper.TryInsertRecord(locationId, itemCode, segment1, segment2, segment3) Then
                                                 DatabaseHelper.HadError = True
-                                                entry.yi(Now)
-                                                entry.yi(LogLevel.ERRORS)
-                                                entry.yj(StringLookup.xm(1624700093) & integrationId)
+                                                entry.SetValue(Now)
+                                                entry.SetValue(LogLevel.ERRORS)
+                                                entry.SetMessage(StringLookup.xm(1624700093) & integrationId)
                                                 logger.WriteEntry(entry)
                                                 statusMessage = StringLookup.xm(1624700035)
                                             End If
@@ -922,9 +922,9 @@ Module OrderImporter
                                 ' are written for this order.
                                 itemIndex = itemCount - 1
                                 DatabaseHelper.HadError = True
-                                entry.yi(Now)
-                                entry.yi(LogLevel.ERRORS)
-                                entry.yj(StringLookup.xm(1624699714) & itemCode & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.ERRORS)
+                                entry.SetMessage(StringLookup.xm(1624699714) & itemCode & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                 logger.WriteEntry(entry)
                                 statusMessage = StringLookup.xm(1624699663)
                             End If
@@ -1031,9 +1031,9 @@ Module OrderImporter
 
                             Catch ex As Exception
                                 DatabaseHelper.HadError = True
-                                entry.yi(Now)
-                                entry.yi(LogLevel.CRITICAL)
-                                entry.yj(ex.Message)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.CRITICAL)
+                                entry.SetMessage(ex.Message)
                                 logger.WriteEntry(entry)
                             End Try
                         End If
@@ -1051,9 +1051,9 @@ Module OrderImporter
 
                                 If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
 
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.EVENTS)
-                                    entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & statusMessage)
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.EVENTS)
+                                    entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & statusMessage)
                                     logger.WriteEntry(entry)
 
                                     If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
@@ -1064,9 +1064,9 @@ Module OrderImporter
                                     ' confirmed.
                                     OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(Val(couponAmount)), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.EVENTS)
-                                    entry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.EVENTS)
+                                    entry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                     logger.WriteEntry(entry)
 
                                     ' Order of steps: fkv procedure, then save, then fkw
@@ -1082,16 +1082,16 @@ Module OrderImporter
                                     End If
 
                                 Else
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.EVENTS)
-                                    entry.yj(confirmResult)
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.EVENTS)
+                                    entry.SetMessage(confirmResult)
                                     logger.WriteEntry(entry)
 
                                     OrderDataAccess2.DeleteByKey(CLng(orderRecordId))
 
-                                    entry.yi(Now)
-                                    entry.yi(LogLevel.EVENTS)
-                                    entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
+                                    entry.SetValue(Now)
+                                    entry.SetValue(LogLevel.EVENTS)
+                                    entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                                     logger.WriteEntry(entry)
                                 End If
 
@@ -1100,9 +1100,9 @@ Module OrderImporter
                                     DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699399))
                                 End If
 
-                                entry.yi(Now)
-                                entry.yi(LogLevel.EVENTS)
-                                entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699609))
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.EVENTS)
+                                entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699609))
                                 logger.WriteEntry(entry)
                             End If
 
@@ -1111,9 +1111,9 @@ Module OrderImporter
                             ' with the last error status set during this order.
                             OrderDataAccess2.DeleteByKey(CLng(orderRecordId))
 
-                            entry.yi(Now)
-                            entry.yi(LogLevel.EVENTS)
-                            entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
+                            entry.SetValue(Now)
+                            entry.SetValue(LogLevel.EVENTS)
+                            entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                             logger.WriteEntry(entry)
 
                             ' When no earlier status was set, this one is set when the check on
@@ -1135,24 +1135,24 @@ Module OrderImporter
                             confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
 
                             If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                                entry.yi(Now)
-                                entry.yi(LogLevel.INFORMATIONAL)
-                                entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.INFORMATIONAL)
+                                entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
                                 logger.WriteEntry(entry)
 
-                                entry.yi(Now)
-                                entry.yi(LogLevel.EVENTS)
-                                entry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.EVENTS)
+                                entry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(entry)
                             Else
-                                entry.yi(Now)
-                                entry.yi(LogLevel.INFORMATIONAL)
-                                entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.INFORMATIONAL)
+                                entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
                                 logger.WriteEntry(entry)
 
-                                entry.yi(Now)
-                                entry.yi(LogLevel.EVENTS)
-                                entry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                                entry.SetValue(Now)
+                                entry.SetValue(LogLevel.EVENTS)
+                                entry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(entry)
                             End If
 
@@ -1164,9 +1164,9 @@ Module OrderImporter
 
                     Else
                         ' Orders already imported are only logged and are not confirmed again.
-                        entry.yi(Now)
-                        entry.yi(LogLevel.INFORMATIONAL)
-                        entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699174))
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.INFORMATIONAL)
+                        entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699174))
                         logger.WriteEntry(entry)
                     End If
 
@@ -1177,9 +1177,9 @@ Module OrderImporter
                     errorReport = String.Empty
 
                     If totalsMismatch Then
-                        entry.yi(Now)
-                        entry.yi(LogLevel.EVENTS)
-                        entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699142))
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.EVENTS)
+                        entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699142))
                         logger.WriteEntry(entry)
                     End If
 
@@ -1274,14 +1274,14 @@ Module OrderImporter
                         confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
 
                         If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                            entry.yi(Now)
-                            entry.yi(LogLevel.EVENTS)
-                            entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
+                            entry.SetValue(Now)
+                            entry.SetValue(LogLevel.EVENTS)
+                            entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
                             logger.WriteEntry(entry)
                         Else
-                            entry.yi(Now)
-                            entry.yi(LogLevel.EVENTS)
-                            entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
+                            entry.SetValue(Now)
+                            entry.SetValue(LogLevel.EVENTS)
+                            entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
                             logger.WriteEntry(entry)
                         End If
 
@@ -1293,9 +1293,9 @@ Module OrderImporter
                         ' Orders whose card data could not be parsed are passed to
                         ' RunTwoParamScalar with both ids.
                         DatabaseHelper.RunTwoParamScalar(transactionId, orderId)
-                        entry.yi(Now)
-                        entry.yi(LogLevel.EVENTS)
-                        entry.yj(StringLookup.xm(1624698399) & orderId & StringLookup.xm(1624698374))
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.EVENTS)
+                        entry.SetMessage(StringLookup.xm(1624698399) & orderId & StringLookup.xm(1624698374))
                         logger.WriteEntry(entry)
                     End If
 
@@ -1305,23 +1305,23 @@ Module OrderImporter
                 ' with a fixed status.
                 If orderTransactionType = StringLookup.xm(1624700787) Then
 
-                    entry.yi(Now)
-                    entry.yi(LogLevel.EVENTS)
-                    entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624698592))
+                    entry.SetValue(Now)
+                    entry.SetValue(LogLevel.EVENTS)
+                    entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624698592))
                     logger.WriteEntry(entry)
 
                     statusMessage = StringLookup.xm(1624698531)
                     confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
 
                     If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                        entry.yi(Now)
-                        entry.yi(LogLevel.EVENTS)
-                        entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.EVENTS)
+                        entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & salesOrderNumber)
                         logger.WriteEntry(entry)
                     Else
-                        entry.yi(Now)
-                        entry.yi(LogLevel.EVENTS)
-                        entry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
+                        entry.SetValue(Now)
+                        entry.SetValue(LogLevel.EVENTS)
+                        entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & salesOrderNumber)
                         logger.WriteEntry(entry)
                     End If
 
@@ -1361,8 +1361,8 @@ Module OrderImporter
         Dim log As New ActivityLogger
 
         entry = New ActivityLogger.LogEntry
-        entry.yi(Now)
-        entry.yi(StringLookup.xm(1624698509))
+        entry.SetValue(Now)
+        entry.SetValue(StringLookup.xm(1624698509))
 
         con = New SqlClient.SqlConnection(DatabaseHelper.BuildConnectionString())
         cmd = New SqlClient.SqlCommand
@@ -1384,9 +1384,9 @@ Module OrderImporter
             con.Close()
         Catch ex As Exception
             con.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             log.WriteEntry(entry)
             Return queryStr
         End Try
@@ -1440,9 +1440,9 @@ Module OrderImporter
             con.Close()
         Catch ex As Exception
             con.Close()
-            entry.yi(Now)
-            entry.yi(LogLevel.CRITICAL)
-            entry.yj(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             log.WriteEntry(entry)
         End Try
 

@@ -213,8 +213,8 @@ Module OrderSyncProcessor
         logger = New ActivityLogger()
         logEntry = New ActivityLogger.LogEntry()
         ' The same logEntry object serves every log write in this method.
-        logEntry.yi(Now)
-        logEntry.yi(StringLookup.xm(1624669524))
+        logEntry.SetValue(Now)
+        logEntry.SetValue(StringLookup.xm(1624669524))
         confirmCustomers(0) = New OrderTasks.ConfirmCustomer()
         ' The same header authenticates both the fetch and every customer confirmation.
         authHeader.StoreLogin = DatabaseHelper.Config.baj()
@@ -226,9 +226,9 @@ Module OrderSyncProcessor
         Try
             response.GetNewTransactionsResult = ordersClient.GetNewTransactions(authHeader)
         Catch ex As Exception
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.CRITICAL)
-            logEntry.yj(ex.Message)
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.CRITICAL)
+            logEntry.SetMessage(ex.Message)
             logger.WriteEntry(logEntry)
         End Try
 
@@ -236,15 +236,15 @@ Module OrderSyncProcessor
             transactionCount = response.GetNewTransactionsResult.Count()
         Catch ex As Exception
             transactionCount = 0
-            logEntry.yi(Now)
-            logEntry.yi(LogLevel.ERRORS)
-            logEntry.yj(StringLookup.xm(1624700938))
+            logEntry.SetValue(Now)
+            logEntry.SetValue(LogLevel.ERRORS)
+            logEntry.SetMessage(StringLookup.xm(1624700938))
             logger.WriteEntry(logEntry)
         End Try
 
-        logEntry.yi(Now)
-        logEntry.yi(LogLevel.EVENTS)
-        logEntry.yj(StringLookup.xm(1624701159) & storeCode & StringLookup.xm(1624701151) & transactionCount.ToString() & StringLookup.xm(1624701134))
+        logEntry.SetValue(Now)
+        logEntry.SetValue(LogLevel.EVENTS)
+        logEntry.SetMessage(StringLookup.xm(1624701159) & storeCode & StringLookup.xm(1624701151) & transactionCount.ToString() & StringLookup.xm(1624701134))
         logger.WriteEntry(logEntry)
 
         ' Pre-scan: the batch is worked only if at least one transaction id is not yet recorded.
@@ -274,9 +274,9 @@ Module OrderSyncProcessor
                     itemCount = response.GetNewTransactionsResult(tranIndex).OrderItems.Count()
                 Catch ex As Exception
                     itemCount = 0
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.ERRORS)
-                    logEntry.yj(StringLookup.xm(1624701108))
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.ERRORS)
+                    logEntry.SetMessage(StringLookup.xm(1624701108))
                     logger.WriteEntry(logEntry)
                 End Try
 
@@ -334,9 +334,9 @@ Module OrderSyncProcessor
                     adjustedTotal = CDec(totalAmount) + CDec(giftCardAmount) + loyaltyAmount
                     totalAmount = adjustedTotal.ToString()
                 Catch ex As Exception
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.ERRORS)
-                    logEntry.yj(ex.Message)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.ERRORS)
+                    logEntry.SetMessage(ex.Message)
                     logger.WriteEntry(logEntry)
                     Continue For
                 End Try
@@ -369,9 +369,9 @@ Module OrderSyncProcessor
                     If itemQuantity = StringLookup.xm(1624750895) Then
                         hasZeroQuantity = True
                         itemCount = 0
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.CRITICAL)
-                        logEntry.yj(StringLookup.xm(1624654563))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.CRITICAL)
+                        logEntry.SetMessage(StringLookup.xm(1624654563))
                         logger.WriteEntry(logEntry)
                     End If
                     If itemTransactionType = StringLookup.xm(1624700787) Then
@@ -400,9 +400,9 @@ Module OrderSyncProcessor
                         For compareIndex = 0 To itemCount - 1
                             If compareIndex <> itemIndex AndAlso response.GetNewTransactionsResult(tranIndex).OrderItems(itemIndex).productName = response.GetNewTransactionsResult(tranIndex).OrderItems(compareIndex).productName Then
                                 hasDuplicateGiftCard = True
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.CRITICAL)
-                                logEntry.yj(StringLookup.xm(1624669494))
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.CRITICAL)
+                                logEntry.SetMessage(StringLookup.xm(1624669494))
                                 logger.WriteEntry(logEntry)
                             End If
                         Next
@@ -513,17 +513,17 @@ Module OrderSyncProcessor
                             locationError = True
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624654519) & orderLocationId & StringLookup.xm(1624654500)
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.CRITICAL)
-                            logEntry.yj(StringLookup.xm(1624669453) & orderLocationId)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.CRITICAL)
+                            logEntry.SetMessage(StringLookup.xm(1624669453) & orderLocationId)
                             logger.WriteEntry(logEntry)
                         ElseIf locationMatches > 1 Then
                             locationError = True
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624654519) & orderLocationId & StringLookup.xm(1624669662)
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.CRITICAL)
-                            logEntry.yj(StringLookup.xm(1624669653) & orderLocationId)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.CRITICAL)
+                            logEntry.SetMessage(StringLookup.xm(1624669653) & orderLocationId)
                             logger.WriteEntry(logEntry)
                         ElseIf locationMatches = 1 Then
                             customerLookupKey = lookup.fmr(orderLocationId)
@@ -538,9 +538,9 @@ Module OrderSyncProcessor
                                 locationError = True
                                 DatabaseHelper.HadError = True
                                 statusMessage = StringLookup.xm(1624669577) & orderLocationId & StringLookup.xm(1624654500)
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.CRITICAL)
-                                logEntry.yj(StringLookup.xm(1624669297) & orderLocationId & StringLookup.xm(1624700101) & customerLookupKey)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.CRITICAL)
+                                logEntry.SetMessage(StringLookup.xm(1624669297) & orderLocationId & StringLookup.xm(1624700101) & customerLookupKey)
                                 logger.WriteEntry(logEntry)
                             End If
                         End If
@@ -551,9 +551,9 @@ Module OrderSyncProcessor
                     locationError = True
                     DatabaseHelper.HadError = True
                     statusMessage = StringLookup.xm(1624654187)
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.CRITICAL)
-                    logEntry.yj(StringLookup.xm(1624654173) & ex.Message)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.CRITICAL)
+                    logEntry.SetMessage(StringLookup.xm(1624654173) & ex.Message)
                     logger.WriteEntry(logEntry)
                 End Try
 
@@ -585,17 +585,17 @@ Module OrderSyncProcessor
                                     infoReference = infoValue
                             End Select
                         Next
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.DEBUGGING)
-                        logEntry.yj(orderInfo)
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.DEBUGGING)
+                        logEntry.SetMessage(orderInfo)
                         logger.WriteEntry(logEntry)
                     End If
                     ' With flc the web order id replaces any external reference taken from info1.
                     If DatabaseHelper.Config.flc() Then
                         externalOrderRef = orderId
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.DEBUGGING)
-                        logEntry.yj(StringLookup.xm(1624700904) & externalOrderRef)
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.DEBUGGING)
+                        logEntry.SetMessage(StringLookup.xm(1624700904) & externalOrderRef)
                         logger.WriteEntry(logEntry)
                     End If
                     ' A location named in info1 wins over the default Config.bap().
@@ -609,9 +609,9 @@ Module OrderSyncProcessor
                     If Not DatabaseHelper.HasRowsForKey(locationCode) Then
                         DatabaseHelper.HadError = True
                         statusMessage = StringLookup.xm(1624700867) & locationCode
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.CRITICAL)
-                        logEntry.yj(StringLookup.xm(1624700844) & locationCode)
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.CRITICAL)
+                        logEntry.SetMessage(StringLookup.xm(1624700844) & locationCode)
                         logger.WriteEntry(logEntry)
                     End If
                     shopperIntegrationId = response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID
@@ -699,9 +699,9 @@ Module OrderSyncProcessor
                         End If
                         orderNumber = orderNumber.ToUpper()
                         If Len(orderNumber) > 15 Then
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.CRITICAL)
-                            logEntry.yj(StringLookup.xm(1624669232) & orderNumber)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.CRITICAL)
+                            logEntry.SetMessage(StringLookup.xm(1624669232) & orderNumber)
                             logger.WriteEntry(logEntry)
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624669207)
@@ -749,9 +749,9 @@ Module OrderSyncProcessor
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624654147)
                         Else
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.EVENTS)
-                            logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624700521) & orderNumber)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.EVENTS)
+                            logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624700521) & orderNumber)
                             logger.WriteEntry(logEntry)
                             customerNumber = shopperIntegrationId
                             ' Bill and ship names prefer the company. Otherwise they join first
@@ -811,9 +811,9 @@ Module OrderSyncProcessor
                                     ' GetCustomer returned.
                                     OrderDataAccess2.SaveCustomer(customerData)
                                 Else
-                                    logEntry.yi(Now)
-                                    logEntry.yi(LogLevel.ERRORS)
-                                    logEntry.yj(StringLookup.xm(1624654297))
+                                    logEntry.SetValue(Now)
+                                    logEntry.SetValue(LogLevel.ERRORS)
+                                    logEntry.SetMessage(StringLookup.xm(1624654297))
                                     logger.WriteEntry(logEntry)
                                     DatabaseHelper.HadError = True
                                 End If
@@ -841,15 +841,15 @@ Module OrderSyncProcessor
                             Try
                                 confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
                             Catch ex As Exception
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.DEBUGGING)
-                                logEntry.yj(StringLookup.xm(1624654271) & customerNumber)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.DEBUGGING)
+                                logEntry.SetMessage(StringLookup.xm(1624654271) & customerNumber)
                                 logger.WriteEntry(logEntry)
                             End Try
                             If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> customerEmail & StringLookup.xm(1624700510) Then
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.DEBUGGING)
-                                logEntry.yj(StringLookup.xm(1624700488) & customerNumber & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.DEBUGGING)
+                                logEntry.SetMessage(StringLookup.xm(1624700488) & customerNumber & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
                                 logger.WriteEntry(logEntry)
                             End If
                             ' The outcome of this post is only logged; the order continues either
@@ -861,9 +861,9 @@ Module OrderSyncProcessor
                                 postResult = JsonRequestHelper.PostJson(customerEmail, payload)
                             Catch ex As Exception
                             End Try
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.DEBUGGING)
-                            logEntry.yj(StringLookup.xm(1624700449) & postResult.status & StringLookup.xm(1624755181) & postResult.message)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.DEBUGGING)
+                            logEntry.SetMessage(StringLookup.xm(1624700449) & postResult.status & StringLookup.xm(1624755181) & postResult.message)
                             logger.WriteEntry(logEntry)
                             ' The loyalty program name is read only with flk; otherwise it is
                             ' empty, and that empty value also goes into the header.
@@ -881,25 +881,25 @@ Module OrderSyncProcessor
                         If Not DatabaseHelper.Config.fkt() Then
                             paymentCode = DatabaseHelper.Config.bao()
                             If DatabaseHelper.IsRecordApproved(paymentCode) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.ERRORS)
-                                logEntry.yj(StringLookup.xm(1624654217))
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.ERRORS)
+                                logEntry.SetMessage(StringLookup.xm(1624654217))
                                 logger.WriteEntry(logEntry)
                                 DatabaseHelper.HadError = True
                             End If
                         ElseIf DatabaseHelper.Config.fkt() And CDec(totalAmount) <> 0 Then
                             paymentCode = DatabaseHelper.LookupApiCode(cardType)
                             If Len(Trim(paymentCode)) = 0 Then
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.CRITICAL)
-                                logEntry.yj(StringLookup.xm(1624653939) & cardType & StringLookup.xm(1624653905) & DatabaseHelper.Config.bao())
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.CRITICAL)
+                                logEntry.SetMessage(StringLookup.xm(1624653939) & cardType & StringLookup.xm(1624653905) & DatabaseHelper.Config.bao())
                                 logger.WriteEntry(logEntry)
                                 paymentCode = DatabaseHelper.Config.bao()
                             End If
                             If DatabaseHelper.IsRecordApproved(paymentCode) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.ERRORS)
-                                logEntry.yj(StringLookup.xm(1624654217))
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.ERRORS)
+                                logEntry.SetMessage(StringLookup.xm(1624654217))
                                 logger.WriteEntry(logEntry)
                                 statusMessage = StringLookup.xm(1624699570)
                                 DatabaseHelper.HadError = True
@@ -946,9 +946,9 @@ Module OrderSyncProcessor
                         If DatabaseHelper.Config.fko() AndAlso DatabaseHelper.IsRegistered(orderNumber) Then
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624653891) & orderNumber
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.CRITICAL)
-                            logEntry.yj(statusMessage)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.CRITICAL)
+                            logEntry.SetMessage(statusMessage)
                             logger.WriteEntry(logEntry)
                         End If
                         ' This is decided on transactionType, not the last item. A gift-card
@@ -1111,9 +1111,9 @@ Module OrderSyncProcessor
                                 ElseIf Not DatabaseHelper.HasPositiveCount(itemLocation) Then
                                     DatabaseHelper.HadError = True
                                     statusMessage = StringLookup.xm(1624700573) & itemLocation
-                                    logEntry.yi(Now)
-                                    logEntry.yi(LogLevel.CRITICAL)
-                                    logEntry.yj(StringLookup.xm(1624700275) & itemLocation)
+                                    logEntry.SetValue(Now)
+                                    logEntry.SetValue(LogLevel.CRITICAL)
+                                    logEntry.SetMessage(StringLookup.xm(1624700275) & itemLocation)
                                     logger.WriteEntry(logEntry)
                                 End If
 
@@ -1128,24 +1128,24 @@ Module OrderSyncProcessor
                                         ' event. Decimal.Parse uses the current culture.
                                         If Len(itemIntegrationId) > 0 And Len(itemIntegrationId) < 21 And OrderDataAccess2.ClassifyOrderType(itemIntegrationId) = OrderDataAccess2.OrderType.NORMAL Then
                                             If Not DatabaseHelper.HasRecordWithRetry(itemIntegrationId) And DatabaseHelper.Config.flt() AndAlso Not OrderRepository.SubmitOrder(itemIntegrationId, productName, Decimal.Parse(itemUnitPrice)) Then
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.EVENTS)
-                                                logEntry.yj(StringLookup.xm(1624700253) & itemIntegrationId)
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.EVENTS)
+                                                logEntry.SetMessage(StringLookup.xm(1624700253) & itemIntegrationId)
                                                 logger.WriteEntry(logEntry)
                                             End If
                                         ElseIf Not DatabaseHelper.HasRecordWithRetry(itemIntegrationId) Then
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.EVENTS)
-                                            logEntry.yj(StringLookup.xm(1624700222) & itemIntegrationId & StringLookup.xm(1624700184))
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.EVENTS)
+                                            logEntry.SetMessage(StringLookup.xm(1624700222) & itemIntegrationId & StringLookup.xm(1624700184))
                                             logger.WriteEntry(logEntry)
                                         End If
                                     End If
                                     ' An item without an integration id rejects the order.
                                     If Len(itemIntegrationId) = 0 Then
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624669409) & orderId)
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624669409) & orderId)
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624700363)
                                     Else
@@ -1155,17 +1155,17 @@ Module OrderSyncProcessor
                                         ' either rule rejects the order.
                                         If itemOrderType = OrderDataAccess2.OrderType.NORMAL And DatabaseHelper.HasEntryWithRetry(itemIntegrationId) Then
                                             DatabaseHelper.HadError = True
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.ERRORS)
-                                            logEntry.yj(StringLookup.xm(1624700295) & itemIntegrationId & StringLookup.xm(1624699990) & itemOrderType.ToString())
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.ERRORS)
+                                            logEntry.SetMessage(StringLookup.xm(1624700295) & itemIntegrationId & StringLookup.xm(1624699990) & itemOrderType.ToString())
                                             logger.WriteEntry(logEntry)
                                             statusMessage = StringLookup.xm(1624669361)
                                         End If
                                         If itemOrderType = OrderDataAccess2.OrderType.GRIDDED And Not DatabaseHelper.HasEntryWithRetry(OrderDataAccess2.TrimToDelimiter(itemIntegrationId)) Then
                                             DatabaseHelper.HadError = True
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.ERRORS)
-                                            logEntry.yj(StringLookup.xm(1624699926) & itemIntegrationId & StringLookup.xm(1624699990) & itemOrderType.ToString())
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.ERRORS)
+                                            logEntry.SetMessage(StringLookup.xm(1624699926) & itemIntegrationId & StringLookup.xm(1624699990) & itemOrderType.ToString())
                                             logger.WriteEntry(logEntry)
                                             statusMessage = StringLookup.xm(1624669322)
                                         End If
@@ -1258,11 +1258,11 @@ Module OrderSyncProcessor
                                                     ' rejected with the cell details logged.
                                                     If Not DatabaseHelper.TryInsertRecord(itemLocation, itemCode, dimension1, dimension2, dimension3) Then
                                                         DatabaseHelper.HadError = True
-                                                        logEntry.yi(Now)
-                                                        logEntry.yi(LogLevel.ERRORS)
-                                                        logEntry.yj(StringLookup.xm(1624700093) & itemIntegrationId)
+                                                        logEntry.SetValue(Now)
+                                                        logEntry.SetValue(LogLevel.ERRORS)
+                                                        logEntry.SetMessage(StringLookup.xm(1624700093) & itemIntegrationId)
                                                         logger.WriteEntry(logEntry)
-                                                        logEntry.yj(StringLookup.xm(1624680370) & itemCode & StringLookup.xm(1624653956) & itemLocation & StringLookup.xm(1624670071) & dimension1 & StringLookup.xm(1624670049) & dimension2 & StringLookup.xm(1624670034) & dimension3)
+                                                        logEntry.SetMessage(StringLookup.xm(1624680370) & itemCode & StringLookup.xm(1624653956) & itemLocation & StringLookup.xm(1624670071) & dimension1 & StringLookup.xm(1624670049) & dimension2 & StringLookup.xm(1624670034) & dimension3)
                                                         logger.WriteEntry(logEntry)
                                                         statusMessage = StringLookup.xm(1624669038) & itemCode
                                                     End If
@@ -1373,9 +1373,9 @@ Module OrderSyncProcessor
                                                 StringLookup.xm(1624750895), StringLookup.xm(1624750895), StringLookup.xm(1624750895), lineQuantity4, StringLookup.xm(1624750895), String.Empty, itemTaxAmount, itemTaxAmount)
                                         Catch ex As Exception
                                             DatabaseHelper.HadError = True
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.CRITICAL)
-                                            logEntry.yj(ex.Message)
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.CRITICAL)
+                                            logEntry.SetMessage(ex.Message)
                                             logger.WriteEntry(logEntry)
                                         End Try
                                         ' Order line numbers are item position plus one, and match
@@ -1455,9 +1455,9 @@ Module OrderSyncProcessor
                                         ' current item.
                                         itemIndex = itemCount - 1
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624699714) & itemCode & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624699714) & itemCode & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670007) & itemCode
                                     End If
@@ -1467,9 +1467,9 @@ Module OrderSyncProcessor
                                     If itemTransactionType <> StringLookup.xm(1624654539) Then
                                         DatabaseHelper.HadError = True
                                         statusMessage = StringLookup.xm(1624668993) & itemTransactionType
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.CRITICAL)
-                                        logEntry.yj(StringLookup.xm(1624668993) & itemTransactionType)
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.CRITICAL)
+                                        logEntry.SetMessage(StringLookup.xm(1624668993) & itemTransactionType)
                                         logger.WriteEntry(logEntry)
                                     ElseIf Not ProductRules.apy(DatabaseHelper.Config.bbo()) Then
                                         giftCardTable = PaymentStore.LoadDataTable(DatabaseHelper.Config.bbo())
@@ -1495,9 +1495,9 @@ Module OrderSyncProcessor
                                             If itemInfo IsNot Nothing Then
                                                 giftCardDescription = itemInfo
                                             Else
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.ERRORS)
-                                                logEntry.yj(StringLookup.xm(1624668981))
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.ERRORS)
+                                                logEntry.SetMessage(StringLookup.xm(1624668981))
                                                 logger.WriteEntry(logEntry)
                                                 giftCardDescription = String.Empty
                                             End If
@@ -1506,24 +1506,24 @@ Module OrderSyncProcessor
                                             If Not PaymentStore.InsertCompactRecord(CLng(documentId), PaymentStore.NextSequenceNumber(CLng(documentId)), giftCardAccount, newGiftCardNumber, giftCardDescription, giftCardValue, StringLookup.xm(1624753834), PaymentStore.NextSequenceNumber(CLng(documentId))) Then
                                                 DatabaseHelper.HadError = True
                                                 statusMessage = StringLookup.xm(1624669179)
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.CRITICAL)
-                                                logEntry.yj(StringLookup.xm(1624669179))
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.CRITICAL)
+                                                logEntry.SetMessage(StringLookup.xm(1624669179))
                                                 logger.WriteEntry(logEntry)
                                             End If
                                         ElseIf PaymentStore.RecordExists(newGiftCardNumber) Then
                                             DatabaseHelper.HadError = True
                                             statusMessage = StringLookup.xm(1624669164)
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.CRITICAL)
-                                            logEntry.yj(StringLookup.xm(1624669164))
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.CRITICAL)
+                                            logEntry.SetMessage(StringLookup.xm(1624669164))
                                             logger.WriteEntry(logEntry)
                                         Else
                                             DatabaseHelper.HadError = True
                                             statusMessage = StringLookup.xm(1624669140)
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.CRITICAL)
-                                            logEntry.yj(StringLookup.xm(1624669140))
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.CRITICAL)
+                                            logEntry.SetMessage(StringLookup.xm(1624669140))
                                             logger.WriteEntry(logEntry)
                                         End If
                                     ElseIf ProductRules.apy(DatabaseHelper.Config.bbo()) Then
@@ -1545,9 +1545,9 @@ Module OrderSyncProcessor
                                             If itemInfo IsNot Nothing Then
                                                 giftCardDescription2 = itemInfo
                                             Else
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.ERRORS)
-                                                logEntry.yj(StringLookup.xm(1624668981))
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.ERRORS)
+                                                logEntry.SetMessage(StringLookup.xm(1624668981))
                                                 logger.WriteEntry(logEntry)
                                                 giftCardDescription2 = String.Empty
                                             End If
@@ -1560,24 +1560,24 @@ Module OrderSyncProcessor
                                             Catch ex As Exception
                                                 DatabaseHelper.HadError = True
                                                 statusMessage = StringLookup.xm(1624669112)
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.CRITICAL)
-                                                logEntry.yj(StringLookup.xm(1624669101) & ex.Message)
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.CRITICAL)
+                                                logEntry.SetMessage(StringLookup.xm(1624669101) & ex.Message)
                                                 logger.WriteEntry(logEntry)
                                             End Try
                                         ElseIf ProductRules.apz(newGiftCardNumber2) Then
                                             DatabaseHelper.HadError = True
                                             statusMessage = StringLookup.xm(1624669066)
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.CRITICAL)
-                                            logEntry.yj(StringLookup.xm(1624669066))
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.CRITICAL)
+                                            logEntry.SetMessage(StringLookup.xm(1624669066))
                                             logger.WriteEntry(logEntry)
                                         Else
                                             DatabaseHelper.HadError = True
                                             statusMessage = StringLookup.xm(1624668786)
-                                            logEntry.yi(Now)
-                                            logEntry.yi(LogLevel.CRITICAL)
-                                            logEntry.yj(StringLookup.xm(1624669140))
+                                            logEntry.SetValue(Now)
+                                            logEntry.SetValue(LogLevel.CRITICAL)
+                                            logEntry.SetMessage(StringLookup.xm(1624669140))
                                             logger.WriteEntry(logEntry)
                                         End If
                                     End If
@@ -1617,16 +1617,16 @@ Module OrderSyncProcessor
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     ElseIf Not GiftCardRules.fof(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624669966) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624669966) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624668774) & giftCardNumber
                                     ElseIf Not GiftCardRules.btv(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624669966) & giftCardNumber & StringLookup.xm(1624670181) & orderId & StringLookup.xm(1624699679))
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624669966) & giftCardNumber & StringLookup.xm(1624670181) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
@@ -1659,16 +1659,16 @@ Module OrderSyncProcessor
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     ElseIf Not ProductRules.apz(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624670118) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624670118) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670101) & giftCardNumber
                                     ElseIf Not ProductRules.apy(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         DatabaseHelper.HadError = True
-                                        logEntry.yi(Now)
-                                        logEntry.yi(LogLevel.ERRORS)
-                                        logEntry.yj(StringLookup.xm(1624670118) & giftCardNumber & StringLookup.xm(1624670181) & orderId & StringLookup.xm(1624699679))
+                                        logEntry.SetValue(Now)
+                                        logEntry.SetValue(LogLevel.ERRORS)
+                                        logEntry.SetMessage(StringLookup.xm(1624670118) & giftCardNumber & StringLookup.xm(1624670181) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
@@ -1807,9 +1807,9 @@ Module OrderSyncProcessor
                                                 End If
                                             Catch ex As Exception
                                                 DatabaseHelper.HadError = True
-                                                logEntry.yi(Now)
-                                                logEntry.yi(LogLevel.CRITICAL)
-                                                logEntry.yj(ex.Message)
+                                                logEntry.SetValue(Now)
+                                                logEntry.SetValue(LogLevel.CRITICAL)
+                                                logEntry.SetMessage(ex.Message)
                                                 logger.WriteEntry(logEntry)
                                             End Try
                                         Next
@@ -1827,9 +1827,9 @@ Module OrderSyncProcessor
                                 ' Any exception while writing tenders, charges, totals or loyalty
                                 ' rejects the order like any other failure.
                                 DatabaseHelper.HadError = True
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.CRITICAL)
-                                logEntry.yj(ex.Message)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.CRITICAL)
+                                logEntry.SetMessage(ex.Message)
                                 logger.WriteEntry(logEntry)
                             End Try
                         End If
@@ -1844,8 +1844,8 @@ Module OrderSyncProcessor
                                 ' StringLookup.xm(1624700510) counts as accepted. Any other reply
                                 ' deletes the document again, and none of the steps after it run.
                                 If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                                    logEntry.yi(LogLevel.EVENTS)
-                                    logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & orderNumber)
+                                    logEntry.SetValue(LogLevel.EVENTS)
+                                    logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & orderNumber)
                                     logger.WriteEntry(logEntry)
                                     If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
@@ -1870,31 +1870,31 @@ Module OrderSyncProcessor
                                     End If
                                     DatabaseHelper.LogKeyedEvent(customerNumber, orderNumber)
                                 Else
-                                    logEntry.yi(Now)
-                                    logEntry.yi(LogLevel.EVENTS)
-                                    logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669942) & orderNumber)
+                                    logEntry.SetValue(Now)
+                                    logEntry.SetValue(LogLevel.EVENTS)
+                                    logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669942) & orderNumber)
                                     logger.WriteEntry(logEntry)
                                     OrderDataAccess2.DeleteByKey(CLng(documentId))
-                                    logEntry.yi(Now)
-                                    logEntry.yi(LogLevel.EVENTS)
-                                    logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
+                                    logEntry.SetValue(Now)
+                                    logEntry.SetValue(LogLevel.EVENTS)
+                                    logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                                     logger.WriteEntry(logEntry)
                                 End If
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.EVENTS)
-                                logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.EVENTS)
+                                logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(logEntry)
                             Else
                                 If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
                                     DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                 End If
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.EVENTS)
-                                logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699609) & orderNumber)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.EVENTS)
+                                logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699609) & orderNumber)
                                 logger.WriteEntry(logEntry)
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.EVENTS)
-                                logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.EVENTS)
+                                logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(logEntry)
                             End If
                         Else
@@ -1903,9 +1903,9 @@ Module OrderSyncProcessor
                             ' sets the message when none was set, and a still empty message gets
                             ' StringLookup.xm(1624699544).
                             OrderDataAccess2.DeleteByKey(CLng(documentId))
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.EVENTS)
-                            logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.EVENTS)
+                            logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                             logger.WriteEntry(logEntry)
                             If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 statusMessage = StringLookup.xm(1624699570)
@@ -1918,28 +1918,28 @@ Module OrderSyncProcessor
                             End If
                             confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                             If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.EVENTS)
-                                logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & orderNumber)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.EVENTS)
+                                logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & orderNumber)
                                 logger.WriteEntry(logEntry)
                             Else
-                                logEntry.yi(Now)
-                                logEntry.yi(LogLevel.EVENTS)
-                                logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & orderNumber)
+                                logEntry.SetValue(Now)
+                                logEntry.SetValue(LogLevel.EVENTS)
+                                logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & orderNumber)
                                 logger.WriteEntry(logEntry)
                             End If
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.EVENTS)
-                            logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.EVENTS)
+                            logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                             logger.WriteEntry(logEntry)
                             ' Cleared so this failure does not carry into the mismatch block
                             ' below.
                             DatabaseHelper.HadError = False
                         End If
                     Else
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.INFORMATIONAL)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699174))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.INFORMATIONAL)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699174))
                         logger.WriteEntry(logEntry)
                     End If
                 End If
@@ -1950,9 +1950,9 @@ Module OrderSyncProcessor
                 If totalsMismatch Or DatabaseHelper.Config.fkk() Then
                     mismatchDetails = String.Empty
                     If totalsMismatch Then
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699142))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699142))
                         logger.WriteEntry(logEntry)
                     End If
                     ' The checks run in order and the last one that holds sets the message, so the
@@ -2056,19 +2056,19 @@ Module OrderSyncProcessor
                         End If
                         confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                         If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.EVENTS)
-                            logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & orderNumber)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.EVENTS)
+                            logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699238) & orderNumber)
                             logger.WriteEntry(logEntry)
                         Else
-                            logEntry.yi(Now)
-                            logEntry.yi(LogLevel.EVENTS)
-                            logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & orderNumber)
+                            logEntry.SetValue(Now)
+                            logEntry.SetValue(LogLevel.EVENTS)
+                            logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699200) & orderNumber)
                             logger.WriteEntry(logEntry)
                         End If
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                         logger.WriteEntry(logEntry)
                     End If
                     statusMessage = String.Empty
@@ -2083,19 +2083,19 @@ Module OrderSyncProcessor
                     End If
                     confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                     If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624668662))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624668662))
                         logger.WriteEntry(logEntry)
                     Else
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624668623))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624668623))
                         logger.WriteEntry(logEntry)
                     End If
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.EVENTS)
-                    logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.EVENTS)
+                    logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                     logger.WriteEntry(logEntry)
                 End If
 
@@ -2103,25 +2103,25 @@ Module OrderSyncProcessor
                 ' cleared.
                 If hasZeroQuantity Then
                     statusMessage = StringLookup.xm(1624669858)
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.EVENTS)
-                    logEntry.yj(statusMessage)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.EVENTS)
+                    logEntry.SetMessage(statusMessage)
                     logger.WriteEntry(logEntry)
                     confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                     If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669834))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669834))
                         logger.WriteEntry(logEntry)
                     Else
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669559))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669559))
                         logger.WriteEntry(logEntry)
                     End If
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.EVENTS)
-                    logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.EVENTS)
+                    logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                     logger.WriteEntry(logEntry)
                     DatabaseHelper.HadError = False
                     statusMessage = String.Empty
@@ -2131,25 +2131,25 @@ Module OrderSyncProcessor
                 ' The same handling for a card number used twice in one order.
                 If hasDuplicateGiftCard Then
                     statusMessage = StringLookup.xm(1624668568)
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.EVENTS)
-                    logEntry.yj(statusMessage)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.EVENTS)
+                    logEntry.SetMessage(statusMessage)
                     logger.WriteEntry(logEntry)
                     confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                     If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669834))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669834))
                         logger.WriteEntry(logEntry)
                     Else
-                        logEntry.yi(Now)
-                        logEntry.yi(LogLevel.EVENTS)
-                        logEntry.yj(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669559))
+                        logEntry.SetValue(Now)
+                        logEntry.SetValue(LogLevel.EVENTS)
+                        logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624669559))
                         logger.WriteEntry(logEntry)
                     End If
-                    logEntry.yi(Now)
-                    logEntry.yi(LogLevel.EVENTS)
-                    logEntry.yj(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
+                    logEntry.SetValue(Now)
+                    logEntry.SetValue(LogLevel.EVENTS)
+                    logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                     logger.WriteEntry(logEntry)
                     DatabaseHelper.HadError = False
                     statusMessage = String.Empty

@@ -751,9 +751,9 @@ Module ProductAttributeSync
                 SendProductAttributes(updatedProductAttributes)
                 Dim logger As New Logger
                 Dim entry As New Logger.LogEntry
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl("Sending Product Update Request")
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue("Sending Product Update Request")
                 Dim settings2 As New JsonSerializerSettings()
                 settings2.ReferenceLoopHandling = ReferenceLoopHandling.Serialize
                 ' Formatting.None keeps the JSON on one line in the log.
@@ -762,7 +762,7 @@ Module ProductAttributeSync
                 ' The logged JSON is the array exactly as it was passed to the service, in the
                 ' same order.
                 Dim logResult As String = JsonConvert.SerializeObject(updatedProductAttributes, settings2)
-                entry.ckm(logResult)
+                entry.SetMessage(logResult)
                 logger.Log(entry)
             End If
         Catch ex As Exception
@@ -772,12 +772,12 @@ Module ProductAttributeSync
             Dim logger As New Logger
             Dim entry As New Logger.LogEntry
 
-            entry.ckl(Now)
-            entry.ckl(LogLevel.CRITICAL)
-            entry.ckl("Sending Product Update Request")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue("Sending Product Update Request")
             ' The message starts with itemIntegrationId so the failing item can be found in the
             ' log.
-            entry.ckm(itemIntegrationId & " SQL READER METHOD - MESSAGE: " & ex.Message)
+            entry.SetMessage(itemIntegrationId & " SQL READER METHOD - MESSAGE: " & ex.Message)
             logger.Log(entry)
         End Try
     End Sub
@@ -1496,15 +1496,15 @@ Module ProductAttributeSync
                 SendProductAttributes(updatedProductAttributes)
                 Dim logger As New Logger
                 Dim entry As New Logger.LogEntry
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl("Sending Product Update Request")
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue("Sending Product Update Request")
                 Dim settings2 As New JsonSerializerSettings()
                 settings2.ReferenceLoopHandling = ReferenceLoopHandling.Serialize
                 settings2.Formatting = Formatting.None
                 settings2.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
                 Dim logResult As String = JsonConvert.SerializeObject(updatedProductAttributes, settings2)
-                entry.ckm(logResult)
+                entry.SetMessage(logResult)
                 logger.Log(entry)
             End If
         Catch ex As Exception
@@ -1514,10 +1514,10 @@ Module ProductAttributeSync
             Dim logger As New Logger
             Dim entry As New Logger.LogEntry
 
-            entry.ckl(Now)
-            entry.ckl(LogLevel.CRITICAL)
-            entry.ckl("Sending Product Update Request")
-            entry.ckm(itemIntegrationId & " SQL READER METHOD - MESSAGE: " & ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue("Sending Product Update Request")
+            entry.SetMessage(itemIntegrationId & " SQL READER METHOD - MESSAGE: " & ex.Message)
             logger.Log(entry)
         End Try
     End Sub
@@ -1537,8 +1537,8 @@ Module ProductAttributeSync
         Dim logger As New Logger
         Dim entry As New Logger.LogEntry
         '
-        entry.ckl(Now)
-        entry.ckl("Sending Product Update Request")
+        entry.SetValue(Now)
+        entry.SetValue("Sending Product Update Request")
         ' 
         ' authentication - use current store and CP login
         auth.StoreLogin = DataAccess2.Config.bwv()    'User Login
@@ -1552,19 +1552,19 @@ Module ProductAttributeSync
             result.UpdateProductAttributesResult = proxy.UpdateProductAttributes(auth, attributes)
             '
             ' log success
-            entry.ckl(Now)
-            entry.ckl(LogLevel.INFORMATIONAL)
-            entry.ckm(result.UpdateProductAttributesResult.InnerXml)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.INFORMATIONAL)
+            entry.SetMessage(result.UpdateProductAttributesResult.InnerXml)
             logger.Log(entry)
         Catch ex As Exception
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetMessage(ex.Message)
             logger.Log(entry)
             ' log XML of transmission
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("Sending Product Update Request")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("Sending Product Update Request")
             ' The serializer type must be the array type, matching what is passed to Serialize;
             ' otherwise Serialize throws InvalidOperationException. This puts the failed payload
             ' into the log.
@@ -1573,7 +1573,7 @@ Module ProductAttributeSync
             xmlAttr.Serialize(writerA, attributes)
             ' ToString still returns the written text after Close.
             writerA.Close()
-            entry.ckm(writerA.ToString)
+            entry.SetMessage(writerA.ToString)
             logger.Log(entry)
         Finally
             If proxy.State = System.ServiceModel.CommunicationState.Faulted Then
@@ -1634,10 +1634,10 @@ Module ProductAttributeSync
             LoadAttributeValues = Nothing
             Dim logger As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("BUILD ITEM COMMA LIST")
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("BUILD ITEM COMMA LIST")
+            entry.SetMessage(ex.Message)
             logger.Log(entry)
         End Try
     End Function
@@ -1667,16 +1667,16 @@ Module ProductAttributeSync
             SendProductAttributes(updatedProductAttributes)
             Dim logger As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.DEBUGGING)
-            entry.ckl("Sending Product Update Request")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.DEBUGGING)
+            entry.SetValue("Sending Product Update Request")
             Dim settings2 As New JsonSerializerSettings()
             settings2.ReferenceLoopHandling = ReferenceLoopHandling.Serialize
             settings2.Formatting = Formatting.None
             settings2.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
             Dim logResult As String = JsonConvert.SerializeObject(updatedProductAttributes, settings2)
 
-            entry.ckm(logResult)
+            entry.SetMessage(logResult)
             logger.Log(entry)
         End If
     End Sub

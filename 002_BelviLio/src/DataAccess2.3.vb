@@ -252,22 +252,22 @@ Partial Module DataAccess2
             logWriter = New Logger
             entry = New Logger.LogEntry
             With entry
-                .ckl(Now)
-                .ckl(LogLevel.CRITICAL)
-                .ckl(ow.ewh(-1303086536))
-                .ckm(ex.Message)
+                .SetValue(Now)
+                .SetValue(LogLevel.CRITICAL)
+                .SetValue(ow.ewh(-1303086536))
+                .SetMessage(ex.Message)
             End With
             logWriter.Log(entry)
         End Try
         logWriter = New Logger
         entry = New Logger.LogEntry
         With entry
-            .ckl(Now)
-            .ckl(LogLevel.DEBUGGING)
-            .ckl(ow.ewh(-1303086536))
+            .SetValue(Now)
+            .SetValue(LogLevel.DEBUGGING)
+            .SetValue(ow.ewh(-1303086536))
             ' Only amounts 02 to 07 are written to the debug log. Amount 01 and amounts 08 to 42
             ' are not.
-            .ckm(firstKey & ow.ewh(-1303086558) & secondKey & ow.ewh(-1303086574) & thirdCode & ow.ewh(-1303086592) & fourthCode & ow.ewh(-1303086338) & periodText & ow.ewh(-1303086356) & result.GetAmount02.ToString & ow.ewh(-1303086374) _
+            .SetMessage(firstKey & ow.ewh(-1303086558) & secondKey & ow.ewh(-1303086574) & thirdCode & ow.ewh(-1303086592) & fourthCode & ow.ewh(-1303086338) & periodText & ow.ewh(-1303086356) & result.GetAmount02.ToString & ow.ewh(-1303086374) _
                  & result.GetAmount03.ToString & ow.ewh(-1303086392) & result.GetAmount04.ToString & ow.ewh(-1303086394) & result.GetAmount05.ToString & ow.ewh(-1303086412) & result.GetAmount06.ToString & ow.ewh(-1303086430) & result.GetAmount07.ToString)
         End With
         logWriter.Log(entry)
@@ -346,10 +346,10 @@ Partial Module DataAccess2
             entry = New Logger.LogEntry()
 
             With entry
-                .ckl(Now)
-                .ckl(LogLevel.CRITICAL)
-                .ckl(ow.ewh(-1303086984))
-                .ckm(ex.Message)
+                .SetValue(Now)
+                .SetValue(LogLevel.CRITICAL)
+                .SetValue(ow.ewh(-1303086984))
+                .SetMessage(ex.Message)
             End With
 
             logWriter.Log(entry)
@@ -393,7 +393,7 @@ Partial Module DataAccess2
         entry = New Logger.LogEntry
         ' The same entry is reused for every attempt's log, so only the level, time and message
         ' are set again before each Log call.
-        entry.ckl(ow.ewh(-1303086996))
+        entry.SetValue(ow.ewh(-1303086996))
 
         connection = New SqlClient.SqlConnection(BuildConnectionString)
         command = New SqlClient.SqlCommand
@@ -421,17 +421,17 @@ Partial Module DataAccess2
                 ' at once and sets it.
                 If sqlError.Number = -1 Or sqlError.Number = -2 Or sqlError.Number = 1205 Then
                     message = ow.ewh(-1302978572) & sqlError.Number.ToString & ow.ewh(-1302978600) & sqlError.Message
-                    entry.ckl(LogLevel.DEBUGGING)
-                    entry.ckl(Now)
-                    entry.ckm(message)
+                    entry.SetValue(LogLevel.DEBUGGING)
+                    entry.SetValue(Now)
+                    entry.SetMessage(message)
                     logWriter.Log(entry)
                     System.Threading.Thread.Sleep(500)
                     retriesLeft = retriesLeft - 1
                 Else
                     ErrorOccurred = True
-                    entry.ckl(LogLevel.ERRORS)
-                    entry.ckl(Now)
-                    entry.ckm(sqlError.Message)
+                    entry.SetValue(LogLevel.ERRORS)
+                    entry.SetValue(Now)
+                    entry.SetMessage(sqlError.Message)
                     logWriter.Log(entry)
                     retriesLeft = 0
                 End If
@@ -439,9 +439,9 @@ Partial Module DataAccess2
                 connection.Close()
                 result = 0
                 ErrorOccurred = True
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(Now)
-                entry.ckm(generalError.Message)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(Now)
+                entry.SetMessage(generalError.Message)
                 logWriter.Log(entry)
                 retriesLeft = 0
             End Try
@@ -469,7 +469,7 @@ Partial Module DataAccess2
 
         logWriter = New Logger
         entry = New Logger.LogEntry
-        entry.ckl(ow.ewh(-1303087069))
+        entry.SetValue(ow.ewh(-1303087069))
 
         connection = New SqlClient.SqlConnection(BuildConnectionString)
         command = New SqlClient.SqlCommand
@@ -493,17 +493,17 @@ Partial Module DataAccess2
                 ' attempts 500 ms apart, and anything else sets ErrorOccurred and stops.
                 If sqlError.Number = -1 Or sqlError.Number = -2 Or sqlError.Number = 1205 Then
                     message = ow.ewh(-1302978572) & sqlError.Number.ToString & ow.ewh(-1302978600) & sqlError.Message
-                    entry.ckl(LogLevel.DEBUGGING)
-                    entry.ckl(Now)
-                    entry.ckm(message)
+                    entry.SetValue(LogLevel.DEBUGGING)
+                    entry.SetValue(Now)
+                    entry.SetMessage(message)
                     logWriter.Log(entry)
                     System.Threading.Thread.Sleep(500)
                     retriesLeft = retriesLeft - 1
                 Else
                     ErrorOccurred = True
-                    entry.ckl(LogLevel.ERRORS)
-                    entry.ckl(Now)
-                    entry.ckm(sqlError.Message)
+                    entry.SetValue(LogLevel.ERRORS)
+                    entry.SetValue(Now)
+                    entry.SetMessage(sqlError.Message)
                     logWriter.Log(entry)
                     retriesLeft = 0
                 End If
@@ -511,9 +511,9 @@ Partial Module DataAccess2
                 connection.Close()
                 result = 0
                 ErrorOccurred = True
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(Now)
-                entry.ckm(generalError.Message)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(Now)
+                entry.SetMessage(generalError.Message)
                 logWriter.Log(entry)
                 retriesLeft = 0
             End Try
@@ -563,10 +563,10 @@ Partial Module DataAccess2
                 logWriter = New Logger
                 entry = New Logger.LogEntry
                 With entry
-                    .ckl(Now)
-                    .ckl(LogLevel.ERRORS)
-                    .ckl(ow.ewh(-1303085238))
-                    .ckm(ex.Message)
+                    .SetValue(Now)
+                    .SetValue(LogLevel.ERRORS)
+                    .SetValue(ow.ewh(-1303085238))
+                    .SetMessage(ex.Message)
                 End With
                 logWriter.Log(entry)
             End Try
@@ -585,10 +585,10 @@ Partial Module DataAccess2
                 logWriter = New Logger
                 entry = New Logger.LogEntry
                 With entry
-                    .ckl(Now)
-                    .ckl(LogLevel.ERRORS)
-                    .ckl(ow.ewh(-1303085238))
-                    .ckm(ex.Message)
+                    .SetValue(Now)
+                    .SetValue(LogLevel.ERRORS)
+                    .SetValue(ow.ewh(-1303085238))
+                    .SetMessage(ex.Message)
                 End With
                 logWriter.Log(entry)
             End Try
@@ -621,10 +621,10 @@ Partial Module DataAccess2
             logWriter = New Logger
             entry = New Logger.LogEntry
             With entry
-                .ckl(Now)
-                .ckl(LogLevel.ERRORS)
-                .ckl(ow.ewh(-1303085120))
-                .ckm(ex.Message)
+                .SetValue(Now)
+                .SetValue(LogLevel.ERRORS)
+                .SetValue(ow.ewh(-1303085120))
+                .SetMessage(ex.Message)
             End With
             logWriter.Log(entry)
         End Try
@@ -655,10 +655,10 @@ Partial Module DataAccess2
             logWriter = New Logger
             entry = New Logger.LogEntry
             With entry
-                .ckl(Now)
-                .ckl(LogLevel.ERRORS)
-                .ckl(ow.ewh(-1303085455))
-                .ckm(ex.Message)
+                .SetValue(Now)
+                .SetValue(LogLevel.ERRORS)
+                .SetValue(ow.ewh(-1303085455))
+                .SetMessage(ex.Message)
             End With
             logWriter.Log(entry)
         End Try
@@ -692,10 +692,10 @@ Partial Module DataAccess2
             logWriter = New Logger
             entry = New Logger.LogEntry
             With entry
-                .ckl(Now)
-                .ckl(LogLevel.ERRORS)
-                .ckl(ow.ewh(-1303085455))
-                .ckm(ex.Message)
+                .SetValue(Now)
+                .SetValue(LogLevel.ERRORS)
+                .SetValue(ow.ewh(-1303085455))
+                .SetMessage(ex.Message)
             End With
             logWriter.Log(entry)
 

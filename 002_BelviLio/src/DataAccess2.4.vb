@@ -27,10 +27,10 @@ Partial Friend Module DataAccess2
             cnAdo.Close()
             Dim objLogger As New Logger()
             Dim Logs As New Logger.LogEntry()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.ERRORS)
-            Logs.ckl(StringTable.ewh(-1303085560))
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.ERRORS)
+            Logs.SetValue(StringTable.ewh(-1303085560))
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
     End Sub
@@ -60,10 +60,10 @@ Partial Friend Module DataAccess2
             returnValue = 0
             Dim objLogger As New Logger()
             Logs = New Logger.LogEntry()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.CRITICAL)
-            Logs.ckl(StringTable.ewh(-1303085791))
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.CRITICAL)
+            Logs.SetValue(StringTable.ewh(-1303085791))
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         Return returnValue
@@ -98,24 +98,24 @@ Partial Friend Module DataAccess2
             returnValue = CDec(cmd.ExecuteScalar())
             cn.Close()
             ' Debug logging only happens after a successful read.
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.DEBUGGING)
-            Logs.ckl(StringTable.ewh(-1303085666))
-            Logs.ckm(strFilter)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.DEBUGGING)
+            Logs.SetValue(StringTable.ewh(-1303085666))
+            Logs.SetMessage(strFilter)
             objLogger.Log(Logs)
             ' The same LogEntry is logged twice: first after ckm gets the filter, then after ckm
             ' gets the command text.
-            Logs.ckm(cmd.CommandText)
+            Logs.SetMessage(cmd.CommandText)
             objLogger.Log(Logs)
         Catch ex As Exception
             cn.Close()
             ' This is the failure marker shared with GetQuantityForStore, CountCodeMatches and
             ' CountFieldMatches.
             returnValue = 987654321D
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.CRITICAL)
-            Logs.ckl(StringTable.ewh(-1303085696) & strFilter)
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.CRITICAL)
+            Logs.SetValue(StringTable.ewh(-1303085696) & strFilter)
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         Return returnValue
@@ -148,21 +148,21 @@ Partial Friend Module DataAccess2
             cn.Open()
             returnValue = CDec(cmd.ExecuteScalar())
             cn.Close()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.DEBUGGING)
-            Logs.ckl(StringTable.ewh(-1303085666))
-            Logs.ckm(strFilter)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.DEBUGGING)
+            Logs.SetValue(StringTable.ewh(-1303085666))
+            Logs.SetMessage(strFilter)
             objLogger.Log(Logs)
-            Logs.ckm(cmd.CommandText)
+            Logs.SetMessage(cmd.CommandText)
             objLogger.Log(Logs)
         Catch ex As Exception
             cn.Close()
             returnValue = 987654321D
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.CRITICAL)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.CRITICAL)
             ' The failure log holds the full command text, which includes strFieldName.
-            Logs.ckl(StringTable.ewh(-1303085696) & cmd.CommandText)
-            Logs.ckm(ex.Message)
+            Logs.SetValue(StringTable.ewh(-1303085696) & cmd.CommandText)
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         Return returnValue
@@ -195,20 +195,20 @@ Partial Friend Module DataAccess2
             cn.Open()
             returnValue = CInt(cmd.ExecuteScalar())
             cn.Close()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.DEBUGGING)
-            Logs.ckl(StringTable.ewh(-1303088180))
-            Logs.ckm(strFilter)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.DEBUGGING)
+            Logs.SetValue(StringTable.ewh(-1303088180))
+            Logs.SetMessage(strFilter)
             objLogger.Log(Logs)
-            Logs.ckm(cmd.CommandText)
+            Logs.SetMessage(cmd.CommandText)
             objLogger.Log(Logs)
         Catch ex As Exception
             cn.Close()
             returnValue = 987654321
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.CRITICAL)
-            Logs.ckl(StringTable.ewh(-1303085696) & cmd.CommandText)
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.CRITICAL)
+            Logs.SetValue(StringTable.ewh(-1303085696) & cmd.CommandText)
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         Return returnValue
@@ -241,20 +241,20 @@ Partial Friend Module DataAccess2
             cn.Open()
             returnValue = CInt(cmd.ExecuteScalar())
             cn.Close()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.DEBUGGING)
-            Logs.ckl(StringTable.ewh(-1303088180))
-            Logs.ckm(strFilter)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.DEBUGGING)
+            Logs.SetValue(StringTable.ewh(-1303088180))
+            Logs.SetMessage(strFilter)
             objLogger.Log(Logs)
-            Logs.ckm(cmd.CommandText)
+            Logs.SetMessage(cmd.CommandText)
             objLogger.Log(Logs)
         Catch ex As Exception
             cn.Close()
             returnValue = 987654321
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.CRITICAL)
-            Logs.ckl(StringTable.ewh(-1303085696) & cmd.CommandText)
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.CRITICAL)
+            Logs.SetValue(StringTable.ewh(-1303085696) & cmd.CommandText)
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         Return returnValue
@@ -297,10 +297,10 @@ Partial Friend Module DataAccess2
             cn.Close()
             Dim objLogger As New Logger()
             Logs = New Logger.LogEntry()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.ERRORS)
-            Logs.ckl(StringTable.ewh(-1303089061))
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.ERRORS)
+            Logs.SetValue(StringTable.ewh(-1303089061))
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
         End Try
         ' An error is logged but not reported to the caller. Callers must check the fields for
@@ -348,10 +348,10 @@ Partial Friend Module DataAccess2
                     ' parMsgBoxAlert is not 1.
                     Dim objLogger As New Logger()
                     Dim Logs As New Logger.LogEntry()
-                    Logs.ckl(Now)
-                    Logs.ckl(BelviLio.LogLevel.EVENTS)
-                    Logs.ckl(StringTable.ewh(-1303088911))
-                    Logs.ckm(ex.Message)
+                    Logs.SetValue(Now)
+                    Logs.SetValue(BelviLio.LogLevel.EVENTS)
+                    Logs.SetValue(StringTable.ewh(-1303088911))
+                    Logs.SetMessage(ex.Message)
                     objLogger.Log(Logs)
                 End Try
             ElseIf svc.ServiceName = StringTable.ewh(-1302859177) Then
@@ -373,10 +373,10 @@ Partial Friend Module DataAccess2
                     End If
                     Dim objLogger As New Logger()
                     Dim Logs As New Logger.LogEntry()
-                    Logs.ckl(Now)
-                    Logs.ckl(BelviLio.LogLevel.EVENTS)
-                    Logs.ckl(StringTable.ewh(-1303088911))
-                    Logs.ckm(ex.Message)
+                    Logs.SetValue(Now)
+                    Logs.SetValue(BelviLio.LogLevel.EVENTS)
+                    Logs.SetValue(StringTable.ewh(-1303088911))
+                    Logs.SetMessage(ex.Message)
                     objLogger.Log(Logs)
                 End Try
             ElseIf svc.ServiceName = StringTable.ewh(-1302879488) Then
@@ -398,10 +398,10 @@ Partial Friend Module DataAccess2
                     End If
                     Dim objLogger As New Logger()
                     Dim Logs As New Logger.LogEntry()
-                    Logs.ckl(Now)
-                    Logs.ckl(BelviLio.LogLevel.EVENTS)
-                    Logs.ckl(StringTable.ewh(-1303088911))
-                    Logs.ckm(ex.Message)
+                    Logs.SetValue(Now)
+                    Logs.SetValue(BelviLio.LogLevel.EVENTS)
+                    Logs.SetValue(StringTable.ewh(-1303088911))
+                    Logs.SetMessage(ex.Message)
                     objLogger.Log(Logs)
                 End Try
             End If
@@ -548,10 +548,10 @@ Partial Friend Module DataAccess2
             objproduct.Abort()
             Dim objLogger As New Logger()
             Logs = New Logger.LogEntry()
-            Logs.ckl(Now)
-            Logs.ckl(BelviLio.LogLevel.ERRORS)
-            Logs.ckl(StringTable.ewh(-1303087616))
-            Logs.ckm(ex.Message)
+            Logs.SetValue(Now)
+            Logs.SetValue(BelviLio.LogLevel.ERRORS)
+            Logs.SetValue(StringTable.ewh(-1303087616))
+            Logs.SetMessage(ex.Message)
             objLogger.Log(Logs)
             retValue = False
         End Try

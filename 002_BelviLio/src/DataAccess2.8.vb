@@ -184,10 +184,10 @@ Partial Module DataAccess2
             conn.Close()
             Dim log As New Logger
             entry = New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.CRITICAL)
-            entry.ckl("Prices Lookup")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue("Prices Lookup")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
 
@@ -247,10 +247,10 @@ Partial Module DataAccess2
             conn.Close()
             Dim log As New Logger
             entry = New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("SOH Update")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("SOH Update")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
         Return res
@@ -294,10 +294,10 @@ Partial Module DataAccess2
             conn.Close()
             Dim log As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.EVENTS)
-            entry.ckl("Prices Update")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.EVENTS)
+            entry.SetValue("Prices Update")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
     End Sub
@@ -321,10 +321,10 @@ Partial Module DataAccess2
             conn.Close()
             Dim log As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.EVENTS)
-            entry.ckl("Order Status Update")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.EVENTS)
+            entry.SetValue("Order Status Update")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
     End Sub
@@ -351,20 +351,20 @@ Partial Module DataAccess2
             conn.Open()
             Cmd.ExecuteNonQuery()
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.INFORMATIONAL)
-            entry.ckl("Stock Adjustment")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.INFORMATIONAL)
+            entry.SetValue("Stock Adjustment")
             ' The "Can Add Stock " wording here is the same prefix that HasActiveRecord searches
             ' for, so changing one changes what the other can match.
-            entry.ckm("Can Add Stock " & procedureName & " with " & quantity.ToString & " units")
+            entry.SetMessage("Can Add Stock " & procedureName & " with " & quantity.ToString & " units")
             log.Log(entry)
         Catch myerror As Exception
             ErrorOccurred = True
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.CRITICAL)
-            entry.ckl("Stock Adjustment")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue("Stock Adjustment")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
     End Sub
@@ -388,18 +388,18 @@ Partial Module DataAccess2
             conn.Open()
             result = CInt(Cmd.ExecuteScalar())
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.INFORMATIONAL)
-            entry.ckl("Read from DB")
-            entry.ckm("Can Add Stock " & value & " Has been Successfully Checked")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.INFORMATIONAL)
+            entry.SetValue("Read from DB")
+            entry.SetMessage("Can Add Stock " & value & " Has been Successfully Checked")
             log.Log(entry)
         Catch myerror As Exception
             conn.Close()
             result = 0
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("Read from DB")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("Read from DB")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
         If result = 0 Then
@@ -426,18 +426,18 @@ Partial Module DataAccess2
             conn.Open()
             result = CInt(Cmd.ExecuteScalar())
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.INFORMATIONAL)
-            entry.ckl("Read from DB")
-            entry.ckm("Can Update Stock " & value & " Has been Successfully Checked")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.INFORMATIONAL)
+            entry.SetValue("Read from DB")
+            entry.SetMessage("Can Update Stock " & value & " Has been Successfully Checked")
             log.Log(entry)
         Catch myerror As Exception
             conn.Close()
             result = 0
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("Read from DB")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("Read from DB")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
         If result = 0 Then
@@ -470,18 +470,18 @@ Partial Module DataAccess2
             conn.Open()
             Cmd.ExecuteNonQuery()
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.INFORMATIONAL)
-            entry.ckl("Stock Movement")
-            entry.ckm("Can Update Stock " & procedureName & " with " & quantity.ToString & " units")
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.INFORMATIONAL)
+            entry.SetValue("Stock Movement")
+            entry.SetMessage("Can Update Stock " & procedureName & " with " & quantity.ToString & " units")
             log.Log(entry)
         Catch myerror As Exception
             ErrorOccurred = True
             conn.Close()
-            entry.ckl(Now)
-            entry.ckl(LogLevel.CRITICAL)
-            entry.ckl("Stock Movement")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.CRITICAL)
+            entry.SetValue("Stock Movement")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
     End Sub
@@ -512,10 +512,10 @@ Partial Module DataAccess2
         Catch myerror As Exception
             Dim log As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckl("CP Data")
-            entry.ckm(myerror.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetValue("CP Data")
+            entry.SetMessage(myerror.Message)
             log.Log(entry)
         End Try
 

@@ -53,17 +53,17 @@ Module InventorySyncService
 
                 reader = Nothing
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.INFORMATIONAL)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.INFORMATIONAL)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -131,17 +131,17 @@ Module InventorySyncService
 
                 reader = Nothing
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.INFORMATIONAL)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & loc & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.INFORMATIONAL)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & loc & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -213,17 +213,17 @@ Module InventorySyncService
 
                 reader = Nothing
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -296,17 +296,17 @@ Module InventorySyncService
 
                 reader = Nothing
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.ERRORS)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.ERRORS)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -406,17 +406,17 @@ Module InventorySyncService
                     qoh = Nothing
                 End If
 
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & locid & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.CRITICAL)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.CRITICAL)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -517,17 +517,17 @@ Module InventorySyncService
                     qoh = Nothing
                 End If
 
-                entry.ckl(Now)
-                entry.ckl(LogLevel.DEBUGGING)
-                entry.ckl(" - ")
-                entry.ckm("SQLQuery for location of " & itemCode & " -  " & loc & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.DEBUGGING)
+                entry.SetValue(" - ")
+                entry.SetMessage("SQLQuery for location of " & itemCode & " -  " & loc & " qoh= " & Convert.ToInt32(Math.Floor(qoh)).ToString & ", qbo=" & Convert.ToInt32(Math.Floor(qbo)).ToString & ", qpo=" & Convert.ToInt32(Math.Floor(qpo)).ToString)
                 logWriter.Log(entry)
             Catch ex As Exception
                 conn.Close()
-                entry.ckl(Now)
-                entry.ckl(LogLevel.CRITICAL)
-                entry.ckl(" - ")
-                entry.ckm(ex.Message)
+                entry.SetValue(Now)
+                entry.SetValue(LogLevel.CRITICAL)
+                entry.SetValue(" - ")
+                entry.SetMessage(ex.Message)
                 logWriter.Log(entry)
                 Return
             End Try
@@ -552,8 +552,8 @@ Module InventorySyncService
 
         Dim entry As New Logger.LogEntry
 
-        entry.ckl(Now)
-        entry.ckl("Web Service SOAP Request - Update Inventory by Loc")
+        entry.SetValue(Now)
+        entry.SetValue("Web Service SOAP Request - Update Inventory by Loc")
 
         auth.StoreLogin = DataAccess2.Config.bwv()
         auth.StorePassword = DataAccess2.Config.bww()
@@ -561,14 +561,14 @@ Module InventorySyncService
 
         Try
             result.UpdateInventoryByLocResult = client.UpdateInventoryByLoc(auth, invbylocs)
-            entry.ckl(Now)
-            entry.ckl(LogLevel.DEBUGGING)
-            entry.ckm(result.UpdateInventoryByLocResult.InnerXml)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.DEBUGGING)
+            entry.SetMessage(result.UpdateInventoryByLocResult.InnerXml)
             logWriter.Log(entry)
         Catch ex As Exception
-            entry.ckl(Now)
-            entry.ckl(LogLevel.ERRORS)
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(LogLevel.ERRORS)
+            entry.SetMessage(ex.Message)
             logWriter.Log(entry)
         End Try
 

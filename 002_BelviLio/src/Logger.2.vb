@@ -27,16 +27,6 @@ Partial Public NotInheritable Class Logger
             SetSource(item)
         End Sub
 
-        Public Sub ckl(ByVal item As Date)
-            SetDate(item)
-        End Sub
-        Public Sub ckl(ByVal item As BelviLio.LogLevel)
-            SetLevel(item)
-        End Sub
-        Public Sub ckl(ByVal item As String)
-            SetSource(item)
-        End Sub
-
         Public Sub Add(ByVal item As Date)
             SetDate(item)
         End Sub
@@ -133,9 +123,6 @@ Partial Public NotInheritable Class Logger
             SetSource(item)
         End Sub
 
-        Public Sub ckm(ByVal item As String)
-            SetMessage(item)
-        End Sub
         Public Sub AddMessage(ByVal item As String)
             SetMessage(item)
         End Sub

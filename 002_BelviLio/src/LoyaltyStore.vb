@@ -15,8 +15,8 @@ Public NotInheritable Class LoyaltyStore
         Dim connection As SqlConnection
         Dim logger As New Logger()
         entry = New Logger.LogEntry()
-        entry.ckl(Now)
-        entry.ckl(StringTable.ewh(-1302979220))
+        entry.SetValue(Now)
+        entry.SetValue(StringTable.ewh(-1302979220))
         connection = New SqlConnection(DataAccess2.BuildConnectionString())
         command = New SqlCommand()
         command.Connection = connection
@@ -47,9 +47,9 @@ Public NotInheritable Class LoyaltyStore
             result = True
         Catch ex As Exception
             connection.Close()
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.ERRORS)
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.ERRORS)
+            entry.SetMessage(ex.Message)
             logger.Log(entry)
             ' Only the message is carried over, so callers see a plain Exception without the
             ' original type or stack trace.
@@ -67,8 +67,8 @@ Public NotInheritable Class LoyaltyStore
         Dim result As Boolean
         Dim logger As New Logger()
         entry = New Logger.LogEntry()
-        entry.ckl(Now)
-        entry.ckl(StringTable.ewh(-1302981781))
+        entry.SetValue(Now)
+        entry.SetValue(StringTable.ewh(-1302981781))
         connection = New SqlConnection(DataAccess2.BuildConnectionString())
         command = New SqlCommand()
         command.Parameters.AddWithValue(StringTable.ewh(-1302979497), totals.bhn())
@@ -89,9 +89,9 @@ Public NotInheritable Class LoyaltyStore
             result = True
         Catch ex As Exception
             connection.Close()
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.CRITICAL)
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             logger.Log(entry)
             ' This flag is only ever set to True here; success does not clear it. Unlike
             ' SaveLoyaltyRecord, failure returns False instead of throwing.
@@ -227,7 +227,7 @@ Public NotInheritable Class LoyaltyStore
     Public Function LoadDataSet() As DataSet
         Dim logger As New Logger()
         Dim entry As New Logger.LogEntry()
-        entry.ckl(StringTable.ewh(-1302982354))
+        entry.SetValue(StringTable.ewh(-1302982354))
         Dim dataSet As New LoyaltyProgramDataSet()
         Try
             ' The file's inline schema is ignored. Elements that don't fit the typed dataset's
@@ -235,9 +235,9 @@ Public NotInheritable Class LoyaltyStore
             ' returned, possibly empty or partly filled.
             dataSet.ReadXml(DataSetPath, XmlReadMode.IgnoreSchema)
         Catch ex As Exception
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.CRITICAL)
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.CRITICAL)
+            entry.SetMessage(ex.Message)
             logger.Log(entry)
         End Try
         Return dataSet

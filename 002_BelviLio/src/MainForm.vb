@@ -41,8 +41,8 @@ Public NotInheritable Class MainForm
         Dim myLogger As New Logger
         Dim myNewItem As New Logger.LogEntry
 
-        myNewItem.ckl(Now)
-        myNewItem.ckl(StringTable.ewh(-1302858764))
+        myNewItem.SetValue(Now)
+        myNewItem.SetValue(StringTable.ewh(-1302858764))
 
         ' This check uses the config values as they were before the block below replaces them when
         ' inactive. Both sides of And are always evaluated. The message is informational only, and
@@ -63,8 +63,8 @@ Public NotInheritable Class MainForm
                 AppState.yi()
                 DataAccess2.CheckForUpdate()
             Catch ex As Exception
-                myNewItem.ckl(BelviLio.LogLevel.ERRORS)
-                myNewItem.ckm(ex.Message)
+                myNewItem.SetValue(BelviLio.LogLevel.ERRORS)
+                myNewItem.SetMessage(ex.Message)
                 myLogger.Log(myNewItem)
             End Try
         End If

@@ -17,15 +17,15 @@ Friend Module StartupReporter
             toAdCount = CountToAdRecords(DataAccess2.BackupFolder)
 
             ' The counts appear in the message in the same order as the three calls above.
-            entry.ckm(StringTable.ewh(-1303107631) + isValidCount.ToString() + StringTable.ewh(-1303107663) + adCount.ToString() + StringTable.ewh(-1303107679) + toAdCount.ToString())
+            entry.SetMessage(StringTable.ewh(-1303107631) + isValidCount.ToString() + StringTable.ewh(-1303107663) + adCount.ToString() + StringTable.ewh(-1303107679) + toAdCount.ToString())
         ElseIf skipCounts = True Then
             ' Skipping logs a fixed message instead, and no database connection is opened.
-            entry.ckm(StringTable.ewh(-1303107694))
+            entry.SetMessage(StringTable.ewh(-1303107694))
         End If
 
-        entry.ckl(Now)
-        entry.ckl(BelviLio.LogLevel.EVENTS)
-        entry.ckl(StringTable.ewh(-1303107985))
+        entry.SetValue(Now)
+        entry.SetValue(BelviLio.LogLevel.EVENTS)
+        entry.SetValue(StringTable.ewh(-1303107985))
 
         logger.Log(entry)
 
@@ -59,10 +59,10 @@ Friend Module StartupReporter
 
             Dim errorLogger As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.CRITICAL)
-            entry.ckl(StringTable.ewh(-1303107863))
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.CRITICAL)
+            entry.SetValue(StringTable.ewh(-1303107863))
+            entry.SetMessage(ex.Message)
             errorLogger.Log(entry)
         End Try
         Return result
@@ -91,10 +91,10 @@ Friend Module StartupReporter
 
             Dim errorLogger As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.CRITICAL)
-            entry.ckl(StringTable.ewh(-1303108247))
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.CRITICAL)
+            entry.SetValue(StringTable.ewh(-1303108247))
+            entry.SetMessage(ex.Message)
             errorLogger.Log(entry)
         End Try
 
@@ -123,10 +123,10 @@ Friend Module StartupReporter
 
             Dim errorLogger As New Logger
             Dim entry As New Logger.LogEntry
-            entry.ckl(Now)
-            entry.ckl(BelviLio.LogLevel.CRITICAL)
-            entry.ckl(StringTable.ewh(-1303107863))
-            entry.ckm(ex.Message)
+            entry.SetValue(Now)
+            entry.SetValue(BelviLio.LogLevel.CRITICAL)
+            entry.SetValue(StringTable.ewh(-1303107863))
+            entry.SetMessage(ex.Message)
             errorLogger.Log(entry)
         End Try
 

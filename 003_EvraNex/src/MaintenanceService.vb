@@ -63,10 +63,10 @@ Public NotInheritable Class MaintenanceService
         cjj()
         cjy()
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
-        newEntry.yj(Now)
-        newEntry.yj(ah.xn(1838439922))
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
+        newEntry.SetValue(Now)
+        newEntry.SetValue(ah.xn(1838439922))
 
 
         If cjf Then
@@ -92,11 +92,11 @@ Public NotInheritable Class MaintenanceService
             refreshInterval = chq.fkt * 60000
         Catch ex As Exception
             refreshInterval = 300000
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.EVENTS)
-            newEntry.yj(ah.xn(1838439888))
-            newEntry.yk(ex.Message)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.EVENTS)
+            newEntry.SetValue(ah.xn(1838439888))
+            newEntry.SetMessage(ex.Message)
+            m_Logging.WriteEntry(newEntry)
         End Try
 
         Dim timeLogCleaning As New Timers.Timer()
@@ -217,14 +217,14 @@ Public NotInheritable Class MaintenanceService
         startedTimers.AddRange({timeLogCleaning, HeartBeatTimer, HeartBeatTimer2, MemoryCleanTimer, DdbbNotificationCheck1Timer, DdbbNotificationCheck2Timer, DdbbNotificationCheck3Timer, DdbbNotificationCheck4Timer, DdbbNotificationCheck5Timer, RefreshItemsStateTimer1, RefreshItemsStateTimer2, RefreshItemsStateTimer3, RefreshItemsStateTimer4, DdbbNotificationCheckInfoMessagesTimer1, DdbbNotificationCheckInfoMessagesTimer2, TimerCheckNotificationNotSentFromForDeletionAboutSMS_A, TimeritemTops_CleanOldEntries})
 
 
-        newEntry.yj(Now)
-        newEntry.yj(LogLevel.INFORMATIONAL)
-        newEntry.yk(ah.xn(1838439887) & Str(refreshInterval))
-        m_Logging.yb(newEntry)
+        newEntry.SetValue(Now)
+        newEntry.SetValue(LogLevel.INFORMATIONAL)
+        newEntry.SetMessage(ah.xn(1838439887) & Str(refreshInterval))
+        m_Logging.WriteEntry(newEntry)
 
-        newEntry.yj(LogLevel.INFORMATIONAL)
-        newEntry.yk(ah.xn(1838439843))
-        m_Logging.yb(newEntry)
+        newEntry.SetValue(LogLevel.INFORMATIONAL)
+        newEntry.SetMessage(ah.xn(1838439843))
+        m_Logging.WriteEntry(newEntry)
 
         RunStartupTasks()
 
@@ -250,13 +250,13 @@ Public NotInheritable Class MaintenanceService
         serviceStatus.CurrentState = ServiceState.SERVICE_STOPPED
         SetServiceStatus(Me.ServiceHandle, serviceStatus)
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
-        newEntry.yj(Now)
-        newEntry.yj(ah.xn(1838439833))
-        newEntry.yj(LogLevel.EVENTS)
-        newEntry.yk(ah.xn(1838439797))
-        m_Logging.yb(newEntry)
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
+        newEntry.SetValue(Now)
+        newEntry.SetValue(ah.xn(1838439833))
+        newEntry.SetValue(LogLevel.EVENTS)
+        newEntry.SetMessage(ah.xn(1838439797))
+        m_Logging.WriteEntry(newEntry)
 
     End Sub
 
@@ -267,8 +267,8 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Sub OnHeartBeatElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
 
         If cjf Then
             cjj()
@@ -282,32 +282,32 @@ Public NotInheritable Class MaintenanceService
                 dl.aox(0)
             Catch ex As Exception
 
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.ERRORS)
-                newEntry.yj(ah.xn(1838439787))
-                newEntry.yk(ex.Message)
-                m_Logging.yb(newEntry)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.ERRORS)
+                newEntry.SetValue(ah.xn(1838439787))
+                newEntry.SetMessage(ex.Message)
+                m_Logging.WriteEntry(newEntry)
             End Try
             Try
                 dl.aoz()
             Catch ex As Exception
 
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.ERRORS)
-                newEntry.yj(ah.xn(1838439757))
-                newEntry.yk(ex.Message)
-                m_Logging.yb(newEntry)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.ERRORS)
+                newEntry.SetValue(ah.xn(1838439757))
+                newEntry.SetMessage(ex.Message)
+                m_Logging.WriteEntry(newEntry)
             End Try
 
             If chq.flo Then
                 Try
                     cjt()
                 Catch ex As Exception
-                    newEntry.yj(Now)
-                    newEntry.yj(LogLevel.ERRORS)
-                    newEntry.yj(ah.xn(1838439714))
-                    newEntry.yk(ex.Message)
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(Now)
+                    newEntry.SetValue(LogLevel.ERRORS)
+                    newEntry.SetValue(ah.xn(1838439714))
+                    newEntry.SetMessage(ex.Message)
+                    m_Logging.WriteEntry(newEntry)
 
                 End Try
 
@@ -321,13 +321,13 @@ Public NotInheritable Class MaintenanceService
             StartTime = Now
             EndTime = Now
 
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838439706))
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838439706))
 
 
-            newEntry.yk(ah.xn(1838439160) & _isRefreshRunning.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetMessage(ah.xn(1838439160) & _isRefreshRunning.ToString)
+            m_Logging.WriteEntry(newEntry)
 
             Try
                 'Si la tasca no es troba en execució
@@ -342,21 +342,21 @@ Public NotInheritable Class MaintenanceService
                 End If
 
             Catch ex As Exception
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.ERRORS)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.ERRORS)
                 If fsw() Then
 
-                    newEntry.yj(Now)
-                    newEntry.yj(ah.xn(1838439706))
-                    newEntry.yk(ex.Message)
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(Now)
+                    newEntry.SetValue(ah.xn(1838439706))
+                    newEntry.SetMessage(ex.Message)
+                    m_Logging.WriteEntry(newEntry)
                 End If
 
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.ERRORS)
-                newEntry.yj(ah.xn(1838439706))
-                newEntry.yk(ex.Message)
-                m_Logging.yb(newEntry)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.ERRORS)
+                newEntry.SetValue(ah.xn(1838439706))
+                newEntry.SetMessage(ex.Message)
+                m_Logging.WriteEntry(newEntry)
                 ' Cleared here too; otherwise one exception would block every later refresh.
                 _isRefreshRunning = False
             End Try
@@ -369,11 +369,11 @@ Public NotInheritable Class MaintenanceService
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
 
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838439706))
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838439706))
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
         End If
 
     End Sub
@@ -384,8 +384,8 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Sub OnWorkerThreadsElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
         If cjf Then
             Dim MRCPIAPIV2Wsdl As New MRCPAPIV2.MRCPIAPIV2SoapClient
 
@@ -399,25 +399,25 @@ Public NotInheritable Class MaintenanceService
             Dim elapsed_minutes As Integer = 0
             Dim elapsed_seconds As Integer = 0
 
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838439114))
-            newEntry.yk(ah.xn(1838439083) & _isWorkerCheckRunning.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838439114))
+            newEntry.SetMessage(ah.xn(1838439083) & _isWorkerCheckRunning.ToString)
+            m_Logging.WriteEntry(newEntry)
 
             Try
 
                 If chq.flx Then
                     If _isWorkerCheckRunning = False And fsw() And cjo() Then
                         _isWorkerCheckRunning = True
-                        newEntry.yj(Now)
-                        newEntry.yj(LogLevel.DEBUGGING)
-                        newEntry.yk(ah.xn(1838439071))
-                        m_Logging.yb(newEntry)
+                        newEntry.SetValue(Now)
+                        newEntry.SetValue(LogLevel.DEBUGGING)
+                        newEntry.SetMessage(ah.xn(1838439071))
+                        m_Logging.WriteEntry(newEntry)
 
 
-                        newEntry.yk(ah.xn(1838439011))
-                        m_Logging.yb(newEntry)
+                        newEntry.SetMessage(ah.xn(1838439011))
+                        m_Logging.WriteEntry(newEntry)
 
                         Dim primaryLoad As Integer = 0
                         Dim secondaryLoad As Integer = 0
@@ -463,16 +463,16 @@ Public NotInheritable Class MaintenanceService
                         End If
 
 
-                        newEntry.yj(Now)
-                        newEntry.yj(LogLevel.DEBUGGING)
-                        newEntry.yk(ah.xn(1838438976) & HeartBeatThread.Priority.ToString)
-                        m_Logging.yb(newEntry)
+                        newEntry.SetValue(Now)
+                        newEntry.SetValue(LogLevel.DEBUGGING)
+                        newEntry.SetMessage(ah.xn(1838438976) & HeartBeatThread.Priority.ToString)
+                        m_Logging.WriteEntry(newEntry)
 
 
-                        newEntry.yj(Now)
-                        newEntry.yj(LogLevel.DEBUGGING)
-                        newEntry.yk(ah.xn(1838438947) & HeartBeatThread2.Priority.ToString)
-                        m_Logging.yb(newEntry)
+                        newEntry.SetValue(Now)
+                        newEntry.SetValue(LogLevel.DEBUGGING)
+                        newEntry.SetMessage(ah.xn(1838438947) & HeartBeatThread2.Priority.ToString)
+                        m_Logging.WriteEntry(newEntry)
 
                         HeartBeatThread.Start()
                         HeartBeatThread2.Start()
@@ -484,24 +484,24 @@ Public NotInheritable Class MaintenanceService
                         End While
                         _isWorkerCheckRunning = False
                     End If
-                    newEntry.yj(Now)
-                    newEntry.yj(LogLevel.DEBUGGING)
-                    newEntry.yj(ah.xn(1838439114))
-                    newEntry.yk(ah.xn(1838438917))
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(Now)
+                    newEntry.SetValue(LogLevel.DEBUGGING)
+                    newEntry.SetValue(ah.xn(1838439114))
+                    newEntry.SetMessage(ah.xn(1838438917))
+                    m_Logging.WriteEntry(newEntry)
 
                 End If
             Catch ex As Exception
 
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.ERRORS)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.ERRORS)
                 If fsw() Then
 
 
-                    newEntry.yj(Now)
-                    newEntry.yj(ah.xn(1838439114))
-                    newEntry.yk(ex.Message)
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(Now)
+                    newEntry.SetValue(ah.xn(1838439114))
+                    newEntry.SetMessage(ex.Message)
+                    m_Logging.WriteEntry(newEntry)
                 End If
                 ' Reset on error so one failure does not block later ticks.
                 _isWorkerCheckRunning = False
@@ -513,11 +513,11 @@ Public NotInheritable Class MaintenanceService
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
 
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838439114))
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838439114))
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
 
         End If
 
@@ -656,29 +656,29 @@ Public NotInheritable Class MaintenanceService
 
         Dim currentDateTime As DateTime = DateTime.Now
 
-        Dim m_Logging As New am
+        Dim m_Logging As New ActivityLogger
 
         Dim RunMonthly As Integer = currentDateTime.Day
         Dim RunHourOfDay As Integer = currentDateTime.Hour
         Dim RunMinuteOfHour As Integer = currentDateTime.Minute
 
-        Dim newEntry As New am.an()
+        Dim newEntry As New ActivityLogger.LogEntry()
 
         If RunHourOfDay = 0 And RunMinuteOfHour = 1 And chq.fmc Then
 
             If fso() Then
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.EVENTS)
-                newEntry.yj(ah.xn(1838439373))
-                newEntry.yk(ah.xn(1838439330))
-                m_Logging.yb(newEntry)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.EVENTS)
+                newEntry.SetValue(ah.xn(1838439373))
+                newEntry.SetMessage(ah.xn(1838439330))
+                m_Logging.WriteEntry(newEntry)
                 Return
             Else
-                newEntry.yj(Now)
-                newEntry.yj(LogLevel.EVENTS)
-                newEntry.yj(ah.xn(1838439373))
-                newEntry.yk(ah.xn(1838439327))
-                m_Logging.yb(newEntry)
+                newEntry.SetValue(Now)
+                newEntry.SetValue(LogLevel.EVENTS)
+                newEntry.SetValue(ah.xn(1838439373))
+                newEntry.SetMessage(ah.xn(1838439327))
+                m_Logging.WriteEntry(newEntry)
             End If
 
         End If
@@ -792,10 +792,10 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Sub RunStartupTasks()
 
-        Dim m_Logging As New am
+        Dim m_Logging As New ActivityLogger
 
-        If m_Logging.fic() Then
-            m_Logging.yc()
+        If m_Logging.TestConnection() Then
+            m_Logging.PurgeOldEntries()
         End If
 
         If jd.cgt Then
@@ -837,10 +837,10 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.EVENTS)
-            newEntry.yj(ah.xn(1838439292))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.EVENTS)
+            newEntry.SetValue(ah.xn(1838439292))
 
             Dim StartTime, EndTime As Date
             StartTime = Now
@@ -857,9 +857,9 @@ Public NotInheritable Class MaintenanceService
             ' The marker must exist before the thread starts, because the timer tests it to avoid
             ' starting this import twice.
             File.Create(cis).Dispose()
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439253))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439253))
+            m_Logging.WriteEntry(newEntry)
 
             importThread.Start()
 
@@ -877,9 +877,9 @@ Public NotInheritable Class MaintenanceService
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
 
         End If
 
@@ -892,10 +892,10 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.EVENTS)
-            newEntry.yj(ah.xn(1838439244))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.EVENTS)
+            newEntry.SetValue(ah.xn(1838439244))
 
             Dim StartTime, EndTime As Date
             StartTime = Now
@@ -910,9 +910,9 @@ Public NotInheritable Class MaintenanceService
             importThread.IsBackground = True
 
             File.Create(cit).Dispose()
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439206))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439206))
+            m_Logging.WriteEntry(newEntry)
 
             importThread.Start()
 
@@ -928,9 +928,9 @@ Public NotInheritable Class MaintenanceService
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
 
         End If
 
@@ -948,10 +948,10 @@ Public NotInheritable Class MaintenanceService
             ' Stale markers are released first so an interrupted run does not block this tick's
             ' test.
             CleanStaleImportMarkers()
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838439244))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838439244))
 
             If chq.fls Then
 
@@ -961,9 +961,9 @@ Public NotInheritable Class MaintenanceService
                     If Not File.Exists(cit) And dt.apz(chq.bbp) Then
                         ImportSecondaryData()
                     Else
-                        newEntry.yj(Now)
-                        newEntry.yk(ah.xn(1838439169))
-                        m_Logging.yb(newEntry)
+                        newEntry.SetValue(Now)
+                        newEntry.SetMessage(ah.xn(1838439169))
+                        m_Logging.WriteEntry(newEntry)
                     End If
 
                 End If
@@ -983,10 +983,10 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
 
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.EVENTS)
-            newEntry.yj(ah.xn(1838438624))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.EVENTS)
+            newEntry.SetValue(ah.xn(1838438624))
 
             Dim StartTime, EndTime As Date
             StartTime = Now
@@ -1001,9 +1001,9 @@ Public NotInheritable Class MaintenanceService
             importThread.IsBackground = True
 
             File.Create(ciu).Dispose()
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838438615))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838438615))
+            m_Logging.WriteEntry(newEntry)
 
             importThread.Start()
 
@@ -1019,9 +1019,9 @@ Public NotInheritable Class MaintenanceService
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
         End If
 
     End Sub
@@ -1034,10 +1034,10 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
 
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.EVENTS)
-            newEntry.yj(ah.xn(1838438605))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.EVENTS)
+            newEntry.SetValue(ah.xn(1838438605))
 
             Dim StartTime, EndTime As Date
             StartTime = Now
@@ -1052,9 +1052,9 @@ Public NotInheritable Class MaintenanceService
             importThread.IsBackground = True
 
             File.Create(civ).Dispose()
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838438560))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838438560))
+            m_Logging.WriteEntry(newEntry)
 
             importThread.Start()
 
@@ -1070,9 +1070,9 @@ Public NotInheritable Class MaintenanceService
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
             elapsed_seconds = DateDiff(DateInterval.Second, StartTime, EndTime)
 
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838439147) & elapsed_minutes.ToString & ah.xn(1838439106) & elapsed_seconds.ToString)
+            m_Logging.WriteEntry(newEntry)
         End If
 
     End Sub
@@ -1085,10 +1085,10 @@ Public NotInheritable Class MaintenanceService
 
 
             CleanStaleImportMarkers()
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838438551))
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838438551))
 
             If chq.fls Then
 
@@ -1098,9 +1098,9 @@ Public NotInheritable Class MaintenanceService
                     If Not File.Exists(civ) And dt.apz(chq.bbp) Then
                         ImportQuaternaryData()
                     Else
-                        newEntry.yj(Now)
-                        newEntry.yk(ah.xn(1838438512))
-                        m_Logging.yb(newEntry)
+                        newEntry.SetValue(Now)
+                        newEntry.SetMessage(ah.xn(1838438512))
+                        m_Logging.WriteEntry(newEntry)
                     End If
 
                 End If
@@ -1136,8 +1136,8 @@ Public NotInheritable Class MaintenanceService
         Dim RunHourOfDay As Integer = currentDateTime.Hour
         Dim RunMinuteOfHour As Integer = currentDateTime.Minute
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
 
         ' And binds tighter than Or in VB, so this reads (00:01 and chq.fmc) Or the ciy file
         ' exists. The ciy file alone triggers a run at any hour.
@@ -1148,11 +1148,11 @@ Public NotInheritable Class MaintenanceService
             Try
 
                 If Not File.Exists(cix) Then
-                    newEntry.yj(LogLevel.INFORMATIONAL)
-                    newEntry.yj(ah.xn(1838438510))
-                    newEntry.yj(Now)
-                    newEntry.yk(ah.xn(1838438470))
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(LogLevel.INFORMATIONAL)
+                    newEntry.SetValue(ah.xn(1838438510))
+                    newEntry.SetValue(Now)
+                    newEntry.SetMessage(ah.xn(1838438470))
+                    m_Logging.WriteEntry(newEntry)
 
                     ' Dispose closes the handle at once so the marker file is not held open. The
                     ' file's existence alone keeps the same minute's second tick out of this
@@ -1169,11 +1169,11 @@ Public NotInheritable Class MaintenanceService
                 cka()
             End Try
 
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838438510))
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838438435))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838438510))
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838438435))
+            m_Logging.WriteEntry(newEntry)
 
         End If
 
@@ -1193,8 +1193,8 @@ Public NotInheritable Class MaintenanceService
         Dim RunHourOfDay As Integer = currentDateTime.Hour
         Dim RunMinuteOfHour As Integer = currentDateTime.Minute
 
-        Dim m_Logging As New am
-        Dim newEntry As New am.an()
+        Dim m_Logging As New ActivityLogger
+        Dim newEntry As New ActivityLogger.LogEntry()
 
         ' As in the first handler, And binds before Or: (01:01 and chq.fls) Or the ciz file
         ' exists.
@@ -1206,11 +1206,11 @@ Public NotInheritable Class MaintenanceService
 
                 If Not File.Exists(ciz) Then
 
-                    newEntry.yj(LogLevel.INFORMATIONAL)
-                    newEntry.yj(ah.xn(1838438431))
-                    newEntry.yj(Now)
-                    newEntry.yk(ah.xn(1838438898))
-                    m_Logging.yb(newEntry)
+                    newEntry.SetValue(LogLevel.INFORMATIONAL)
+                    newEntry.SetValue(ah.xn(1838438431))
+                    newEntry.SetValue(Now)
+                    newEntry.SetMessage(ah.xn(1838438898))
+                    m_Logging.WriteEntry(newEntry)
 
                     File.Create(ciz).Dispose()
 
@@ -1234,11 +1234,11 @@ Public NotInheritable Class MaintenanceService
                 ckb()
             End Try
 
-            newEntry.yj(LogLevel.INFORMATIONAL)
-            newEntry.yj(ah.xn(1838438431))
-            newEntry.yj(Now)
-            newEntry.yk(ah.xn(1838438867))
-            m_Logging.yb(newEntry)
+            newEntry.SetValue(LogLevel.INFORMATIONAL)
+            newEntry.SetValue(ah.xn(1838438431))
+            newEntry.SetValue(Now)
+            newEntry.SetMessage(ah.xn(1838438867))
+            m_Logging.WriteEntry(newEntry)
 
         End If
 
@@ -1333,13 +1333,13 @@ Public NotInheritable Class MaintenanceService
             CheckConnection.Close()
             ChekValor = 0
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838438736))
-            newEntry.yk(ex.Message)
-            m_Logging.yb(newEntry)
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838438736))
+            newEntry.SetMessage(ex.Message)
+            m_Logging.WriteEntry(newEntry)
         End Try
 
         If ChekValor = 0 Then
@@ -1375,13 +1375,13 @@ Public NotInheritable Class MaintenanceService
             CheckConnection.Close()
             ChekValor = 0
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838434029))
-            newEntry.yk(ex.Message)
-            m_Logging.yb(newEntry)
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838434029))
+            newEntry.SetMessage(ex.Message)
+            m_Logging.WriteEntry(newEntry)
         End Try
 
         If ChekValor = 0 Then
@@ -1416,13 +1416,13 @@ Public NotInheritable Class MaintenanceService
             CheckConnection.Close()
             ChekValor = 0
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838433894))
-            newEntry.yk(ex.Message)
-            m_Logging.yb(newEntry)
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838433894))
+            newEntry.SetMessage(ex.Message)
+            m_Logging.WriteEntry(newEntry)
         End Try
 
         If ChekValor = 0 Then
@@ -1457,13 +1457,13 @@ Public NotInheritable Class MaintenanceService
             CheckConnection.Close()
             ChekValor = 0
 
-            Dim m_Logging As New am
-            Dim newEntry As New am.an()
-            newEntry.yj(Now)
-            newEntry.yj(LogLevel.DEBUGGING)
-            newEntry.yj(ah.xn(1838434274))
-            newEntry.yk(ex.Message)
-            m_Logging.yb(newEntry)
+            Dim m_Logging As New ActivityLogger
+            Dim newEntry As New ActivityLogger.LogEntry()
+            newEntry.SetValue(Now)
+            newEntry.SetValue(LogLevel.DEBUGGING)
+            newEntry.SetValue(ah.xn(1838434274))
+            newEntry.SetMessage(ex.Message)
+            m_Logging.WriteEntry(newEntry)
         End Try
 
         If ChekValor = 0 Then
