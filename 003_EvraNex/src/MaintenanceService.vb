@@ -178,7 +178,7 @@ Public NotInheritable Class MaintenanceService
         RefreshItemsStateTimer3.Interval = refreshInterval
         RefreshItemsStateTimer3.AutoReset = True
         RefreshItemsStateTimer3.Enabled = True
-        AddHandler RefreshItemsStateTimer3.Elapsed, AddressOf eq.aue
+        AddHandler RefreshItemsStateTimer3.Elapsed, AddressOf AuxiliaryServicesTasks.OnSyncTimerElapsed
 
         Dim RefreshItemsStateTimer4 As New Timers.Timer()
         RefreshItemsStateTimer4.Interval = refreshInterval
