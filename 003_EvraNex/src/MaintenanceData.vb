@@ -21,7 +21,7 @@ Friend Module MaintenanceData
         MiriLor.DatabaseHelper.StagingFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciz")
     End Sub
 
-    ''' <summary>The key the worker timer hands to fy.blr and hx.cay in mode 0.</summary>
+    ''' <summary>The key the worker timer hands to both product syncs in mode 0.</summary>
     Public cht As String = String.Empty
 
     ''' <summary>Reloads the settings (MiriLor's DatabaseHelper.LoadSettings). It stands here
@@ -37,8 +37,8 @@ Friend Module MaintenanceData
         Return 1000
     End Function
 
-    ''' <summary>True when an item goes through hx.cay rather than fy.blr; the rule is not
-    ''' shown in the first commit, so every item takes fy.blr.</summary>
+    ''' <summary>True when an item goes through ProductOrderSync rather than ProductSync; the rule is not
+    ''' shown in the first commit, so every item takes ProductSync.</summary>
     Public Function cjj(ByVal item As String) As Boolean
         Return False
     End Function

@@ -525,12 +525,12 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' Worker body: fy.blr on cht with mode 0. RefreshStaleItems uses mode 1 for single items.
+    ''' Worker body: ProductSync on cht with mode 0. RefreshStaleItems uses mode 1 for single items.
     ''' </summary>
     Private Sub RunPrimaryUpdate()
         If cjf Then
 
-            fy.blr(cht, 0, chq.flu)
+            ProductSync.SyncProducts(cht, 0, chq.flu)
 
         End If
 
@@ -540,7 +540,7 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            hx.cay(cht, 0, chq.flu)
+            ProductOrderSync.SyncProducts(cht, 0, chq.flu)
 
         End If
 
@@ -548,7 +548,7 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Refreshes each row from hn.fqa() that is more than 14 days old or that hn.bwp reports as
-    ''' due. cjj chooses the hx.cay path, otherwise fy.blr, both with mode 1. Runs synchronously on
+    ''' due. cjj chooses the ProductOrderSync path, otherwise ProductSync, both with mode 1. Runs synchronously on
     ''' the heartbeat thread.
     ''' </summary>
     Public Sub RefreshStaleItems()
@@ -571,9 +571,9 @@ Public NotInheritable Class MaintenanceService
                 If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or hn.bwp(identificador, dataltima) Then
 
                     If cjj(identificador) Then
-                        hx.cay(identificador, 1, chq.flu)
+                        ProductOrderSync.SyncProducts(identificador, 1, chq.flu)
                     Else
-                        fy.blr(identificador, 1, chq.flu)
+                        ProductSync.SyncProducts(identificador, 1, chq.flu)
                     End If
 
                 End If
@@ -611,7 +611,7 @@ Public NotInheritable Class MaintenanceService
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
                 If cjj(ItemPath) Then
-                    Dim HeartBeatThread As New Threading.Thread(Sub() hx.cay(currentItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, 1, chq.flu))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     HeartBeatThread.IsBackground = True
@@ -626,7 +626,7 @@ Public NotInheritable Class MaintenanceService
 
                 Else
 
-                    Dim HeartBeatThread As New Threading.Thread(Sub() fy.blr(currentItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, 1, chq.flu))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
                         Threading.Thread.Sleep(frd)

@@ -46,7 +46,7 @@ Friend NotInheritable Class chq
             Return Flag("flo")
         End Get
     End Property
-    ''' <summary>Option handed to fy.blr and hx.cay; picks the load functions.</summary>
+    ''' <summary>Option handed to both product syncs (SyncProducts); picks the load functions.</summary>
     Public Shared ReadOnly Property flu As Boolean
         Get
             Return Flag("flu")
