@@ -530,7 +530,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub RunPrimaryUpdate()
         If cjf Then
 
-            ProductSync.SyncProducts(cht, 0, chq.flu)
+            ProductSync.SyncProducts(cht, SyncMode.Full, chq.flu)
 
         End If
 
@@ -540,7 +540,7 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            ProductOrderSync.SyncProducts(cht, 0, chq.flu)
+            ProductOrderSync.SyncProducts(cht, SyncMode.FullCatalog, chq.flu)
 
         End If
 
@@ -571,9 +571,9 @@ Public NotInheritable Class MaintenanceService
                 If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or hn.bwp(identificador, dataltima) Then
 
                     If cjj(identificador) Then
-                        ProductOrderSync.SyncProducts(identificador, 1, chq.flu)
+                        ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.flu)
                     Else
-                        ProductSync.SyncProducts(identificador, 1, chq.flu)
+                        ProductSync.SyncProducts(identificador, SyncMode.Changed, chq.flu)
                     End If
 
                 End If
@@ -611,7 +611,7 @@ Public NotInheritable Class MaintenanceService
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
                 If cjj(ItemPath) Then
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, chq.flu))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     HeartBeatThread.IsBackground = True
@@ -626,7 +626,7 @@ Public NotInheritable Class MaintenanceService
 
                 Else
 
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, 1, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, chq.flu))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
                         Threading.Thread.Sleep(frd)
