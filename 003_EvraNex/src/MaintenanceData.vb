@@ -12,8 +12,8 @@ Friend Module MaintenanceData
     Public civ As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
 
     ''' <summary>The start step: MiriLor's DatabaseHelper.Initialize, then the paths of the
-    ''' info-message files (cix, ciy, ciz are DataFilePath, ExportFilePath and StagingFilePath there),
-    ''' which nothing in MiriLor sets; they stand beside the executable like the import markers.</summary>
+    ''' info-message files (DataFilePath, ExportFilePath and StagingFilePath there), which nothing in
+    ''' MiriLor sets; they stand beside the executable like the import markers.</summary>
     Public Sub cji()
         MiriLor.DatabaseHelper.Initialize()
         MiriLor.DatabaseHelper.DataFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cix")

@@ -332,9 +332,9 @@ Public NotInheritable Class MaintenanceService
             Try
                 'Si la tasca no es troba en execució
                 If chq.flx Then
-                    ' The refresh runs only when chq.flx, fsw() and cjo() all hold and no earlier
+                    ' The refresh runs only when chq.flx, MeasureConnectionLatency() and IsWithinScheduleWindow() all hold and no earlier
                     ' refresh is still in progress.
-                    If _isRefreshRunning = False And fsw() And cjo() Then
+                    If _isRefreshRunning = False And MeasureConnectionLatency() And IsWithinScheduleWindow() Then
                         _isRefreshRunning = True
                         RefreshStaleItems()
                         _isRefreshRunning = False
@@ -344,7 +344,7 @@ Public NotInheritable Class MaintenanceService
             Catch ex As Exception
                 newEntry.SetValue(Now)
                 newEntry.SetValue(LogLevel.ERRORS)
-                If fsw() Then
+                If MeasureConnectionLatency() Then
 
                     newEntry.SetValue(Now)
                     newEntry.SetValue(ah.xn(1838439706))
@@ -408,7 +408,7 @@ Public NotInheritable Class MaintenanceService
             Try
 
                 If chq.flx Then
-                    If _isWorkerCheckRunning = False And fsw() And cjo() Then
+                    If _isWorkerCheckRunning = False And MeasureConnectionLatency() And IsWithinScheduleWindow() Then
                         _isWorkerCheckRunning = True
                         newEntry.SetValue(Now)
                         newEntry.SetValue(LogLevel.DEBUGGING)
@@ -495,7 +495,7 @@ Public NotInheritable Class MaintenanceService
 
                 newEntry.SetValue(Now)
                 newEntry.SetValue(LogLevel.ERRORS)
-                If fsw() Then
+                If MeasureConnectionLatency() Then
 
 
                     newEntry.SetValue(Now)
@@ -590,7 +590,7 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Starts one BelowNormal thread per item from hn.fqa() without waiting for it, so items can
-    ''' run concurrently. Then calls cjq().
+    ''' run concurrently. Then calls DeleteFlagFile().
     ''' </summary>
     Public Sub StartItemThreads()
 
@@ -641,7 +641,7 @@ Public NotInheritable Class MaintenanceService
 
             Next
             ItemTable.Clear()
-            cjq()
+            DeleteFlagFile()
         End If
 
 
@@ -816,14 +816,14 @@ Public NotInheritable Class MaintenanceService
         ep.auc()
         ep.aud()
         hn.bwq()
-        cjq()
+        DeleteFlagFile()
         hd.buc()
         dt.apz()
         dt.aqa()
 
-        cjz()
-        cka()
-        ckb()
+        RemoveDataFile()
+        RemoveExportFile()
+        RemoveStagingFile()
 
     End Sub
 
@@ -1124,7 +1124,7 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Ticks every 50 s, which is shorter than a minute, so every minute gets at least one tick and
-    ''' the 00:01 window is never skipped. A minute can also hold two ticks, so the cix file is
+    ''' the 00:01 window is never skipped. A minute can also hold two ticks, so the DataFilePath file is
     ''' checked and created before the work starts.
     ''' </summary>
     Private Sub OnInfoMessagesCheck1Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
@@ -1139,15 +1139,15 @@ Public NotInheritable Class MaintenanceService
         Dim m_Logging As New ActivityLogger
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        ' And binds tighter than Or in VB, so this reads (00:01 and chq.fmc) Or the ciy file
-        ' exists. The ciy file alone triggers a run at any hour.
-        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And chq.fmc Or File.Exists(ciy) Then
+        ' And binds tighter than Or in VB, so this reads (00:01 and chq.fmc) Or the ExportFilePath file
+        ' exists. The ExportFilePath file alone triggers a run at any hour.
+        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And chq.fmc Or File.Exists(ExportFilePath) Then
 
-            cka()
+            RemoveExportFile()
 
             Try
 
-                If Not File.Exists(cix) Then
+                If Not File.Exists(DataFilePath) Then
                     newEntry.SetValue(LogLevel.INFORMATIONAL)
                     newEntry.SetValue(ah.xn(1838438510))
                     newEntry.SetValue(Now)
@@ -1157,16 +1157,16 @@ Public NotInheritable Class MaintenanceService
                     ' Dispose closes the handle at once so the marker file is not held open. The
                     ' file's existence alone keeps the same minute's second tick out of this
                     ' block.
-                    File.Create(cix).Dispose()
+                    File.Create(DataFilePath).Dispose()
 
                     be.aao()
                     be.aan()
-                    cjz()
-                    cka()
+                    RemoveDataFile()
+                    RemoveExportFile()
                 End If
 
             Catch ex As Exception
-                cka()
+                RemoveExportFile()
             End Try
 
             newEntry.SetValue(LogLevel.INFORMATIONAL)
@@ -1181,8 +1181,8 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' The ciz file is both trigger and marker. The work block runs only while ciz is absent and
-    ''' then creates it, so the work runs once until ciz is removed.
+    ''' The StagingFilePath file is both trigger and marker. The work block runs only while StagingFilePath is absent and
+    ''' then creates it, so the work runs once until StagingFilePath is removed.
     ''' </summary>
     Private Sub OnInfoMessagesCheck2Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
@@ -1196,15 +1196,15 @@ Public NotInheritable Class MaintenanceService
         Dim m_Logging As New ActivityLogger
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        ' As in the first handler, And binds before Or: (01:01 and chq.fls) Or the ciz file
+        ' As in the first handler, And binds before Or: (01:01 and chq.fls) Or the StagingFilePath file
         ' exists.
-        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And chq.fls Or File.Exists(ciz) Then
+        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And chq.fls Or File.Exists(StagingFilePath) Then
 
-            ckb()
+            RemoveStagingFile()
 
             Try
 
-                If Not File.Exists(ciz) Then
+                If Not File.Exists(StagingFilePath) Then
 
                     newEntry.SetValue(LogLevel.INFORMATIONAL)
                     newEntry.SetValue(ah.xn(1838438431))
@@ -1212,7 +1212,7 @@ Public NotInheritable Class MaintenanceService
                     newEntry.SetMessage(ah.xn(1838438898))
                     m_Logging.WriteEntry(newEntry)
 
-                    File.Create(ciz).Dispose()
+                    File.Create(StagingFilePath).Dispose()
 
 
                     ' dt.apz(chq.bbp) picks hc.bty when False and dt.aqc when True, the same split
@@ -1226,12 +1226,12 @@ Public NotInheritable Class MaintenanceService
 
                     End If
 
-                    ckb()
+                    RemoveStagingFile()
                 End If
 
 
             Catch ex As Exception
-                ckb()
+                RemoveStagingFile()
             End Try
 
             newEntry.SetValue(LogLevel.INFORMATIONAL)
@@ -1311,7 +1311,7 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Function IsPrimaryImportActive() As Boolean
 
-        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(fqy)
+        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(BuildConnectionString)
 
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
@@ -1356,7 +1356,7 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Function IsSecondaryImportActive() As Boolean
 
-        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(fqy)
+        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(BuildConnectionString)
 
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
@@ -1397,7 +1397,7 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Function IsTertiaryImportActive() As Boolean
 
-        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(fqy)
+        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(BuildConnectionString)
 
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
@@ -1438,7 +1438,7 @@ Public NotInheritable Class MaintenanceService
     ''' </summary>
     Private Function IsQuaternaryImportActive() As Boolean
 
-        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(fqy)
+        Dim CheckConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(BuildConnectionString)
 
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
