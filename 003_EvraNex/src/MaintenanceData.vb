@@ -14,7 +14,7 @@ Friend Module MaintenanceData
     ''' <summary>The start step: MiriLor's DatabaseHelper.Initialize, then the paths of the
     ''' info-message files (DataFilePath, ExportFilePath and StagingFilePath there), which nothing in
     ''' MiriLor sets; they stand beside the executable like the import markers.</summary>
-    Public Sub cji()
+    Public Sub Initialize()
         MiriLor.DatabaseHelper.Initialize()
         MiriLor.DatabaseHelper.DataFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cix")
         MiriLor.DatabaseHelper.ExportFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciy")
@@ -23,12 +23,6 @@ Friend Module MaintenanceData
 
     ''' <summary>The key the worker timer hands to both product syncs in mode 0.</summary>
     Public cht As String = String.Empty
-
-    ''' <summary>Reloads the settings (MiriLor's DatabaseHelper.LoadSettings). It stands here
-    ''' beside cjj(item), which has no counterpart, so that both forms bind.</summary>
-    Public Sub cjj()
-        MiriLor.DatabaseHelper.LoadSettings()
-    End Sub
 
     ''' <summary>The pause in ms between polls of a running import or worker thread. Its counterpart,
     ''' BelviLio's ComputeDelayMilliseconds, scales a count read by a hidden query and never goes below
@@ -39,7 +33,7 @@ Friend Module MaintenanceData
 
     ''' <summary>True when an item goes through ProductOrderSync rather than ProductSync; the rule is not
     ''' shown in the first commit, so every item takes ProductSync.</summary>
-    Public Function cjj(ByVal item As String) As Boolean
+    Public Function UsesProductOrderSync(ByVal item As String) As Boolean
         Return False
     End Function
 

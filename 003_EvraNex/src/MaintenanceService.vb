@@ -52,15 +52,15 @@ Public NotInheritable Class MaintenanceService
     End Sub
 
     ''' <summary>
-    ''' cji, cjj and cjy run before anything is logged, and dl.aoz/dl.aov run only when cjf. Timers
+    ''' Initialize, LoadSettings and cjy run before anything is logged, and dl.aoz/dl.aov run only when cjf. Timers
     ''' are enabled before RunStartupTasks, so a tick (the shortest is 50 s) can arrive while it is
     ''' still running.
     ''' </summary>
     Protected Overrides Sub OnStart(ByVal args As String())
 
-        cji()
+        Initialize()
 
-        cjj()
+        LoadSettings()
         cjy()
 
         Dim m_Logging As New ActivityLogger
@@ -271,7 +271,7 @@ Public NotInheritable Class MaintenanceService
         Dim newEntry As New ActivityLogger.LogEntry()
 
         If cjf Then
-            cjj()
+            LoadSettings()
 
 
             Dim StartTime, EndTime As Date
@@ -548,7 +548,7 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Refreshes each row from hn.fqa() that is more than 14 days old or that hn.bwp reports as
-    ''' due. cjj chooses the ProductOrderSync path, otherwise ProductSync, both with mode 1. Runs synchronously on
+    ''' due. UsesProductOrderSync chooses the ProductOrderSync path, otherwise ProductSync, both with mode 1. Runs synchronously on
     ''' the heartbeat thread.
     ''' </summary>
     Public Sub RefreshStaleItems()
@@ -570,7 +570,7 @@ Public NotInheritable Class MaintenanceService
                 ' waits.
                 If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or hn.bwp(identificador, dataltima) Then
 
-                    If cjj(identificador) Then
+                    If UsesProductOrderSync(identificador) Then
                         ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.flu)
                     Else
                         ProductSync.SyncProducts(identificador, SyncMode.Changed, chq.flu)
@@ -610,7 +610,7 @@ Public NotInheritable Class MaintenanceService
                 Dim currentItemPath As String = ItemPath
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
-                If cjj(ItemPath) Then
+                If UsesProductOrderSync(ItemPath) Then
                     Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, chq.flu))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal

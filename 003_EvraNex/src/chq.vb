@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The service's settings. fkt, flx, bbd and bbp are MiriLor's settings (DatabaseHelper.Config, loaded
-''' by cjj) under the names this service reads them by; the others are this service's own and have
+''' by LoadSettings) under the names this service reads them by; the others are this service's own and have
 ''' no counterpart in the other parts.
 ''' </summary>
 Friend NotInheritable Class chq

@@ -11,7 +11,7 @@ Public Class EvraNexMaintenanceJobs
 
     Public Sub New()
         ' The service's start step: MiriLor's Initialize and the paths of its own files.
-        EvraNex.cji()
+        EvraNex.Initialize()
     End Sub
 
     Private Sub Run(ByVal name As String, ByVal ParamArray args() As Object)
