@@ -25,9 +25,9 @@ Friend Module MaintenanceData
     Public cht As String = String.Empty
 
     ''' <summary>The pause in ms between polls of a running import or worker thread. Its counterpart,
-    ''' BelviLio's ComputeDelayMilliseconds, scales a count read by a hidden query and never goes below
+    ''' BelviLio's function of the same name, scales a count read by a hidden query and never goes below
     ''' 1000 ms; without that query the floor is what stands.</summary>
-    Public Function frd() As Integer
+    Public Function ComputeDelayMilliseconds() As Integer
         Return 1000
     End Function
 

@@ -477,10 +477,10 @@ Public NotInheritable Class MaintenanceService
                         HeartBeatThread.Start()
                         HeartBeatThread2.Start()
 
-                        ' Polls every frd()*2 ms. The timer thread stays blocked until both
+                        ' Polls every ComputeDelayMilliseconds()*2 ms. The timer thread stays blocked until both
                         ' threads end, so the flag is cleared only after both finish.
                         While HeartBeatThread.IsAlive Or HeartBeatThread2.IsAlive
-                            Threading.Thread.Sleep(frd() * 2)
+                            Threading.Thread.Sleep(ComputeDelayMilliseconds() * 2)
                         End While
                         _isWorkerCheckRunning = False
                     End If
@@ -629,7 +629,7 @@ Public NotInheritable Class MaintenanceService
                     Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, chq.flu))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
-                        Threading.Thread.Sleep(frd)
+                        Threading.Thread.Sleep(ComputeDelayMilliseconds)
                     End While
 
                     If Not HeartBeatThread.IsAlive Then
@@ -829,8 +829,8 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' Runs hn.fqb on a background thread, but blocks the calling timer thread, polling every frd
-    ''' ms, until that thread ends. It then waits frd*5 ms more before ep.auc, the same step
+    ''' Runs hn.fqb on a background thread, but blocks the calling timer thread, polling every ComputeDelayMilliseconds
+    ''' ms, until that thread ends. It then waits ComputeDelayMilliseconds*5 ms more before ep.auc, the same step
     ''' CleanStaleImportMarkers uses for cis.
     ''' </summary>
     Public Sub ImportPrimaryData()
@@ -864,10 +864,10 @@ Public NotInheritable Class MaintenanceService
             importThread.Start()
 
             While importThread.IsAlive
-                Threading.Thread.Sleep(frd)
+                Threading.Thread.Sleep(ComputeDelayMilliseconds)
             End While
 
-            Threading.Thread.Sleep(frd * 5)
+            Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
             ep.auc()
             EndTime = Now
@@ -917,10 +917,10 @@ Public NotInheritable Class MaintenanceService
             importThread.Start()
 
             While importThread.IsAlive
-                Threading.Thread.Sleep(frd)
+                Threading.Thread.Sleep(ComputeDelayMilliseconds)
             End While
 
-            Threading.Thread.Sleep(frd * 5)
+            Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
             dt.apz()
             EndTime = Now
@@ -1008,10 +1008,10 @@ Public NotInheritable Class MaintenanceService
             importThread.Start()
 
             While importThread.IsAlive
-                Threading.Thread.Sleep(frd)
+                Threading.Thread.Sleep(ComputeDelayMilliseconds)
             End While
 
-            Threading.Thread.Sleep(frd * 5)
+            Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
             ep.aud()
             EndTime = Now
@@ -1059,10 +1059,10 @@ Public NotInheritable Class MaintenanceService
             importThread.Start()
 
             While importThread.IsAlive
-                Threading.Thread.Sleep(frd)
+                Threading.Thread.Sleep(ComputeDelayMilliseconds)
             End While
 
-            Threading.Thread.Sleep(frd * 5)
+            Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
             dt.aqa()
             EndTime = Now
