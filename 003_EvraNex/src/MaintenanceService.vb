@@ -87,9 +87,9 @@ Public NotInheritable Class MaintenanceService
         SetServiceStatus(Me.ServiceHandle, serviceStatus)
 
         Try
-            ' chq.fkt is in minutes: 5 becomes 300000 ms. Any exception while reading or
+            ' Config.GetDataLoadInterval() is in minutes: 5 becomes 300000 ms. Any exception while reading or
             ' converting it falls back to 300000 ms (5 minutes) and is logged.
-            refreshInterval = chq.fkt * 60000
+            refreshInterval = Config.GetDataLoadInterval() * 60000
         Catch ex As Exception
             refreshInterval = 300000
             newEntry.SetValue(Now)
@@ -331,8 +331,8 @@ Public NotInheritable Class MaintenanceService
 
             Try
                 'Si la tasca no es troba en execució
-                If chq.flx Then
-                    ' The refresh runs only when chq.flx, MeasureConnectionLatency() and IsWithinScheduleWindow() all hold and no earlier
+                If Config.IsOrderUploadEnabled() Then
+                    ' The refresh runs only when Config.IsOrderUploadEnabled(), MeasureConnectionLatency() and IsWithinScheduleWindow() all hold and no earlier
                     ' refresh is still in progress.
                     If _isRefreshRunning = False And MeasureConnectionLatency() And IsWithinScheduleWindow() Then
                         _isRefreshRunning = True
@@ -407,7 +407,7 @@ Public NotInheritable Class MaintenanceService
 
             Try
 
-                If chq.flx Then
+                If Config.IsOrderUploadEnabled() Then
                     If _isWorkerCheckRunning = False And MeasureConnectionLatency() And IsWithinScheduleWindow() Then
                         _isWorkerCheckRunning = True
                         newEntry.SetValue(Now)
@@ -714,7 +714,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck1Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.flv() And chq.flx() Then
+        If cjf And chq.flv() And Config.IsOrderUploadEnabled() Then
 
             ez.bdr()
         End If
@@ -724,7 +724,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck2Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.flv() And chq.flx() Then
+        If cjf And chq.flv() And Config.IsOrderUploadEnabled() Then
             If cjf Then
                 fu.bkz()
             End If
@@ -737,11 +737,11 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck3Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And chq.flx() Then
+            If chq.flv() And Config.IsOrderUploadEnabled() Then
                 hb.btt()
             End If
             ' Runs instead of hb.btt when chq.flv is off, and only if chq.fmu is set.
-            If chq.fmu And Not chq.flv() And chq.flx() Then
+            If chq.fmu And Not chq.flv() And Config.IsOrderUploadEnabled() Then
                 fp.bje()
             End If
 
@@ -753,7 +753,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck4Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And chq.flx() Then
+            If chq.flv() And Config.IsOrderUploadEnabled() Then
                 hj.bvr()
             End If
 
@@ -765,7 +765,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck5Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And chq.flx() Then
+            If chq.flv() And Config.IsOrderUploadEnabled() Then
                 u.ml()
             End If
 
@@ -776,8 +776,8 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnUnsentSmsCheckElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        ' Only when cjf, chq.fni and chq.flx all hold; w.pw runs before w.px.
-        If cjf And chq.fni And chq.flx Then
+        ' Only when cjf, chq.fni and Config.IsOrderUploadEnabled() all hold; w.pw runs before w.px.
+        If cjf And chq.fni And Config.IsOrderUploadEnabled() Then
             w.pw()
             w.px()
         End If
@@ -938,7 +938,7 @@ Public NotInheritable Class MaintenanceService
     ''' <summary>
     ''' Starts at most one import per tick. A job's marker file (cis or cit) is created before its
     ''' thread starts and released by its completion step, so while the file exists the job is not
-    ''' started again. dt.apz(chq.bbp) chooses the primary job when False and the secondary job when
+    ''' started again. dt.apz(Config.GetGiftCardProvider()) chooses the primary job when False and the secondary job when
     ''' True.
     ''' </summary>
     Public Sub OnCheckDataTimerElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
@@ -955,10 +955,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(cis) And Not dt.apz(chq.bbp) Then
+                If Not File.Exists(cis) And Not dt.apz(Config.GetGiftCardProvider()) Then
                     ImportPrimaryData()
                 Else
-                    If Not File.Exists(cit) And dt.apz(chq.bbp) Then
+                    If Not File.Exists(cit) And dt.apz(Config.GetGiftCardProvider()) Then
                         ImportSecondaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -1092,10 +1092,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(ciu) And Not dt.apz(chq.bbp) Then
+                If Not File.Exists(ciu) And Not dt.apz(Config.GetGiftCardProvider()) Then
                     ImportTertiaryData()
                 Else
-                    If Not File.Exists(civ) And dt.apz(chq.bbp) Then
+                    If Not File.Exists(civ) And dt.apz(Config.GetGiftCardProvider()) Then
                         ImportQuaternaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -1215,12 +1215,12 @@ Public NotInheritable Class MaintenanceService
                     File.Create(StagingFilePath).Dispose()
 
 
-                    ' dt.apz(chq.bbp) picks hc.bty when False and dt.aqc when True, the same split
+                    ' dt.apz(Config.GetGiftCardProvider()) picks hc.bty when False and dt.aqc when True, the same split
                     ' the import timers use.
-                    If Not dt.apz(chq.bbp) Then
+                    If Not dt.apz(Config.GetGiftCardProvider()) Then
                         hc.bty()
                     Else
-                        If dt.apz(chq.bbp) Then
+                        If dt.apz(Config.GetGiftCardProvider()) Then
                             dt.aqc()
                         End If
 
@@ -1247,7 +1247,7 @@ Public NotInheritable Class MaintenanceService
     ''' <summary>
     ''' Releases import marker files left by a run that never reached its completion step. A marker
     ''' is released only when it is more than one hour old and the database reports no matching
-    ''' import running. dt.apz(chq.bbp) selects which pair is checked (cis/ciu when False, cit/civ
+    ''' import running. dt.apz(Config.GetGiftCardProvider()) selects which pair is checked (cis/ciu when False, cit/civ
     ''' when True), the same pairs the sync timers create.
     ''' </summary>
     Private Sub CleanStaleImportMarkers()
@@ -1255,7 +1255,7 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
             If chq.fls Then
                 Dim creationTime As Date
-                If File.Exists(ciu) And Not dt.apz(chq.bbp) Then
+                If File.Exists(ciu) And Not dt.apz(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(ciu)
                     ' DateDiff counts hour boundaries crossed, so "> 1" needs at least two.
@@ -1269,7 +1269,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(cis) And Not dt.apz(chq.bbp) Then
+                If File.Exists(cis) And Not dt.apz(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(cis)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsPrimaryImportActive() = False Then
@@ -1279,7 +1279,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(civ) And dt.apz(chq.bbp) Then
+                If File.Exists(civ) And dt.apz(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(civ)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsQuaternaryImportActive() = False Then
@@ -1289,7 +1289,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(cit) And dt.apz(chq.bbp) Then
+                If File.Exists(cit) And dt.apz(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(cit)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsSecondaryImportActive() = False Then
@@ -1316,7 +1316,7 @@ Public NotInheritable Class MaintenanceService
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
 
-        CheckCommand.CommandText = ah.xn(1838438301) & chq.bbd & ah.xn(1838438835)
+        CheckCommand.CommandText = ah.xn(1838438301) & Config.DatabaseName & ah.xn(1838438835)
 
         Dim ChekValor As Integer
 
@@ -1361,7 +1361,7 @@ Public NotInheritable Class MaintenanceService
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
 
-        CheckCommand.CommandText = ah.xn(1838438301) & chq.bbd & ah.xn(1838438732)
+        CheckCommand.CommandText = ah.xn(1838438301) & Config.DatabaseName & ah.xn(1838438732)
 
         Dim ChekValor As Integer
 
@@ -1402,7 +1402,7 @@ Public NotInheritable Class MaintenanceService
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
 
-        CheckCommand.CommandText = ah.xn(1838438301) & chq.bbd & ah.xn(1838433994)
+        CheckCommand.CommandText = ah.xn(1838438301) & Config.DatabaseName & ah.xn(1838433994)
 
         Dim ChekValor As Integer
 
@@ -1443,7 +1443,7 @@ Public NotInheritable Class MaintenanceService
         Dim CheckCommand As New SqlClient.SqlCommand
         CheckCommand.Connection = CheckConnection
 
-        CheckCommand.CommandText = ah.xn(1838438301) & chq.bbd & ah.xn(1838433856)
+        CheckCommand.CommandText = ah.xn(1838438301) & Config.DatabaseName & ah.xn(1838433856)
 
         Dim ChekValor As Integer
 

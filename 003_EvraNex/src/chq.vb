@@ -1,39 +1,8 @@
 ''' <summary>
-''' The service's settings. fkt, flx, bbd and bbp are MiriLor's settings (DatabaseHelper.Config, loaded
-''' by LoadSettings) under the names this service reads them by; the others are this service's own and have
-''' no counterpart in the other parts.
+''' The service's own settings, which have no counterpart in the other parts. The settings it shares
+''' with MiriLor it reads from DatabaseHelper.Config (loaded by LoadSettings).
 ''' </summary>
 Friend NotInheritable Class chq
-    ''' <summary>The data-load interval in minutes (Config.GetDataLoadInterval).</summary>
-    Public Shared ReadOnly Property fkt As Integer
-        Get
-            Return MiriLor.DatabaseHelper.Config.GetDataLoadInterval()
-        End Get
-    End Property
-
-    ''' <summary>Upload enabled (Config.IsOrderUploadEnabled): gates the item refresh, the
-    ''' worker checks, the notifications and the SMS check.</summary>
-    Public Shared ReadOnly Property flx As Boolean
-        Get
-            Return MiriLor.DatabaseHelper.Config.IsOrderUploadEnabled()
-        End Get
-    End Property
-
-    ''' <summary>The database name put into the import-activity queries (Config.DatabaseName).</summary>
-    Public Shared ReadOnly Property bbd As String
-        Get
-            Return MiriLor.DatabaseHelper.Config.DatabaseName
-        End Get
-    End Property
-
-    ''' <summary>The provider setting dt.apz tests (Config.bbo, GetGiftCardProvider): when set,
-    ''' the secondary and quaternary imports run.</summary>
-    Public Shared ReadOnly Property bbp As String
-        Get
-            Return MiriLor.DatabaseHelper.Config.bbo()
-        End Get
-    End Property
-
     ' The service's own switches have no counterpart: they are kept in the same
     ' settings file (Setup.xml) under the names the service reads them by.
     Private Shared Function Flag(ByVal name As String) As Boolean
