@@ -279,7 +279,7 @@ Public NotInheritable Class MaintenanceService
             Dim elapsed_seconds As Integer = 0
 
             Try
-                dl.aox(0)
+                OrderArchive.ArchiveOldProducts(0)
             Catch ex As Exception
 
                 newEntry.SetValue(Now)
@@ -547,7 +547,7 @@ Public NotInheritable Class MaintenanceService
     End Sub
 
     ''' <summary>
-    ''' Refreshes each row from hn.fqa() that is more than 14 days old or that hn.bwp reports as
+    ''' Refreshes each row from hn.fqa() that is more than 14 days old or that SetLastUpdate reports as
     ''' due. UsesProductOrderSync chooses the ProductOrderSync path, otherwise ProductSync, both with mode 1. Runs synchronously on
     ''' the heartbeat thread.
     ''' </summary>
@@ -568,7 +568,7 @@ Public NotInheritable Class MaintenanceService
                 ' DateDiff counts day boundaries. Last update on the 1st at 23:59 with now the
                 ' 16th at 00:00 gives 15, so the item is refreshed; on the 15th it gives 14 and
                 ' waits.
-                If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or hn.bwp(identificador, dataltima) Then
+                If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or SetLastUpdate(identificador, dataltima) Then
 
                     If UsesProductOrderSync(identificador) Then
                         ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.flu)
@@ -938,7 +938,7 @@ Public NotInheritable Class MaintenanceService
     ''' <summary>
     ''' Starts at most one import per tick. A job's marker file (cis or cit) is created before its
     ''' thread starts and released by its completion step, so while the file exists the job is not
-    ''' started again. dt.apz(Config.GetGiftCardProvider()) chooses the primary job when False and the secondary job when
+    ''' started again. IsProviderEnabled(GetGiftCardProvider()) chooses the primary job when False and the secondary job when
     ''' True.
     ''' </summary>
     Public Sub OnCheckDataTimerElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
@@ -955,10 +955,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(cis) And Not dt.apz(Config.GetGiftCardProvider()) Then
+                If Not File.Exists(cis) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportPrimaryData()
                 Else
-                    If Not File.Exists(cit) And dt.apz(Config.GetGiftCardProvider()) Then
+                    If Not File.Exists(cit) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                         ImportSecondaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -1092,10 +1092,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(ciu) And Not dt.apz(Config.GetGiftCardProvider()) Then
+                If Not File.Exists(ciu) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportTertiaryData()
                 Else
-                    If Not File.Exists(civ) And dt.apz(Config.GetGiftCardProvider()) Then
+                    If Not File.Exists(civ) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                         ImportQuaternaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -1215,12 +1215,12 @@ Public NotInheritable Class MaintenanceService
                     File.Create(StagingFilePath).Dispose()
 
 
-                    ' dt.apz(Config.GetGiftCardProvider()) picks hc.bty when False and dt.aqc when True, the same split
+                    ' IsProviderEnabled(GetGiftCardProvider()) picks hc.bty when False and dt.aqc when True, the same split
                     ' the import timers use.
-                    If Not dt.apz(Config.GetGiftCardProvider()) Then
+                    If Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                         hc.bty()
                     Else
-                        If dt.apz(Config.GetGiftCardProvider()) Then
+                        If ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                             dt.aqc()
                         End If
 
@@ -1247,7 +1247,7 @@ Public NotInheritable Class MaintenanceService
     ''' <summary>
     ''' Releases import marker files left by a run that never reached its completion step. A marker
     ''' is released only when it is more than one hour old and the database reports no matching
-    ''' import running. dt.apz(Config.GetGiftCardProvider()) selects which pair is checked (cis/ciu when False, cit/civ
+    ''' import running. IsProviderEnabled(GetGiftCardProvider()) selects which pair is checked (cis/ciu when False, cit/civ
     ''' when True), the same pairs the sync timers create.
     ''' </summary>
     Private Sub CleanStaleImportMarkers()
@@ -1255,7 +1255,7 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
             If chq.fls Then
                 Dim creationTime As Date
-                If File.Exists(ciu) And Not dt.apz(Config.GetGiftCardProvider()) Then
+                If File.Exists(ciu) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(ciu)
                     ' DateDiff counts hour boundaries crossed, so "> 1" needs at least two.
@@ -1269,7 +1269,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(cis) And Not dt.apz(Config.GetGiftCardProvider()) Then
+                If File.Exists(cis) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(cis)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsPrimaryImportActive() = False Then
@@ -1279,7 +1279,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(civ) And dt.apz(Config.GetGiftCardProvider()) Then
+                If File.Exists(civ) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(civ)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsQuaternaryImportActive() = False Then
@@ -1289,7 +1289,7 @@ Public NotInheritable Class MaintenanceService
 
                 End If
 
-                If File.Exists(cit) And dt.apz(Config.GetGiftCardProvider()) Then
+                If File.Exists(cit) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
                     creationTime = File.GetCreationTime(cit)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsSecondaryImportActive() = False Then

@@ -1,19 +1,15 @@
 ''' <summary>
 ''' The item source of RefreshStaleItems and the bodies of the primary (cis) and secondary (cit)
 ''' imports. fqa gives the items as an o DataSet; the query that fills it is not shown in the first
-''' commit, so the list comes back empty. bwp(id, date) tells whether an item is due before its
-''' 14 days are up: MiriLor's DatabaseHelper.SetLastUpdate, the same (key, date) check. The import
-''' bodies and the start-up steps (bwm, fpx, bwq) are not shown either and do no work.
+''' commit, so the list comes back empty. Whether an item is due before its 14 days are up is
+''' MiriLor's DatabaseHelper.SetLastUpdate, the same (key, date) check. The import bodies and the
+''' start-up steps (bwm, fpx, bwq) are not shown either and do no work.
 ''' </summary>
 Friend Module hn
     Public bwm As Boolean
 
     Public Function fqa() As DataSet
         Return New o
-    End Function
-
-    Public Function bwp(ByVal item As String, ByVal lastUpdate As Date) As Boolean
-        Return MiriLor.DatabaseHelper.SetLastUpdate(item, lastUpdate)
     End Function
 
     Public Sub bwp()
