@@ -6,10 +6,10 @@ Imports System.IO
 Friend Module MaintenanceData
     ''' <summary>Marker files of the four imports, beside the executable: each exists while its
     ''' import runs and is released by the import's completion step.</summary>
-    Public cis As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cis")
-    Public cit As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cit")
-    Public ciu As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciu")
-    Public civ As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
+    Public PrimaryImportMarker As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cis")
+    Public SecondaryImportMarker As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "cit")
+    Public TertiaryImportMarker As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ciu")
+    Public QuaternaryImportMarker As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "civ")
 
     ''' <summary>The start step: MiriLor's DatabaseHelper.Initialize, then the paths of the
     ''' info-message files (DataFilePath, ExportFilePath and StagingFilePath there), which nothing in

@@ -49,7 +49,7 @@ Friend Module hb
     End Sub
 End Module
 
-''' <summary>Tertiary import body (marker ciu) and the 01:01 info-messages job.</summary>
+''' <summary>Tertiary import body (marker TertiaryImportMarker) and the 01:01 info-messages job.</summary>
 Friend Module hc
     Public Sub btx()
     End Sub

@@ -786,7 +786,7 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Runs once, at the end of OnStart. The init calls of the classes polled by the 30-minute
-    ''' notification timers come first. Then ep.auc, ep.aud, dt.apz and dt.aqa run; these are the
+    ''' notification timers come first. Then ep.ReleasePrimaryImportMarker, ep.ReleaseTertiaryImportMarker, dt.ReleaseSecondaryImportMarker and dt.ReleaseQuaternaryImportMarker run; these are the
     ''' completion steps for all four import markers, so markers left by an earlier process are
     ''' released before any import timer tests them.
     ''' </summary>
@@ -813,13 +813,13 @@ Public NotInheritable Class MaintenanceService
         hj.bvt()
         u.mm()
 
-        ep.auc()
-        ep.aud()
+        ep.ReleasePrimaryImportMarker()
+        ep.ReleaseTertiaryImportMarker()
         hn.bwq()
         DeleteFlagFile()
         hd.buc()
-        dt.apz()
-        dt.aqa()
+        dt.ReleaseSecondaryImportMarker()
+        dt.ReleaseQuaternaryImportMarker()
 
         RemoveDataFile()
         RemoveExportFile()
@@ -830,8 +830,8 @@ Public NotInheritable Class MaintenanceService
 
     ''' <summary>
     ''' Runs hn.fqb on a background thread, but blocks the calling timer thread, polling every ComputeDelayMilliseconds
-    ''' ms, until that thread ends. It then waits ComputeDelayMilliseconds*5 ms more before ep.auc, the same step
-    ''' CleanStaleImportMarkers uses for cis.
+    ''' ms, until that thread ends. It then waits ComputeDelayMilliseconds*5 ms more before ep.ReleasePrimaryImportMarker, the same step
+    ''' CleanStaleImportMarkers uses for PrimaryImportMarker.
     ''' </summary>
     Public Sub ImportPrimaryData()
 
@@ -856,7 +856,7 @@ Public NotInheritable Class MaintenanceService
 
             ' The marker must exist before the thread starts, because the timer tests it to avoid
             ' starting this import twice.
-            File.Create(cis).Dispose()
+            File.Create(PrimaryImportMarker).Dispose()
             newEntry.SetValue(Now)
             newEntry.SetMessage(ah.xn(1838439253))
             m_Logging.WriteEntry(newEntry)
@@ -869,7 +869,7 @@ Public NotInheritable Class MaintenanceService
 
             Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
-            ep.auc()
+            ep.ReleasePrimaryImportMarker()
             EndTime = Now
 
             ' Both DateDiff calls count boundaries from the same start, so seconds is the total,
@@ -886,7 +886,7 @@ Public NotInheritable Class MaintenanceService
     End Sub
 
     ''' <summary>
-    ''' Same pattern for hn.bwp, with marker cit and completion step dt.apz().
+    ''' Same pattern for hn.bwp, with marker SecondaryImportMarker and completion step dt.ReleaseSecondaryImportMarker().
     ''' </summary>
     Public Sub ImportSecondaryData()
 
@@ -909,7 +909,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(cit).Dispose()
+            File.Create(SecondaryImportMarker).Dispose()
             newEntry.SetValue(Now)
             newEntry.SetMessage(ah.xn(1838439206))
             m_Logging.WriteEntry(newEntry)
@@ -922,7 +922,7 @@ Public NotInheritable Class MaintenanceService
 
             Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
-            dt.apz()
+            dt.ReleaseSecondaryImportMarker()
             EndTime = Now
 
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
@@ -936,7 +936,7 @@ Public NotInheritable Class MaintenanceService
 
     End Sub
     ''' <summary>
-    ''' Starts at most one import per tick. A job's marker file (cis or cit) is created before its
+    ''' Starts at most one import per tick. A job's marker file (PrimaryImportMarker or SecondaryImportMarker) is created before its
     ''' thread starts and released by its completion step, so while the file exists the job is not
     ''' started again. IsProviderEnabled(GetGiftCardProvider()) chooses the primary job when False and the secondary job when
     ''' True.
@@ -955,10 +955,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(cis) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If Not File.Exists(PrimaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportPrimaryData()
                 Else
-                    If Not File.Exists(cit) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                    If Not File.Exists(SecondaryImportMarker) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                         ImportSecondaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -976,7 +976,7 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' Same pattern for hc.btx, with marker ciu and completion step ep.aud.
+    ''' Same pattern for hc.btx, with marker TertiaryImportMarker and completion step ep.ReleaseTertiaryImportMarker.
     ''' </summary>
     Public Sub ImportTertiaryData()
 
@@ -1000,7 +1000,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(ciu).Dispose()
+            File.Create(TertiaryImportMarker).Dispose()
             newEntry.SetValue(Now)
             newEntry.SetMessage(ah.xn(1838438615))
             m_Logging.WriteEntry(newEntry)
@@ -1013,7 +1013,7 @@ Public NotInheritable Class MaintenanceService
 
             Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
-            ep.aud()
+            ep.ReleaseTertiaryImportMarker()
             EndTime = Now
 
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
@@ -1027,7 +1027,7 @@ Public NotInheritable Class MaintenanceService
     End Sub
 
     ''' <summary>
-    ''' Same pattern for dt.aqb, with marker civ and completion step dt.aqa.
+    ''' Same pattern for dt.aqb, with marker QuaternaryImportMarker and completion step dt.ReleaseQuaternaryImportMarker.
     ''' </summary>
     Public Sub ImportQuaternaryData()
 
@@ -1051,7 +1051,7 @@ Public NotInheritable Class MaintenanceService
             importThread.Priority = Threading.ThreadPriority.Normal
             importThread.IsBackground = True
 
-            File.Create(civ).Dispose()
+            File.Create(QuaternaryImportMarker).Dispose()
             newEntry.SetValue(Now)
             newEntry.SetMessage(ah.xn(1838438560))
             m_Logging.WriteEntry(newEntry)
@@ -1064,7 +1064,7 @@ Public NotInheritable Class MaintenanceService
 
             Threading.Thread.Sleep(ComputeDelayMilliseconds * 5)
 
-            dt.aqa()
+            dt.ReleaseQuaternaryImportMarker()
             EndTime = Now
 
             elapsed_minutes = DateDiff(DateInterval.Minute, StartTime, EndTime)
@@ -1077,7 +1077,7 @@ Public NotInheritable Class MaintenanceService
 
     End Sub
     ''' <summary>
-    ''' Same scheme as OnCheckDataTimerElapsed, for the tertiary (ciu) and quaternary (civ) jobs.
+    ''' Same scheme as OnCheckDataTimerElapsed, for the tertiary (TertiaryImportMarker) and quaternary (QuaternaryImportMarker) jobs.
     ''' </summary>
     Public Sub OnPeriodicSyncElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
@@ -1092,10 +1092,10 @@ Public NotInheritable Class MaintenanceService
 
             If chq.fls Then
 
-                If Not File.Exists(ciu) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If Not File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportTertiaryData()
                 Else
-                    If Not File.Exists(civ) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                    If Not File.Exists(QuaternaryImportMarker) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                         ImportQuaternaryData()
                     Else
                         newEntry.SetValue(Now)
@@ -1247,7 +1247,7 @@ Public NotInheritable Class MaintenanceService
     ''' <summary>
     ''' Releases import marker files left by a run that never reached its completion step. A marker
     ''' is released only when it is more than one hour old and the database reports no matching
-    ''' import running. IsProviderEnabled(GetGiftCardProvider()) selects which pair is checked (cis/ciu when False, cit/civ
+    ''' import running. IsProviderEnabled(GetGiftCardProvider()) selects which pair is checked (PrimaryImportMarker/TertiaryImportMarker when False, SecondaryImportMarker/QuaternaryImportMarker
     ''' when True), the same pairs the sync timers create.
     ''' </summary>
     Private Sub CleanStaleImportMarkers()
@@ -1255,46 +1255,46 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
             If chq.fls Then
                 Dim creationTime As Date
-                If File.Exists(ciu) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
-                    creationTime = File.GetCreationTime(ciu)
+                    creationTime = File.GetCreationTime(TertiaryImportMarker)
                     ' DateDiff counts hour boundaries crossed, so "> 1" needs at least two.
                     ' Created at 10:59 and checked at 12:00 gives 2, and the marker is released;
                     ' created at 10:00 and checked at 11:59 gives 1, and it is kept.
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsTertiaryImportActive() = False Then
-                        ' ep.aud is the step ImportTertiaryData runs after its import, so this
+                        ' ep.ReleaseTertiaryImportMarker is the step ImportTertiaryData runs after its import, so this
                         ' completes an interrupted tertiary run.
-                        ep.aud()
+                        ep.ReleaseTertiaryImportMarker()
                     End If
 
                 End If
 
-                If File.Exists(cis) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If File.Exists(PrimaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
-                    creationTime = File.GetCreationTime(cis)
+                    creationTime = File.GetCreationTime(PrimaryImportMarker)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsPrimaryImportActive() = False Then
-                        ' ep.auc is the step ImportPrimaryData runs after its import.
-                        ep.auc()
+                        ' ep.ReleasePrimaryImportMarker is the step ImportPrimaryData runs after its import.
+                        ep.ReleasePrimaryImportMarker()
                     End If
 
                 End If
 
-                If File.Exists(civ) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If File.Exists(QuaternaryImportMarker) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
-                    creationTime = File.GetCreationTime(civ)
+                    creationTime = File.GetCreationTime(QuaternaryImportMarker)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsQuaternaryImportActive() = False Then
-                        ' dt.aqa is the step ImportQuaternaryData runs after its import.
-                        dt.aqa()
+                        ' dt.ReleaseQuaternaryImportMarker is the step ImportQuaternaryData runs after its import.
+                        dt.ReleaseQuaternaryImportMarker()
                     End If
 
                 End If
 
-                If File.Exists(cit) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
+                If File.Exists(SecondaryImportMarker) And ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
-                    creationTime = File.GetCreationTime(cit)
+                    creationTime = File.GetCreationTime(SecondaryImportMarker)
                     If DateDiff(DateInterval.Hour, creationTime, System.DateTime.Now) > 1 And IsSecondaryImportActive() = False Then
-                        ' dt.apz() is the step ImportSecondaryData runs after its import.
-                        dt.apz()
+                        ' dt.ReleaseSecondaryImportMarker() is the step ImportSecondaryData runs after its import.
+                        dt.ReleaseSecondaryImportMarker()
                     End If
 
                 End If

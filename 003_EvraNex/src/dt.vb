@@ -1,18 +1,18 @@
 Imports System.IO
 
 ''' <summary>
-''' The secondary (cit) and quaternary (civ) imports, which the timers run when
-''' ProductRules.IsProviderEnabled holds for the provider setting. apz() and aqa are the completion
-''' steps that release the cit and civ markers; aqb is the quaternary import body and aqc the
-''' 01:01 info-messages job of the secondary side, neither shown in the first commit.
+''' The secondary and quaternary imports, which the timers run when ProductRules.IsProviderEnabled
+''' holds for the provider setting. The two Release steps complete them by releasing their marker
+''' files; aqb is the quaternary import body and aqc the 01:01 info-messages job of the secondary
+''' side, neither shown in the first commit.
 ''' </summary>
 Friend Module dt
-    Public Sub apz()
-        If File.Exists(cit) Then File.Delete(cit)
+    Public Sub ReleaseSecondaryImportMarker()
+        If File.Exists(SecondaryImportMarker) Then File.Delete(SecondaryImportMarker)
     End Sub
 
-    Public Sub aqa()
-        If File.Exists(civ) Then File.Delete(civ)
+    Public Sub ReleaseQuaternaryImportMarker()
+        If File.Exists(QuaternaryImportMarker) Then File.Delete(QuaternaryImportMarker)
     End Sub
 
     Public Sub aqb()

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The item source of RefreshStaleItems and the bodies of the primary (cis) and secondary (cit)
-''' imports. fqa gives the items as an o DataSet; the query that fills it is not shown in the first
+''' The item source of RefreshStaleItems and the bodies of the primary and secondary imports.
+''' fqa gives the items as an o DataSet; the query that fills it is not shown in the first
 ''' commit, so the list comes back empty. Whether an item is due before its 14 days are up is
 ''' MiriLor's DatabaseHelper.SetLastUpdate, the same (key, date) check. The import bodies and the
 ''' start-up steps (bwm, fpx, bwq) are not shown either and do no work.

@@ -20,7 +20,7 @@ Public Class EvraNexMaintenanceJobs
 
     <Fact>
     Public Sub StartupTasksReleaseTheMarkersAnEarlierRunLeft()
-        Dim markers As String() = {EvraNex.cis, EvraNex.cit, EvraNex.ciu, EvraNex.civ, MiriLor.DatabaseHelper.ExportFilePath}
+        Dim markers As String() = {EvraNex.PrimaryImportMarker, EvraNex.SecondaryImportMarker, EvraNex.TertiaryImportMarker, EvraNex.QuaternaryImportMarker, MiriLor.DatabaseHelper.ExportFilePath}
         For Each marker As String In markers
             File.Create(marker).Dispose()
         Next
