@@ -37,7 +37,7 @@ Friend Module MaintenanceData
         Return False
     End Function
 
-    ' The loads that set the worker threads' priorities (cjl/frj when chq.flu is off, ftd/ftb when
+    ' The loads that set the worker threads' priorities (cjl/frj when chq.UseStoredProcedure is off, ftd/ftb when
     ' on). Their BelviLio twins (README) need BelviLio's connection; equal loads give the secondary
     ' thread Normal.
     Public Function cjl(ByVal item As String) As Integer

@@ -431,21 +431,21 @@ Public NotInheritable Class MaintenanceService
                         HeartBeatThread.IsBackground = True
                         HeartBeatThread2.IsBackground = True
 
-                        ' chq.flu selects which load functions measure the work for cht. The
+                        ' chq.UseStoredProcedure selects which load functions measure the work for cht. The
                         ' results only decide thread priority.
-                        If chq.flu = False Then
+                        If chq.UseStoredProcedure = False Then
                             secondaryLoad = cjl(cht)
 
                         Else
-                            If chq.flu = True Then
+                            If chq.UseStoredProcedure = True Then
                                 secondaryLoad = ftd(cht)
                             End If
                         End If
 
-                        If chq.flu = False Then
+                        If chq.UseStoredProcedure = False Then
                             primaryLoad = frj(cht)
                         Else
-                            If chq.flu = True Then
+                            If chq.UseStoredProcedure = True Then
                                 primaryLoad = ftb(cht)
                             End If
                         End If
@@ -530,7 +530,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub RunPrimaryUpdate()
         If cjf Then
 
-            ProductSync.SyncProducts(cht, SyncMode.Full, chq.flu)
+            ProductSync.SyncProducts(cht, SyncMode.Full, chq.UseStoredProcedure)
 
         End If
 
@@ -540,7 +540,7 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            ProductOrderSync.SyncProducts(cht, SyncMode.FullCatalog, chq.flu)
+            ProductOrderSync.SyncProducts(cht, SyncMode.FullCatalog, chq.UseStoredProcedure)
 
         End If
 
@@ -571,9 +571,9 @@ Public NotInheritable Class MaintenanceService
                 If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or SetLastUpdate(identificador, dataltima) Then
 
                     If UsesProductOrderSync(identificador) Then
-                        ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.flu)
+                        ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.UseStoredProcedure)
                     Else
-                        ProductSync.SyncProducts(identificador, SyncMode.Changed, chq.flu)
+                        ProductSync.SyncProducts(identificador, SyncMode.Changed, chq.UseStoredProcedure)
                     End If
 
                 End If
@@ -611,7 +611,7 @@ Public NotInheritable Class MaintenanceService
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
                 If UsesProductOrderSync(ItemPath) Then
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, chq.UseStoredProcedure))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     HeartBeatThread.IsBackground = True
@@ -626,7 +626,7 @@ Public NotInheritable Class MaintenanceService
 
                 Else
 
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, chq.flu))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, chq.UseStoredProcedure))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
                         Threading.Thread.Sleep(ComputeDelayMilliseconds)
@@ -714,7 +714,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck1Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.flv() And Config.IsOrderUploadEnabled() Then
+        If cjf And chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
 
             ez.bdr()
         End If
@@ -724,7 +724,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck2Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.flv() And Config.IsOrderUploadEnabled() Then
+        If cjf And chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
             If cjf Then
                 fu.bkz()
             End If
@@ -737,11 +737,11 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck3Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And Config.IsOrderUploadEnabled() Then
+            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 hb.btt()
             End If
-            ' Runs instead of hb.btt when chq.flv is off, and only if chq.fmu is set.
-            If chq.fmu And Not chq.flv() And Config.IsOrderUploadEnabled() Then
+            ' Runs instead of hb.btt when chq.NotificationsEnabled is off, and only if chq.fmu is set.
+            If chq.fmu And Not chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 fp.bje()
             End If
 
@@ -753,7 +753,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck4Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And Config.IsOrderUploadEnabled() Then
+            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 hj.bvr()
             End If
 
@@ -765,7 +765,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck5Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.flv() And Config.IsOrderUploadEnabled() Then
+            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 u.ml()
             End If
 
@@ -776,8 +776,8 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnUnsentSmsCheckElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        ' Only when cjf, chq.fni and Config.IsOrderUploadEnabled() all hold; w.pw runs before w.px.
-        If cjf And chq.fni And Config.IsOrderUploadEnabled() Then
+        ' Only when cjf, chq.UnsentSmsCheckEnabled and Config.IsOrderUploadEnabled() all hold; w.pw runs before w.px.
+        If cjf And chq.UnsentSmsCheckEnabled And Config.IsOrderUploadEnabled() Then
             w.pw()
             w.px()
         End If
@@ -953,7 +953,7 @@ Public NotInheritable Class MaintenanceService
             newEntry.SetValue(LogLevel.INFORMATIONAL)
             newEntry.SetValue(ah.xn(1838439244))
 
-            If chq.fls Then
+            If chq.ImportsEnabled Then
 
                 If Not File.Exists(PrimaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportPrimaryData()
@@ -1090,7 +1090,7 @@ Public NotInheritable Class MaintenanceService
             newEntry.SetValue(LogLevel.INFORMATIONAL)
             newEntry.SetValue(ah.xn(1838438551))
 
-            If chq.fls Then
+            If chq.ImportsEnabled Then
 
                 If Not File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportTertiaryData()
@@ -1196,9 +1196,9 @@ Public NotInheritable Class MaintenanceService
         Dim m_Logging As New ActivityLogger
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        ' As in the first handler, And binds before Or: (01:01 and chq.fls) Or the StagingFilePath file
+        ' As in the first handler, And binds before Or: (01:01 and chq.ImportsEnabled) Or the StagingFilePath file
         ' exists.
-        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And chq.fls Or File.Exists(StagingFilePath) Then
+        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And chq.ImportsEnabled Or File.Exists(StagingFilePath) Then
 
             RemoveStagingFile()
 
@@ -1253,7 +1253,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub CleanStaleImportMarkers()
 
         If cjf Then
-            If chq.fls Then
+            If chq.ImportsEnabled Then
                 Dim creationTime As Date
                 If File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
@@ -1474,11 +1474,11 @@ Public NotInheritable Class MaintenanceService
 
     End Function
     ''' <summary>
-    ''' Gated by chq.fng alone, not by cjf.
+    ''' Gated by chq.CleanOldEntriesEnabled alone, not by cjf.
     ''' </summary>
     Public Sub OnBatchTimerElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If chq.fng Then
+        If chq.CleanOldEntriesEnabled Then
             Dim dtr As New br
             dtr.afb()
             dtr.fij()

@@ -15,20 +15,21 @@ Friend NotInheritable Class chq
             Return Flag("flo")
         End Get
     End Property
-    ''' <summary>Option handed to both product syncs (SyncProducts); picks the load functions.</summary>
-    Public Shared ReadOnly Property flu As Boolean
+    ''' <summary>Handed to both product syncs (SyncProducts): True reads through their stored
+    ''' procedures in place of SQL text; it also picks the worker's load functions.</summary>
+    Public Shared ReadOnly Property UseStoredProcedure As Boolean
         Get
             Return Flag("flu")
         End Get
     End Property
     ''' <summary>Notifications on.</summary>
-    Public Shared ReadOnly Property flv As Boolean
+    Public Shared ReadOnly Property NotificationsEnabled As Boolean
         Get
             Return Flag("flv")
         End Get
     End Property
     ''' <summary>Imports and the 01:01 info messages on.</summary>
-    Public Shared ReadOnly Property fls As Boolean
+    Public Shared ReadOnly Property ImportsEnabled As Boolean
         Get
             Return Flag("fls")
         End Get
@@ -46,13 +47,13 @@ Friend NotInheritable Class chq
         End Get
     End Property
     ''' <summary>Unsent-SMS check on.</summary>
-    Public Shared ReadOnly Property fni As Boolean
+    Public Shared ReadOnly Property UnsentSmsCheckEnabled As Boolean
         Get
             Return Flag("fni")
         End Get
     End Property
     ''' <summary>The 2-hour clean-up of old entries on.</summary>
-    Public Shared ReadOnly Property fng As Boolean
+    Public Shared ReadOnly Property CleanOldEntriesEnabled As Boolean
         Get
             Return Flag("fng")
         End Get
