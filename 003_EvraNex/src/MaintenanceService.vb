@@ -547,7 +547,7 @@ Public NotInheritable Class MaintenanceService
     End Sub
 
     ''' <summary>
-    ''' Refreshes each row from hn.fqa() that is more than 14 days old or that SetLastUpdate reports as
+    ''' Refreshes each row from hn.LoadItems() that is more than 14 days old or that SetLastUpdate reports as
     ''' due. UsesProductOrderSync chooses the ProductOrderSync path, otherwise ProductSync, both with mode 1. Runs synchronously on
     ''' the heartbeat thread.
     ''' </summary>
@@ -556,10 +556,10 @@ Public NotInheritable Class MaintenanceService
         Dim identificador As String
         Dim dataltima As Date
 
-        Dim ItemTable As DataSet = New o
+        Dim ItemTable As DataSet = New ItemDataSet
 
         If cjf Then
-            ItemTable = hn.fqa()
+            ItemTable = hn.LoadItems()
             For YX As Integer = 0 To ItemTable.Tables(ah.xn(1838439421)).Rows.Count - 1
                 identificador = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838437825))
                 identificador = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439398))
@@ -589,7 +589,7 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' Starts one BelowNormal thread per item from hn.fqa() without waiting for it, so items can
+    ''' Starts one BelowNormal thread per item from hn.LoadItems() without waiting for it, so items can
     ''' run concurrently. Then calls DeleteFlagFile().
     ''' </summary>
     Public Sub StartItemThreads()
@@ -597,13 +597,13 @@ Public NotInheritable Class MaintenanceService
         Dim ItemPath As String
 
 
-        Dim ItemTable As DataSet = New o
+        Dim ItemTable As DataSet = New ItemDataSet
         Dim identificador As String
         Dim dataltima As Date
 
         If cjf Then
 
-            ItemTable = hn.fqa()
+            ItemTable = hn.LoadItems()
             For YX As Integer = 0 To ItemTable.Tables(ah.xn(1838439421)).Rows.Count - 1
                 identificador = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838437825))
                 ItemPath = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439398))

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The item source of RefreshStaleItems and the bodies of the primary and secondary imports.
-''' fqa gives the items as an o DataSet; the query that fills it is not shown in the first
+''' LoadItems gives the items as an ItemDataSet; the query that fills it is not shown in the first
 ''' commit, so the list comes back empty. Whether an item is due before its 14 days are up is
 ''' MiriLor's DatabaseHelper.SetLastUpdate, the same (key, date) check. The import bodies and the
 ''' start-up steps (bwm, fpx, bwq) are not shown either and do no work.
@@ -8,8 +8,8 @@
 Friend Module hn
     Public bwm As Boolean
 
-    Public Function fqa() As DataSet
-        Return New o
+    Public Function LoadItems() As DataSet
+        Return New ItemDataSet
     End Function
 
     Public Sub bwp()

@@ -1,8 +1,8 @@
 ''' <summary>
-''' The item list that hn.fqa fills and RefreshStaleItems reads: one table with the item's id, path
+''' The item list that hn.LoadItems fills and RefreshStaleItems reads: one table with the item's id, path
 ''' and date of last update, under the hidden names the callers read.
 ''' </summary>
-Public Class o
+Public Class ItemDataSet
     Inherits DataSet
 
     Public Sub New()
