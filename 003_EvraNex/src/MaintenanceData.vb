@@ -37,19 +37,20 @@ Friend Module MaintenanceData
         Return False
     End Function
 
-    ' The loads that set the worker threads' priorities (cjl/frj when chq.UseStoredProcedure is off, ftd/ftb when
-    ' on). Their BelviLio twins (README) need BelviLio's connection; equal loads give the secondary
+    ' The loads that set the worker threads' priorities (secondary/primary: CountMatching/CountLinked
+    ' when chq.UseStoredProcedure is off, ExecuteDeleteProc/ExecuteCountProc when on), named as their
+    ' BelviLio twins (README), which need BelviLio's connection; equal loads give the secondary
     ' thread Normal.
-    Public Function cjl(ByVal item As String) As Integer
+    Public Function CountMatching(ByVal item As String) As Integer
         Return 0
     End Function
-    Public Function ftd(ByVal item As String) As Integer
+    Public Function ExecuteDeleteProc(ByVal item As String) As Integer
         Return 0
     End Function
-    Public Function frj(ByVal item As String) As Integer
+    Public Function CountLinked(ByVal item As String) As Integer
         Return 0
     End Function
-    Public Function ftb(ByVal item As String) As Integer
+    Public Function ExecuteCountProc(ByVal item As String) As Integer
         Return 0
     End Function
 

@@ -434,19 +434,19 @@ Public NotInheritable Class MaintenanceService
                         ' chq.UseStoredProcedure selects which load functions measure the work for cht. The
                         ' results only decide thread priority.
                         If chq.UseStoredProcedure = False Then
-                            secondaryLoad = cjl(cht)
+                            secondaryLoad = CountMatching(cht)
 
                         Else
                             If chq.UseStoredProcedure = True Then
-                                secondaryLoad = ftd(cht)
+                                secondaryLoad = ExecuteDeleteProc(cht)
                             End If
                         End If
 
                         If chq.UseStoredProcedure = False Then
-                            primaryLoad = frj(cht)
+                            primaryLoad = CountLinked(cht)
                         Else
                             If chq.UseStoredProcedure = True Then
-                                primaryLoad = ftb(cht)
+                                primaryLoad = ExecuteCountProc(cht)
                             End If
                         End If
 
