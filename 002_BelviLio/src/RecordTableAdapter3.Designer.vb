@@ -229,7 +229,7 @@ Public NotInheritable Class RecordTableAdapter3
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "15.0.0.0"),  _
      System.ComponentModel.Design.HelpKeywordAttribute("vs.data.TableAdapter"),  _
      System.ComponentModel.DataObjectMethodAttribute(System.ComponentModel.DataObjectMethodType.Fill, true)>  _
-    Public Overloads Function FillById(ByVal dataTable As Bootstrapper.ru, ByVal id As Long) As Integer
+    Public Overloads Function FillById(ByVal dataTable As Bootstrapper.RecordTable, ByVal id As Long) As Integer
         Me.DataAdapter.SelectCommand = Me.Commands(0)
         Me.DataAdapter.SelectCommand.Parameters(0).Value = CType(id,Long)
         If (Me.ClearBeforeFill = true) Then
@@ -243,10 +243,10 @@ Public NotInheritable Class RecordTableAdapter3
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "15.0.0.0"),  _
      System.ComponentModel.Design.HelpKeywordAttribute("vs.data.TableAdapter"),  _
      System.ComponentModel.DataObjectMethodAttribute(System.ComponentModel.DataObjectMethodType.[Select], true)>  _
-    Public Overloads Function GetById(ByVal id As Long) As Bootstrapper.ru
+    Public Overloads Function GetById(ByVal id As Long) As Bootstrapper.RecordTable
         Me.DataAdapter.SelectCommand = Me.Commands(0)
         Me.DataAdapter.SelectCommand.Parameters(0).Value = CType(id,Long)
-        Dim dataTable As Bootstrapper.ru = New Bootstrapper.ru()
+        Dim dataTable As Bootstrapper.RecordTable = New Bootstrapper.RecordTable()
         Me.DataAdapter.Fill(dataTable)
         Return dataTable
     End Function

@@ -420,7 +420,7 @@ Public Class Bootstrapper
     Inherits DataSet
 
     Public ReadOnly KEYNavLocation As New ContactTable()
-    Public ReadOnly KEYNav As New ru()
+    Public ReadOnly KEYNav As New RecordTable()
 
     Public Sub New()
         Tables.Add(KEYNavLocation)
@@ -441,7 +441,7 @@ Public Class Bootstrapper
         End Sub
     End Class
 
-    Public Class ru
+    Public Class RecordTable
         Inherits TypedTable
         Public Sub New()
             MyBase.New(StringTable.ewh(-1302911843))
