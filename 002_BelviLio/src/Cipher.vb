@@ -19,13 +19,13 @@ Public NotInheritable Class Cipher
     End Sub
 
     ''' <summary>Encrypts the text.</summary>
-    Public Function dly(ByVal plainText As String) As String
+    Public Function EncryptData(ByVal plainText As String) As String
         Dim data() As Byte = Encoding.UTF8.GetBytes(plainText)
         Return Convert.ToBase64String(algorithm.CreateEncryptor().TransformFinalBlock(data, 0, data.Length))
     End Function
 
-    ''' <summary>Decrypts text made by dly with the same key.</summary>
-    Public Function dlz(ByVal encryptedText As String) As String
+    ''' <summary>Decrypts text made by EncryptData with the same key.</summary>
+    Public Function DecryptData(ByVal encryptedText As String) As String
         Dim data() As Byte = Convert.FromBase64String(encryptedText)
         Return Encoding.UTF8.GetString(algorithm.CreateDecryptor().TransformFinalBlock(data, 0, data.Length))
     End Function

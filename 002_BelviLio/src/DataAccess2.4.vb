@@ -584,7 +584,7 @@ Partial Friend Module DataAccess2
     Public Function EncryptIt(stringToEncrypt As String) As String
         Dim strKey As String = ConfigValue
         Dim enc As New Cipher(strKey)
-        Return enc.dly(stringToEncrypt)
+        Return enc.EncryptData(stringToEncrypt)
     End Function
 
     ''' <summary>
@@ -596,7 +596,7 @@ Partial Friend Module DataAccess2
         Dim enc As New Cipher(strKey)
         Dim result As String
         Try
-            result = enc.dlz(stringToDecrypt)
+            result = enc.DecryptData(stringToDecrypt)
         Catch cryptoException As CryptographicException
             result = StringTable.ewh(-1303087382)
         End Try
