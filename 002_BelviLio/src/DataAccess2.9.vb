@@ -39,7 +39,7 @@ Partial Module DataAccess2
     ''' Finds the entries of the id wherever they stand: the pending ones, then the completed ones
     ''' (both tables have the same name and columns).
     ''' </summary>
-    Public Function ctq(ByVal entryId As Long) As DataTable
+    Public Function FindEntries(ByVal entryId As Long) As DataTable
         Dim found As DataTable = GetPendingEntries(entryId)
         found.Merge(GetCompletedEntries(entryId))
         Return found
@@ -187,7 +187,7 @@ Partial Module DataAccess2
     ''' stored database password, decrypted, in ConnectionSuffix (none stored: empty), as the service's
     ''' LoadSettings does: a password stored unencrypted is encrypted and saved first.
     ''' </summary>
-    Public Sub ctp()
+    Public Sub LoadSettings()
         Config.Reload()
         Dim stored As String = CStr(Config.ReadSetting("password"))
         If String.IsNullOrEmpty(stored) Then

@@ -34,7 +34,7 @@ Public NotInheritable Class MainForm
             DataAccess2.Config.kps()
         End If
 
-        DataAccess2.ctp()
+        DataAccess2.LoadSettings()
 
         DataAccess2.IsEnabled = AppState.knc()
 
@@ -206,7 +206,7 @@ Public NotInheritable Class MainForm
 
         ' This reloads after the dialog closes so connection changes take effect without a
         ' restart.
-        DataAccess2.ctp()
+        DataAccess2.LoadSettings()
 
     End Sub
 
@@ -429,7 +429,7 @@ Public NotInheritable Class MainForm
 
             ' Config is reloaded after the checks. The item is hidden only once a test connection
             ' succeeds; on failure it stays visible for another try.
-            DataAccess2.ctp()
+            DataAccess2.LoadSettings()
 
             If DataAccess2.TestConnection() Then
                 StartupChecksMenuItem.Visible = False
@@ -534,7 +534,7 @@ Public NotInheritable Class MainForm
 
     Private Sub FindEntries_Click(sender As Object, e As EventArgs)
 
-        DataAccess2.ctq(1)
+        DataAccess2.FindEntries(1)
 
     End Sub
 
@@ -558,7 +558,7 @@ Public NotInheritable Class MainForm
 
     Private Sub LogSubItemThree_Click(sender As Object, e As EventArgs) Handles LogSubItemThree.Click
 
-        DataAccess2.ctq(1)
+        DataAccess2.FindEntries(1)
 
     End Sub
 

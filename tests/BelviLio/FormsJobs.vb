@@ -71,7 +71,7 @@ Public Class FormsJobs
         form.Dispose()
     End Sub
 
-    ''' <summary>Each dialog is saved and the settings read again (ctp), so each save must reach the file.</summary>
+    ''' <summary>Each dialog is saved and the settings read again (LoadSettings), so each save must reach the file.</summary>
     <Fact>
     Public Sub SettingsDialogsAreSavedToTheFileAndLoadBack()
         UseNewSettingsFile()
@@ -83,21 +83,21 @@ Public Class FormsJobs
         Find(database, "PasswordTextBox").Text = "s3cret"
         Find(database, "SaveButton").PerformClick()
         database.Dispose()
-        DataAccess2.ctp()
+        DataAccess2.LoadSettings()
         Dim options As Object = New OptionsForm
         options.Show()
         Find(options, "cmb_InvoiceType").SelectedItem = "B"
         Find(options, "cmb_tipoNotaCredito").SelectedItem = "C"
         Find(options, "Label2").PerformClick()
         options.Dispose()
-        DataAccess2.ctp()
+        DataAccess2.LoadSettings()
         Dim credentials As Object = New ConnectionSettingsForm
         credentials.Show()
         Find(credentials, "tbStoreLogin").Text = "store"
         Find(credentials, "tbWebServiceKey").Text = "stand-in-key"
         Find(credentials, "btTestConnection").PerformClick()
         credentials.Dispose()
-        DataAccess2.ctp()
+        DataAccess2.LoadSettings()
 
         database = New DatabaseConnectionForm
         database.Show()
