@@ -252,7 +252,7 @@ Public NotInheritable Class LoyaltyStore
         ' This instance is used only for its DataSetPath. Every instance gets the same path from
         ' the field initializer.
         Dim store As New LoyaltyStore()
-        Dim row As LoyaltyProgramDataSet.AR_LOY_PGMRow = DataAccess2.Manager.LoyaltyProgram.fkm(programCode)
+        Dim row As LoyaltyProgramDataSet.AR_LOY_PGMRow = DataAccess2.Manager.LoyaltyProgram.FindByLOY_PGM_COD(programCode)
         row.DESCR = description
         row.ENABLED = enabled
         row.LOY_PT_RDM_VAL = redeemValue

@@ -63,10 +63,6 @@ Public Class LoyaltyProgramDataSet
         Public Function FindByLOY_PGM_COD(ByVal programCode As String) As AR_LOY_PGMRow
             Return CType(Rows.Find(programCode), AR_LOY_PGMRow)
         End Function
-
-        Public Function fkm(ByVal programCode As String) As AR_LOY_PGMRow
-            Return FindByLOY_PGM_COD(programCode)
-        End Function
     End Class
 
     Public Class AR_LOY_PGMRow

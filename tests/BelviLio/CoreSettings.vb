@@ -51,7 +51,7 @@ Public Class CoreSettings
         store.UpdateProgramRow("GOLD", "Gold members", "Y", 2.5D, 7)
         Dim reread As DataSet = store.LoadDataSet()
 
-        Dim saved As LoyaltyProgramDataSet.AR_LOY_PGMRow = CType(reread, LoyaltyProgramDataSet).LoyaltyProgram.fkm("GOLD")
+        Dim saved As LoyaltyProgramDataSet.AR_LOY_PGMRow = CType(reread, LoyaltyProgramDataSet).LoyaltyProgram.FindByLOY_PGM_COD("GOLD")
         Assert.Equal("Gold members", saved.DESCR)
         Assert.Equal("Y", saved.ENABLED)
         Assert.Equal(2.5D, saved.LOY_PT_RDM_VAL)
