@@ -54,11 +54,6 @@ End Class
 
 Partial Module ArchiveService
 
-    ''' <summary>The status text of the store configurations.</summary>
-    Public Function esw() As String
-        Return GetSysConfigToText()
-    End Function
-
     ''' <summary>Makes the store configuration of the drawer the current settings.</summary>
     Public Sub SelectDrawer(ByVal drawerId As String)
         For Each row As StoreDataSet.configRow In DataAccess2.Helper.Configs.Rows

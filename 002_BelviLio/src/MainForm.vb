@@ -112,7 +112,7 @@ Public NotInheritable Class MainForm
             End If
 
             If DataAccess2.Config.krj() Then
-                StatusMessageLabel.Text = ArchiveService.esw()
+                StatusMessageLabel.Text = ArchiveService.GetSysConfigToText()
                 StatusMessageLabel.Visible = True
             Else
                 StatusMessageLabel.Visible = False
