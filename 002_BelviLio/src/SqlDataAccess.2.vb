@@ -345,14 +345,14 @@ Partial Module SqlDataAccess
             lme.SetValue(Now)
             lme.SetValue(LogLevel.DEBUGGING)
             lme.SetValue("SqlDataAccess.vb")
-            lme.SetMessage(dls & "Customer Exist" & dls & str_cust)
+            lme.SetMessage(LogSeparator & "Customer Exist" & LogSeparator & str_cust)
             lg_io.Log(lme)
             CustomerExists = True
         Else
             lme.SetValue(Now)
             lme.SetValue(LogLevel.DEBUGGING)
             lme.SetValue("SqlDataAccess.vb")
-            lme.SetMessage(dls & "Customer Not Exist" & dls & str_cust)
+            lme.SetMessage(LogSeparator & "Customer Not Exist" & LogSeparator & str_cust)
             lg_io.Log(lme)
             CustomerExists = False
         End If

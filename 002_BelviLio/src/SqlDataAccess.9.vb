@@ -129,7 +129,7 @@ Partial Module SqlDataAccess
     Public Const Param_ZIP_COD As String = "@ZIP_COD"
 
     ''' <summary>The separator between the parts of a log message.</summary>
-    Public Const dls As String = " | "
+    Public Const LogSeparator As String = " | "
 
     ''' <summary>The settings row of a gift card provider, read by the customer table adapter.</summary>
     Public Function LoadTable(ByVal code As String) As DataTable
@@ -147,7 +147,7 @@ Partial Module SqlDataAccess
     ''' reported as not saved, so the order fails there.
     ''' </summary>
     Public Function SaveEntry(ByVal ticketId As Long, ByVal lineNumber As Integer, ByVal orderCode As String, ByVal description As String, ByVal serial As String, ByVal price As Decimal, ByVal status As String, ByVal sequence As Integer) As Boolean
-        AppState.WriteLog(LogLevel.ERRORS, "SqlDataAccess.SaveEntry", ticketId.ToString() & dls & description & dls & serial & dls & price.ToString())
+        AppState.WriteLog(LogLevel.ERRORS, "SqlDataAccess.SaveEntry", ticketId.ToString() & LogSeparator & description & LogSeparator & serial & LogSeparator & price.ToString())
         Return False
     End Function
 
