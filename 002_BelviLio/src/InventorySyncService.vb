@@ -9,7 +9,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim invbylocs(count - 1) As ProductTasks.InventoryByLocation
 
@@ -23,7 +23,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim locid As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim locid As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", locid)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             Try
@@ -86,7 +86,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
 
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim invbylocs(count - 1) As ProductTasks.InventoryByLocation
@@ -101,7 +101,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim loc As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim loc As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", loc)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             Try
@@ -164,7 +164,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
 
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim invbylocs(count - 1) As ProductTasks.InventoryByLocation
@@ -179,7 +179,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim locid As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim locid As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", locid)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             cmd.Parameters.AddWithValue("@InvID", invid)
@@ -247,7 +247,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
 
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim invbylocs(count - 1) As ProductTasks.InventoryByLocation
@@ -262,7 +262,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim locid As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim locid As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", locid)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             cmd.Parameters.AddWithValue("@InvID", invid)
@@ -330,7 +330,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim conv As Decimal = 0
         Dim divisor As Decimal = 0
@@ -346,7 +346,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim locid As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim locid As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", locid)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             Try
@@ -440,7 +440,7 @@ Module InventorySyncService
         Dim conn As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString())
         Dim cmd As New SqlClient.SqlCommand
 
-        Dim count As Integer = DataAccess2.ApiData.jsp.Rows.Count
+        Dim count As Integer = DataAccess2.ApiData.PayCode.Rows.Count
 
         Dim result As New ProductTasks.UpdateInventoryByLocResponse
         Dim conv As Decimal = 0
@@ -457,7 +457,7 @@ Module InventorySyncService
             Dim qoh As Decimal = Nothing
             Dim qpo As Decimal = Nothing
             Dim qbo As Decimal = Nothing
-            Dim loc As String = DataAccess2.ApiData.jsp.Item(a).id
+            Dim loc As String = DataAccess2.ApiData.PayCode.Item(a).id
             cmd.Parameters.AddWithValue("@LocID", loc)
             cmd.Parameters.AddWithValue("@intID", integrationId)
             Try

@@ -614,13 +614,6 @@ Partial Public NotInheritable Class SetupDataSet
         End Get
     End Property
 
-    ''' <summary>The inventory locations: the rows of the InvLoc table.</summary>
-    Public ReadOnly Property jsp() As InvLocDataTable
-        Get
-            Return Me._payCodeTable
-        End Get
-    End Property
-
     ''' <summary>The attribute map (table, field, attribute) under the names its readers use.</summary>
     Public ReadOnly Property AttributeMap() As CustomItemAttrDataTable
         Get
