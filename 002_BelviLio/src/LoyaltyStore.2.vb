@@ -1,6 +1,6 @@
 Partial Public NotInheritable Class LoyaltyStore
 
-    ''' <summary>The sale lines of one receipt; bfx() is the name LoyaltyStore reads them by.</summary>
+    ''' <summary>The sale lines of one receipt.</summary>
     Partial Public NotInheritable Class SaleBatch
 
         Public Property Lines() As LoyaltyStore.SaleLine()
@@ -11,10 +11,6 @@ Partial Public NotInheritable Class LoyaltyStore
                 _lines = value
             End Set
         End Property
-
-        Public Function bfx() As LoyaltyStore.SaleLine()
-            Return If(_lines, New LoyaltyStore.SaleLine() {})
-        End Function
     End Class
 
     ''' <summary>

@@ -117,20 +117,20 @@ Public NotInheritable Class LoyaltyStore
         GetProgramType(description)
         i = 0
         ' An empty batch skips the loop and leaves every sum at 0.
-        For i = 0 To batch.bfx().Count() - 1
-            If batch.bfx()(i) IsNot Nothing Then
-                totalAmount = totalAmount + batch.bfx()(i).Amount
+        For i = 0 To batch.Lines.Count() - 1
+            If batch.Lines(i) IsNot Nothing Then
+                totalAmount = totalAmount + batch.Lines(i).Amount
                 ' CInt is applied to the running sum and rounds half to even. Amounts 2.5 and 2.5
                 ' give CInt(2.5) = 2, then CInt(4.5) = 4, while totalAmount is 5.0. A sum outside
                 ' the Integer range throws OverflowException.
-                unitCount = CInt(unitCount + batch.bfx()(i).Amount)
-                redeemCount = CInt(redeemCount + batch.bfx()(i).Amount)
-                earnCount = CInt(earnCount + batch.bfx()(i).Amount)
+                unitCount = CInt(unitCount + batch.Lines(i).Amount)
+                redeemCount = CInt(redeemCount + batch.Lines(i).Amount)
+                earnCount = CInt(earnCount + batch.Lines(i).Amount)
             End If
         Next
         ' The loop skips Nothing entries, but this line still reads the first entry directly. So
         ' the batch needs at least one line, and the first must not be Nothing.
-        totals.bhn(batch.bfx()(0).ReceiptId)
+        totals.bhn(batch.Lines(0).ReceiptId)
         totals.bhn(totalAmount)
         totals.bhp(0)
         totals.bhq(0)
@@ -154,16 +154,16 @@ Public NotInheritable Class LoyaltyStore
         Dim description As String = GetProgramDescription(programCode)
         programType = GetProgramType(description)
         i = 0
-        For i = 0 To batch.bfx().Count() - 1
-            If batch.bfx()(i) IsNot Nothing Then
-                totalAmount = totalAmount + batch.bfx()(i).Amount
+        For i = 0 To batch.Lines.Count() - 1
+            If batch.Lines(i) IsNot Nothing Then
+                totalAmount = totalAmount + batch.Lines(i).Amount
                 ' Here each amount is rounded before it is added. 2.5 and 3.5 give 2 + 4 = 6.
-                unitCount = unitCount + CInt(batch.bfx()(i).Amount)
-                redeemCount = redeemCount + CInt(batch.bfx()(i).Amount)
-                earnCount = earnCount + CInt(batch.bfx()(i).Amount)
+                unitCount = unitCount + CInt(batch.Lines(i).Amount)
+                redeemCount = redeemCount + CInt(batch.Lines(i).Amount)
+                earnCount = earnCount + CInt(batch.Lines(i).Amount)
             End If
         Next
-        totals.bhn(batch.bfx()(0).ReceiptId)
+        totals.bhn(batch.Lines(0).ReceiptId)
         totals.bhn(totalAmount)
         totals.bhp(0)
         totals.bhq(0)
