@@ -48,73 +48,90 @@ Partial Public NotInheritable Class LoyaltyStore
 
     ''' <summary>
     ''' The loyalty totals of one receipt, in the order SaveTransactionTotals writes them: receipt,
-    ''' amount and units (set through bhn by the type of the value; read as bhn, kop and koq), then
-    ''' the adjustment (bho), discount points (bhp), bonus points (bhq), redeemable points (bhr),
-    ''' points used (bhs) and total points (bht).
+    ''' amount and units, then the adjustment, discount points, bonus points, redeemable points,
+    ''' points used and total points.
     ''' </summary>
     Partial Public NotInheritable Class TransactionTotals
 
-        Public Function bhn() As Long
-            Return _receiptId
-        End Function
-        Public Sub bhn(ByVal value As Long)
-            _receiptId = value
-        End Sub
-        Public Sub bhn(ByVal value As Decimal)
-            _amount = value
-        End Sub
-        Public Sub bhn(ByVal value As Integer)
-            _units = value
-        End Sub
+        Public Property ReceiptId() As Long
+            Get
+                Return _receiptId
+            End Get
+            Set(ByVal value As Long)
+                _receiptId = value
+            End Set
+        End Property
 
-        Public Function kop() As Decimal
-            Return _amount
-        End Function
+        Public Property Amount() As Decimal
+            Get
+                Return _amount
+            End Get
+            Set(ByVal value As Decimal)
+                _amount = value
+            End Set
+        End Property
 
-        Public Function koq() As Integer
-            Return _units
-        End Function
+        Public Property Units() As Integer
+            Get
+                Return _units
+            End Get
+            Set(ByVal value As Integer)
+                _units = value
+            End Set
+        End Property
 
-        Public Function bho() As Integer
-            Return _adjustment
-        End Function
-        Public Sub bho(ByVal value As Integer)
-            _adjustment = value
-        End Sub
+        Public Property Adjustment() As Integer
+            Get
+                Return _adjustment
+            End Get
+            Set(ByVal value As Integer)
+                _adjustment = value
+            End Set
+        End Property
 
-        Public Function bhp() As Integer
-            Return _discountPoints
-        End Function
-        Public Sub bhp(ByVal value As Integer)
-            _discountPoints = value
-        End Sub
+        Public Property DiscountPoints() As Integer
+            Get
+                Return _discountPoints
+            End Get
+            Set(ByVal value As Integer)
+                _discountPoints = value
+            End Set
+        End Property
 
-        Public Function bhq() As Integer
-            Return _bonusPoints
-        End Function
-        Public Sub bhq(ByVal value As Integer)
-            _bonusPoints = value
-        End Sub
+        Public Property BonusPoints() As Integer
+            Get
+                Return _bonusPoints
+            End Get
+            Set(ByVal value As Integer)
+                _bonusPoints = value
+            End Set
+        End Property
 
-        Public Function bhr() As Integer
-            Return _redeemablePoints
-        End Function
-        Public Sub bhr(ByVal value As Integer)
-            _redeemablePoints = value
-        End Sub
+        Public Property RedeemablePoints() As Integer
+            Get
+                Return _redeemablePoints
+            End Get
+            Set(ByVal value As Integer)
+                _redeemablePoints = value
+            End Set
+        End Property
 
-        Public Function bhs() As Integer
-            Return _pointsUsed
-        End Function
-        Public Sub bhs(ByVal value As Integer)
-            _pointsUsed = value
-        End Sub
+        Public Property PointsUsed() As Integer
+            Get
+                Return _pointsUsed
+            End Get
+            Set(ByVal value As Integer)
+                _pointsUsed = value
+            End Set
+        End Property
 
-        Public Function bht() As Integer
-            Return _totalPoints
-        End Function
-        Public Sub bht(ByVal value As Integer)
-            _totalPoints = value
-        End Sub
+        Public Property TotalPoints() As Integer
+            Get
+                Return _totalPoints
+            End Get
+            Set(ByVal value As Integer)
+                _totalPoints = value
+            End Set
+        End Property
     End Class
 End Class

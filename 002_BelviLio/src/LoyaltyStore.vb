@@ -71,15 +71,15 @@ Public NotInheritable Class LoyaltyStore
         entry.SetValue(StringTable.ewh(-1302981781))
         connection = New SqlConnection(DataAccess2.BuildConnectionString())
         command = New SqlCommand()
-        command.Parameters.AddWithValue(StringTable.ewh(-1302979497), totals.bhn())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302979529), totals.kop())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981814), totals.koq())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981833), totals.bho())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981872), totals.bhp())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981647), totals.bhq())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981679), totals.bhr())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981704), totals.bhs())
-        command.Parameters.AddWithValue(StringTable.ewh(-1302981715), totals.bht())
+        command.Parameters.AddWithValue(StringTable.ewh(-1302979497), totals.ReceiptId)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302979529), totals.Amount)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981814), totals.Units)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981833), totals.Adjustment)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981872), totals.DiscountPoints)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981647), totals.BonusPoints)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981679), totals.RedeemablePoints)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981704), totals.PointsUsed)
+        command.Parameters.AddWithValue(StringTable.ewh(-1302981715), totals.TotalPoints)
         command.Connection = connection
         command.CommandText = StringTable.ewh(-1302981730)
         Try
@@ -130,15 +130,15 @@ Public NotInheritable Class LoyaltyStore
         Next
         ' The loop skips Nothing entries, but this line still reads the first entry directly. So
         ' the batch needs at least one line, and the first must not be Nothing.
-        totals.bhn(batch.Lines(0).ReceiptId)
-        totals.bhn(totalAmount)
-        totals.bhp(0)
-        totals.bhq(0)
-        totals.bho(0)
-        totals.bht(earnCount + totals.bho())
-        totals.bhn(unitCount)
-        totals.bhr(redeemCount - totals.bho())
-        totals.bhs(points)
+        totals.ReceiptId = batch.Lines(0).ReceiptId
+        totals.Amount = totalAmount
+        totals.DiscountPoints = 0
+        totals.BonusPoints = 0
+        totals.Adjustment = 0
+        totals.TotalPoints = earnCount + totals.Adjustment
+        totals.Units = unitCount
+        totals.RedeemablePoints = redeemCount - totals.Adjustment
+        totals.PointsUsed = points
         Return totals
     End Function
 
@@ -163,24 +163,24 @@ Public NotInheritable Class LoyaltyStore
                 earnCount = earnCount + CInt(batch.Lines(i).Amount)
             End If
         Next
-        totals.bhn(batch.Lines(0).ReceiptId)
-        totals.bhn(totalAmount)
-        totals.bhp(0)
-        totals.bhq(0)
+        totals.ReceiptId = batch.Lines(0).ReceiptId
+        totals.Amount = totalAmount
+        totals.DiscountPoints = 0
+        totals.BonusPoints = 0
         ' GetProgramType falls back to this same first value when its query fails, so a failed
         ' type lookup with points above zero takes the negative branch. A program with no type row
         ' gets Nothing and falls through to zero.
         If programType = StringTable.ewh(-1302986592) And points > 0 Then
-            totals.bho(unitCount * -1)
+            totals.Adjustment = unitCount * -1
         ElseIf programType = StringTable.ewh(-1302981981) And points > 0 Then
-            totals.bho(unitCount)
+            totals.Adjustment = unitCount
         Else
-            totals.bho(0)
+            totals.Adjustment = 0
         End If
-        totals.bht(earnCount + totals.bho())
-        totals.bhn(unitCount)
-        totals.bhr(redeemCount - totals.bho())
-        totals.bhs(points)
+        totals.TotalPoints = earnCount + totals.Adjustment
+        totals.Units = unitCount
+        totals.RedeemablePoints = redeemCount - totals.Adjustment
+        totals.PointsUsed = points
         Return totals
     End Function
 
