@@ -14,36 +14,43 @@ Partial Public NotInheritable Class LoyaltyStore
     End Class
 
     ''' <summary>
-    ''' A customer's points: the lookup key, the rate, the value of one unit and the total. koo()
-    ''' is the rate, bgp the unit value and bgq the total; bgo is the key, replaced by the looked-up
-    ''' balance.
+    ''' A customer's points: the lookup key, the rate, the value of one unit and the total. Key is
+    ''' replaced by the looked-up balance.
     ''' </summary>
     Partial Public NotInheritable Class PointsBalance
 
-        Public Function bgo() As String
-            Return _key
-        End Function
-        Public Sub bgo(ByVal value As String)
-            _key = value
-        End Sub
+        Public Property Key() As String
+            Get
+                Return _key
+            End Get
+            Set(ByVal value As String)
+                _key = value
+            End Set
+        End Property
 
-        Public Function koo() As Decimal
-            Return _rate
-        End Function
+        Public ReadOnly Property Rate() As Decimal
+            Get
+                Return _rate
+            End Get
+        End Property
 
-        Public Function bgp() As Decimal
-            Return _unitValue
-        End Function
-        Public Sub bgp(ByVal value As Decimal)
-            _unitValue = value
-        End Sub
+        Public Property UnitValue() As Decimal
+            Get
+                Return _unitValue
+            End Get
+            Set(ByVal value As Decimal)
+                _unitValue = value
+            End Set
+        End Property
 
-        Public Function bgq() As Decimal
-            Return _total
-        End Function
-        Public Sub bgq(ByVal value As Decimal)
-            _total = value
-        End Sub
+        Public Property Total() As Decimal
+            Get
+                Return _total
+            End Get
+            Set(ByVal value As Decimal)
+                _total = value
+            End Set
+        End Property
     End Class
 
     ''' <summary>

@@ -287,21 +287,21 @@ Public NotInheritable Class LoyaltyStore
         Dim command As New SqlCommand()
         command.Connection = connection
         command.CommandText = StringTable.ewh(-1302982236) & DataAccess2.Config.bwo() & StringTable.ewh(-1302982184)
-        command.Parameters.AddWithValue(StringTable.ewh(-1302985708), balance.bgo())
+        command.Parameters.AddWithValue(StringTable.ewh(-1302985708), balance.Key)
         Try
             connection.Open()
-            ' The value read from bgo() is used as the lookup, then overwritten with the query
+            ' The value read from Key is used as the lookup, then overwritten with the query
             ' result, so a second call looks up by that result. No row or an error leaves 0.
-            balance.bgo(CDec(command.ExecuteScalar()))
+            balance.Key = CDec(command.ExecuteScalar())
             connection.Close()
         Catch ex As Exception
-            balance.bgo(0D)
+            balance.Key = 0D
             connection.Close()
         End Try
-        ' This guards the division. With bgq 50 and koo 4, bgp becomes 12.5. When koo is 0, bgp
+        ' This guards the division. With Total 50 and Rate 4, UnitValue becomes 12.5. When Rate is 0, UnitValue
         ' keeps its earlier value.
-        If balance.koo() <> 0 Then
-            balance.bgp(balance.bgq() / balance.koo())
+        If balance.Rate <> 0 Then
+            balance.UnitValue = balance.Total / balance.Rate
         End If
         Return balance
     End Function
@@ -311,18 +311,18 @@ Public NotInheritable Class LoyaltyStore
         Dim command As New SqlCommand()
         command.Connection = connection
         command.CommandText = StringTable.ewh(-1302982236) & DataAccess2.Config.bwo() & StringTable.ewh(-1302982184)
-        command.Parameters.AddWithValue(StringTable.ewh(-1302985708), balance.bgo())
+        command.Parameters.AddWithValue(StringTable.ewh(-1302985708), balance.Key)
         Try
             connection.Open()
-            balance.bgo(CDec(command.ExecuteScalar()))
+            balance.Key = CDec(command.ExecuteScalar())
             connection.Close()
         Catch ex As Exception
-            balance.bgo(0D)
+            balance.Key = 0D
             connection.Close()
         End Try
-        ' With points 10 and koo 2.5, bgq becomes 25. When koo is 0, bgq is left as it was.
-        If balance.koo() <> 0 Then
-            balance.bgq(points * balance.koo())
+        ' With points 10 and Rate 2.5, Total becomes 25. When Rate is 0, Total is left as it was.
+        If balance.Rate <> 0 Then
+            balance.Total = points * balance.Rate
         End If
         Return balance
     End Function
