@@ -7,18 +7,18 @@ Imports System.ComponentModel.Design
 Partial Public NotInheritable Class TableAdapterManager12
     Inherits System.ComponentModel.Component
 
-    Private _updateOrder As UpdateOrder2
+    Private _updateOrder As BelviLio.UpdateOrder
     Private _tableAdapter As InsertTableAdapter
     Private _mergeDataSet As Boolean
     Private _connection As System.Data.IDbConnection
 
     <DebuggerNonUserCodeAttribute(), _
 System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "15.0.0.0")> _
-    Public Property UpdateOrder() As UpdateOrder2
+    Public Property UpdateOrder() As BelviLio.UpdateOrder
         Get
             Return Me._updateOrder
         End Get
-        Set(ByVal value As UpdateOrder2)
+        Set(ByVal value As BelviLio.UpdateOrder)
             Me._updateOrder = value
         End Set
     End Property
@@ -223,7 +223,7 @@ System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetG
                 End If
             End If
             '---- Perform updates -----------
-            If (Me.UpdateOrder = UpdateOrder2.UpdateInsertDelete) Then
+            If (Me.UpdateOrder = BelviLio.UpdateOrder.UpdateInsertDelete) Then
                 result = (result + Me.UpdateUpdatedRows(dataSet, allChangedRows, allAddedRows))
                 result = (result + Me.UpdateInsertedRows(dataSet, allAddedRows))
             Else

@@ -9,7 +9,7 @@ Option Explicit On
 Partial Public NotInheritable Class TableAdapterUpdateManager
     Inherits Global.System.ComponentModel.Component
     
-    Private _updateOrder As UpdateOrder2
+    Private _updateOrder As BelviLio.UpdateOrder
     
     Private _backupDataSetBeforeUpdate As Boolean
     
@@ -17,7 +17,7 @@ Partial Public NotInheritable Class TableAdapterUpdateManager
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-    Public Property UpdateOrder() As UpdateOrder2
+    Public Property UpdateOrder() As BelviLio.UpdateOrder
         Get
             Return Me._updateOrder
         End Get
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class TableAdapterUpdateManager
         Try 
             '---- Perform updates -----------
             '
-            If (Me.UpdateOrder = UpdateOrder2.UpdateInsertDelete) Then
+            If (Me.UpdateOrder = BelviLio.UpdateOrder.UpdateInsertDelete) Then
                 result = (result + Me.UpdateUpdatedRows(dataSet, allChangedRows, allAddedRows))
                 result = (result + Me.UpdateInsertedRows(dataSet, allAddedRows))
             Else
