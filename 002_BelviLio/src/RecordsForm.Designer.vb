@@ -33,7 +33,7 @@ Partial Class RecordsForm
         Me.ClearFilterButton = New System.Windows.Forms.Button()
         Me.RecordsBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.RecordsDataSet = New LogDataSet()
-        Me.RecordsAdapter = New RecordTableAdapter4()
+        Me.RecordsAdapter = New LookupAdapter()
         Me.FirstColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SecondColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ThirdColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -220,7 +220,7 @@ Partial Class RecordsForm
     Friend WithEvents ClearFilterButton As System.Windows.Forms.Button
     Friend WithEvents RecordsBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents RecordsDataSet As LogDataSet
-    Friend WithEvents RecordsAdapter As RecordTableAdapter4
+    Friend WithEvents RecordsAdapter As LookupAdapter
     Friend WithEvents FirstColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SecondColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ThirdColumn As System.Windows.Forms.DataGridViewTextBoxColumn

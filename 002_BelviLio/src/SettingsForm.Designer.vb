@@ -36,7 +36,7 @@ Partial Class SettingsForm
         Me.SaveButton = New System.Windows.Forms.Button()
         Me.OptionCheckBox = New System.Windows.Forms.CheckBox()
         Me.TitleLabel = New System.Windows.Forms.Label()
-        Me.Connector = New TableAdapter2()
+        Me.Connector = New LookupAdapter()
         CType(Me.PairGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ComboBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ConfigDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -184,7 +184,7 @@ Partial Class SettingsForm
     Friend WithEvents TitleLabel As System.Windows.Forms.Label
     Friend WithEvents GridBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents LocalDataSet As SetupDataSet
-    Friend WithEvents Connector As TableAdapter2
+    Friend WithEvents Connector As LookupAdapter
     Friend WithEvents ConfigDataSet As PayCodeSetupDataSet
     Friend WithEvents ComboBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents CodeColumn As System.Windows.Forms.DataGridViewComboBoxColumn

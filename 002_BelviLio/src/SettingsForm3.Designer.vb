@@ -39,7 +39,7 @@ Partial Class SettingsForm3
         Me.OptionsDataSet = New PayCodeDataSet()
         Me.SecondaryBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.SecondaryTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.PayCodeTableAdapter = New AppSettingsStore()
+        Me.PayCodeTableAdapter = New LookupAdapter()
         CType(Me.PrimaryDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PrimaryBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PrimaryTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -217,5 +217,5 @@ Partial Class SettingsForm3
     Friend WithEvents SecondaryBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents OptionsDataSet As PayCodeDataSet
     Friend WithEvents SecondaryTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents PayCodeTableAdapter As AppSettingsStore
+    Friend WithEvents PayCodeTableAdapter As LookupAdapter
 End Class
