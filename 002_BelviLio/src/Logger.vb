@@ -12,11 +12,11 @@ Partial Public NotInheritable Class Logger
         ' And binds tighter than Or. An entry passes when its level is at or below the configured
         ' level, or when the configured level is NOLOCALLOG and the entry level is 3 or less. With
         ' a configured level of 2, entries of level 0, 1 and 2 pass.
-        If item.GetLevel() < DataAccess2.Config.GetLogLevel() Or item.GetLevel() = DataAccess2.Config.GetLogLevel() Or DataAccess2.Config.GetLogLevel() = LogLevel.NOLOCALLOG And item.GetLevel() <= 3 Then
+        If item.GetLevel() < DataAccess2.Config.GetLogLevel() Or item.GetLevel() = DataAccess2.Config.GetLogLevel() Or DataAccess2.Config.GetLogLevel() = LogLevel.NOLOCALLOG And item.GetLevel() <= LogLevel.INFORMATIONAL Then
 
 
             'LOCAL LOG
-            If DataAccess2.IsDebug = True And DataAccess2.Config.GetLogLevel() <> 0 Then
+            If DataAccess2.IsDebug = True And DataAccess2.Config.GetLogLevel() <> LogLevel.CRITICAL Then
                 ' Database logging needs both debug mode and a nonzero configured level.
                 LogToDatabase(item)
             End If
