@@ -980,50 +980,50 @@ Module OrderImporter
 
                                 ' All five slots are zeroed first, so only the one matching bba
                                 ' holds the shipping amount.
-                                totals.aml(0D)
-                                totals.amm(0D)
-                                totals.amn(0D)
-                                totals.amo(0D)
-                                totals.amp(0D)
+                                totals.SetCharge1(0D)
+                                totals.SetCharge2(0D)
+                                totals.SetCharge3(0D)
+                                totals.SetCharge4(0D)
+                                totals.SetCharge5(0D)
 
                                 If DatabaseHelper.Config.fkq() Then
-                                    totals.amj(response, orderIndex)
+                                    totals.LoadFromOrder(response, orderIndex)
                                     shippingChargeCode = DatabaseHelper.Config.bba()
                                     Select Case shippingChargeCode
                                         Case StringLookup.xm(1624736810)
-                                            totals.aml(CDec(shippingAmount))
+                                            totals.SetCharge1(CDec(shippingAmount))
                                         Case StringLookup.xm(1624750887)
-                                            totals.amm(CDec(shippingAmount))
+                                            totals.SetCharge2(CDec(shippingAmount))
                                         Case StringLookup.xm(1624736320)
-                                            totals.amn(CDec(shippingAmount))
+                                            totals.SetCharge3(CDec(shippingAmount))
                                         Case StringLookup.xm(1624750879)
-                                            totals.amo(CDec(shippingAmount))
+                                            totals.SetCharge4(CDec(shippingAmount))
                                         Case StringLookup.xm(1624750871)
-                                            totals.amp(CDec(shippingAmount))
+                                            totals.SetCharge5(CDec(shippingAmount))
                                     End Select
                                 End If
 
-                                totals.amj(CLng(orderRecordId))
-                                totals.aml(StringLookup.xm(1624700813))
-                                totals.amj(totals.amk(response, orderIndex))
-                                totals.amk(totals.amk(response, orderIndex))
+                                totals.SetOrderId(CLng(orderRecordId))
+                                totals.SetDocumentType(StringLookup.xm(1624700813))
+                                totals.SetSubtotal(totals.CalculateSubtotal(response, orderIndex))
+                                totals.SetNetAmount(totals.CalculateSubtotal(response, orderIndex))
 
                                 ' itemTransactionType still holds the type of the last line read
                                 ' in the loop above, not the order's type, so this reduction
                                 ' depends on which line came last.
-                                If itemTransactionType = StringLookup.xm(1624700780) And System.Math.Abs(couponAmountAbs) > 0 And System.Math.Abs(couponAmountAbs) < totals.fij() Then
-                                    totals.amk(totals.fij() - System.Math.Abs(couponAmountAbs))
+                                If itemTransactionType = StringLookup.xm(1624700780) And System.Math.Abs(couponAmountAbs) > 0 And System.Math.Abs(couponAmountAbs) < totals.GetNetAmount() Then
+                                    totals.SetNetAmount(totals.GetNetAmount() - System.Math.Abs(couponAmountAbs))
                                 End If
 
-                                totals.amq(0D)
-                                totals.amr(0D)
-                                totals.ams(0D)
-                                totals.amt(totals.aml(response, orderIndex))
-                                totals.amu(CDec(taxAmount))
-                                totals.amv(CDec(taxAmount))
-                                totals.amw(CDec(taxAmount))
-                                totals.amx(CDec(taxAmount))
-                                totals.amy(totals.fij() + totals.fik() + totals.amm() + totals.amn() + totals.amo() + totals.amp() + totals.amq() + totals.amr() + totals.ams())
+                                totals.SetExtra1(0D)
+                                totals.SetExtra2(0D)
+                                totals.SetExtra3(0D)
+                                totals.SetTaxableAmount(totals.CalculateTaxable(response, orderIndex))
+                                totals.SetTax1(CDec(taxAmount))
+                                totals.SetTax2(CDec(taxAmount))
+                                totals.SetTax3(CDec(taxAmount))
+                                totals.SetTax4(CDec(taxAmount))
+                                totals.SetTotal(totals.GetNetAmount() + totals.GetCharge1() + totals.GetCharge2() + totals.GetCharge3() + totals.GetCharge4() + totals.GetCharge5() + totals.GetExtra1() + totals.GetExtra2() + totals.GetExtra3())
 
                                 ' Any exception from the charges or totals sets HadError, which
                                 ' sends the order to removal below.

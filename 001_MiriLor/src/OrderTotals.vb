@@ -1,9 +1,8 @@
 ''' <summary>
 ''' Totals of one imported order as the importers fill them before OrderDataAccess2.LoadOrderInto
 ''' writes them: document, subtotal, net amount, five charges, three extras, taxable amount, four
-''' taxes and the total. The importers call the same slots under readable names (OrderImporter2)
-''' and short names (OrderImporter, OrderSyncProcessor); the order export also uses the JSON
-''' totals (coupon, giftcard, shipping, subtotal, tax).
+''' taxes and the total. The order export also uses the JSON totals (coupon, giftcard, shipping,
+''' subtotal, tax).
 ''' </summary>
 Public Class OrderTotals
     Public Property coupon As Coupon
@@ -159,105 +158,6 @@ Public Class OrderTotals
     End Sub
     Public Function GetTax4() As Decimal
         Return taxes(3)
-    End Function
-    Public Sub amj(ByVal response As Object, ByVal index As Integer)
-        LoadFromOrder(response, index)
-    End Sub
-    Public Sub amj(ByVal value As Long)
-        SetOrderId(value)
-    End Sub
-    Public Sub amj(ByVal value As Decimal)
-        SetSubtotal(value)
-    End Sub
-    Public Function fii() As Decimal
-        Return GetSubtotal()
-    End Function
-    Public Function amk(ByVal response As Object, ByVal index As Integer) As Decimal
-        Return CalculateSubtotal(response, index)
-    End Function
-    Public Sub amk(ByVal value As Decimal)
-        SetNetAmount(value)
-    End Sub
-    Public Function fij() As Decimal
-        Return GetNetAmount()
-    End Function
-    Public Function aml(ByVal response As Object, ByVal index As Integer) As Decimal
-        Return CalculateTaxable(response, index)
-    End Function
-    Public Sub aml(ByVal value As String)
-        SetDocumentType(value)
-    End Sub
-    Public Sub aml(ByVal value As Decimal)
-        SetCharge1(value)
-    End Sub
-    Public Function fik() As Decimal
-        Return GetCharge1()
-    End Function
-    Public Sub amm(ByVal value As Decimal)
-        SetCharge2(value)
-    End Sub
-    Public Function amm() As Decimal
-        Return GetCharge2()
-    End Function
-    Public Sub amn(ByVal value As Decimal)
-        SetCharge3(value)
-    End Sub
-    Public Function amn() As Decimal
-        Return GetCharge3()
-    End Function
-    Public Sub amo(ByVal value As Decimal)
-        SetCharge4(value)
-    End Sub
-    Public Function amo() As Decimal
-        Return GetCharge4()
-    End Function
-    Public Sub amp(ByVal value As Decimal)
-        SetCharge5(value)
-    End Sub
-    Public Function amp() As Decimal
-        Return GetCharge5()
-    End Function
-    Public Sub amq(ByVal value As Decimal)
-        SetExtra1(value)
-    End Sub
-    Public Function amq() As Decimal
-        Return GetExtra1()
-    End Function
-    Public Sub amr(ByVal value As Decimal)
-        SetExtra2(value)
-    End Sub
-    Public Function amr() As Decimal
-        Return GetExtra2()
-    End Function
-    Public Sub ams(ByVal value As Decimal)
-        SetExtra3(value)
-    End Sub
-    Public Function ams() As Decimal
-        Return GetExtra3()
-    End Function
-    Public Sub amt(ByVal value As Decimal)
-        SetTaxableAmount(value)
-    End Sub
-    Public Function amt() As Decimal
-        Return GetTaxableAmount()
-    End Function
-    Public Sub amu(ByVal value As Decimal)
-        SetTax1(value)
-    End Sub
-    Public Sub amv(ByVal value As Decimal)
-        SetTax2(value)
-    End Sub
-    Public Sub amw(ByVal value As Decimal)
-        SetTax3(value)
-    End Sub
-    Public Sub amx(ByVal value As Decimal)
-        SetTax4(value)
-    End Sub
-    Public Sub amy(ByVal value As Decimal)
-        SetTotal(value)
-    End Sub
-    Public Function amy() As Decimal
-        Return GetTotal()
     End Function
     ' The tbl_Raw_Orders row that SaveOrder writes: reference and Rx fields as set, amounts from the totals.
     Public Sub OrderReference(ByVal value As Object)
