@@ -148,46 +148,25 @@ Public Class BalanceInfo
     Public Function GetCode() As String
         Return codeValue
     End Function
-    Public Function fnm() As String
-        Return GetCode()
-    End Function
     Public Function GetDescription() As String
         Return description
-    End Function
-    Public Function fng() As String
-        Return GetDescription()
     End Function
     Public Function GetYear() As String
         Return year
     End Function
-    Public Function fnd() As String
-        Return GetYear()
-    End Function
     Public Function GetStatus() As String
         Return status
-    End Function
-    Public Function fnn() As String
-        Return GetStatus()
     End Function
     Public Function GetRank() As String
         Return rank
     End Function
-    Public Function fnh() As String
-        Return GetRank()
-    End Function
     Public Function GetCredit() As Decimal
         Return creditRate
-    End Function
-    Public Function bkv() As Decimal
-        Return GetCredit()
     End Function
     Public Function GetDebit() As Decimal
         Return debitRate
     End Function
-    Public Function bkw() As Decimal
-        Return GetDebit()
-    End Function
-    Public Function fnf() As String
+    Public Function GetProgramId() As String
         Return programId
     End Function
 End Class

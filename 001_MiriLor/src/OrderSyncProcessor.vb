@@ -1410,16 +1410,16 @@ Module OrderSyncProcessor
                                             Else
                                                 itemBalance = OrderDataAccess.CreateRecord(DatabaseHelper.Config.baf(), customerNumber, itemCode, 1, unitName, itemLocation, Today, unitNumber)
                                             End If
-                                            loyaltyProgramId = itemBalance.fnf()
+                                            loyaltyProgramId = itemBalance.GetProgramId()
                                             loyaltyTransaction.SetAccountId(CLng(documentId))
-                                            ' Loyalty earned per line uses itemBalance.bkv()
+                                            ' Loyalty earned per line uses itemBalance.GetCredit()
                                             ' against the extended amount when it is non-zero,
-                                            ' otherwise itemBalance.bkw() against the quantity,
+                                            ' otherwise itemBalance.GetDebit() against the quantity,
                                             ' otherwise 0.
-                                            If Math.Abs(itemBalance.bkv()) > 0 Then
-                                                loyaltyTransaction.SetAmount(loyaltyTransaction.GetAmount() + itemBalance.bkv() * itemExtendedAmount)
-                                            ElseIf Math.Abs(itemBalance.bkw()) > 0 Then
-                                                loyaltyTransaction.SetAmount(loyaltyTransaction.GetAmount() + itemBalance.bkw() * CDec(lineQuantity))
+                                            If Math.Abs(itemBalance.GetCredit()) > 0 Then
+                                                loyaltyTransaction.SetAmount(loyaltyTransaction.GetAmount() + itemBalance.GetCredit() * itemExtendedAmount)
+                                            ElseIf Math.Abs(itemBalance.GetDebit()) > 0 Then
+                                                loyaltyTransaction.SetAmount(loyaltyTransaction.GetAmount() + itemBalance.GetDebit() * CDec(lineQuantity))
                                             Else
                                                 loyaltyTransaction.SetAmount(0)
                                             End If
@@ -1435,11 +1435,11 @@ Module OrderSyncProcessor
                                                 loyaltyTransaction.SetBalance(0)
                                             End If
                                             loyaltyTransaction.SetSequence(itemIndex + 1)
-                                            loyaltyTransaction.SetCode(itemBalance.fnm())
-                                            loyaltyTransaction.SetDescription(itemBalance.fng())
-                                            loyaltyTransaction.SetYear(itemBalance.fnd())
-                                            loyaltyTransaction.SetStatus(itemBalance.fnn())
-                                            loyaltyTransaction.SetRank(itemBalance.fnh())
+                                            loyaltyTransaction.SetCode(itemBalance.GetCode())
+                                            loyaltyTransaction.SetDescription(itemBalance.GetDescription())
+                                            loyaltyTransaction.SetYear(itemBalance.GetYear())
+                                            loyaltyTransaction.SetStatus(itemBalance.GetStatus())
+                                            loyaltyTransaction.SetRank(itemBalance.GetRank())
                                             ' Only lines earning a positive amount under flk are
                                             ' stored, packed from index 0, so unused slots at the
                                             ' end stay Nothing.
