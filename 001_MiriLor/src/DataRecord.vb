@@ -115,25 +115,16 @@ Public Class DataRecord
     Public Function FirstKey() As String
         Return Code(1)
     End Function
-    Public Function ajh() As String
-        Return Code(1)
-    End Function
     Public Function Unit1Quantity() As Decimal
         Return Amount(1, 0)
     End Function
     Public Function GetUnitQuantity1() As Decimal
         Return Amount(1, 0)
     End Function
-    Public Function aji() As Decimal
-        Return Amount(1, 0)
-    End Function
     Public Function Unit1Factor() As Decimal
         Return Amount(1, 1)
     End Function
     Public Function GetUnitFactor1() As Decimal
-        Return Amount(1, 1)
-    End Function
-    Public Function fia() As Decimal
         Return Amount(1, 1)
     End Function
     Public Function Unit2Conversion() As Decimal
@@ -163,25 +154,16 @@ Public Class DataRecord
     Public Function SecondKey() As String
         Return Code(2)
     End Function
-    Public Function fib() As String
-        Return Code(2)
-    End Function
     Public Function Unit2Quantity() As Decimal
         Return Amount(2, 0)
     End Function
     Public Function GetUnitQuantity2() As Decimal
         Return Amount(2, 0)
     End Function
-    Public Function ajn() As Decimal
-        Return Amount(2, 0)
-    End Function
     Public Function Unit2Factor() As Decimal
         Return Amount(2, 1)
     End Function
     Public Function GetUnitFactor2() As Decimal
-        Return Amount(2, 1)
-    End Function
-    Public Function ajm() As Decimal
         Return Amount(2, 1)
     End Function
     Public Function Unit3Conversion() As Decimal
@@ -211,25 +193,16 @@ Public Class DataRecord
     Public Function ThirdKey() As String
         Return Code(3)
     End Function
-    Public Function fic() As String
-        Return Code(3)
-    End Function
     Public Function Unit3Quantity() As Decimal
         Return Amount(3, 0)
     End Function
     Public Function GetUnitQuantity3() As Decimal
         Return Amount(3, 0)
     End Function
-    Public Function ajs() As Decimal
-        Return Amount(3, 0)
-    End Function
     Public Function Unit3Factor() As Decimal
         Return Amount(3, 1)
     End Function
     Public Function GetUnitFactor3() As Decimal
-        Return Amount(3, 1)
-    End Function
-    Public Function ajr() As Decimal
         Return Amount(3, 1)
     End Function
     Public Function Unit4Conversion() As Decimal
@@ -259,25 +232,16 @@ Public Class DataRecord
     Public Function FourthKey() As String
         Return Code(4)
     End Function
-    Public Function fid() As String
-        Return Code(4)
-    End Function
     Public Function Unit4Quantity() As Decimal
         Return Amount(4, 0)
     End Function
     Public Function GetUnitQuantity4() As Decimal
         Return Amount(4, 0)
     End Function
-    Public Function ajx() As Decimal
-        Return Amount(4, 0)
-    End Function
     Public Function Unit4Factor() As Decimal
         Return Amount(4, 1)
     End Function
     Public Function GetUnitFactor4() As Decimal
-        Return Amount(4, 1)
-    End Function
-    Public Function ajw() As Decimal
         Return Amount(4, 1)
     End Function
     Public Function Unit5Conversion() As Decimal
@@ -307,25 +271,16 @@ Public Class DataRecord
     Public Function FifthKey() As String
         Return Code(5)
     End Function
-    Public Function fie() As String
-        Return Code(5)
-    End Function
     Public Function Unit5Quantity() As Decimal
         Return Amount(5, 0)
     End Function
     Public Function GetUnitQuantity5() As Decimal
         Return Amount(5, 0)
     End Function
-    Public Function akc() As Decimal
-        Return Amount(5, 0)
-    End Function
     Public Function Unit5Factor() As Decimal
         Return Amount(5, 1)
     End Function
     Public Function GetUnitFactor5() As Decimal
-        Return Amount(5, 1)
-    End Function
-    Public Function akb() As Decimal
         Return Amount(5, 1)
     End Function
     Public Function Unit6Conversion() As Decimal

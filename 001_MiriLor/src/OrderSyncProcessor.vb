@@ -1195,25 +1195,25 @@ Module OrderSyncProcessor
                                             ' unit names in order. The first match supplies
                                             ' factor, quantity and unit number, and the item's own
                                             ' unit name gives factor 1.
-                                            If itemRecord.ajh() = unitName Then
-                                                unitFactor = itemRecord.fia()
-                                                unitQuantity = itemRecord.aji()
+                                            If itemRecord.GetUnitCode1() = unitName Then
+                                                unitFactor = itemRecord.GetUnitFactor1()
+                                                unitQuantity = itemRecord.GetUnitQuantity1()
                                                 unitNumber = StringLookup.xm(1624736810)
-                                            ElseIf itemRecord.fib() = unitName Then
-                                                unitFactor = itemRecord.ajm()
-                                                unitQuantity = itemRecord.ajn()
+                                            ElseIf itemRecord.GetUnitCode2() = unitName Then
+                                                unitFactor = itemRecord.GetUnitFactor2()
+                                                unitQuantity = itemRecord.GetUnitQuantity2()
                                                 unitNumber = StringLookup.xm(1624750887)
-                                            ElseIf itemRecord.fic() = unitName Then
-                                                unitFactor = itemRecord.ajr()
-                                                unitQuantity = itemRecord.ajs()
+                                            ElseIf itemRecord.GetUnitCode3() = unitName Then
+                                                unitFactor = itemRecord.GetUnitFactor3()
+                                                unitQuantity = itemRecord.GetUnitQuantity3()
                                                 unitNumber = StringLookup.xm(1624736320)
-                                            ElseIf itemRecord.fid() = unitName Then
-                                                unitFactor = itemRecord.ajw()
-                                                unitQuantity = itemRecord.ajx()
+                                            ElseIf itemRecord.GetUnitCode4() = unitName Then
+                                                unitFactor = itemRecord.GetUnitFactor4()
+                                                unitQuantity = itemRecord.GetUnitQuantity4()
                                                 unitNumber = StringLookup.xm(1624750879)
-                                            ElseIf itemRecord.fie() = unitName Then
-                                                unitFactor = itemRecord.akb()
-                                                unitQuantity = itemRecord.akc()
+                                            ElseIf itemRecord.GetUnitCode5() = unitName Then
+                                                unitFactor = itemRecord.GetUnitFactor5()
+                                                unitQuantity = itemRecord.GetUnitQuantity5()
                                                 unitNumber = StringLookup.xm(1624750871)
                                             ElseIf unitName = OrderDataAccess2.RetryLookupStringValue(itemCode) Then
                                                 unitFactor = 1
