@@ -43,10 +43,6 @@ Public Module AddressNormalizer
         If StateCodes.ContainsKey(key) Then Return StateCodes(key)
         Return key
     End Function
-
-    Public Function aau(ByVal state As String) As String
-        Return NormalizeState(state)
-    End Function
 End Module
 
 ''' <summary>
@@ -62,14 +58,6 @@ Public Module GiftCardRules
 
     Public Function HasBalance(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
         Return IsValidCard(cardNumber)
-    End Function
-
-    Public Function fof(ByVal cardNumber As String) As Boolean
-        Return IsValidCard(cardNumber)
-    End Function
-
-    Public Function btv(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
-        Return HasBalance(cardNumber, amount)
     End Function
 
     ' The gift card settings row the importer reads when it issues a new card (query not known here).
@@ -92,15 +80,7 @@ Public Module ProductRules
         Return IsProviderEnabled(provider)
     End Function
 
-    Public Function apy(ByVal cardNumber As String, ByVal amount As Decimal) As Boolean
-        Return GiftCardRules.HasBalance(cardNumber, amount)
-    End Function
-
     Public Function IsValidCard(ByVal cardNumber As String) As Boolean
-        Return GiftCardRules.IsValidCard(cardNumber)
-    End Function
-
-    Public Function apz(ByVal cardNumber As String) As Boolean
         Return GiftCardRules.IsValidCard(cardNumber)
     End Function
 
@@ -108,7 +88,7 @@ Public Module ProductRules
         Return GiftCardRules.HasBalance(cardNumber, amount)
     End Function
 
-    Public Function fiy() As DataTable
+    Public Function LoadRules() As DataTable
         Return GiftCardRules.LoadRules()
     End Function
 End Module

@@ -451,8 +451,8 @@ Module OrderImporter
                     shipCompany = DatabaseHelper.RemoveSeparators(shipCompany)
 
                     If DatabaseHelper.Config.flh() Then
-                        billState = AddressNormalizer.aau(billState)
-                        shipState = AddressNormalizer.aau(shipState)
+                        billState = AddressNormalizer.NormalizeState(billState)
+                        shipState = AddressNormalizer.NormalizeState(shipState)
                     End If
 
                     ' Process the order only if it was not imported before

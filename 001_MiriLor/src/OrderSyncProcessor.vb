@@ -659,8 +659,8 @@ Module OrderSyncProcessor
                     shipPhone = DatabaseHelper.RemoveSeparators(shipPhone)
                     shipCompany = DatabaseHelper.RemoveSeparators(shipCompany)
                     If DatabaseHelper.Config.flh() Then
-                        billState = AddressNormalizer.aau(billState)
-                        shipState = AddressNormalizer.aau(shipState)
+                        billState = AddressNormalizer.NormalizeState(billState)
+                        shipState = AddressNormalizer.NormalizeState(shipState)
                     End If
 
                     ' Guards against importing a transaction twice. When the transaction and order
@@ -1471,7 +1471,7 @@ Module OrderSyncProcessor
                                         logEntry.SetValue(LogLevel.CRITICAL)
                                         logEntry.SetMessage(StringLookup.xm(1624668993) & itemTransactionType)
                                         logger.WriteEntry(logEntry)
-                                    ElseIf Not ProductRules.apy(DatabaseHelper.Config.bbo()) Then
+                                    ElseIf Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
                                         giftCardTable = PaymentStore.LoadDataTable(DatabaseHelper.Config.bbo())
                                         giftCardAccount = giftCardTable.Rows(0)(StringLookup.xm(1624706387)).ToString()
                                         giftCardDescription = giftCardTable.Rows(0)(StringLookup.xm(1624736944)).ToString()
@@ -1526,10 +1526,10 @@ Module OrderSyncProcessor
                                             logEntry.SetMessage(StringLookup.xm(1624669140))
                                             logger.WriteEntry(logEntry)
                                         End If
-                                    ElseIf ProductRules.apy(DatabaseHelper.Config.bbo()) Then
+                                    ElseIf ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
                                         giftCardTable2 = PaymentStore.LoadDataTable(DatabaseHelper.Config.bbo())
                                         giftCardAccount2 = giftCardTable2.Rows(0)(StringLookup.xm(1624706387)).ToString()
-                                        giftCardRulesTable = ProductRules.fiy()
+                                        giftCardRulesTable = ProductRules.LoadRules()
                                         giftCardDescription2 = giftCardTable2.Rows(0)(StringLookup.xm(1624736944)).ToString()
                                         giftCardTable2.Rows(0)(StringLookup.xm(1624706381)).ToString()
                                         giftCardRulesTable.Rows(0)(StringLookup.xm(1624709429)).ToString()
@@ -1552,7 +1552,7 @@ Module OrderSyncProcessor
                                                 giftCardDescription2 = String.Empty
                                             End If
                                         End If
-                                        If Len(newGiftCardNumber2) > 0 And Not ProductRules.apz(newGiftCardNumber2) Then
+                                        If Len(newGiftCardNumber2) > 0 And Not ProductRules.IsValidCard(newGiftCardNumber2) Then
                                             ' On this path a failed insert is detected by an
                                             ' exception, not by the return value.
                                             Try
@@ -1565,7 +1565,7 @@ Module OrderSyncProcessor
                                                 logEntry.SetMessage(StringLookup.xm(1624669101) & ex.Message)
                                                 logger.WriteEntry(logEntry)
                                             End Try
-                                        ElseIf ProductRules.apz(newGiftCardNumber2) Then
+                                        ElseIf ProductRules.IsValidCard(newGiftCardNumber2) Then
                                             DatabaseHelper.HadError = True
                                             statusMessage = StringLookup.xm(1624669066)
                                             logEntry.SetValue(Now)
@@ -1605,24 +1605,24 @@ Module OrderSyncProcessor
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), (CDec(totalAmount) - CDec(giftCardAmount) - loyaltyAmount).ToString(), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624750895))
                                 End If
                                 ' Exactly one of this block and the next can add a gift-card
-                                ' tender, chosen by ProductRules.apy(Config.bbo()). With a card
-                                ' number, the card must pass both GiftCardRules.fof and
-                                ' GiftCardRules.btv for the amount, and failing either rejects the
+                                ' tender, chosen by ProductRules.IsProviderEnabled(Config.bbo()). With a card
+                                ' number, the card must pass both GiftCardRules.IsValidCard and
+                                ' GiftCardRules.HasBalance for the amount, and failing either rejects the
                                 ' order.
-                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.apy(DatabaseHelper.Config.bbo()) Then
-                                    If GiftCardRules.fof(Trim(giftCardNumber)) And GiftCardRules.btv(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
+                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
+                                    If GiftCardRules.IsValidCard(Trim(giftCardNumber)) And GiftCardRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
-                                    ElseIf Not GiftCardRules.fof(Trim(giftCardNumber)) Then
+                                    ElseIf Not GiftCardRules.IsValidCard(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
                                         logEntry.SetValue(Now)
                                         logEntry.SetValue(LogLevel.ERRORS)
                                         logEntry.SetMessage(StringLookup.xm(1624669966) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624668774) & giftCardNumber
-                                    ElseIf Not GiftCardRules.btv(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
+                                    ElseIf Not GiftCardRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         DatabaseHelper.HadError = True
                                         logEntry.SetValue(Now)
                                         logEntry.SetValue(LogLevel.ERRORS)
@@ -1630,12 +1630,12 @@ Module OrderSyncProcessor
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.apy(DatabaseHelper.Config.bbo()) And Not DatabaseHelper.Config.fkt() Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And Not DatabaseHelper.Config.fkt() Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.apy(DatabaseHelper.Config.bbo()) And DatabaseHelper.Config.fkt() Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And DatabaseHelper.Config.fkt() Then
                                     If Val(giftCardAmount) < Val(totalAmount) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
@@ -1648,23 +1648,23 @@ Module OrderSyncProcessor
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     End If
                                 End If
-                                ' Same rules as the block above, checked through ProductRules.apz
-                                ' and the two-argument ProductRules.apy. Without a card number the
+                                ' Same rules as the block above, checked through ProductRules.IsValidCard
+                                ' and ProductRules.HasBalance. Without a card number the
                                 ' tender code is Config.bbd().
-                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.apy(DatabaseHelper.Config.bbo()) Then
-                                    If ProductRules.apz(Trim(giftCardNumber)) And ProductRules.apy(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
+                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
+                                    If ProductRules.IsValidCard(Trim(giftCardNumber)) And ProductRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
-                                    ElseIf Not ProductRules.apz(Trim(giftCardNumber)) Then
+                                    ElseIf Not ProductRules.IsValidCard(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
                                         logEntry.SetValue(Now)
                                         logEntry.SetValue(LogLevel.ERRORS)
                                         logEntry.SetMessage(StringLookup.xm(1624670118) & giftCardNumber & StringLookup.xm(1624699702) & orderId & StringLookup.xm(1624699679))
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670101) & giftCardNumber
-                                    ElseIf Not ProductRules.apy(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
+                                    ElseIf Not ProductRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         DatabaseHelper.HadError = True
                                         logEntry.SetValue(Now)
                                         logEntry.SetValue(LogLevel.ERRORS)
@@ -1672,7 +1672,7 @@ Module OrderSyncProcessor
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.apy(DatabaseHelper.Config.bbo()) Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
