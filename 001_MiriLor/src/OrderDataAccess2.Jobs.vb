@@ -27,27 +27,14 @@ Partial Module OrderDataAccess2
         UpdateTriggerRecord(triggerId, mouRunId, devRunId, reportRunId, sdrFrom, sdrOwner, exchange, opco, port, status, sdrDate, wvDue, reference, ttId, connectionType, ttStatus, dueDate, ttStartDate, damageType, reportedDate, ttState, cpeText, cirText, rirText, downtimeHours, vendorRef, tecIssue, remedyIssue, scIdentifier, mode, cableId, excludeFromUpdate, sdrIsPd)
     End Sub
 
-    ' cjg is UpdateTriggerRecord under the name the importers call.
-    Public Sub cjg(ByVal triggerId As String, ByVal mouRunId As String, ByVal devRunId As String, ByVal reportRunId As String, ByVal sdrFrom As String, ByVal sdrOwner As String, ByVal exchange As String, ByVal opco As String, ByVal port As String, ByVal status As String, ByVal sdrDate As String, ByVal wvDue As String, ByVal reference As String, ByVal ttId As String, ByVal connectionType As String, ByVal ttStatus As String, ByVal dueDate As Date, ByVal ttStartDate As Date, ByVal damageType As String, ByVal reportedDate As Date, ByVal ttState As String, ByVal cpeText As String, ByVal cirText As String, ByVal rirText As String, ByVal downtimeHours As String, ByVal vendorRef As String, ByVal tecIssue As String, ByVal remedyIssue As String, ByVal scIdentifier As String, ByVal mode As InsertMode, ByVal cableId As String, ByVal excludeFromUpdate As String, ByVal sdrIsPd As String)
-        UpdateTriggerRecord(triggerId, mouRunId, devRunId, reportRunId, sdrFrom, sdrOwner, exchange, opco, port, status, sdrDate, wvDue, reference, ttId, connectionType, ttStatus, dueDate, ttStartDate, damageType, reportedDate, ttState, cpeText, cirText, rirText, downtimeHours, vendorRef, tecIssue, remedyIssue, scIdentifier, mode, cableId, excludeFromUpdate, sdrIsPd)
-    End Sub
-
     ' InsertOrderItem is InsertImportedOrder under the name the importers call.
     Public Sub InsertOrderItem(ByVal did As String, ByVal dif As String, ByVal die As String, ByVal fid As String, ByVal dig As String, ByVal tit As String, ByVal pan As String, ByVal vmp As String, ByVal pol As String, ByVal psc As String, ByVal vpm As String, ByVal vpi As String, ByVal vps As String, ByVal fax As String, ByVal vpo As String, ByVal hdf As String, ByVal hve As String, ByVal hin As String, ByVal hco As String, ByVal hph As String, ByVal hdu As String, ByVal lle As String, ByVal llu As String, ByVal lln As String, ByVal lmx As String, ByVal lmi As String, ByVal lsi As String, ByVal rp1 As String, ByVal rp0 As String, ByVal rpr As String, ByVal pfu As String, ByVal dne As String, ByVal dve As String, ByVal def As String, ByVal dcf As String, ByVal dgx As String, ByVal dln As String, ByVal vpx As String, ByVal lma As String, ByVal lmu As String, ByVal lmw As String, ByVal lin As String, ByVal fle As String, ByVal lvd As String, ByVal mll As String, ByVal lhi As String, ByVal phh As String, ByVal htp As String, ByVal htt As String, ByVal sta As String, ByVal chargeValue As String, ByVal hcu As String, ByVal fileRecordId As String, ByVal unusedRecordId As String, ByVal sai As String, ByVal iai As String, ByVal contact As String, ByVal sequencenum As String, ByVal dentalChart As String, ByVal sout As String, ByVal staffId As String, ByVal invoiceedt As String, ByVal iih As String, ByVal inh As String, ByVal resultrecevieredbid As String, ByVal RecalledYN As String, ByVal payeeType As String, ByVal primaryInsurerName As String, ByVal primarySurfaceCharge As String, ByVal enhancedChargeAmount As String, ByVal enhancedPercentage As String, ByVal secondaryInsurerName As String, ByVal secondaryInsurerPercentage As String, ByVal secondaryInsurerAmount As String, ByVal primaryPaymentType As String, ByVal totalDiscount As String, ByVal typeOfPatient As String, ByVal patientCharges As String, ByVal orthoCost As String, ByVal medicalExpenditure As String, ByVal manualCodingCost As String, ByVal repairsCost As String, ByVal technicianCost As String, ByVal limitValue As String, ByVal stagingPayment As String, ByVal companyPaymentPlanId As String, ByVal accountNo As String, ByVal approvalNo As String)
         InsertImportedOrder(did, dif, die, fid, dig, tit, pan, vmp, pol, psc, vpm, vpi, vps, fax, vpo, hdf, hve, hin, hco, hph, hdu, lle, llu, lln, lmx, lmi, lsi, rp1, rp0, rpr, pfu, dne, dve, def, dcf, dgx, dln, vpx, lma, lmu, lmw, lin, fle, lvd, mll, lhi, phh, htp, htt, sta, chargeValue, hcu, fileRecordId, unusedRecordId, sai, iai, contact, sequencenum, dentalChart, sout, staffId, invoiceedt, iih, inh, resultrecevieredbid, RecalledYN, payeeType, primaryInsurerName, primarySurfaceCharge, enhancedChargeAmount, enhancedPercentage, secondaryInsurerName, secondaryInsurerPercentage, secondaryInsurerAmount, primaryPaymentType, totalDiscount, typeOfPatient, patientCharges, orthoCost, medicalExpenditure, manualCodingCost, repairsCost, technicianCost, limitValue, stagingPayment, companyPaymentPlanId, accountNo, approvalNo)
     End Sub
 
-    ' cjg is InsertImportedOrder under the name the importers call.
-    Public Sub cjg(ByVal did As String, ByVal dif As String, ByVal die As String, ByVal fid As String, ByVal dig As String, ByVal tit As String, ByVal pan As String, ByVal vmp As String, ByVal pol As String, ByVal psc As String, ByVal vpm As String, ByVal vpi As String, ByVal vps As String, ByVal fax As String, ByVal vpo As String, ByVal hdf As String, ByVal hve As String, ByVal hin As String, ByVal hco As String, ByVal hph As String, ByVal hdu As String, ByVal lle As String, ByVal llu As String, ByVal lln As String, ByVal lmx As String, ByVal lmi As String, ByVal lsi As String, ByVal rp1 As String, ByVal rp0 As String, ByVal rpr As String, ByVal pfu As String, ByVal dne As String, ByVal dve As String, ByVal def As String, ByVal dcf As String, ByVal dgx As String, ByVal dln As String, ByVal vpx As String, ByVal lma As String, ByVal lmu As String, ByVal lmw As String, ByVal lin As String, ByVal fle As String, ByVal lvd As String, ByVal mll As String, ByVal lhi As String, ByVal phh As String, ByVal htp As String, ByVal htt As String, ByVal sta As String, ByVal chargeValue As String, ByVal hcu As String, ByVal fileRecordId As String, ByVal unusedRecordId As String, ByVal sai As String, ByVal iai As String, ByVal contact As String, ByVal sequencenum As String, ByVal dentalChart As String, ByVal sout As String, ByVal staffId As String, ByVal invoiceedt As String, ByVal iih As String, ByVal inh As String, ByVal resultrecevieredbid As String, ByVal RecalledYN As String, ByVal payeeType As String, ByVal primaryInsurerName As String, ByVal primarySurfaceCharge As String, ByVal enhancedChargeAmount As String, ByVal enhancedPercentage As String, ByVal secondaryInsurerName As String, ByVal secondaryInsurerPercentage As String, ByVal secondaryInsurerAmount As String, ByVal primaryPaymentType As String, ByVal totalDiscount As String, ByVal typeOfPatient As String, ByVal patientCharges As String, ByVal orthoCost As String, ByVal medicalExpenditure As String, ByVal manualCodingCost As String, ByVal repairsCost As String, ByVal technicianCost As String, ByVal limitValue As String, ByVal stagingPayment As String, ByVal companyPaymentPlanId As String, ByVal accountNo As String, ByVal approvalNo As String)
-        InsertImportedOrder(did, dif, die, fid, dig, tit, pan, vmp, pol, psc, vpm, vpi, vps, fax, vpo, hdf, hve, hin, hco, hph, hdu, lle, llu, lln, lmx, lmi, lsi, rp1, rp0, rpr, pfu, dne, dve, def, dcf, dgx, dln, vpx, lma, lmu, lmw, lin, fle, lvd, mll, lhi, phh, htp, htt, sta, chargeValue, hcu, fileRecordId, unusedRecordId, sai, iai, contact, sequencenum, dentalChart, sout, staffId, invoiceedt, iih, inh, resultrecevieredbid, RecalledYN, payeeType, primaryInsurerName, primarySurfaceCharge, enhancedChargeAmount, enhancedPercentage, secondaryInsurerName, secondaryInsurerPercentage, secondaryInsurerAmount, primaryPaymentType, totalDiscount, typeOfPatient, patientCharges, orthoCost, medicalExpenditure, manualCodingCost, repairsCost, technicianCost, limitValue, stagingPayment, companyPaymentPlanId, accountNo, approvalNo)
-    End Sub
     ' The next free customer number of this company (NextSequenceValue skips numbers in use).
     Public Function NewCustomerNumber() As String
         Return NextSequenceValue(DatabaseHelper.Config.GetCompanyId())
-    End Function
-
-    Public Function cjg() As String
-        Return NewCustomerNumber()
     End Function
 
     ' GetNextCustomerNumber takes the next number; ReserveCustomerNumber hands that same number
@@ -71,17 +58,9 @@ Partial Module OrderDataAccess2
         Return segment1 & DatabaseHelper.cgk & segment2 & DatabaseHelper.cgk & segment3
     End Function
 
-    Public Function cjk(ByVal segment1 As String, ByVal segment2 As String, ByVal segment3 As String) As String
-        Return CombineSegments(segment1, segment2, segment3)
-    End Function
-
     ' The item readers the importers call under these names; their twins at the same call sites
     ' of the other part are QueryDescription, QueryLabel and QueryStatus.
     Public Function LookupItemCategory(ByVal itemCode As String) As String
-        Return LookupNameValue(itemCode)
-    End Function
-
-    Public Function cjz(ByVal itemCode As String) As String
         Return LookupNameValue(itemCode)
     End Function
 
@@ -89,15 +68,7 @@ Partial Module OrderDataAccess2
         Return LookupTextValue(itemCode)
     End Function
 
-    Public Function cka(ByVal itemCode As String) As String
-        Return LookupTextValue(itemCode)
-    End Function
-
     Public Function LookupItemUnit(ByVal itemCode As String) As String
-        Return LookupStringValueLogged(itemCode)
-    End Function
-
-    Public Function ckb(ByVal itemCode As String) As String
         Return LookupStringValueLogged(itemCode)
     End Function
 

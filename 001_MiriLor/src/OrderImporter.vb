@@ -477,7 +477,7 @@ Module OrderImporter
                             ElseIf DatabaseHelper.Config.flv() And DatabaseHelper.IsKeyRegistered(billPhone) Then
                                 shopperId = DatabaseHelper.LookupStringValue(billPhone)
                             ElseIf DatabaseHelper.Config.flj() Then
-                                shopperId = OrderDataAccess2.cjg()
+                                shopperId = OrderDataAccess2.NewCustomerNumber()
                             Else
                                 shopperId = StringLookup.xm(1624700821) & orderId
                             End If
@@ -590,7 +590,7 @@ Module OrderImporter
                         End If
 
                         ' Order header
-                        OrderDataAccess2.cjg(orderRecordId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, DatabaseHelper.Config.ban(), Nothing, customerId, shipMethodCode, companyName, accountCode,
+                        OrderDataAccess2.InsertWebOrder(orderRecordId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, DatabaseHelper.Config.ban(), Nothing, customerId, shipMethodCode, companyName, accountCode,
                                              accountCode, storeCode, storeCode, trackingId.ToString(), StringLookup.xm(1624736810), StringLookup.xm(1624750887), orderDate, orderDate, companyName, Now,
                                              accountCode, productLineCount.ToString(), productLineTotal.ToString(), otherLineCount.ToString(), otherLineTotal.ToString(), StringLookup.xm(1624750895), taxFlag2, taxFlag3, reference, OrderDataAccess2.InsertMode.Full,
                                              blankValue, trackingRecord, orderId)
@@ -882,13 +882,13 @@ Module OrderImporter
                                 End If
 
                                 zeroText = StringLookup.xm(1624750895)
-                                itemCategory = OrderDataAccess2.cjz(itemCode)
-                                itemUnit = OrderDataAccess2.cka(itemCode)
+                                itemCategory = OrderDataAccess2.LookupItemCategory(itemCode)
+                                itemUnit = OrderDataAccess2.LookupItemVendor(itemCode)
 
                                 ' Line numbers start at 1 and follow the service's item order. The
                                 ' same number links this row, the records below and the coupon
                                 ' record.
-                                OrderDataAccess2.cjg(orderRecordId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, StringLookup.xm(1624700813), variantText, System.Math.Abs(CDec(unitPrice)).ToString(), itemCode, System.Math.Abs(CDec(unitPrice)).ToString(),
+                                OrderDataAccess2.InsertOrderItem(orderRecordId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, StringLookup.xm(1624700813), variantText, System.Math.Abs(CDec(unitPrice)).ToString(), itemCode, System.Math.Abs(CDec(unitPrice)).ToString(),
                                                      String.Empty, System.Math.Abs(CDec(unitPrice)).ToString(), availableQuantity, locationId, System.Math.Abs(CDec(unitPrice)).ToString(), locationId, productName, OrderDataAccess2.LookupTextValue(itemCode), OrderDataAccess2.LookupNameValue(itemCode), OrderDataAccess2.LookupStringNoLog(itemCode),
                                                      orderedQuantity, StringLookup.xm(1624736810), StringLookup.xm(1624736810), OrderDataAccess2.RetryLookupStringValue(itemCode), StringLookup.xm(1624750895), String.Empty, linePrice.ToString(), OrderDataAccess2.RetryLookupValue(itemCode), trackingRecord, accountCode,
                                                      String.Empty, itemUnit, System.Math.Abs(CDec(unitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,

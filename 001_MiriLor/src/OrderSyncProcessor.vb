@@ -722,7 +722,7 @@ Module OrderSyncProcessor
                             End If
                             If shopperIntegrationId Is Nothing Then
                                 If DatabaseHelper.Config.flj() Then
-                                    shopperIntegrationId = OrderDataAccess2.cjg()
+                                    shopperIntegrationId = OrderDataAccess2.NewCustomerNumber()
                                 Else
                                     ' A new id is built from a prefix and the order id. Each clash
                                     ' appends StringLookup.xm(1624720096) and the attempt number
@@ -980,7 +980,7 @@ Module OrderSyncProcessor
                             Threading.Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
                             ' The sale total on the header is net of the coupon: sales 85 less
                             ' discount 5 gives 80.
-                            OrderDataAccess2.cjg(documentId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, DatabaseHelper.Config.ban(), archiveResult, customerNumber, shipViaCode, connectionName, locationCode,
+                            OrderDataAccess2.InsertWebOrder(documentId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, DatabaseHelper.Config.ban(), archiveResult, customerNumber, shipViaCode, connectionName, locationCode,
                                 locationCode, storeCode, storeCode, trackingId.ToString(), StringLookup.xm(1624736810), StringLookup.xm(1624750887), chargeDate, orderDate, connectionName, Now,
                                 locationCode, saleCount.ToString(), (saleAdjustedTotal - discountAmount).ToString(), returnCount.ToString(), returnAdjustedTotal.ToString(), giftCardSaleCount.ToString(), taxFlag, taxFlag2, externalReference, OrderDataAccess2.InsertMode.STANDARD,
                                 loyaltyProgram, batchReference, orderId)
@@ -1252,7 +1252,7 @@ Module OrderSyncProcessor
                                                     unitNumber = StringLookup.xm(1624750895)
                                                     gridFlag = StringLookup.xm(1624757429)
                                                     itemTypeCode = StringLookup.xm(1624689521)
-                                                    gridCode = OrderDataAccess2.cjk(dimension1, dimension2, dimension3)
+                                                    gridCode = OrderDataAccess2.CombineSegments(dimension1, dimension2, dimension3)
                                                     ' The grid cell for this location and these
                                                     ' dimensions must be insertable, or the order is
                                                     ' rejected with the cell details logged.
@@ -1353,16 +1353,16 @@ Module OrderSyncProcessor
                                         ' so every InsertAmount call receives only that line's
                                         ' cost.
                                         orderCostTotal = orderCostTotal + CDec(itemCost)
-                                        itemCategory = OrderDataAccess2.cjz(itemCode)
-                                        itemClass = OrderDataAccess2.cka(itemCode)
-                                        ' A non-blank type from ckb replaces the item type code
+                                        itemCategory = OrderDataAccess2.LookupItemCategory(itemCode)
+                                        itemClass = OrderDataAccess2.LookupItemVendor(itemCode)
+                                        ' A non-blank type from LookupItemUnit replaces the item type code
                                         ' for this line.
-                                        itemTypeOverride = OrderDataAccess2.ckb(itemCode)
+                                        itemTypeOverride = OrderDataAccess2.LookupItemUnit(itemCode)
                                         If Len(Trim(itemTypeOverride)) > 0 Then
                                             itemTypeCode = itemTypeOverride
                                         End If
                                         Try
-                                            OrderDataAccess2.cjg(documentId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, lineType, gridCode, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCode, Math.Abs(CDec(itemUnitPrice)).ToString(),
+                                            OrderDataAccess2.InsertOrderItem(documentId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, lineType, gridCode, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCode, Math.Abs(CDec(itemUnitPrice)).ToString(),
                                                 String.Empty, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCost, itemLocation, Math.Abs(CDec(itemUnitPrice)).ToString(), itemLocation, productName, OrderDataAccess2.LookupTextValue(itemCode), OrderDataAccess2.LookupNameValue(itemCode), OrderDataAccess2.LookupStringNoLog(itemCode),
                                                 lineQuantity, unitFactor.ToString(), unitQuantity.ToString(), unitName, unitNumber, String.Empty, itemExtendedAmount.ToString(), OrderDataAccess2.RetryLookupValue(itemCode), batchReference, locationCode,
                                                 String.Empty, itemClass, Math.Abs(CDec(itemUnitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,
