@@ -13,18 +13,14 @@ Public Module OrderArchive
     End Function
 
     ''' <summary>Appends one line to the archive file of the given name.</summary>
-    Public Sub aov(ByVal name As String, ByVal line As String)
+    Public Sub AddNote(ByVal name As String, ByVal line As String)
         Directory.CreateDirectory(ArchiveFolder())
         File.AppendAllText(Path.Combine(ArchiveFolder(), name & "_" & Today.ToString("yyyyMMdd") & ".txt"), line & Environment.NewLine)
     End Sub
 
-    ''' <summary>Archives one imported order as a tab-separated line (also called aou).</summary>
+    ''' <summary>Archives one imported order as a tab-separated line.</summary>
     Public Sub ArchiveOrder(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As Date, ByVal chargeDate As Date, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal statusMessage As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
-        aov("orders", String.Join(vbTab, New String() {transactionId, transactionType, orderId, customerOrderId, storeId, orderDate.ToString("s"), chargeDate.ToString("s"), shipMethod, cardType, taxAmount.ToString(), shippingAmount.ToString(), productAmount.ToString(), couponAmount.ToString(), totalAmount.ToString(), giftMessage, webStoreId, statusMessage, info, miscFeeAmount.ToString()}))
-    End Sub
-
-    Public Sub aou(ByVal transactionId As String, ByVal transactionType As String, ByVal orderId As String, ByVal customerOrderId As String, ByVal storeId As String, ByVal orderDate As Date, ByVal chargeDate As Date, ByVal shipMethod As String, ByVal cardType As String, ByVal taxAmount As Decimal, ByVal shippingAmount As Decimal, ByVal productAmount As Decimal, ByVal couponAmount As Decimal, ByVal totalAmount As Decimal, ByVal giftMessage As String, ByVal webStoreId As String, ByVal statusMessage As String, ByVal info As String, ByVal miscFeeAmount As Decimal)
-        ArchiveOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, taxAmount, shippingAmount, productAmount, couponAmount, totalAmount, giftMessage, webStoreId, statusMessage, info, miscFeeAmount)
+        AddNote("orders", String.Join(vbTab, New String() {transactionId, transactionType, orderId, customerOrderId, storeId, orderDate.ToString("s"), chargeDate.ToString("s"), shipMethod, cardType, taxAmount.ToString(), shippingAmount.ToString(), productAmount.ToString(), couponAmount.ToString(), totalAmount.ToString(), giftMessage, webStoreId, statusMessage, info, miscFeeAmount.ToString()}))
     End Sub
 
     ''' <summary>Deletes the archive files last written before the start of the day keepDays ago.</summary>

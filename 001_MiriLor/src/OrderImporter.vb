@@ -1062,7 +1062,7 @@ Module OrderImporter
 
                                     ' The archive row is written only for orders the service
                                     ' confirmed.
-                                    OrderArchive.aou(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(Val(couponAmount)), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
+                                    OrderArchive.ArchiveOrder(transactionId, orderTransactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(Val(couponAmount)), CDec(totalAmount), giftMessage, webStoreId, statusMessage, info, CDec(response.GetNewOrdersResult(orderIndex).miscFeeAmount))
 
                                     entry.SetValue(Now)
                                     entry.SetValue(LogLevel.EVENTS)

@@ -1854,7 +1854,7 @@ Module OrderSyncProcessor
                                     ' order: the archive entry, the fkv procedure, the flo
                                     ' procedure before SaveWithRetry, the fkw and audited flo
                                     ' procedures after it, then the customer event log.
-                                    OrderArchive.aou(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(response.GetNewTransactionsResult(tranIndex).miscFeeAmount))
+                                    OrderArchive.ArchiveOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(response.GetNewTransactionsResult(tranIndex).miscFeeAmount))
                                     If DatabaseHelper.Config.fkv() Then
                                         OrderDataAccess2.ExecuteProcedureWithLog(CLng(documentId))
                                     End If
@@ -1982,52 +1982,52 @@ Module OrderSyncProcessor
                         statusMessage = StringLookup.xm(1624699544)
                     End If
                     ' Each header field is appended to the report and also passed to
-                    ' OrderArchive.aov. totalAmount here already includes the gift-card and
+                    ' OrderArchive.AddNote. totalAmount here already includes the gift-card and
                     ' loyalty amounts.
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698953) & transactionId & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698953) & transactionId)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698953) & transactionId)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698930) & transactionType & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698930) & transactionType)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698930) & transactionType)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698917) & orderId & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698917) & orderId)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698917) & orderId)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698900) & customerOrderId & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698900) & customerOrderId)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698900) & customerOrderId)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699135) & storeId & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699135) & storeId)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699135) & storeId)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699118) & orderDate.ToShortDateString() & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699118) & orderDate.ToShortDateString())
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699118) & orderDate.ToShortDateString())
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699103) & chargeDate.ToShortDateString() & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699103) & chargeDate.ToShortDateString())
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699103) & chargeDate.ToShortDateString())
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699085) & shipMethod & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699085) & shipMethod)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699085) & shipMethod)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699059) & cardType & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699059) & cardType)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699059) & cardType)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699043) & taxAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699043) & taxAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699043) & taxAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624699024) & shippingAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624699024) & shippingAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624699024) & shippingAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698746) & productAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698746) & productAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698746) & productAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698735) & couponAmountText & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698735) & couponAmountText)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698735) & couponAmountText)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698707) & response.GetNewTransactionsResult(tranIndex).miscFeeAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698707) & response.GetNewTransactionsResult(tranIndex).miscFeeAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698707) & response.GetNewTransactionsResult(tranIndex).miscFeeAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698692) & totalAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698692) & totalAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698692) & totalAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624668507) & giftCardAmount & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624668507) & giftCardAmount)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624668507) & giftCardAmount)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624668493) & adjustedTotal.ToString() & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624668493) & adjustedTotal.ToString())
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624668493) & adjustedTotal.ToString())
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698667) & giftMessage & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698667) & giftMessage)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698667) & giftMessage)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698654) & webStoreId & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698654) & webStoreId)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698654) & webStoreId)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698636) & orderInfo & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698636) & orderInfo)
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698636) & orderInfo)
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698873) & itemCount.ToString() & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698873) & itemCount.ToString())
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698873) & itemCount.ToString())
                     mismatchDetails = mismatchDetails & StringLookup.xm(1624698862) & saleAdjustedTotal.ToString() & StringLookup.xm(1624766919)
-                    OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698862) & saleAdjustedTotal.ToString())
+                    OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698862) & saleAdjustedTotal.ToString())
                     ' The item dump recomputes every unit price as adjusted price over quantity,
                     ' returns included.
                     For itemIndex = 0 To itemCount - 1
@@ -2045,7 +2045,7 @@ Module OrderSyncProcessor
                         itemUnitPrice = (Val(itemAdjustedPrice) / Val(itemQuantity)).ToString()
                         itemTaxAmount = response.GetNewTransactionsResult(tranIndex).OrderItems(itemIndex).taxAmount
                         mismatchDetails = mismatchDetails & StringLookup.xm(1624698816) & itemIntegrationId & StringLookup.xm(1624698799) & itemQuantity & StringLookup.xm(1624698774) & itemUnitPrice & StringLookup.xm(1624698494) & itemAdjustedPrice & StringLookup.xm(1624766919)
-                        OrderArchive.aov(StringLookup.xm(1624668532), StringLookup.xm(1624698816) & itemIntegrationId & StringLookup.xm(1624698799) & itemQuantity & StringLookup.xm(1624698774) & itemUnitPrice & StringLookup.xm(1624698494) & itemAdjustedPrice)
+                        OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698816) & itemIntegrationId & StringLookup.xm(1624698799) & itemQuantity & StringLookup.xm(1624698774) & itemUnitPrice & StringLookup.xm(1624698494) & itemAdjustedPrice)
                     Next
                     ' Only a real mismatch is logged to the error file, mailed and rejected. The
                     ' fkk report alone stops at the archive entries.

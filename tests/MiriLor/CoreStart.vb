@@ -83,7 +83,7 @@ Public Class CoreStart
 
     <Fact>
     Public Sub ArchiveStepKeepsTodaysFiles()
-        OrderArchive.aov("orders", "today")
+        OrderArchive.AddNote("orders", "today")
         Dim earlier As String = Path.Combine(OrderArchive.ArchiveFolder(), "orders_old.txt")
         File.WriteAllText(earlier, "old")
         File.SetLastWriteTime(earlier, Today.AddDays(-1))
