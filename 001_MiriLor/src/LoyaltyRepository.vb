@@ -75,15 +75,15 @@ Public NotInheritable Class LoyaltyRepository
         entry.SetValue("Insert sale CRM")
         Dim con As New SqlConnection(DatabaseHelper.BuildConnectionString)
         Dim cmd As New SqlCommand
-        cmd.Parameters.AddWithValue("order_id", record.cee)
-        cmd.Parameters.AddWithValue("transaction_id", record.fpf)
-        cmd.Parameters.AddWithValue("rdm_val", record.fpg)
-        cmd.Parameters.AddWithValue("point_add_val", record.cef)
-        cmd.Parameters.AddWithValue("order_amount", record.ceg)
-        cmd.Parameters.AddWithValue("chto", record.ceh)
-        cmd.Parameters.AddWithValue("pay_amount", record.cei)
-        cmd.Parameters.AddWithValue("cents", record.cej)
-        cmd.Parameters.AddWithValue("trx_type", record.cek)
+        cmd.Parameters.AddWithValue("order_id", record.GetOrderId)
+        cmd.Parameters.AddWithValue("transaction_id", record.GetTotalPointValue)
+        cmd.Parameters.AddWithValue("rdm_val", record.GetTotalRedeemValue)
+        cmd.Parameters.AddWithValue("point_add_val", record.GetPointAddValue)
+        cmd.Parameters.AddWithValue("order_amount", record.GetOrderAmount)
+        cmd.Parameters.AddWithValue("chto", record.GetChto)
+        cmd.Parameters.AddWithValue("pay_amount", record.GetPayAmount)
+        cmd.Parameters.AddWithValue("cents", record.GetCents)
+        cmd.Parameters.AddWithValue("trx_type", record.GetTrxType)
         cmd.Connection = con
         ' Values bind by their position in the VALUES list, not by parameter name. @transaction_id
         ' fills total_loy_pt_rdm_val and @pay_amount fills cash_amount.
@@ -122,29 +122,29 @@ Public NotInheritable Class LoyaltyRepository
         LookupValue(trxType)
         Dim index As Integer = 0
         ' Nothing entries are skipped, so a batch with gaps sums only the transactions present.
-        For index = 0 To batch.cco.Count - 1
-            If batch.cco(index) IsNot Nothing Then
-                totalValue += batch.cco(index).GetAmount
+        For index = 0 To batch.GetTransactions.Count - 1
+            If batch.GetTransactions(index) IsNot Nothing Then
+                totalValue += batch.GetTransactions(index).GetAmount
                 ' The Integer totals round after each addition, to even on .5, so they can differ
                 ' from totalValue. Amounts 2.5 and 2.5 give totalValue 5.0 but totalPoints 4. A
                 ' sum past the Integer range throws OverflowException.
-                totalPoints += batch.cco(index).GetAmount
-                totalPay += batch.cco(index).GetAmount
-                totalAmount += batch.cco(index).GetAmount
+                totalPoints += batch.GetTransactions(index).GetAmount
+                totalPay += batch.GetTransactions(index).GetAmount
+                totalAmount += batch.GetTransactions(index).GetAmount
             End If
         Next
         With result
             ' The first slot must hold a transaction. An empty batch or a Nothing first entry
             ' throws here, even though the loop skips Nothing.
-            .cee(batch.cco(0).GetAccountId)
-            .cee(totalValue)
-            .ceg(0)
-            .ceh(0)
-            .cef(0)
-            .cek(totalAmount + .cef)
-            .cee(totalPoints)
-            .cei(totalPay - .cef)
-            .cej(cents)
+            .SetOrderId(batch.GetTransactions(0).GetAccountId)
+            .SetTotalPointValue(totalValue)
+            .SetOrderAmount(0)
+            .SetChto(0)
+            .SetPointAddValue(0)
+            .SetTrxType(totalAmount + .GetPointAddValue)
+            .SetTotalRedeemValue(totalPoints)
+            .SetPayAmount(totalPay - .GetPointAddValue)
+            .SetCents(cents)
         End With
         Return result
     End Function
@@ -163,35 +163,35 @@ Public NotInheritable Class LoyaltyRepository
         ' LookupValue gives "4" on a database error and Nothing when no row matches.
         typeCode = LookupValue(orderId)
         Dim index As Integer = 0
-        For index = 0 To batch.cco.Count - 1
-            If batch.cco(index) IsNot Nothing Then
-                totalValue += batch.cco(index).GetAmount
-                totalPoints += CInt(batch.cco(index).GetAmount)
-                totalPay += CInt(batch.cco(index).GetAmount)
-                totalAmount += CInt(batch.cco(index).GetAmount)
+        For index = 0 To batch.GetTransactions.Count - 1
+            If batch.GetTransactions(index) IsNot Nothing Then
+                totalValue += batch.GetTransactions(index).GetAmount
+                totalPoints += CInt(batch.GetTransactions(index).GetAmount)
+                totalPay += CInt(batch.GetTransactions(index).GetAmount)
+                totalAmount += CInt(batch.GetTransactions(index).GetAmount)
             End If
         Next
         With result
-            .cee(batch.cco(0).GetAccountId)
-            .cee(totalValue)
-            .ceg(0)
-            .ceh(0)
+            .SetOrderId(batch.GetTransactions(0).GetAccountId)
+            .SetTotalPointValue(totalValue)
+            .SetOrderAmount(0)
+            .SetChto(0)
 
             ' Type "4" negates totalPoints and type "5" keeps it, in both cases only when cents is
             ' positive. Any other code, a Nothing code, or cents of zero or below gives 0. For
             ' example, type "4" with cents 10 and totalPoints 120 gives -120.
             If typeCode = "4" And cents > 0 Then
-                .cef(totalPoints * -1)
+                .SetPointAddValue(totalPoints * -1)
             ElseIf typeCode = "5" And cents > 0 Then
-                .cef(totalPoints)
+                .SetPointAddValue(totalPoints)
             Else
-                .cef(0)
+                .SetPointAddValue(0)
             End If
 
-            .cek(totalAmount + .cef)
-            .cee(totalPoints)
-            .cei(totalPay - .cef)
-            .cej(cents)
+            .SetTrxType(totalAmount + .GetPointAddValue)
+            .SetTotalRedeemValue(totalPoints)
+            .SetPayAmount(totalPay - .GetPointAddValue)
+            .SetCents(cents)
         End With
         Return result
     End Function
@@ -306,7 +306,7 @@ Public NotInheritable Class LoyaltyRepository
         Return value
     End Function
     ''' <summary>
-    ''' Stores TOTAL_ADD_POINT of the order's type 4 or 5 row through cdf. No row gives 0, and a
+    ''' Stores TOTAL_ADD_POINT of the order's type 4 or 5 row through SetRedeemTotal. No row gives 0, and a
     ''' NULL value or any error also gives 0.
     ''' </summary>
     Public Function LoadAccountRate(ByVal account As PointAccount) As PointAccount
@@ -314,19 +314,19 @@ Public NotInheritable Class LoyaltyRepository
         Dim cmd As New SqlCommand
         cmd.Connection = con
         cmd.CommandText = "SELECT TOP 1 TOTAL_ADD_POINT FROM " & DatabaseHelper.Config.bac & " WHERE ORDER_ID = @order_id AND TRX_TYPE IN (4,5)"
-        cmd.Parameters.AddWithValue("order_id", account.cdf)
+        cmd.Parameters.AddWithValue("order_id", account.GetOrderNumber)
         Try
             con.Open()
-            account.cdf(CDec(cmd.ExecuteScalar()))
+            account.SetRedeemTotal(CDec(cmd.ExecuteScalar()))
             con.Close()
         Catch
-            account.cdf(0D)
+            account.SetRedeemTotal(0D)
             con.Close()
         End Try
         ' The division is skipped when the divisor is zero, since Decimal division by zero throws
         ' DivideByZeroException. The earlier value is then kept.
-        If account.fpe <> 0 Then
-            account.cdg(account.cdh / account.fpe)
+        If account.GetRedeemTotal <> 0 Then
+            account.SetNetTotal(account.GetGrandTotal / account.GetRedeemTotal)
         End If
         Return account
     End Function
@@ -339,19 +339,19 @@ Public NotInheritable Class LoyaltyRepository
         Dim cmd As New SqlCommand
         cmd.Connection = con
         cmd.CommandText = "SELECT TOP 1 TOTAL_ADD_POINT FROM " & DatabaseHelper.Config.bac & " WHERE ORDER_ID = @order_id AND TRX_TYPE IN (4,5)"
-        cmd.Parameters.AddWithValue("order_id", account.cdf)
+        cmd.Parameters.AddWithValue("order_id", account.GetOrderNumber)
         Try
             con.Open()
-            account.cdf(CDec(cmd.ExecuteScalar()))
+            account.SetRedeemTotal(CDec(cmd.ExecuteScalar()))
             con.Close()
         Catch
-            account.cdf(0D)
+            account.SetRedeemTotal(0D)
             con.Close()
         End Try
         ' When the factor is zero the multiplication is skipped, so the earlier value stays rather
         ' than becoming zero.
-        If account.fpe <> 0 Then
-            account.cdh(value * account.fpe)
+        If account.GetRedeemTotal <> 0 Then
+            account.SetGrandTotal(value * account.GetRedeemTotal)
         End If
         Return account
     End Function
@@ -363,12 +363,6 @@ Public NotInheritable Class LoyaltyRepository
         Public Sub SetTransactions(ByVal value As Transaction())
             transactions = value
         End Sub
-        Public Sub cco(ByVal value As Transaction())
-            SetTransactions(value)
-        End Sub
-        Public Function cco() As Transaction()
-            Return GetTransactions()
-        End Function
     End Class
     Public NotInheritable Class Transaction
         Private accountId As Long
@@ -445,28 +439,28 @@ Public NotInheritable Class LoyaltyRepository
         ' total redeem value
         Private netTotal As Decimal
         ' grand total after redeem
-        Public Function cdf() As String
+        Public Function GetOrderNumber() As String
             Return orderNumber
         End Function
-        Public Sub cdf(ByVal value As String)
+        Public Sub SetOrderNumber(ByVal value As String)
             orderNumber = value
         End Sub
-        Public Sub cdf(ByVal value As Decimal)
-            redeemTotal = value
-        End Sub
-        Public Function cdh() As Decimal
+        Public Function GetGrandTotal() As Decimal
             Return grandTotal
         End Function
-        Public Sub cdh(ByVal value As Decimal)
+        Public Sub SetGrandTotal(ByVal value As Decimal)
             grandTotal = value
         End Sub
-        Public Function fpe() As Decimal
+        Public Function GetRedeemTotal() As Decimal
             Return redeemTotal
         End Function
-        Public Function cdg() As Decimal
+        Public Sub SetRedeemTotal(ByVal value As Decimal)
+            redeemTotal = value
+        End Sub
+        Public Function GetNetTotal() As Decimal
             Return netTotal
         End Function
-        Public Sub cdg(ByVal value As Decimal)
+        Public Sub SetNetTotal(ByVal value As Decimal)
             netTotal = value
         End Sub
     End Class
@@ -591,66 +585,59 @@ Public NotInheritable Class LoyaltyRepository
         ''cents
         Private trxType As Integer
         '' trx_type
-        Public Function cee() As Long
+        Public Function GetOrderId() As Long
             Return orderId
         End Function
-        Public Sub cee(ByVal value As Long)
+        Public Sub SetOrderId(ByVal value As Long)
             orderId = value
         End Sub
-        Public Function fpf() As Decimal
+        Public Function GetTotalPointValue() As Decimal
             Return totalPointValue
         End Function
-        Public Sub fpf(ByVal value As Decimal)
+        Public Sub SetTotalPointValue(ByVal value As Decimal)
             totalPointValue = value
         End Sub
-        Public Function fpg() As Integer
+        Public Function GetTotalRedeemValue() As Integer
             Return totalRedeemValue
         End Function
-        Public Sub fpg(ByVal value As Integer)
+        Public Sub SetTotalRedeemValue(ByVal value As Integer)
             totalRedeemValue = value
         End Sub
-        Public Function cef() As Integer
+        Public Function GetPointAddValue() As Integer
             Return pointAddValue
         End Function
-        Public Sub cef(ByVal value As Integer)
+        Public Sub SetPointAddValue(ByVal value As Integer)
             pointAddValue = value
         End Sub
-        Public Function ceg() As Integer
+        Public Function GetOrderAmount() As Integer
             Return orderAmount
         End Function
-        Public Sub ceg(ByVal value As Integer)
+        Public Sub SetOrderAmount(ByVal value As Integer)
             orderAmount = value
         End Sub
-        Public Function ceh() As Integer
+        Public Function GetChto() As Integer
             Return chto
         End Function
-        Public Sub ceh(ByVal value As Integer)
+        Public Sub SetChto(ByVal value As Integer)
             chto = value
         End Sub
-        Public Function cei() As Integer
+        Public Function GetPayAmount() As Integer
             Return payAmount
         End Function
-        Public Sub cei(ByVal value As Integer)
+        Public Sub SetPayAmount(ByVal value As Integer)
             payAmount = value
         End Sub
-        Public Function cej() As Integer
+        Public Function GetCents() As Integer
             Return cents
         End Function
-        Public Sub cej(ByVal value As Integer)
+        Public Sub SetCents(ByVal value As Integer)
             cents = value
         End Sub
-        Public Function cek() As Integer
+        Public Function GetTrxType() As Integer
             Return trxType
         End Function
-        Public Sub cek(ByVal value As Integer)
+        Public Sub SetTrxType(ByVal value As Integer)
             trxType = value
-        End Sub
-        ' The batch builders set the point value (Decimal) and the redeem value (Integer) through cee too.
-        Public Sub cee(ByVal value As Decimal)
-            totalPointValue = value
-        End Sub
-        Public Sub cee(ByVal value As Integer)
-            totalRedeemValue = value
         End Sub
     End Class
 End Class

@@ -1064,7 +1064,7 @@ Module OrderSyncProcessor
                             ' loyaltyAmount > 0). With no items the upper bound is -1 and the
                             ' array is empty.
                             If DatabaseHelper.Config.flk() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
-                                loyaltyBatch.cco(New LoyaltyRepository.Transaction(itemCount - 1) {})
+                                loyaltyBatch.SetTransactions(New LoyaltyRepository.Transaction(itemCount - 1) {})
                             End If
                             allocatedTotal = 0
                             remainder = 0
@@ -1444,7 +1444,7 @@ Module OrderSyncProcessor
                                             ' stored, packed from index 0, so unused slots at the
                                             ' end stay Nothing.
                                             If DatabaseHelper.Config.flk() And loyaltyTransaction.GetAmount() > 0 Then
-                                                loyaltyBatch.cco()(loyaltyItemCount) = loyaltyTransaction
+                                                loyaltyBatch.GetTransactions()(loyaltyItemCount) = loyaltyTransaction
                                                 loyaltyItemCount = loyaltyItemCount + 1
                                             End If
                                         End If
@@ -1796,14 +1796,14 @@ Module OrderSyncProcessor
                                     ' Rows are written only when at least one line was stored and
                                     ' the last item's program id is positive. Empty slots are
                                     ' skipped.
-                                    If loyaltyBatch.cco().Count() > 0 And loyaltyBatch.cco()(0) IsNot Nothing And loyaltyProgramId > 0 Then
+                                    If loyaltyBatch.GetTransactions().Count() > 0 And loyaltyBatch.GetTransactions()(0) IsNot Nothing And loyaltyProgramId > 0 Then
                                         loyaltySummary = loyaltyStore.BuildSummary(loyaltyBatch, customerNumber, loyaltyPoints)
-                                        loyaltyBatch.cco()(0).SetAccountId(CLng(documentId))
+                                        loyaltyBatch.GetTransactions()(0).SetAccountId(CLng(documentId))
                                         loyaltyStore.InsertSummary(loyaltySummary)
-                                        For loyaltyIndex = 0 To loyaltyBatch.cco().Count() - 1
+                                        For loyaltyIndex = 0 To loyaltyBatch.GetTransactions().Count() - 1
                                             Try
-                                                If loyaltyBatch.cco()(loyaltyIndex) IsNot Nothing Then
-                                                    loyaltyStore.InsertRecord(loyaltyBatch.cco()(loyaltyIndex).GetAccountId(), loyaltyBatch.cco()(loyaltyIndex).GetSequence(), loyaltyBatch.cco()(loyaltyIndex).GetAmount(), loyaltyBatch.cco()(loyaltyIndex).GetCode(), loyaltyBatch.cco()(loyaltyIndex).GetBalance(), loyaltyBatch.cco()(loyaltyIndex).GetDescription(), loyaltyBatch.cco()(loyaltyIndex).GetYear(), loyaltyBatch.cco()(loyaltyIndex).GetStatus(), loyaltyBatch.cco()(loyaltyIndex).GetRank())
+                                                If loyaltyBatch.GetTransactions()(loyaltyIndex) IsNot Nothing Then
+                                                    loyaltyStore.InsertRecord(loyaltyBatch.GetTransactions()(loyaltyIndex).GetAccountId(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetSequence(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetAmount(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetCode(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetBalance(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetDescription(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetYear(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetStatus(), loyaltyBatch.GetTransactions()(loyaltyIndex).GetRank())
                                                 End If
                                             Catch ex As Exception
                                                 DatabaseHelper.HadError = True

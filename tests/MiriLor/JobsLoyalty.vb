@@ -24,21 +24,21 @@ Public Class JobsLoyalty
     <Fact>
     Public Sub SummarySumsTheBatchAndRoundsTheIntegerTotalsPerLine()
         Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildSummary(Batch(77, 2.5D, 2.5D), "1001", 12)
-        Assert.Equal(77L, summary.cee())
-        Assert.Equal(5D, summary.fpf())
+        Assert.Equal(77L, summary.GetOrderId())
+        Assert.Equal(5D, summary.GetTotalPointValue())
         ' 2.5 then 2.5 round to even after each addition: 2, then 4.
-        Assert.Equal(4, summary.fpg())
-        Assert.Equal(0, summary.cef())
-        Assert.Equal(4, summary.cei())
-        Assert.Equal(4, summary.cek())
-        Assert.Equal(12, summary.cej())
+        Assert.Equal(4, summary.GetTotalRedeemValue())
+        Assert.Equal(0, summary.GetPointAddValue())
+        Assert.Equal(4, summary.GetPayAmount())
+        Assert.Equal(4, summary.GetTrxType())
+        Assert.Equal(12, summary.GetCents())
     End Sub
 
     <Fact>
     Public Sub AdjustedSummaryRoundsEachAmountBeforeAdding()
         Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildAdjustedSummary(Batch(5, 2.5D, 2.5D), "1001", 0)
-        Assert.Equal(5D, summary.fpf())
+        Assert.Equal(5D, summary.GetTotalPointValue())
         ' CInt(2.5) is 2 for each line.
-        Assert.Equal(4, summary.fpg())
+        Assert.Equal(4, summary.GetTotalRedeemValue())
     End Sub
 End Class

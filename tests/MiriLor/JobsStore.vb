@@ -107,8 +107,8 @@ Namespace Tests
             JobsSettings.Run("insert into SALE (order_id, chto, trx_type) values ('1001', '0', 5)")
 
             Dim summary As LoyaltyRepository.Summary = New LoyaltyRepository().BuildAdjustedSummary(Batch(5, 2.5D, 2.5D), "1001", 10)
-            Assert.Equal(4, summary.cef())
-            Assert.Equal(8, summary.cek())
+            Assert.Equal(4, summary.GetPointAddValue())
+            Assert.Equal(8, summary.GetTrxType())
         End Sub
 
         ' The customer check of the imports counts rows of the customer table; the template's
