@@ -14,12 +14,6 @@ Public Class CacheItem
         Tables.Add(AR_LOY_PGM)
     End Sub
 
-    Public ReadOnly Property euh As AR_LOY_PGMDataTable
-        Get
-            Return AR_LOY_PGM
-        End Get
-    End Property
-
     Public Class AR_LOY_PGMDataTable
         Inherits DataTable
 
@@ -47,10 +41,6 @@ Public Class CacheItem
 
         Public Function FindByLOY_PGM_COD(ByVal code As String) As AR_LOY_PGMRow
             Return CType(Rows.Find(code), AR_LOY_PGMRow)
-        End Function
-
-        Public Function dis(ByVal code As String) As AR_LOY_PGMRow
-            Return FindByLOY_PGM_COD(code)
         End Function
     End Class
 

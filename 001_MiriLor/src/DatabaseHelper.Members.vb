@@ -32,16 +32,10 @@ Partial Friend Module DatabaseHelper
     ' The MRCPIAPIV2 web key, set by LoadSettings.
     Public cgr As String
 
-    ''' <summary>The character between the segments of a grid item's key (also read as Separator and cgk).</summary>
+    ''' <summary>The character between the segments of a grid item's key (also read as Separator).</summary>
     Public KeySeparator As String = "-"
 
     Public ReadOnly Property Separator As String
-        Get
-            Return KeySeparator
-        End Get
-    End Property
-
-    Public ReadOnly Property cgk As String
         Get
             Return KeySeparator
         End Get
@@ -57,16 +51,10 @@ Partial Friend Module DatabaseHelper
         End Get
     End Property
 
-    ''' <summary>The loyalty programme cache (also read as ItemCache and cgo).</summary>
+    ''' <summary>The loyalty programme cache (also read as ItemCache).</summary>
     Public CachedItems As New CacheItem
 
     Public ReadOnly Property ItemCache As CacheItem
-        Get
-            Return CachedItems
-        End Get
-    End Property
-
-    Public ReadOnly Property cgo As CacheItem
         Get
             Return CachedItems
         End Get

@@ -275,14 +275,14 @@ Public NotInheritable Class LoyaltyRepository
     ''' </summary>
     Public Sub UpdateProgramRow(ByVal programId As String, ByVal description As String, ByVal enabled As String, ByVal pointValue As Decimal, ByVal rowStamp As Integer)
         Dim repository As New LoyaltyRepository
-        Dim row = DatabaseHelper.cgo.euh.dis(programId)
+        Dim row = DatabaseHelper.ItemCache.AR_LOY_PGM.FindByLOY_PGM_COD(programId)
         With row
             .DESCR = description
             .ENABLED = enabled
             .LOY_PT_RDM_VAL = pointValue
             .ROW_TS = rowStamp
         End With
-        DatabaseHelper.cgo.WriteXml(repository.XmlPath)
+        DatabaseHelper.ItemCache.WriteXml(repository.XmlPath)
     End Sub
     ''' <summary>
     ''' The "4" default holds only when the query throws. With no matching row the assignment

@@ -55,7 +55,7 @@ Partial Module OrderDataAccess2
     ' A grid item's key: its three segments joined by the key separator that TrimToDelimiter and
     ' ExtractSegment split on.
     Public Function CombineSegments(ByVal segment1 As String, ByVal segment2 As String, ByVal segment3 As String) As String
-        Return segment1 & DatabaseHelper.cgk & segment2 & DatabaseHelper.cgk & segment3
+        Return segment1 & DatabaseHelper.KeySeparator & segment2 & DatabaseHelper.KeySeparator & segment3
     End Function
 
     ' The item readers the importers call under these names; their twins at the same call sites

@@ -262,7 +262,7 @@ Partial Module OrderDataAccess2
 
     ''' <summary>
     ''' Returns the whole string if no stop character is accepted, and an empty string for empty
-    ''' input. Each cgk character costs two database round trips.
+    ''' input. Each KeySeparator character costs two database round trips.
     ''' </summary>
     Public Function TrimToDelimiter(ByVal data As String) As String
         Dim countstring As Integer = Len(data)
@@ -271,13 +271,13 @@ Partial Module OrderDataAccess2
         Dim returnString As String = String.Empty
         For Start = 1 To countstring
             thischar = Mid(data, Start, 1)
-            If thischar <> DatabaseHelper.cgk Then
+            If thischar <> DatabaseHelper.KeySeparator Then
                 returnString = returnString & thischar
             Else
                 ' VB's And does not short-circuit, so both lookups run at every stop character. If
                 ' either lookup fails, the stop character is kept in the text and scanning goes
                 ' on, so the cut happens only at the first point where both accept the text so
-                ' far. For "ab", cgk, "cd", the result is "ab" if both accept "ab", otherwise the
+                ' far. For "ab", KeySeparator, "cd", the result is "ab" if both accept "ab", otherwise the
                 ' whole input.
                 If DatabaseHelper.HasRecordWithRetry(returnString) And DatabaseHelper.HasEntryWithRetry(returnString) Then
                     Exit For
@@ -292,7 +292,7 @@ Partial Module OrderDataAccess2
 
     ''' <summary>
     ''' Skips the first Len(str1) characters of str2 and collects the text that follows. It stops at
-    ''' the first cgk character where RecordExists finds str1, str3 and the collected text together.
+    ''' the first KeySeparator character where RecordExists finds str1, str3 and the collected text together.
     ''' </summary>
     Public Function ExtractSegment(ByVal str1 As String, ByVal str2 As String, ByVal str3 As String) As String
         Dim Count1 As Integer = Len(str1)
@@ -302,7 +302,7 @@ Partial Module OrderDataAccess2
         Dim returnString As String = String.Empty
         For Start = Count1 + 1 To Count2
             thischar = Mid(str2, Start, 1) 'extract 1 char at the time 
-            If thischar <> DatabaseHelper.cgk Then
+            If thischar <> DatabaseHelper.KeySeparator Then
                 returnString = returnString & thischar
             Else
                 ' The arguments map as forename = str1, surname = str3 and middlename = the text
@@ -401,10 +401,10 @@ Partial Module OrderDataAccess2
         Dim returnString As String = String.Empty
         ' Reading starts after Len(str1) + Len(str3) + 2 characters, which allows for one
         ' separator character after each. With str1 = "Ann" and str3 = "Lee", it starts at
-        ' position 9 and stops before the next cgk character.
+        ' position 9 and stops before the next KeySeparator character.
         For Start = Count1 + Count3 + 3 To Count2
             thischar = Mid(str2, Start, 1)
-            If thischar = DatabaseHelper.cgk Then
+            If thischar = DatabaseHelper.KeySeparator Then
                 Exit For
             End If
             returnString = returnString & thischar
@@ -425,11 +425,11 @@ Partial Module OrderDataAccess2
         Dim thischar As String = String.Empty
         Dim returnString As String = String.Empty
         ' Reading starts after three lengths plus three separator characters. With lengths 3, 3
-        ' and 2, it starts at position 12 and runs to the end of str2. Every cgk character is
+        ' and 2, it starts at position 12 and runs to the end of str2. Every KeySeparator character is
         ' removed along the way instead of ending the read.
         For Start = Count1 + Count3 + Count4 + 4 To Count2
             thischar = Mid(str2, Start, 1) 'extract 1 char at the time 
-            If thischar <> DatabaseHelper.cgk Then
+            If thischar <> DatabaseHelper.KeySeparator Then
                 returnString = returnString & thischar
             End If
         Next
