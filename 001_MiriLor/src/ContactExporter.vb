@@ -109,8 +109,8 @@ Module ContactExporter
             sb.Replace(",", vbCrLf, sb.Length - 1, 1)
         Next
         Try
-            FileHelper.FileSystem.WriteAllText(DatabaseHelper.chy, sb.ToString, False)
-            MessageBox.Show("File stored as " + DatabaseHelper.chy)
+            FileHelper.FileSystem.WriteAllText(DatabaseHelper.ContactExportPath, sb.ToString, False)
+            MessageBox.Show("File stored as " + DatabaseHelper.ContactExportPath)
         Catch
             MessageBox.Show("Cant Make the file")
         End Try
@@ -118,7 +118,7 @@ Module ContactExporter
     End Sub
     Public Sub ExportAndUploadArchive(Msg As DataSet)
         Dim sb As StringBuilder
-        Dim filename As String = DatabaseHelper.cfz & "\MRCPICrmExport"
+        Dim filename As String = DatabaseHelper.AssemblyDirectory & "\MRCPICrmExport"
         ' The folder is emptied first, so the archive built from it holds only files written after
         ' this point: the export file, written inside it.
         DatabaseHelper.ClearDirectoryContents(filename)
@@ -135,13 +135,13 @@ Module ContactExporter
             Next
             sb.Replace(",", vbCrLf, sb.Length - 1, 1)
         Next
-        FileHelper.FileSystem.WriteAllText(DatabaseHelper.chy, sb.ToString, False)
+        FileHelper.FileSystem.WriteAllText(DatabaseHelper.ContactExportPath, sb.ToString, False)
         ' Passing False zips the folder's contents without the folder itself. CreateFromDirectory
         ' throws if the archive already exists.
-        ZipFile.CreateFromDirectory(filename, DatabaseHelper.chz, CompressionLevel.Optimal, False)
+        ZipFile.CreateFromDirectory(filename, DatabaseHelper.ContactZipPath, CompressionLevel.Optimal, False)
         DatabaseHelper.WriteLogEntry(MiriLor.LogLevel.INFORMATIONAL, "ExportAndUploadArchive", If(UploadContactExport(), "Upload failed."))
         ' Deleting the archive after upload lets the next run create it again.
-        DatabaseHelper.DeleteFileWithRetry(DatabaseHelper.chz)
+        DatabaseHelper.DeleteFileWithRetry(DatabaseHelper.ContactZipPath)
     End Sub
     Public Function UploadContactExport() As String
 
@@ -173,15 +173,15 @@ Module ContactExporter
         ' ends in the failure message.
         If result = "Pong" Then
             Try
-                Dim csource_name As String = Path.GetFileName(DatabaseHelper.chz)
-                Dim fi As New FileInfo(DatabaseHelper.chz)
+                Dim csource_name As String = Path.GetFileName(DatabaseHelper.ContactZipPath)
+                Dim fi As New FileInfo(DatabaseHelper.ContactZipPath)
                 Dim filesize As Long = fi.Length
 
                 ' VB "/" divides as floating point, so the cap is 8,000,000 bytes. 7,999,999 bytes
                 ' gives 7.999999 and is sent, while 8,000,000 is refused.
                 If (Convert.ToDouble(fi.Length / 1000000) < 8) Then
 
-                    f = New FileStream(DatabaseHelper.chz, FileMode.Open, FileAccess.Read)
+                    f = New FileStream(DatabaseHelper.ContactZipPath, FileMode.Open, FileAccess.Read)
                     Dim br As New BinaryReader(f)
                     Dim b As Byte()
                     ' Under the size cap, the Long length fits the Integer that ReadBytes expects.

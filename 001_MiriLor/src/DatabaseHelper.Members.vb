@@ -13,11 +13,11 @@ Partial Friend Module DatabaseHelper
     Public gOrdFile As String
     Public gPrevOrdFile As String
     ''' <summary>Folder for the loyalty cache and the CRM export, ending in a separator.</summary>
-    Public cfz As String
+    Public AssemblyDirectory As String
     ''' <summary>The contact export file.</summary>
-    Public chy As String
+    Public ContactExportPath As String
     ''' <summary>The zipped contact export.</summary>
-    Public chz As String
+    Public ContactZipPath As String
 
     ' Values LoadSettings sets.
     Public Password As String
@@ -77,19 +77,19 @@ Partial Friend Module DatabaseHelper
     Public Sub Initialize()
         Config = New AppConfig
         AppPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
-        cfz = AppPath & Path.DirectorySeparatorChar
+        AssemblyDirectory = AppPath & Path.DirectorySeparatorChar
         EncryptionKey = "MiriLor"
-        StartupFlagPath = cfz & "startup.flag"
-        SecondaryFlagPath = cfz & "secondary.flag"
-        LockFilePath = cfz & "sync.lock"
-        customersExportWait = cfz & "customers_export.lock"
-        LocationOfEngineStartupLog = cfz & "customer_sync.lock"
-        gOrdFile = cfz & "orders.dat"
-        gPrevOrdFile = cfz & "orders_prev.dat"
-        ErrorLogPath = cfz & "error.log"
-        chy = cfz & "MRCPICrmExport" & Path.DirectorySeparatorChar & "contacts.csv"
-        chz = cfz & "contacts.zip"
-        UpdateFilePath = cfz & "update.exe"
+        StartupFlagPath = AssemblyDirectory & "startup.flag"
+        SecondaryFlagPath = AssemblyDirectory & "secondary.flag"
+        LockFilePath = AssemblyDirectory & "sync.lock"
+        customersExportWait = AssemblyDirectory & "customers_export.lock"
+        LocationOfEngineStartupLog = AssemblyDirectory & "customer_sync.lock"
+        gOrdFile = AssemblyDirectory & "orders.dat"
+        gPrevOrdFile = AssemblyDirectory & "orders_prev.dat"
+        ErrorLogPath = AssemblyDirectory & "error.log"
+        ContactExportPath = AssemblyDirectory & "MRCPICrmExport" & Path.DirectorySeparatorChar & "contacts.csv"
+        ContactZipPath = AssemblyDirectory & "contacts.zip"
+        UpdateFilePath = AssemblyDirectory & "update.exe"
         CurrentVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
     End Sub
 

@@ -9,7 +9,7 @@ Public NotInheritable Class LoyaltyRepository
     ''' <summary>
     ''' The file name is appended to the prefix as is, so the prefix must end with a path separator.
     ''' </summary>
-    Public XmlPath As String = DatabaseHelper.cfz & "Sale.xml"
+    Public XmlPath As String = DatabaseHelper.AssemblyDirectory & "Sale.xml"
 
 #Region "Insert"
     ''' <summary>

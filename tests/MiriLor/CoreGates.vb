@@ -66,7 +66,7 @@ Namespace Tests
 
             ContactExporter.ExportAndUploadArchive(contacts)
 
-            Dim written As String = File.ReadAllText(DatabaseHelper.chy)
+            Dim written As String = File.ReadAllText(DatabaseHelper.ContactExportPath)
             Assert.Equal({"Cons Acc No,Stage,Action,Postcode,Surname,Install Appt Due,Attempt Date, Consultant", "C100,2,E,AB1 2CD,Smith,2026-02-01,,Jones", ""}, written.Split({vbCrLf}, StringSplitOptions.None))
             Dim upload As String = Directory.GetFiles(Path.Combine(standIns.MrcpFolder, "uploads")).Max()
             Dim unpacked As String = Path.Combine(standIns.MrcpFolder, "unpacked")
