@@ -46,8 +46,8 @@ Module ContactExporter
                     orli.Value8 = der.Item9
                     ' Both rows are created for every record, but the second is added only when
                     ' the condition below holds.
-                    rervs = ds.ess("Crm_exp").NewRow
-                    dervs = ds.ess("Crm_exp").NewRow
+                    rervs = ds.TableCollection("Crm_exp").NewRow
+                    dervs = ds.TableCollection("Crm_exp").NewRow
                     rervs("Cons_acc_no") = orli.Value1
                     rervs("Stage") = orli.Value2
                     rervs("Action") = orli.Value3
@@ -56,7 +56,7 @@ Module ContactExporter
                     rervs("Install_app_due") = orli.Value6
                     rervs("Attempt_Date") = orli.Value7
                     rervs("Consultant") = orli.Value8
-                    ds.ess("Crm_exp").Rows.Add(rervs)
+                    ds.TableCollection("Crm_exp").Rows.Add(rervs)
                     ' A NULL column reads back as an empty string, so the extra row appears only
                     ' when both rv_datetime and intended_open_date have values. It puts
                     ' rv_datetime in the Postcode column and intended_open_date in
@@ -70,7 +70,7 @@ Module ContactExporter
                         dervs("Install_app_due") = der.Item8
                         dervs("Attempt_Date") = orli.Value7
                         dervs("Consultant") = orli.Value8
-                        ds.ess("Crm_exp").Rows.Add(dervs)
+                        ds.TableCollection("Crm_exp").Rows.Add(dervs)
                     End If
                 Loop
             End With

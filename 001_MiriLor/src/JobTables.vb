@@ -89,9 +89,11 @@ Public Class ContactDataSet
         Next
     End Sub
 
-    Public Function ess(ByVal name As String) As DataTable
-        Return Tables(name)
-    End Function
+    Public ReadOnly Property TableCollection As DataTableCollection
+        Get
+            Return Tables
+        End Get
+    End Property
 End Class
 
 ''' <summary>

@@ -62,7 +62,7 @@ Namespace Tests
         Public Sub ContactExportUploadsTheFileItWrote()
             JobsSettings.Load(Nothing, "1624737337", "web-key", "baa", "reg-key")
             Dim contacts As New ContactDataSet
-            contacts.ess("Crm_exp").Rows.Add("C100", "2", "E", "AB1 2CD", "Smith", "2026-02-01", "", "Jones")
+            contacts.TableCollection("Crm_exp").Rows.Add("C100", "2", "E", "AB1 2CD", "Smith", "2026-02-01", "", "Jones")
 
             ContactExporter.ExportAndUploadArchive(contacts)
 
