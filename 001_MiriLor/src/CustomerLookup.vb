@@ -25,13 +25,13 @@ Public Class CustomerLookup
     End Sub
 
     ''' <summary>How many store configurations have the given location.</summary>
-    Public Function fmq(ByVal location As String) As Integer
+    Public Function CountStores(ByVal location As String) As Integer
         LoadConfigTables()
         Return DatabaseHelper.myConfigData.configTable.SelectByLocation(location).Count
     End Function
 
     ''' <summary>The store id of the first configuration with the given location, or Nothing.</summary>
-    Public Function fmr(ByVal location As String) As String
+    Public Function GetStoreId(ByVal location As String) As String
         LoadConfigTables()
         Dim rows As List(Of ConfigDataSet.configRow) = DatabaseHelper.myConfigData.configTable.SelectByLocation(location)
         If rows.Count = 0 Then Return Nothing
@@ -39,13 +39,13 @@ Public Class CustomerLookup
     End Function
 
     ''' <summary>True when the store has a configuration.</summary>
-    Public Function fmp(ByVal storeId As String) As Boolean
+    Public Function IsStoreConfigured(ByVal storeId As String) As Boolean
         LoadConfigTables()
         Return DatabaseHelper.myConfigData.configTable.SelectByCPSTOREID(storeId) IsNot Nothing
     End Function
 
     Public Function LocationExists(ByVal location As String) As Boolean
-        Return fmq(location) > 0
+        Return CountStores(location) > 0
     End Function
 
 End Class

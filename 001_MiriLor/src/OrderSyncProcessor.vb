@@ -501,14 +501,14 @@ Module OrderSyncProcessor
                     ' Runs only with flq, and only when the last item is of neither the
                     ' return-count nor the gift-card-count type. A blank location, or one equal to
                     ' StringLookup.xm(1624654522), falls back to Config.bas(). The count from
-                    ' lookup.fmq must be exactly 1; zero or several rejects the transaction.
+                    ' lookup.CountStores must be exactly 1; zero or several rejects the transaction.
                     If DatabaseHelper.Config.flq() And itemTransactionType <> StringLookup.xm(1624700787) And itemTransactionType <> StringLookup.xm(1624654539) Then
                         If orderLocationId = StringLookup.xm(1624654522) Or Len(orderLocationId) = 0 Then
                             orderLocationId = DatabaseHelper.Config.bas()
                         End If
                         lookup = New CustomerLookup()
                         customerLookupKey = Nothing
-                        locationMatches = lookup.fmq(Trim(orderLocationId))
+                        locationMatches = lookup.CountStores(Trim(orderLocationId))
                         If locationMatches = 0 Then
                             locationError = True
                             DatabaseHelper.HadError = True
@@ -526,8 +526,8 @@ Module OrderSyncProcessor
                             logEntry.SetMessage(StringLookup.xm(1624669653) & orderLocationId)
                             logger.WriteEntry(logEntry)
                         ElseIf locationMatches = 1 Then
-                            customerLookupKey = lookup.fmr(orderLocationId)
-                            If lookup.fmp(customerLookupKey) Then
+                            customerLookupKey = lookup.GetStoreId(orderLocationId)
+                            If lookup.IsStoreConfigured(customerLookupKey) Then
                                 ' ApplyConfigRow changes DatabaseHelper.Config and nothing here
                                 ' restores it. The store chosen for this order therefore governs
                                 ' every later transaction of the call, and storeCode follows the
