@@ -372,7 +372,7 @@ Public NotInheritable Class fz
     End Class
 End Class
 
-Public NotInheritable Class cz
+Public NotInheritable Class SubscriberData
     Public Class SubscriberInfo
         Public Property CustomerId As String
         Public Property Email As String

@@ -45,8 +45,8 @@ Public NotInheritable Class SubscriberSyncService
     Public Sub SyncSubscribers()
         Dim Cn As New SqlConnection(DatabaseHelper.BuildConnectionString())
         Dim Cmd As New SqlCommand()
-        Dim MailChimp As cz.SubscriberInfo
-        Dim EmailToSend As cz.OrderRequest
+        Dim MailChimp As SubscriberData.SubscriberInfo
+        Dim EmailToSend As SubscriberData.OrderRequest
         Dim Response As SubscriberPage
         Cmd.Connection = Cn
         ' This picks customers whose column named after the configured subscriber table holds 'T'
@@ -67,13 +67,13 @@ Public NotInheritable Class SubscriberSyncService
             Do While (sdr.Read() = True)
                 Dim email As String = sdr("email").ToString
 
-                MailChimp = New cz.SubscriberInfo
+                MailChimp = New SubscriberData.SubscriberInfo
                 ' This re-reads the customer by email. The result can be Nothing after a query
                 ' error, or an empty object when no row matches.
                 MailChimp = GetSubscriberInfo(email)
                 If MailChimp Is Nothing Then Continue Do
 
-                EmailToSend = New cz.OrderRequest
+                EmailToSend = New SubscriberData.OrderRequest
                 EmailToSend.email = MailChimp.Email
                 EmailToSend.first_name = MailChimp.FirstName
                 EmailToSend.last_name = MailChimp.LastName
@@ -224,7 +224,7 @@ Public NotInheritable Class SubscriberSyncService
                         End If
                     End If
                 Else
-                        Dim Cust_Old As New cz.SubscriberInfo
+                        Dim Cust_Old As New SubscriberData.SubscriberInfo
                         Cust_Old = GetSubscriberInfo(sub_record.email)
                         Dim Cust_New As New Subscriber
                         Cust_New = GetSubscriber(sub_record.email)
@@ -393,9 +393,9 @@ Public NotInheritable Class SubscriberSyncService
     ''' the last one read wins. When none match, an empty object comes back. On error the result is
     ''' Nothing. The source is always set to "importer".
     ''' </summary>
-    Public Function GetSubscriberInfo(ByVal email As String) As cz.SubscriberInfo
+    Public Function GetSubscriberInfo(ByVal email As String) As SubscriberData.SubscriberInfo
         Dim MC_Records As SqlDataReader
-        Dim MailChimp As cz.SubscriberInfo
+        Dim MailChimp As SubscriberData.SubscriberInfo
         Dim LogTable As New ActivityLogger
         Dim log As New ActivityLogger.LogEntry
         log.Log_Timestamp = Now
@@ -407,7 +407,7 @@ Public NotInheritable Class SubscriberSyncService
         Cmd.Parameters.Add(EmailParam)
         Cmd.CommandText = "SELECT * FROM [dbo].[" + DatabaseHelper.Config.CustomerTable + "] where [email] = @email"
 
-        MailChimp = New cz.SubscriberInfo
+        MailChimp = New SubscriberData.SubscriberInfo
         log.Log_CallingProcedure = "mcsub.BQ_Get_MailChimp"
         Try
             Cn.Open()
@@ -615,7 +615,7 @@ Public NotInheritable Class SubscriberSyncService
                     CustomerSub.source_updated_at = Now.ToString
                     CustomerSub.source_pushed_at = Now.ToString
                     Dim Subres As Boolean = UpdateSubscriber(CustomerSub)
-                    Dim CustomerOne As New cz.OrderRequest
+                    Dim CustomerOne As New SubscriberData.OrderRequest
                     CustomerOne.email = CustomerSub.email
                     CustomerOne.first_name = CustomerSub.first_name
                     CustomerOne.last_name = CustomerSub.last_name
