@@ -139,7 +139,7 @@ Partial Public Class SetupDataSet
 
     Partial Public Class InvLocDataTable
 
-        Friend ReadOnly Property epi() As Global.System.Data.DataColumn
+        Friend ReadOnly Property idColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnLocId
             End Get
@@ -169,15 +169,9 @@ Partial Public Class SetupDataSet
 
     Partial Public Class ItemDataTable
 
-        Friend ReadOnly Property epr() As Global.System.Data.DataColumn
+        Friend ReadOnly Property codeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me._codeColumn
-            End Get
-        End Property
-
-        Friend ReadOnly Property eps() As Global.System.Data.DataColumn
-            Get
-                Return Me._apiStringColumn
             End Get
         End Property
 
@@ -202,19 +196,19 @@ Partial Public Class SetupDataSet
 
     Partial Public NotInheritable Class CustomItemAttrDataTable
 
-        Friend ReadOnly Property ejv() As Global.System.Data.DataColumn
+        Friend ReadOnly Property table_nameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.CustomItemAttrColumn01
             End Get
         End Property
 
-        Friend ReadOnly Property ejw() As Global.System.Data.DataColumn
+        Friend ReadOnly Property field_nameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.CustomItemAttrColumn02
             End Get
         End Property
 
-        Friend ReadOnly Property ejx() As Global.System.Data.DataColumn
+        Friend ReadOnly Property attributeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.CustomItemAttrColumn03
             End Get

@@ -609,10 +609,10 @@ Partial Public Class SetupDataSet
             Get
                 ' There is no null check here. If the field holds DBNull, the cast throws
                 ' InvalidCastException instead of a StrongTypingException.
-                Return CType(Me(Me._customItemAttrTable.ejv),String)
+                Return CType(Me(Me._customItemAttrTable.table_nameColumn),String)
             End Get
             Set
-                Me(Me._customItemAttrTable.ejv) = value
+                Me(Me._customItemAttrTable.table_nameColumn) = value
             End Set
         End Property
         
@@ -621,10 +621,10 @@ Partial Public Class SetupDataSet
         Public Property field_name() As String
             Get
                 ' As with table_name, a DBNull value makes this getter throw InvalidCastException.
-                Return CType(Me(Me._customItemAttrTable.ejw),String)
+                Return CType(Me(Me._customItemAttrTable.field_nameColumn),String)
             End Get
             Set
-                Me(Me._customItemAttrTable.ejw) = value
+                Me(Me._customItemAttrTable.field_nameColumn) = value
             End Set
         End Property
         
@@ -635,13 +635,13 @@ Partial Public Class SetupDataSet
                 ' Reading a DBNull value throws StrongTypingException, with the cast error as its
                 ' inner exception. Call IsattributeNull first when the value may be missing.
                 Try 
-                    Return CType(Me(Me._customItemAttrTable.ejx),String)
+                    Return CType(Me(Me._customItemAttrTable.attributeColumn),String)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException(StringLookup.xm(1624750672), e)
                 End Try
             End Get
             Set
-                Me(Me._customItemAttrTable.ejx) = value
+                Me(Me._customItemAttrTable.attributeColumn) = value
             End Set
         End Property
         
@@ -649,14 +649,14 @@ Partial Public Class SetupDataSet
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsattributeNull() As Boolean
             ' True when the field holds DBNull, for example after SetattributeNull.
-            Return Me.IsNull(Me._customItemAttrTable.ejx)
+            Return Me.IsNull(Me._customItemAttrTable.attributeColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetattributeNull()
             ' DBNull, not Nothing, is what IsattributeNull tests for.
-            Me(Me._customItemAttrTable.ejx) = Global.System.Convert.DBNull
+            Me(Me._customItemAttrTable.attributeColumn) = Global.System.Convert.DBNull
         End Sub
     End Class
     
@@ -682,10 +682,10 @@ Partial Public Class SetupDataSet
             Get
                 ' There is no null helper for id, so a DBNull value makes this cast throw
                 ' InvalidCastException.
-                Return CType(Me(Me._invLocTable.epi),String)
+                Return CType(Me(Me._invLocTable.idColumn),String)
             End Get
             Set
-                Me(Me._invLocTable.epi) = value
+                Me(Me._invLocTable.idColumn) = value
             End Set
         End Property
     End Class
@@ -712,13 +712,13 @@ Partial Public Class SetupDataSet
                 ' A DBNull value throws StrongTypingException wrapping the cast error. Check
                 ' IscodeNull before reading.
                 Try 
-                    Return CType(Me(Me._payCodeTable.epr),String)
+                    Return CType(Me(Me._payCodeTable.codeColumn),String)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException(StringLookup.xm(1624750744), e)
                 End Try
             End Get
             Set
-                Me(Me._payCodeTable.epr) = value
+                Me(Me._payCodeTable.codeColumn) = value
             End Set
         End Property
         
@@ -729,33 +729,33 @@ Partial Public Class SetupDataSet
                 ' A DBNull value throws StrongTypingException here too. Use IsapistringNull to
                 ' test first.
                 Try 
-                    Return CType(Me(Me._payCodeTable.eps),String)
+                    Return CType(Me(Me._payCodeTable.apistringColumn),String)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException(StringLookup.xm(1624750424), e)
                 End Try
             End Get
             Set
-                Me(Me._payCodeTable.eps) = value
+                Me(Me._payCodeTable.apistringColumn) = value
             End Set
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IscodeNull() As Boolean
-            Return Me.IsNull(Me._payCodeTable.epr)
+            Return Me.IsNull(Me._payCodeTable.codeColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetcodeNull()
             ' Storing DBNull makes IscodeNull return True and makes the code getter throw.
-            Me(Me._payCodeTable.epr) = Global.System.Convert.DBNull
+            Me(Me._payCodeTable.codeColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsapistringNull() As Boolean
-            Return Me.IsNull(Me._payCodeTable.eps)
+            Return Me.IsNull(Me._payCodeTable.apistringColumn)
         End Function
         
     End Class
