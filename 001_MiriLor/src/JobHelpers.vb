@@ -76,10 +76,6 @@ Public Module ProductRules
         Return Len(Trim(provider)) > 0
     End Function
 
-    Public Function apy(ByVal provider As String) As Boolean
-        Return IsProviderEnabled(provider)
-    End Function
-
     Public Function IsValidCard(ByVal cardNumber As String) As Boolean
         Return GiftCardRules.IsValidCard(cardNumber)
     End Function
