@@ -570,15 +570,6 @@ Public Class AppConfig
     Public Function baf() As String
         Return GetCompanyId()
     End Function
-    Public Function baj() As String
-        Return GetStoreLogin()
-    End Function
-    Public Function bak() As String
-        Return GetStorePassword()
-    End Function
-    Public Function bal() As String
-        Return GetWebServiceKey()
-    End Function
     Public Function bam() As String
         Return GetStationId()
     End Function

@@ -23,9 +23,9 @@ Partial Module OrderDataAccess2
 
         confirmedTransaction = Nothing
         'Populate Authentication  Header
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
 
         ordersRequest(0) = New ConfirmOrder
         ordersRequest(0).IntegrationID = posName
@@ -70,9 +70,9 @@ Partial Module OrderDataAccess2
         Dim result As New ConfirmOrdersResponse
         confirmedOrder = Nothing
         'Populate Authentication  Header
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
 
         ordersRequest(0) = New ConfirmOrder
         ordersRequest(0).IntegrationID = posName
@@ -205,9 +205,9 @@ Partial Module OrderDataAccess2
         logEntry.SetValue(LogLevel.CRITICAL)
         logEntry.SetValue(StringLookup.xm(1624644669)) 'Update POS Product
         'Populate Authentication  Header
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
         Try
 
             ' The response field is assigned only when the call succeeds. After a failure callers
@@ -241,9 +241,9 @@ Partial Module OrderDataAccess2
 
         iBinLoc(0) = New InventoryBinLocations
         'Populate Authentication  Header
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
 
         iBinLoc(0).ItemIntegrationId = posName
         iBinLoc(0).BinLoc1 = location1

@@ -144,9 +144,9 @@ Module OrderImporter
         confirmCustomers(0) = New OrderTasks.ConfirmCustomer
 
         ' Step 0: Authenticate and call the web method GetNewOrders
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
 
         ' If this call fails, the result stays Nothing and Count below raises. The order count
         ' then falls back to 0, so the run ends without touching the database.

@@ -217,9 +217,9 @@ Module OrderSyncProcessor
         logEntry.SetValue(StringLookup.xm(1624669524))
         confirmCustomers(0) = New OrderTasks.ConfirmCustomer()
         ' The same header authenticates both the fetch and every customer confirmation.
-        authHeader.StoreLogin = DatabaseHelper.Config.baj()
-        authHeader.StorePassword = DatabaseHelper.Config.bak()
-        authHeader.WebServiceKey = DatabaseHelper.Config.bal()
+        authHeader.StoreLogin = DatabaseHelper.Config.GetStoreLogin()
+        authHeader.StorePassword = DatabaseHelper.Config.GetStorePassword()
+        authHeader.WebServiceKey = DatabaseHelper.Config.GetWebServiceKey()
 
         ' When the fetch throws, the error is logged and the Count call below lands in its Catch,
         ' so transactionCount is 0 and nothing is processed.
