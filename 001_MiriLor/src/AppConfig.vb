@@ -567,24 +567,6 @@ Public Class AppConfig
     End Sub
 
     ' Other names of the getters above, as the twin import jobs call them.
-    Public Function baf() As String
-        Return GetCompanyId()
-    End Function
-    Public Function bam() As String
-        Return GetStationId()
-    End Function
-    Public Function ban() As String
-        Return GetRegisterId()
-    End Function
-    Public Function bao() As String
-        Return GetDefaultPaymentCode()
-    End Function
-    Public Function bap() As String
-        Return GetDefaultAccount()
-    End Function
-    Public Function bas() As String
-        Return GetDefaultLocation()
-    End Function
     Public Function bau() As String
         Return GetIntegrationMode()
     End Function

@@ -389,7 +389,7 @@ Module OrderImporter
                     If Val(Len(accountOverride)) > 0 Then
                         accountCode = accountOverride
                     Else
-                        accountCode = DatabaseHelper.Config.bap()
+                        accountCode = DatabaseHelper.Config.GetDefaultAccount()
                     End If
 
                     ' An unknown account does not stop the order here. HadError makes the later
@@ -461,10 +461,10 @@ Module OrderImporter
                         ' The archive step runs once per run, on the first order that is actually
                         ' imported; archiveStarted keeps later orders from repeating it.
                         If Not archiveStarted And Not DatabaseHelper.Config.fkn() Then
-                            archiver.InsertArchiveRecord(DatabaseHelper.Config.baf(), DatabaseHelper.Config.ban(), False, Now, accountCode, DatabaseHelper.Config.bam(), StringLookup.xm(1624743808))
+                            archiver.InsertArchiveRecord(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), False, Now, accountCode, DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624743808))
                             archiveStarted = True
                         ElseIf Not archiveStarted And DatabaseHelper.Config.fkn() Then
-                            archiver.ArchiveFile(DatabaseHelper.Config.baf(), DatabaseHelper.Config.ban(), DatabaseHelper.Config.bap(), DatabaseHelper.Config.bam())
+                            archiver.ArchiveFile(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), DatabaseHelper.Config.GetDefaultAccount(), DatabaseHelper.Config.GetStationId())
                             archiveStarted = True
                         End If
 
@@ -488,7 +488,7 @@ Module OrderImporter
 
                         ' Every row written for this order is keyed by orderRecordId, and
                         ' DeleteByKey on it is how a failed order is removed.
-                        orderRecordId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.baf()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam()), StringLookup.xm(1624700813), Now, 3)
+                        orderRecordId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.GetCompanyId()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId()), StringLookup.xm(1624700813), Now, 3)
 
                         Dim trackingId As Guid = DatabaseHelper.CreateTrackingId()
 
@@ -496,7 +496,7 @@ Module OrderImporter
                         If Not DatabaseHelper.Config.fka() Then
                             ' The counter is advanced here, before the order is known to succeed,
                             ' so an order removed later still uses up its number.
-                            salesOrderNumber = GetNextTransactionId(DatabaseHelper.Config.baf())
+                            salesOrderNumber = GetNextTransactionId(DatabaseHelper.Config.GetCompanyId())
                             System.Threading.Thread.Sleep(1000)
                         Else
                             salesOrderNumber = transactionId
@@ -533,7 +533,7 @@ Module OrderImporter
 
                         ' Create the customer if not existing
                         If Not OrderDataAccess2.CustomerExists(customerId) Then
-                            OrderDataAccess2.InsertProductRecord(customerId, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, email, accountCode, DatabaseHelper.Config.baf())
+                            OrderDataAccess2.InsertProductRecord(customerId, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, email, accountCode, DatabaseHelper.Config.GetCompanyId())
                         End If
 
                         If DatabaseHelper.Config.flu() Then
@@ -584,13 +584,13 @@ Module OrderImporter
                         End If
 
                         If DatabaseHelper.Config.flx() Then
-                            trackingRecord = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.baf())
+                            trackingRecord = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.GetCompanyId())
                         Else
                             trackingRecord = Nothing
                         End If
 
                         ' Order header
-                        OrderDataAccess2.InsertWebOrder(orderRecordId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, DatabaseHelper.Config.ban(), Nothing, customerId, shipMethodCode, companyName, accountCode,
+                        OrderDataAccess2.InsertWebOrder(orderRecordId, DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), salesOrderNumber, DatabaseHelper.Config.GetRegisterId(), Nothing, customerId, shipMethodCode, companyName, accountCode,
                                              accountCode, storeCode, storeCode, trackingId.ToString(), StringLookup.xm(1624736810), StringLookup.xm(1624750887), orderDate, orderDate, companyName, Now,
                                              accountCode, productLineCount.ToString(), productLineTotal.ToString(), otherLineCount.ToString(), otherLineTotal.ToString(), StringLookup.xm(1624750895), taxFlag2, taxFlag3, reference, OrderDataAccess2.InsertMode.Full,
                                              blankValue, trackingRecord, orderId)
@@ -888,7 +888,7 @@ Module OrderImporter
                                 ' Line numbers start at 1 and follow the service's item order. The
                                 ' same number links this row, the records below and the coupon
                                 ' record.
-                                OrderDataAccess2.InsertOrderItem(orderRecordId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), salesOrderNumber, StringLookup.xm(1624700813), variantText, System.Math.Abs(CDec(unitPrice)).ToString(), itemCode, System.Math.Abs(CDec(unitPrice)).ToString(),
+                                OrderDataAccess2.InsertOrderItem(orderRecordId, (itemIndex + 1).ToString(), DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), salesOrderNumber, StringLookup.xm(1624700813), variantText, System.Math.Abs(CDec(unitPrice)).ToString(), itemCode, System.Math.Abs(CDec(unitPrice)).ToString(),
                                                      String.Empty, System.Math.Abs(CDec(unitPrice)).ToString(), availableQuantity, locationId, System.Math.Abs(CDec(unitPrice)).ToString(), locationId, productName, OrderDataAccess2.LookupTextValue(itemCode), OrderDataAccess2.LookupNameValue(itemCode), OrderDataAccess2.LookupStringNoLog(itemCode),
                                                      orderedQuantity, StringLookup.xm(1624736810), StringLookup.xm(1624736810), OrderDataAccess2.RetryLookupStringValue(itemCode), StringLookup.xm(1624750895), String.Empty, linePrice.ToString(), OrderDataAccess2.RetryLookupValue(itemCode), trackingRecord, accountCode,
                                                      String.Empty, itemUnit, System.Math.Abs(CDec(unitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,
@@ -1117,8 +1117,8 @@ Module OrderImporter
                             logger.WriteEntry(entry)
 
                             ' When no earlier status was set, this one is set when the check on
-                            ' bao passes and the customer is not locked.
-                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
+                            ' the default payment code passes and the customer is not locked.
+                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.GetDefaultPaymentCode()) And Not DatabaseHelper.IsRecordLocked(customerId) Then
                                 statusMessage = StringLookup.xm(1624699570)
                             End If
 

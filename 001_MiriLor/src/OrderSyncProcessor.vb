@@ -500,11 +500,11 @@ Module OrderSyncProcessor
                 Try
                     ' Runs only with flq, and only when the last item is of neither the
                     ' return-count nor the gift-card-count type. A blank location, or one equal to
-                    ' StringLookup.xm(1624654522), falls back to Config.bas(). The count from
+                    ' StringLookup.xm(1624654522), falls back to Config.GetDefaultLocation(). The count from
                     ' lookup.CountStores must be exactly 1; zero or several rejects the transaction.
                     If DatabaseHelper.Config.flq() And itemTransactionType <> StringLookup.xm(1624700787) And itemTransactionType <> StringLookup.xm(1624654539) Then
                         If orderLocationId = StringLookup.xm(1624654522) Or Len(orderLocationId) = 0 Then
-                            orderLocationId = DatabaseHelper.Config.bas()
+                            orderLocationId = DatabaseHelper.Config.GetDefaultLocation()
                         End If
                         lookup = New CustomerLookup()
                         customerLookupKey = Nothing
@@ -533,7 +533,7 @@ Module OrderSyncProcessor
                                 ' every later transaction of the call, and storeCode follows the
                                 ' same rule.
                                 StoreConfigModule.ApplyConfigRow(customerLookupKey)
-                                storeCode = DatabaseHelper.Config.bas()
+                                storeCode = DatabaseHelper.Config.GetDefaultLocation()
                             Else
                                 locationError = True
                                 DatabaseHelper.HadError = True
@@ -598,11 +598,11 @@ Module OrderSyncProcessor
                         logEntry.SetMessage(StringLookup.xm(1624700904) & externalOrderRef)
                         logger.WriteEntry(logEntry)
                     End If
-                    ' A location named in info1 wins over the default Config.bap().
+                    ' A location named in info1 wins over the default Config.GetDefaultAccount().
                     If Val(Len(infoLocation)) > 0 Then
                         locationCode = infoLocation
                     Else
-                        locationCode = DatabaseHelper.Config.bap()
+                        locationCode = DatabaseHelper.Config.GetDefaultAccount()
                     End If
                     ' An unknown location code marks the error, but the transaction still goes on
                     ' to create its document, which is deleted once the error is seen.
@@ -671,10 +671,10 @@ Module OrderSyncProcessor
                         ' order of this call shares the same archiveResult. fkn selects
                         ' ArchiveFile over InsertArchiveRecord.
                         If Not archiveCreated And Not DatabaseHelper.Config.fkn() Then
-                            archiveResult = archiver.InsertArchiveRecord(DatabaseHelper.Config.baf(), DatabaseHelper.Config.ban(), False, Now, locationCode, DatabaseHelper.Config.bam(), StringLookup.xm(1624743808))
+                            archiveResult = archiver.InsertArchiveRecord(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), False, Now, locationCode, DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624743808))
                             archiveCreated = True
                         ElseIf Not archiveCreated And DatabaseHelper.Config.fkn() Then
-                            archiveResult = archiver.ArchiveFile(DatabaseHelper.Config.baf(), DatabaseHelper.Config.ban(), DatabaseHelper.Config.bap(), DatabaseHelper.Config.bam())
+                            archiveResult = archiver.ArchiveFile(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), DatabaseHelper.Config.GetDefaultAccount(), DatabaseHelper.Config.GetStationId())
                             archiveCreated = True
                         End If
                         ' Thread.Sleep takes milliseconds, so FetchConfiguredLimit() sets the
@@ -683,14 +683,14 @@ Module OrderSyncProcessor
                         ' The document is created before the checks that follow it. Every later
                         ' rejection deletes it by documentId, which must be text that CLng
                         ' accepts.
-                        documentId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.baf()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam()), StringLookup.xm(1624641634), Now, 3)
+                        documentId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.GetCompanyId()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId()), StringLookup.xm(1624641634), Now, 3)
                         trackingId = DatabaseHelper.CreateTrackingId()
                         ' The order number is the next sequence value, unless fka is on. Then the
                         ' transaction id is used, prefixed with StringLookup.xm(1624669242) for
                         ' store StringLookup.xm(1624669263). It is upper-cased, and more than 15
                         ' characters rejects the order.
                         If Not DatabaseHelper.Config.fka() Then
-                            orderNumber = OrderDataAccess2.NextSequenceValue(DatabaseHelper.Config.baf())
+                            orderNumber = OrderDataAccess2.NextSequenceValue(DatabaseHelper.Config.GetCompanyId())
                         Else
                             orderNumber = transactionId
                             If storeId = StringLookup.xm(1624669263) Then
@@ -782,9 +782,9 @@ Module OrderSyncProcessor
                                     ' non-empty. The loyalty program code is attached only then,
                                     ' and only with fll.
                                     If DatabaseHelper.Config.fll() And DatabaseHelper.Config.bbu() <> Nothing And Len(DatabaseHelper.Config.bbu()) > 0 Then
-                                        OrderDataAccess2.InsertProductRecordWithDetail(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.baf(), Trim(DatabaseHelper.Config.bbu()))
+                                        OrderDataAccess2.InsertProductRecordWithDetail(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId(), Trim(DatabaseHelper.Config.bbu()))
                                     Else
-                                        OrderDataAccess2.InsertProductRecord(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.baf())
+                                        OrderDataAccess2.InsertProductRecord(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId())
                                     End If
                                 ElseIf DatabaseHelper.Config.flw() And OrderDataAccess2.CustomerExists(Trim(DatabaseHelper.Config.bca())) Then
                                     customerRepo = New CustomerRepository()
@@ -874,12 +874,12 @@ Module OrderSyncProcessor
                             End If
                         End If
 
-                        ' Without fkt the payment code is always Config.bao(). With fkt and a
+                        ' Without fkt the payment code is always Config.GetDefaultPaymentCode(). With fkt and a
                         ' non-zero gross total, it is the code mapped from the card type, falling
-                        ' back to Config.bao() with a critical log entry. In both cases the
+                        ' back to Config.GetDefaultPaymentCode() with a critical log entry. In both cases the
                         ' IsRecordApproved/IsRecordLocked pair rejects the order.
                         If Not DatabaseHelper.Config.fkt() Then
-                            paymentCode = DatabaseHelper.Config.bao()
+                            paymentCode = DatabaseHelper.Config.GetDefaultPaymentCode()
                             If DatabaseHelper.IsRecordApproved(paymentCode) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 logEntry.SetValue(Now)
                                 logEntry.SetValue(LogLevel.ERRORS)
@@ -892,9 +892,9 @@ Module OrderSyncProcessor
                             If Len(Trim(paymentCode)) = 0 Then
                                 logEntry.SetValue(Now)
                                 logEntry.SetValue(LogLevel.CRITICAL)
-                                logEntry.SetMessage(StringLookup.xm(1624653939) & cardType & StringLookup.xm(1624653905) & DatabaseHelper.Config.bao())
+                                logEntry.SetMessage(StringLookup.xm(1624653939) & cardType & StringLookup.xm(1624653905) & DatabaseHelper.Config.GetDefaultPaymentCode())
                                 logger.WriteEntry(logEntry)
-                                paymentCode = DatabaseHelper.Config.bao()
+                                paymentCode = DatabaseHelper.Config.GetDefaultPaymentCode()
                             End If
                             If DatabaseHelper.IsRecordApproved(paymentCode) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 logEntry.SetValue(Now)
@@ -969,7 +969,7 @@ Module OrderSyncProcessor
                         ' With flx the header and every line share the batch reference from
                         ' ExecuteQueryWithRetry; otherwise it is Nothing.
                         If DatabaseHelper.Config.flx() Then
-                            batchReference = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.baf())
+                            batchReference = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.GetCompanyId())
                         Else
                             batchReference = Nothing
                         End If
@@ -980,11 +980,11 @@ Module OrderSyncProcessor
                             Threading.Thread.Sleep(DatabaseHelper.FetchConfiguredLimit())
                             ' The sale total on the header is net of the coupon: sales 85 less
                             ' discount 5 gives 80.
-                            OrderDataAccess2.InsertWebOrder(documentId, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, DatabaseHelper.Config.ban(), archiveResult, customerNumber, shipViaCode, connectionName, locationCode,
+                            OrderDataAccess2.InsertWebOrder(documentId, DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), orderNumber, DatabaseHelper.Config.GetRegisterId(), archiveResult, customerNumber, shipViaCode, connectionName, locationCode,
                                 locationCode, storeCode, storeCode, trackingId.ToString(), StringLookup.xm(1624736810), StringLookup.xm(1624750887), chargeDate, orderDate, connectionName, Now,
                                 locationCode, saleCount.ToString(), (saleAdjustedTotal - discountAmount).ToString(), returnCount.ToString(), returnAdjustedTotal.ToString(), giftCardSaleCount.ToString(), taxFlag, taxFlag2, externalReference, OrderDataAccess2.InsertMode.STANDARD,
                                 loyaltyProgram, batchReference, orderId)
-                            DatabaseHelper.InsertRecordAndGetId(CLng(documentId), 1, StringLookup.xm(1624700813), trackingId, Now, DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), DatabaseHelper.Config.ban(), DatabaseHelper.Config.bap(), Environment.MachineName, Environment.MachineName, DatabaseHelper.Config.bac(), StringLookup.xm(1624753834), StringLookup.xm(1624654039))
+                            DatabaseHelper.InsertRecordAndGetId(CLng(documentId), 1, StringLookup.xm(1624700813), trackingId, Now, DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), DatabaseHelper.Config.GetRegisterId(), DatabaseHelper.Config.GetDefaultAccount(), Environment.MachineName, Environment.MachineName, DatabaseHelper.Config.bac(), StringLookup.xm(1624753834), StringLookup.xm(1624654039))
                             OrderDataAccess2.InsertRecord(documentId, customerNumber, StringLookup.xm(1624736810), billName, billFirstName, billLastName, String.Empty, billAddress1, billAddress2, String.Empty, billCity, billState, billZip, billCountry, billPhone, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, customerEmail, String.Empty, String.Empty, StringLookup.xm(1624676912))
                             OrderDataAccess2.InsertRecord(documentId, customerNumber, StringLookup.xm(1624750887), shipName, shipFirstName, shipLastName, String.Empty, shipAddress1, shipAddress2, String.Empty, shipCity, shipState, shipZip, shipCountry, shipPhone, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, customerEmail, String.Empty, String.Empty, StringLookup.xm(1624676912))
                             ' A non-negative gross total is recorded as a debit, and a negative
@@ -1362,7 +1362,7 @@ Module OrderSyncProcessor
                                             itemTypeCode = itemTypeOverride
                                         End If
                                         Try
-                                            OrderDataAccess2.InsertOrderItem(documentId, (itemIndex + 1).ToString(), DatabaseHelper.Config.baf(), DatabaseHelper.Config.bam(), orderNumber, lineType, gridCode, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCode, Math.Abs(CDec(itemUnitPrice)).ToString(),
+                                            OrderDataAccess2.InsertOrderItem(documentId, (itemIndex + 1).ToString(), DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId(), orderNumber, lineType, gridCode, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCode, Math.Abs(CDec(itemUnitPrice)).ToString(),
                                                 String.Empty, Math.Abs(CDec(itemUnitPrice)).ToString(), itemCost, itemLocation, Math.Abs(CDec(itemUnitPrice)).ToString(), itemLocation, productName, OrderDataAccess2.LookupTextValue(itemCode), OrderDataAccess2.LookupNameValue(itemCode), OrderDataAccess2.LookupStringNoLog(itemCode),
                                                 lineQuantity, unitFactor.ToString(), unitQuantity.ToString(), unitName, unitNumber, String.Empty, itemExtendedAmount.ToString(), OrderDataAccess2.RetryLookupValue(itemCode), batchReference, locationCode,
                                                 String.Empty, itemClass, Math.Abs(CDec(itemUnitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,
@@ -1406,9 +1406,9 @@ Module OrderSyncProcessor
                                         If DatabaseHelper.Config.flk() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
                                             loyaltyTransaction = New LoyaltyRepository.Transaction()
                                             If DatabaseHelper.HasEntryWithRetry(itemCode) Then
-                                                itemBalance = OrderDataAccess.CreateRecordDetailed(DatabaseHelper.Config.baf(), customerNumber, itemCode, 1, unitName, itemLocation, Today, dimension1, dimension2, dimension3, unitNumber)
+                                                itemBalance = OrderDataAccess.CreateRecordDetailed(DatabaseHelper.Config.GetCompanyId(), customerNumber, itemCode, 1, unitName, itemLocation, Today, dimension1, dimension2, dimension3, unitNumber)
                                             Else
-                                                itemBalance = OrderDataAccess.CreateRecord(DatabaseHelper.Config.baf(), customerNumber, itemCode, 1, unitName, itemLocation, Today, unitNumber)
+                                                itemBalance = OrderDataAccess.CreateRecord(DatabaseHelper.Config.GetCompanyId(), customerNumber, itemCode, 1, unitName, itemLocation, Today, unitNumber)
                                             End If
                                             loyaltyProgramId = itemBalance.GetProgramId()
                                             loyaltyTransaction.SetAccountId(CLng(documentId))
@@ -1599,7 +1599,7 @@ Module OrderSyncProcessor
                                 ' that is zero. giftCardAmount is already absolute, so the Abs and
                                 ' non-Abs forms in the calls below give the same amount.
                                 If Val(totalAmount) - Math.Abs(Val(giftCardAmount)) - loyaltyAmount <> 0 Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), paymentTypeCode, paymentCode, OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(paymentCode),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), (CDec(totalAmount) - CDec(giftCardAmount) - loyaltyAmount).ToString(), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624750895))
@@ -1611,7 +1611,7 @@ Module OrderSyncProcessor
                                 ' order.
                                 If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
                                     If GiftCardRules.IsValidCard(Trim(giftCardNumber)) And GiftCardRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
@@ -1631,18 +1631,18 @@ Module OrderSyncProcessor
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
                                 ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And Not DatabaseHelper.Config.fkt() Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                 ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And DatabaseHelper.Config.fkt() Then
                                     If Val(giftCardAmount) < Val(totalAmount) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     Else
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), StringLookup.xm(1624641634), paymentCode, OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(paymentCode),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
@@ -1653,7 +1653,7 @@ Module OrderSyncProcessor
                                 ' tender code is Config.bbd().
                                 If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
                                     If ProductRules.IsValidCard(Trim(giftCardNumber)) And ProductRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
                                             StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
@@ -1673,7 +1673,7 @@ Module OrderSyncProcessor
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
                                 ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
@@ -1818,7 +1818,7 @@ Module OrderSyncProcessor
                                 ' With flp, also without flk, the tender carries the loyalty
                                 ' amount together with the points.
                                 If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() And transactionType <> StringLookup.xm(1624654539) Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.baf(), StringLookup.xm(1624753834), DatabaseHelper.Config.bam(), StringLookup.xm(1624753834), orderNumber,
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbv(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbv()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), loyaltyAmount.ToString(), loyaltyAmount.ToString(), StringLookup.xm(1624750895))
@@ -1907,7 +1907,7 @@ Module OrderSyncProcessor
                             logEntry.SetValue(LogLevel.EVENTS)
                             logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699411))
                             logger.WriteEntry(logEntry)
-                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.bao()) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
+                            If Len(statusMessage) = 0 AndAlso DatabaseHelper.IsRecordApproved(DatabaseHelper.Config.GetDefaultPaymentCode()) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 statusMessage = StringLookup.xm(1624699570)
                             End If
                             If Len(statusMessage) = 0 Then
