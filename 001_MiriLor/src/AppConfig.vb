@@ -567,15 +567,6 @@ Public Class AppConfig
     End Sub
 
     ' Other names of the getters above, as the twin import jobs call them.
-    Public Function bau() As String
-        Return GetIntegrationMode()
-    End Function
-    Public Function bay() As String
-        Return GetEmailFrom()
-    End Function
-    Public Function baz() As String
-        Return GetEmailTo()
-    End Function
     Public Function bba() As String
         Return GetShippingChargeCode()
     End Function
@@ -599,9 +590,6 @@ Public Class AppConfig
     End Function
     Public Function fka() As Boolean
         Return UseTransactionIdAsTicket()
-    End Function
-    Public Function fkg() As Boolean
-        Return EmailEnabled()
     End Function
     Public Function fkn() As Boolean
         Return UseArchiveFolder()

@@ -262,7 +262,7 @@ Module OrderImporter
                 ' order's card data only.
                 DatabaseHelper.HasParseError = False
 
-                If DatabaseHelper.Config.bau() = StringLookup.xm(1624701056) Then
+                If DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624701056) Then
                     cardTable = DatabaseHelper.ParseToDataTable(cardType)
                     cardTotal = 0
                     If Not DatabaseHelper.HasParseError Then
@@ -316,7 +316,7 @@ Module OrderImporter
                 ' Round the decimal point
                 computedOrderTotal = Math.Round(computedOrderTotal, 3)
 
-                If DatabaseHelper.Config.bau() = StringLookup.xm(1624737068) Then
+                If DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624737068) Then
                     ' Comparing the header product amount with the derived value, and the order
                     ' total with the line sum, catches a mismatch on either side.
                     If productTotal = expectedProductTotal And orderTotal = computedOrderTotal Then
@@ -324,7 +324,7 @@ Module OrderImporter
                     Else
                         totalsMismatch = True
                     End If
-                ElseIf DatabaseHelper.Config.bau() = StringLookup.xm(1624701056) Then
+                ElseIf DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624701056) Then
                     ' In this mode the card rows must also add up to the order total exactly.
                     If productTotal = expectedProductTotal And orderTotal = computedOrderTotal And cardTotal = orderTotal Then
                         totalsMismatch = False
@@ -641,7 +641,7 @@ Module OrderImporter
                             couponLastLine = 0
                         End If
 
-                        If DatabaseHelper.Config.bau() = StringLookup.xm(1624701056) Then
+                        If DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624701056) Then
                             If Len(Trim(cardCodes)) > 0 Then
                                 OrderDataAccess2.LookupOrderField(orderRecordId, cardCodes)
                             Else
@@ -1056,8 +1056,8 @@ Module OrderImporter
                                     entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & statusMessage)
                                     logger.WriteEntry(entry)
 
-                                    If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
-                                        DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699816) & salesOrderNumber)
+                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                        DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699816) & salesOrderNumber)
                                     End If
 
                                     ' The archive row is written only for orders the service
@@ -1096,8 +1096,8 @@ Module OrderImporter
                                 End If
 
                             Else
-                                If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
-                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699399))
+                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699399))
                                 End If
 
                                 entry.SetValue(Now)
@@ -1128,8 +1128,8 @@ Module OrderImporter
                                 statusMessage = StringLookup.xm(1624699544)
                             End If
 
-                            If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
-                                DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699256) & statusMessage)
+                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                                DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699256) & statusMessage)
                             End If
 
                             confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
@@ -1185,7 +1185,7 @@ Module OrderImporter
 
                     ' Each failed check overwrites errorReport and statusMessage, so only the last
                     ' failing check is reported: card total over order total over product total.
-                    If DatabaseHelper.Config.bau() = StringLookup.xm(1624737068) Then
+                    If DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624737068) Then
                         If productTotal <> expectedProductTotal Then
                             errorReport = StringLookup.xm(1624699366)
                             statusMessage = StringLookup.xm(1624699328)
@@ -1194,7 +1194,7 @@ Module OrderImporter
                             errorReport = StringLookup.xm(1624699308)
                             statusMessage = StringLookup.xm(1624699328)
                         End If
-                    ElseIf DatabaseHelper.Config.bau() = StringLookup.xm(1624701056) Then
+                    ElseIf DatabaseHelper.Config.GetIntegrationMode() = StringLookup.xm(1624701056) Then
                         If productTotal <> expectedProductTotal Then
                             errorReport = StringLookup.xm(1624699366)
                             statusMessage = StringLookup.xm(1624699328)
@@ -1259,15 +1259,15 @@ Module OrderImporter
 
                     Next
 
-                    ' A mismatch is written to the error log, mailed only with fkg and fki, and
+                    ' A mismatch is written to the error log, mailed only with EmailEnabled and fki, and
                     ' confirmed back to the service with its status either way.
                     If totalsMismatch Then
 
                         LogFile.AppendErrorLog(StringLookup.xm(1624698458), errorReport & StringLookup.xm(1624766919))
 
-                        If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
+                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
 
-                            DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624698445), errorReport & StringLookup.xm(1624698400) & statusMessage)
+                            DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624698445), errorReport & StringLookup.xm(1624698400) & statusMessage)
 
                         End If
 

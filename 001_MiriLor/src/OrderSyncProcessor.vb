@@ -1847,8 +1847,8 @@ Module OrderSyncProcessor
                                     logEntry.SetValue(LogLevel.EVENTS)
                                     logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & orderNumber)
                                     logger.WriteEntry(logEntry)
-                                    If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
-                                        DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
+                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                        DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                     End If
                                     ' These steps run only after an accepted confirmation, in this
                                     ' order: the archive entry, the fkv procedure, the flo
@@ -1885,8 +1885,8 @@ Module OrderSyncProcessor
                                 logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(logEntry)
                             Else
-                                If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fkh() Then
-                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
+                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                    DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                 End If
                                 logEntry.SetValue(Now)
                                 logEntry.SetValue(LogLevel.EVENTS)
@@ -1913,8 +1913,8 @@ Module OrderSyncProcessor
                             If Len(statusMessage) = 0 Then
                                 statusMessage = StringLookup.xm(1624699544)
                             End If
-                            If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
-                                DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624668751) & statusMessage)
+                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                                DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624668751) & statusMessage)
                             End If
                             confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                             If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
@@ -2051,8 +2051,8 @@ Module OrderSyncProcessor
                     ' fkk report alone stops at the archive entries.
                     If totalsMismatch Then
                         LogFile.AppendErrorLog(StringLookup.xm(1624698458), mismatchDetails & StringLookup.xm(1624766919))
-                        If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
-                            DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624698445), mismatchDetails & StringLookup.xm(1624698400) & statusMessage)
+                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                            DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624698445), mismatchDetails & StringLookup.xm(1624698400) & statusMessage)
                         End If
                         confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                         If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
@@ -2078,8 +2078,8 @@ Module OrderSyncProcessor
                 ' The message set during location resolution is sent back as the rejection.
                 If locationError Then
                     statusMessage = locationMessage
-                    If DatabaseHelper.Config.fkg() And DatabaseHelper.Config.fki() Then
-                        DatabaseHelper.SendEmail(DatabaseHelper.Config.bay(), DatabaseHelper.Config.baz(), StringLookup.xm(1624668430), StringLookup.xm(1624698400) & statusMessage)
+                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                        DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624668430), StringLookup.xm(1624698400) & statusMessage)
                     End If
                     confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                     If confirmResult = statusMessage & StringLookup.xm(1624700510) Then
