@@ -567,27 +567,6 @@ Public Class AppConfig
     End Sub
 
     ' Other names of the getters above, as the twin import jobs call them.
-    Public Function bba() As String
-        Return GetShippingChargeCode()
-    End Function
-    Public Function bbi() As String
-        Return GetMiscChargeCode()
-    End Function
-    Public Function bbo() As String
-        Return GetGiftCardProvider()
-    End Function
-    Public Function bbs() As String
-        Return GetCustomerCategory()
-    End Function
-    Public Function bbu() As String
-        Return GetLoyaltyProgramCode()
-    End Function
-    Public Function bca() As String
-        Return GetCustomerTemplate()
-    End Function
-    Public Function bcc() As String
-        Return GetPickupShipMethod()
-    End Function
     Public Function fka() As Boolean
         Return UseTransactionIdAsTicket()
     End Function

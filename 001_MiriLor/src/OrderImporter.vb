@@ -533,7 +533,7 @@ Module OrderImporter
 
                         ' Create the customer if not existing
                         If Not OrderDataAccess2.CustomerExists(customerId) Then
-                            OrderDataAccess2.InsertProductRecord(customerId, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, email, accountCode, DatabaseHelper.Config.GetCompanyId())
+                            OrderDataAccess2.InsertProductRecord(customerId, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, email, accountCode, DatabaseHelper.Config.GetCompanyId())
                         End If
 
                         If DatabaseHelper.Config.flu() Then
@@ -949,13 +949,13 @@ Module OrderImporter
                                 ' combined row is written, e.g. (10 + 2) * 100 / 80 = 15.
                                 ' Otherwise separate rows are written, the fee only when it is
                                 ' above zero.
-                                If DatabaseHelper.Config.bba() = DatabaseHelper.Config.bbi() Then
+                                If DatabaseHelper.Config.GetShippingChargeCode() = DatabaseHelper.Config.GetMiscChargeCode() Then
                                     Try
                                         shippingPercent = (CDec(shippingAmount) + CDec(miscFeeAmount)) * 100 / CDec(productAmount)
                                     Catch ex As Exception
                                         shippingPercent = 0
                                     End Try
-                                    OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.bba()), StringLookup.xm(1624699892), CDec(shippingAmount) + CDec(miscFeeAmount), shippingPercent, 0)
+                                    OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.GetShippingChargeCode()), StringLookup.xm(1624699892), CDec(shippingAmount) + CDec(miscFeeAmount), shippingPercent, 0)
                                 Else
                                     Try
                                         shippingPercent = CDec(shippingAmount) * 100 / CDec(productAmount)
@@ -967,9 +967,9 @@ Module OrderImporter
                                     Catch ex As Exception
                                         miscFeePercent = 0
                                     End Try
-                                    OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.bba()), StringLookup.xm(1624699892), CDec(shippingAmount), shippingPercent, 0)
+                                    OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.GetShippingChargeCode()), StringLookup.xm(1624699892), CDec(shippingAmount), shippingPercent, 0)
                                     If miscFee > 0 Then
-                                        OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.bbi()), StringLookup.xm(1624699892), CDec(miscFeeAmount), miscFeePercent, 0)
+                                        OrderDataAccess2.InsertItem(CLng(orderRecordId), StringLookup.xm(1624700813), CInt(DatabaseHelper.Config.GetMiscChargeCode()), StringLookup.xm(1624699892), CDec(miscFeeAmount), miscFeePercent, 0)
                                     End If
                                 End If
 
@@ -978,7 +978,7 @@ Module OrderImporter
                                 shippingPercent = 0
                                 miscFeePercent = 0
 
-                                ' All five slots are zeroed first, so only the one matching bba
+                                ' All five slots are zeroed first, so only the one matching GetShippingChargeCode
                                 ' holds the shipping amount.
                                 totals.SetCharge1(0D)
                                 totals.SetCharge2(0D)
@@ -988,7 +988,7 @@ Module OrderImporter
 
                                 If DatabaseHelper.Config.fkq() Then
                                     totals.LoadFromOrder(response, orderIndex)
-                                    shippingChargeCode = DatabaseHelper.Config.bba()
+                                    shippingChargeCode = DatabaseHelper.Config.GetShippingChargeCode()
                                     Select Case shippingChargeCode
                                         Case StringLookup.xm(1624736810)
                                             totals.SetCharge1(CDec(shippingAmount))

@@ -492,9 +492,9 @@ Module OrderSyncProcessor
                     shipViaCode = String.Empty
                 End If
                 locationError = False
-                ' When flz is on and the ship method equals Config.bcc(), the location is looked
+                ' When flz is on and the ship method equals Config.GetPickupShipMethod(), the location is looked
                 ' up from the shopper id rather than taken from the order.
-                If DatabaseHelper.Config.flz() AndAlso shipMethod = DatabaseHelper.Config.bcc() AndAlso Len(Trim(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)) > 0 Then
+                If DatabaseHelper.Config.flz() AndAlso shipMethod = DatabaseHelper.Config.GetPickupShipMethod() AndAlso Len(Trim(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)) > 0 Then
                     orderLocationId = DatabaseHelper.LookupOptionalValue(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)
                 End If
                 Try
@@ -773,20 +773,20 @@ Module OrderSyncProcessor
                             End If
                             ' An unknown customer is created from the bill address. Without flw it
                             ' is inserted directly. With flw, the record from GetCustomer is
-                            ' filled and saved, but only while customer Config.bca() exists; if it
+                            ' filled and saved, but only while customer Config.GetCustomerTemplate() exists; if it
                             ' does not, the order is rejected.
                             If Not OrderDataAccess2.CustomerExists(customerNumber) Then
                                 If Not DatabaseHelper.Config.flw() Then
                                     ' In Visual Basic a string compared with Nothing is compared
-                                    ' with the empty string, so bbu() <> Nothing already means
+                                    ' with the empty string, so GetLoyaltyProgramCode() <> Nothing already means
                                     ' non-empty. The loyalty program code is attached only then,
                                     ' and only with fll.
-                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.bbu() <> Nothing And Len(DatabaseHelper.Config.bbu()) > 0 Then
-                                        OrderDataAccess2.InsertProductRecordWithDetail(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId(), Trim(DatabaseHelper.Config.bbu()))
+                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
+                                        OrderDataAccess2.InsertProductRecordWithDetail(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId(), Trim(DatabaseHelper.Config.GetLoyaltyProgramCode()))
                                     Else
-                                        OrderDataAccess2.InsertProductRecord(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.bbs(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId())
+                                        OrderDataAccess2.InsertProductRecord(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId())
                                     End If
-                                ElseIf DatabaseHelper.Config.flw() And OrderDataAccess2.CustomerExists(Trim(DatabaseHelper.Config.bca())) Then
+                                ElseIf DatabaseHelper.Config.flw() And OrderDataAccess2.CustomerExists(Trim(DatabaseHelper.Config.GetCustomerTemplate())) Then
                                     customerRepo = New CustomerRepository()
                                     customerData = customerRepo.GetCustomer()
                                     customerData.CUST_NO = customerNumber
@@ -804,8 +804,8 @@ Module OrderSyncProcessor
                                     customerData.CNTRY = billCountry
                                     customerData.PHONE_1 = billPhone
                                     customerData.EMAIL_ADRS_1 = customerEmail
-                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.bbu() <> Nothing And Len(DatabaseHelper.Config.bbu()) > 0 Then
-                                        customerData.LOY_PGM_COD = Trim(DatabaseHelper.Config.bbu())
+                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
+                                        customerData.LOY_PGM_COD = Trim(DatabaseHelper.Config.GetLoyaltyProgramCode())
                                     End If
                                     ' Fields of customerData not assigned above keep the values
                                     ' GetCustomer returned.
@@ -1471,8 +1471,8 @@ Module OrderSyncProcessor
                                         logEntry.SetValue(LogLevel.CRITICAL)
                                         logEntry.SetMessage(StringLookup.xm(1624668993) & itemTransactionType)
                                         logger.WriteEntry(logEntry)
-                                    ElseIf Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
-                                        giftCardTable = PaymentStore.LoadDataTable(DatabaseHelper.Config.bbo())
+                                    ElseIf Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
+                                        giftCardTable = PaymentStore.LoadDataTable(DatabaseHelper.Config.GetGiftCardProvider())
                                         giftCardAccount = giftCardTable.Rows(0)(StringLookup.xm(1624706387)).ToString()
                                         giftCardDescription = giftCardTable.Rows(0)(StringLookup.xm(1624736944)).ToString()
                                         giftCardTable.Rows(0)(StringLookup.xm(1624706381)).ToString()
@@ -1526,8 +1526,8 @@ Module OrderSyncProcessor
                                             logEntry.SetMessage(StringLookup.xm(1624669140))
                                             logger.WriteEntry(logEntry)
                                         End If
-                                    ElseIf ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
-                                        giftCardTable2 = PaymentStore.LoadDataTable(DatabaseHelper.Config.bbo())
+                                    ElseIf ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
+                                        giftCardTable2 = PaymentStore.LoadDataTable(DatabaseHelper.Config.GetGiftCardProvider())
                                         giftCardAccount2 = giftCardTable2.Rows(0)(StringLookup.xm(1624706387)).ToString()
                                         giftCardRulesTable = ProductRules.LoadRules()
                                         giftCardDescription2 = giftCardTable2.Rows(0)(StringLookup.xm(1624736944)).ToString()
@@ -1605,11 +1605,11 @@ Module OrderSyncProcessor
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), (CDec(totalAmount) - CDec(giftCardAmount) - loyaltyAmount).ToString(), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624750895))
                                 End If
                                 ' Exactly one of this block and the next can add a gift-card
-                                ' tender, chosen by ProductRules.IsProviderEnabled(Config.bbo()). With a card
+                                ' tender, chosen by ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()). With a card
                                 ' number, the card must pass both GiftCardRules.IsValidCard and
                                 ' GiftCardRules.HasBalance for the amount, and failing either rejects the
                                 ' order.
-                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
+                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
                                     If GiftCardRules.IsValidCard(Trim(giftCardNumber)) And GiftCardRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
@@ -1630,12 +1630,12 @@ Module OrderSyncProcessor
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And Not DatabaseHelper.Config.fkt() Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And Not DatabaseHelper.Config.fkt() Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) And DatabaseHelper.Config.fkt() Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And DatabaseHelper.Config.fkt() Then
                                     If Val(giftCardAmount) < Val(totalAmount) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
@@ -1651,7 +1651,7 @@ Module OrderSyncProcessor
                                 ' Same rules as the block above, checked through ProductRules.IsValidCard
                                 ' and ProductRules.HasBalance. Without a card number the
                                 ' tender code is Config.bbd().
-                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
+                                If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
                                     If ProductRules.IsValidCard(Trim(giftCardNumber)) And ProductRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
@@ -1672,7 +1672,7 @@ Module OrderSyncProcessor
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.bbo()) Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
@@ -1682,15 +1682,15 @@ Module OrderSyncProcessor
                                 ' carries both; otherwise there are separate charges, the misc fee
                                 ' only when positive. Each percent is amount over product amount:
                                 ' 10 on 85 gives about 11.76. A zero product amount gives 0
-                                ' through the Catch. Config.bba() and Config.bbi() must be text
+                                ' through the Catch. Config.GetShippingChargeCode() and Config.GetMiscChargeCode() must be text
                                 ' CInt accepts.
-                                If DatabaseHelper.Config.bba() = DatabaseHelper.Config.bbi() Then
+                                If DatabaseHelper.Config.GetShippingChargeCode() = DatabaseHelper.Config.GetMiscChargeCode() Then
                                     Try
                                         shippingPercent = (CDec(shippingAmount) + CDec(miscFeeAmount)) * 100 / CDec(productAmount)
                                     Catch ex As Exception
                                         shippingPercent = 0
                                     End Try
-                                    OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.bba()), StringLookup.xm(1624743808), CDec(shippingAmount) + CDec(miscFeeAmount), shippingPercent, 0)
+                                    OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.GetShippingChargeCode()), StringLookup.xm(1624743808), CDec(shippingAmount) + CDec(miscFeeAmount), shippingPercent, 0)
                                 Else
                                     Try
                                         shippingPercent = CDec(shippingAmount) * 100 / CDec(productAmount)
@@ -1702,9 +1702,9 @@ Module OrderSyncProcessor
                                     Catch ex As Exception
                                         miscFeePercent = 0
                                     End Try
-                                    OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.bba()), StringLookup.xm(1624743808), CDec(shippingAmount), shippingPercent, 0)
+                                    OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.GetShippingChargeCode()), StringLookup.xm(1624743808), CDec(shippingAmount), shippingPercent, 0)
                                     If miscFeeValue > 0 Then
-                                        OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.bbi()), StringLookup.xm(1624743808), CDec(miscFeeAmount), miscFeePercent, 0)
+                                        OrderDataAccess2.InsertItem(CLng(documentId), StringLookup.xm(1624701547), CInt(DatabaseHelper.Config.GetMiscChargeCode()), StringLookup.xm(1624743808), CDec(miscFeeAmount), miscFeePercent, 0)
                                     End If
                                 End If
                                 ' Fee values are cleared once written. The archive call and the
@@ -1714,10 +1714,10 @@ Module OrderSyncProcessor
                                 shippingPercent = 0
                                 miscFeePercent = 0
                                 ' With fkq, the shipping amount goes into the one of five slots
-                                ' named by Config.bba(), and the others are zero. A value outside
+                                ' named by Config.GetShippingChargeCode(), and the others are zero. A value outside
                                 ' the five leaves the slots unset. Without fkq all five are zero.
                                 If DatabaseHelper.Config.fkq() Then
-                                    shippingBucket = DatabaseHelper.Config.bba()
+                                    shippingBucket = DatabaseHelper.Config.GetShippingChargeCode()
                                     Select Case shippingBucket
                                         Case StringLookup.xm(1624736810)
                                             totals.SetCharge1(CDec(shippingAmount))
