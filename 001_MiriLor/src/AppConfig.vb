@@ -567,33 +567,6 @@ Public Class AppConfig
     End Sub
 
     ' Other names of the getters above, as the twin import jobs call them.
-    Public Function fka() As Boolean
-        Return UseTransactionIdAsTicket()
-    End Function
-    Public Function fkn() As Boolean
-        Return UseArchiveFolder()
-    End Function
-    Public Function fkx() As Boolean
-        Return UseStatusTextAsName()
-    End Function
-    Public Function fll() As Boolean
-        Return UseLoyaltyProgram()
-    End Function
-    Public Function flo() As Boolean
-        Return RunCustomProcedure()
-    End Function
-    Public Function flq() As Boolean
-        Return ValidateLocations()
-    End Function
-    Public Function flt() As Boolean
-        Return AutoAddProducts()
-    End Function
-    Public Function flw() As Boolean
-        Return UseCustomerRepository()
-    End Function
-    Public Function flz() As Boolean
-        Return UseShopperLocation()
-    End Function
 
     ' Settings with no slot: each reads the column of its own name in the settings row.
     Public Function AccountCode() As String

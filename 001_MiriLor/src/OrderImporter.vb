@@ -460,10 +460,10 @@ Module OrderImporter
 
                         ' The archive step runs once per run, on the first order that is actually
                         ' imported; archiveStarted keeps later orders from repeating it.
-                        If Not archiveStarted And Not DatabaseHelper.Config.fkn() Then
+                        If Not archiveStarted And Not DatabaseHelper.Config.UseArchiveFolder() Then
                             archiver.InsertArchiveRecord(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), False, Now, accountCode, DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624743808))
                             archiveStarted = True
-                        ElseIf Not archiveStarted And DatabaseHelper.Config.fkn() Then
+                        ElseIf Not archiveStarted And DatabaseHelper.Config.UseArchiveFolder() Then
                             archiver.ArchiveFile(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), DatabaseHelper.Config.GetDefaultAccount(), DatabaseHelper.Config.GetStationId())
                             archiveStarted = True
                         End If
@@ -493,7 +493,7 @@ Module OrderImporter
                         Dim trackingId As Guid = DatabaseHelper.CreateTrackingId()
 
                         ' Assign the sales order number
-                        If Not DatabaseHelper.Config.fka() Then
+                        If Not DatabaseHelper.Config.UseTransactionIdAsTicket() Then
                             ' The counter is advanced here, before the order is known to succeed,
                             ' so an order removed later still uses up its number.
                             salesOrderNumber = GetNextTransactionId(DatabaseHelper.Config.GetCompanyId())
@@ -525,9 +525,9 @@ Module OrderImporter
                             shipName = Trim(shipFirstName) & StringLookup.xm(1624752464) & Trim(shipLastName)
                         End If
 
-                        ' With fkx, a customer whose check returns yes gets the bill name from
+                        ' With UseStatusTextAsName, a customer whose check returns yes gets the bill name from
                         ' GetStatusText instead of from the address.
-                        If DatabaseHelper.Config.fkx() AndAlso DatabaseHelper.CheckResultIsYes(customerId) Then
+                        If DatabaseHelper.Config.UseStatusTextAsName() AndAlso DatabaseHelper.CheckResultIsYes(customerId) Then
                             billName = DatabaseHelper.GetStatusText(customerId)
                         End If
 
@@ -750,12 +750,12 @@ Module OrderImporter
                             Dim optionText As String = response.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).optionText
                             DatabaseHelper.RemoveSeparators(optionText)
 
-                            ' With flt, line ids of 1 to 20 characters that are classified NORMAL
+                            ' With AutoAddProducts, line ids of 1 to 20 characters that are classified NORMAL
                             ' and have no record are submitted to OrderRepository. A failed submit
                             ' is only logged.
-                            If DatabaseHelper.Config.flt() Then
-                                If DatabaseHelper.Config.flt() And Len(integrationId) > 0 And Len(integrationId) < 21 And OrderDataAccess2.ClassifyOrderType(integrationId) = OrderDataAccess2.OrderType.NORMAL Then
-                                    If Not DatabaseHelper.HasRecordWithRetry(integrationId) And DatabaseHelper.Config.flt() AndAlso Not OrderRepository.SubmitOrder(integrationId, productName, Decimal.Parse(unitPrice)) Then
+                            If DatabaseHelper.Config.AutoAddProducts() Then
+                                If DatabaseHelper.Config.AutoAddProducts() And Len(integrationId) > 0 And Len(integrationId) < 21 And OrderDataAccess2.ClassifyOrderType(integrationId) = OrderDataAccess2.OrderType.NORMAL Then
+                                    If Not DatabaseHelper.HasRecordWithRetry(integrationId) And DatabaseHelper.Config.AutoAddProducts() AndAlso Not OrderRepository.SubmitOrder(integrationId, productName, Decimal.Parse(unitPrice)) Then
                                         entry.SetValue(Now)
                                         entry.SetValue(LogLevel.EVENTS)
                                         entry.SetMessage(StringLookup.xm(1624700253) & integrationId)

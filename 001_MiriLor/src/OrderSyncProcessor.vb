@@ -492,17 +492,17 @@ Module OrderSyncProcessor
                     shipViaCode = String.Empty
                 End If
                 locationError = False
-                ' When flz is on and the ship method equals Config.GetPickupShipMethod(), the location is looked
+                ' When UseShopperLocation is on and the ship method equals Config.GetPickupShipMethod(), the location is looked
                 ' up from the shopper id rather than taken from the order.
-                If DatabaseHelper.Config.flz() AndAlso shipMethod = DatabaseHelper.Config.GetPickupShipMethod() AndAlso Len(Trim(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)) > 0 Then
+                If DatabaseHelper.Config.UseShopperLocation() AndAlso shipMethod = DatabaseHelper.Config.GetPickupShipMethod() AndAlso Len(Trim(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)) > 0 Then
                     orderLocationId = DatabaseHelper.LookupOptionalValue(response.GetNewTransactionsResult(tranIndex).customer.shopperIntegrationID)
                 End If
                 Try
-                    ' Runs only with flq, and only when the last item is of neither the
+                    ' Runs only with ValidateLocations, and only when the last item is of neither the
                     ' return-count nor the gift-card-count type. A blank location, or one equal to
                     ' StringLookup.xm(1624654522), falls back to Config.GetDefaultLocation(). The count from
                     ' lookup.CountStores must be exactly 1; zero or several rejects the transaction.
-                    If DatabaseHelper.Config.flq() And itemTransactionType <> StringLookup.xm(1624700787) And itemTransactionType <> StringLookup.xm(1624654539) Then
+                    If DatabaseHelper.Config.ValidateLocations() And itemTransactionType <> StringLookup.xm(1624700787) And itemTransactionType <> StringLookup.xm(1624654539) Then
                         If orderLocationId = StringLookup.xm(1624654522) Or Len(orderLocationId) = 0 Then
                             orderLocationId = DatabaseHelper.Config.GetDefaultLocation()
                         End If
@@ -668,12 +668,12 @@ Module OrderSyncProcessor
                     ' is confirmed.
                     If Not DatabaseHelper.HasMatchingRecord(Trim(transactionId), Trim(orderId)) Then
                         ' One archive entry per call: archiveCreated is never reset, so every
-                        ' order of this call shares the same archiveResult. fkn selects
+                        ' order of this call shares the same archiveResult. UseArchiveFolder selects
                         ' ArchiveFile over InsertArchiveRecord.
-                        If Not archiveCreated And Not DatabaseHelper.Config.fkn() Then
+                        If Not archiveCreated And Not DatabaseHelper.Config.UseArchiveFolder() Then
                             archiveResult = archiver.InsertArchiveRecord(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), False, Now, locationCode, DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624743808))
                             archiveCreated = True
-                        ElseIf Not archiveCreated And DatabaseHelper.Config.fkn() Then
+                        ElseIf Not archiveCreated And DatabaseHelper.Config.UseArchiveFolder() Then
                             archiveResult = archiver.ArchiveFile(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetRegisterId(), DatabaseHelper.Config.GetDefaultAccount(), DatabaseHelper.Config.GetStationId())
                             archiveCreated = True
                         End If
@@ -685,11 +685,11 @@ Module OrderSyncProcessor
                         ' accepts.
                         documentId = OrderDataAccess2.InsertRecordReturningId(OrderDataAccess2.ReadIntValue(DatabaseHelper.Config.GetCompanyId()), OrderDataAccess2.ReadIntValueByPair(DatabaseHelper.Config.GetCompanyId(), DatabaseHelper.Config.GetStationId()), StringLookup.xm(1624641634), Now, 3)
                         trackingId = DatabaseHelper.CreateTrackingId()
-                        ' The order number is the next sequence value, unless fka is on. Then the
+                        ' The order number is the next sequence value, unless UseTransactionIdAsTicket is on. Then the
                         ' transaction id is used, prefixed with StringLookup.xm(1624669242) for
                         ' store StringLookup.xm(1624669263). It is upper-cased, and more than 15
                         ' characters rejects the order.
-                        If Not DatabaseHelper.Config.fka() Then
+                        If Not DatabaseHelper.Config.UseTransactionIdAsTicket() Then
                             orderNumber = OrderDataAccess2.NextSequenceValue(DatabaseHelper.Config.GetCompanyId())
                         Else
                             orderNumber = transactionId
@@ -766,27 +766,27 @@ Module OrderSyncProcessor
                             Else
                                 shipName = Trim(shipFirstName) & StringLookup.xm(1624752464) & Trim(shipLastName)
                             End If
-                            ' With fkx, a customer for whom CheckResultIsYes holds gets the bill
+                            ' With UseStatusTextAsName, a customer for whom CheckResultIsYes holds gets the bill
                             ' name from GetStatusText instead.
-                            If DatabaseHelper.Config.fkx() AndAlso DatabaseHelper.CheckResultIsYes(customerNumber) Then
+                            If DatabaseHelper.Config.UseStatusTextAsName() AndAlso DatabaseHelper.CheckResultIsYes(customerNumber) Then
                                 billName = DatabaseHelper.GetStatusText(customerNumber)
                             End If
-                            ' An unknown customer is created from the bill address. Without flw it
-                            ' is inserted directly. With flw, the record from GetCustomer is
+                            ' An unknown customer is created from the bill address. Without UseCustomerRepository it
+                            ' is inserted directly. With UseCustomerRepository, the record from GetCustomer is
                             ' filled and saved, but only while customer Config.GetCustomerTemplate() exists; if it
                             ' does not, the order is rejected.
                             If Not OrderDataAccess2.CustomerExists(customerNumber) Then
-                                If Not DatabaseHelper.Config.flw() Then
+                                If Not DatabaseHelper.Config.UseCustomerRepository() Then
                                     ' In Visual Basic a string compared with Nothing is compared
                                     ' with the empty string, so GetLoyaltyProgramCode() <> Nothing already means
                                     ' non-empty. The loyalty program code is attached only then,
-                                    ' and only with fll.
-                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
+                                    ' and only with UseLoyaltyProgram.
+                                    If DatabaseHelper.Config.UseLoyaltyProgram() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
                                         OrderDataAccess2.InsertProductRecordWithDetail(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId(), Trim(DatabaseHelper.Config.GetLoyaltyProgramCode()))
                                     Else
                                         OrderDataAccess2.InsertProductRecord(customerNumber, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, customerEmail, locationCode, DatabaseHelper.Config.GetCompanyId())
                                     End If
-                                ElseIf DatabaseHelper.Config.flw() And OrderDataAccess2.CustomerExists(Trim(DatabaseHelper.Config.GetCustomerTemplate())) Then
+                                ElseIf DatabaseHelper.Config.UseCustomerRepository() And OrderDataAccess2.CustomerExists(Trim(DatabaseHelper.Config.GetCustomerTemplate())) Then
                                     customerRepo = New CustomerRepository()
                                     customerData = customerRepo.GetCustomer()
                                     customerData.CUST_NO = customerNumber
@@ -804,7 +804,7 @@ Module OrderSyncProcessor
                                     customerData.CNTRY = billCountry
                                     customerData.PHONE_1 = billPhone
                                     customerData.EMAIL_ADRS_1 = customerEmail
-                                    If DatabaseHelper.Config.fll() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
+                                    If DatabaseHelper.Config.UseLoyaltyProgram() And DatabaseHelper.Config.GetLoyaltyProgramCode() <> Nothing And Len(DatabaseHelper.Config.GetLoyaltyProgramCode()) > 0 Then
                                         customerData.LOY_PGM_COD = Trim(DatabaseHelper.Config.GetLoyaltyProgramCode())
                                     End If
                                     ' Fields of customerData not assigned above keep the values
@@ -1103,10 +1103,10 @@ Module OrderSyncProcessor
                                     itemLocation = String.Empty
                                 End If
                                 ' And binds tighter than Or. The store code is used when the item
-                                ' has no location, or when flq is on and the item is not of the
+                                ' has no location, or when ValidateLocations is on and the item is not of the
                                 ' return-count type. Any other location must pass
                                 ' HasPositiveCount.
-                                If Len(Trim(itemLocation)) = 0 Or DatabaseHelper.Config.flq() And itemTransactionType <> StringLookup.xm(1624700787) Then
+                                If Len(Trim(itemLocation)) = 0 Or DatabaseHelper.Config.ValidateLocations() And itemTransactionType <> StringLookup.xm(1624700787) Then
                                     itemLocation = storeCode
                                 ElseIf Not DatabaseHelper.HasPositiveCount(itemLocation) Then
                                     DatabaseHelper.HadError = True
@@ -1121,13 +1121,13 @@ Module OrderSyncProcessor
                                 ' Gift-card transactions issue cards instead, and any other type
                                 ' writes no lines.
                                 If transactionType = StringLookup.xm(1624700780) Or transactionType = StringLookup.xm(1624700787) Then
-                                    If DatabaseHelper.Config.flt() Then
-                                        ' With flt, an id of 1 to 20 characters classified NORMAL
+                                    If DatabaseHelper.Config.AutoAddProducts() Then
+                                        ' With AutoAddProducts, an id of 1 to 20 characters classified NORMAL
                                         ' and not yet found is submitted to OrderRepository with
                                         ' its unit price. A failed submit is logged only as an
                                         ' event. Decimal.Parse uses the current culture.
                                         If Len(itemIntegrationId) > 0 And Len(itemIntegrationId) < 21 And OrderDataAccess2.ClassifyOrderType(itemIntegrationId) = OrderDataAccess2.OrderType.NORMAL Then
-                                            If Not DatabaseHelper.HasRecordWithRetry(itemIntegrationId) And DatabaseHelper.Config.flt() AndAlso Not OrderRepository.SubmitOrder(itemIntegrationId, productName, Decimal.Parse(itemUnitPrice)) Then
+                                            If Not DatabaseHelper.HasRecordWithRetry(itemIntegrationId) And DatabaseHelper.Config.AutoAddProducts() AndAlso Not OrderRepository.SubmitOrder(itemIntegrationId, productName, Decimal.Parse(itemUnitPrice)) Then
                                                 logEntry.SetValue(Now)
                                                 logEntry.SetValue(LogLevel.EVENTS)
                                                 logEntry.SetMessage(StringLookup.xm(1624700253) & itemIntegrationId)
@@ -1851,21 +1851,21 @@ Module OrderSyncProcessor
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                     End If
                                     ' These steps run only after an accepted confirmation, in this
-                                    ' order: the archive entry, the fkv procedure, the flo
-                                    ' procedure before SaveWithRetry, the fkw and audited flo
+                                    ' order: the archive entry, the fkv procedure, the RunCustomProcedure
+                                    ' procedure before SaveWithRetry, the fkw and audited RunCustomProcedure
                                     ' procedures after it, then the customer event log.
                                     OrderArchive.ArchiveOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(response.GetNewTransactionsResult(tranIndex).miscFeeAmount))
                                     If DatabaseHelper.Config.fkv() Then
                                         OrderDataAccess2.ExecuteProcedureWithLog(CLng(documentId))
                                     End If
-                                    If DatabaseHelper.Config.flo() AndAlso DatabaseHelper.RecordExists2(StringLookup.xm(1624669711)) Then
+                                    If DatabaseHelper.Config.RunCustomProcedure() AndAlso DatabaseHelper.RecordExists2(StringLookup.xm(1624669711)) Then
                                         DatabaseHelper.ExecuteProcedure(StringLookup.xm(1624669711), CLng(documentId), StringLookup.xm(1624753834), False)
                                     End If
                                     OrderDataAccess2.SaveWithRetry(CLng(documentId), StringLookup.xm(1624753834), False)
                                     If DatabaseHelper.Config.fkw() Then
                                         OrderDataAccess2.ExecuteAltProcedureWithLog(CLng(documentId))
                                     End If
-                                    If DatabaseHelper.Config.flo() AndAlso DatabaseHelper.CheckRecordPresent(StringLookup.xm(1624669711)) Then
+                                    If DatabaseHelper.Config.RunCustomProcedure() AndAlso DatabaseHelper.CheckRecordPresent(StringLookup.xm(1624669711)) Then
                                         DatabaseHelper.ExecuteProcedureAudited(StringLookup.xm(1624669711), CLng(documentId), StringLookup.xm(1624753834), False)
                                     End If
                                     DatabaseHelper.LogKeyedEvent(customerNumber, orderNumber)
