@@ -566,8 +566,6 @@ Public Class AppConfig
         Text1 = value
     End Sub
 
-    ' Other names of the getters above, as the twin import jobs call them.
-
     ' Settings with no slot: each reads the column of its own name in the settings row.
     Public Function AccountCode() As String
         Return CStr(Setting("AccountCode", String.Empty))
