@@ -597,9 +597,6 @@ Public Class AppConfig
     Public Function bac() As String
         Return CStr(Setting("bac", String.Empty))
     End Function
-    Public Function baq() As String
-        Return CStr(Setting("baq", String.Empty))
-    End Function
     Public Function bar() As String
         Return CStr(Setting("bar", String.Empty))
     End Function
@@ -608,12 +605,6 @@ Public Class AppConfig
     End Function
     Public Function bbc() As String
         Return CStr(Setting("bbc", String.Empty))
-    End Function
-    Public Function bbd() As String
-        Return CStr(Setting("bbd", String.Empty))
-    End Function
-    Public Function bbg() As String
-        Return CStr(Setting("bbg", String.Empty))
     End Function
     Public Function bbh() As String
         Return CStr(Setting("bbh", String.Empty))
@@ -704,9 +695,6 @@ Public Class AppConfig
     End Function
     Public Function fkq() As Boolean
         Return CBool(Setting("fkq", False))
-    End Function
-    Public Function fkt() As Boolean
-        Return CBool(Setting("fkt", False))
     End Function
     Public Function fkv() As Boolean
         Return CBool(Setting("fkv", False))

@@ -874,11 +874,11 @@ Module OrderSyncProcessor
                             End If
                         End If
 
-                        ' Without fkt the payment code is always Config.GetDefaultPaymentCode(). With fkt and a
+                        ' Without LookupPaymentCodes the payment code is always Config.GetDefaultPaymentCode(). With LookupPaymentCodes and a
                         ' non-zero gross total, it is the code mapped from the card type, falling
                         ' back to Config.GetDefaultPaymentCode() with a critical log entry. In both cases the
                         ' IsRecordApproved/IsRecordLocked pair rejects the order.
-                        If Not DatabaseHelper.Config.fkt() Then
+                        If Not DatabaseHelper.Config.LookupPaymentCodes() Then
                             paymentCode = DatabaseHelper.Config.GetDefaultPaymentCode()
                             If DatabaseHelper.IsRecordApproved(paymentCode) And Not DatabaseHelper.IsRecordLocked(customerNumber) Then
                                 logEntry.SetValue(Now)
@@ -887,7 +887,7 @@ Module OrderSyncProcessor
                                 logger.WriteEntry(logEntry)
                                 DatabaseHelper.HadError = True
                             End If
-                        ElseIf DatabaseHelper.Config.fkt() And CDec(totalAmount) <> 0 Then
+                        ElseIf DatabaseHelper.Config.LookupPaymentCodes() And CDec(totalAmount) <> 0 Then
                             paymentCode = DatabaseHelper.LookupApiCode(cardType)
                             If Len(Trim(paymentCode)) = 0 Then
                                 logEntry.SetValue(Now)
@@ -1601,7 +1601,7 @@ Module OrderSyncProcessor
                                 If Val(totalAmount) - Math.Abs(Val(giftCardAmount)) - loyaltyAmount <> 0 Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), paymentTypeCode, paymentCode, OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(paymentCode),
-                                        StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                        StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), (CDec(totalAmount) - CDec(giftCardAmount) - loyaltyAmount).ToString(), (CDec(totalAmount) - Math.Abs(CDec(giftCardAmount)) - loyaltyAmount).ToString(), StringLookup.xm(1624750895))
                                 End If
                                 ' Exactly one of this block and the next can add a gift-card
@@ -1611,9 +1611,9 @@ Module OrderSyncProcessor
                                 ' order.
                                 If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
                                     If GiftCardRules.IsValidCard(Trim(giftCardNumber)) And GiftCardRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                            StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
-                                            StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.GetGiftCardPaymentCode()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                            StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.GetGiftCardPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.GetGiftCardPaymentCode()),
+                                            StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     ElseIf Not GiftCardRules.IsValidCard(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
@@ -1630,32 +1630,32 @@ Module OrderSyncProcessor
                                         logger.WriteEntry(logEntry)
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And Not DatabaseHelper.Config.fkt() Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
-                                        StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And Not DatabaseHelper.Config.LookupPaymentCodes() Then
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.GetStoreCreditPaymentCode()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.GetStoreCreditPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.GetStoreCreditPaymentCode()),
+                                        StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
-                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And DatabaseHelper.Config.fkt() Then
+                                ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And Not ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) And DatabaseHelper.Config.LookupPaymentCodes() Then
                                     If Val(giftCardAmount) < Val(totalAmount) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                            StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
-                                            StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.GetStoreCreditPaymentCode()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                            StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.GetStoreCreditPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.GetStoreCreditPaymentCode()),
+                                            StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     Else
                                         OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(paymentCode), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                             StringLookup.xm(1624753834), StringLookup.xm(1624641634), paymentCode, OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(paymentCode),
-                                            StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                            StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     End If
                                 End If
                                 ' Same rules as the block above, checked through ProductRules.IsValidCard
                                 ' and ProductRules.HasBalance. Without a card number the
-                                ' tender code is Config.bbd().
+                                ' tender code is Config.GetStoreCreditPaymentCode().
                                 If Not Math.Abs(Val(giftCardAmount)) = 0 And Len(giftCardNumber) > 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
                                     If ProductRules.IsValidCard(Trim(giftCardNumber)) And ProductRules.HasBalance(Trim(giftCardNumber), Math.Abs(CDec(giftCardAmount))) Then
-                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbg()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                            StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.bbg(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbg()),
-                                            StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                        OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), giftCardNumber, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.GetGiftCardPaymentCode()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                            StringLookup.xm(1624753834), paymentTypeCode, DatabaseHelper.Config.GetGiftCardPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.GetGiftCardPaymentCode()),
+                                            StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                         OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                     ElseIf Not ProductRules.IsValidCard(Trim(giftCardNumber)) Then
                                         DatabaseHelper.HadError = True
@@ -1673,9 +1673,9 @@ Module OrderSyncProcessor
                                         statusMessage = StringLookup.xm(1624670136)
                                     End If
                                 ElseIf Not Math.Abs(Val(giftCardAmount)) = 0 And ProductRules.IsProviderEnabled(DatabaseHelper.Config.GetGiftCardProvider()) Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbd()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbd(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbd()),
-                                        StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.GetStoreCreditPaymentCode()), Math.Abs(CDec(giftCardAmount)).ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.GetStoreCreditPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.GetStoreCreditPaymentCode()),
+                                        StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), String.Empty, String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), Math.Abs(CDec(giftCardAmount)).ToString(), Math.Abs(CDec(giftCardAmount)).ToString(), StringLookup.xm(1624750895))
                                 End If
                                 ' When the shipping and misc fee codes are equal, one charge
@@ -1820,7 +1820,7 @@ Module OrderSyncProcessor
                                 If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() And transactionType <> StringLookup.xm(1624654539) Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
                                         StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbv(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbv()),
-                                        StringLookup.xm(1624700813), DatabaseHelper.Config.baq(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
+                                        StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), loyaltyAmount.ToString(), loyaltyAmount.ToString(), StringLookup.xm(1624750895))
                                 End If
                             Catch ex As Exception
