@@ -681,15 +681,6 @@ Public Class AppConfig
     Public Function fkd() As Boolean
         Return CBool(Setting("fkd", False))
     End Function
-    Public Function fkh() As Boolean
-        Return CBool(Setting("fkh", False))
-    End Function
-    Public Function fki() As Boolean
-        Return CBool(Setting("fki", False))
-    End Function
-    Public Function fkk() As Boolean
-        Return CBool(Setting("fkk", False))
-    End Function
     Public Function fko() As Boolean
         Return CBool(Setting("fko", False))
     End Function

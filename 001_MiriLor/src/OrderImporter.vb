@@ -1056,7 +1056,7 @@ Module OrderImporter
                                     entry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & statusMessage)
                                     logger.WriteEntry(entry)
 
-                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699816) & salesOrderNumber)
                                     End If
 
@@ -1096,7 +1096,7 @@ Module OrderImporter
                                 End If
 
                             Else
-                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
                                     DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699399))
                                 End If
 
@@ -1128,7 +1128,7 @@ Module OrderImporter
                                 statusMessage = StringLookup.xm(1624699544)
                             End If
 
-                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnError() Then
                                 DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699256) & statusMessage)
                             End If
 
@@ -1173,7 +1173,7 @@ Module OrderImporter
                 End If
 
                 ' Totals do not match: report the order
-                If (totalsMismatch Or DatabaseHelper.Config.fkk()) And orderTransactionType <> StringLookup.xm(1624700787) Then
+                If (totalsMismatch Or DatabaseHelper.Config.ReportMismatches()) And orderTransactionType <> StringLookup.xm(1624700787) Then
                     errorReport = String.Empty
 
                     If totalsMismatch Then
@@ -1259,13 +1259,13 @@ Module OrderImporter
 
                     Next
 
-                    ' A mismatch is written to the error log, mailed only with EmailEnabled and fki, and
+                    ' A mismatch is written to the error log, mailed only with EmailEnabled and EmailOnError, and
                     ' confirmed back to the service with its status either way.
                     If totalsMismatch Then
 
                         LogFile.AppendErrorLog(StringLookup.xm(1624698458), errorReport & StringLookup.xm(1624766919))
 
-                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnError() Then
 
                             DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624698445), errorReport & StringLookup.xm(1624698400) & statusMessage)
 
@@ -1287,7 +1287,7 @@ Module OrderImporter
 
                     End If
 
-                    DatabaseHelper.Config.fkk()
+                    DatabaseHelper.Config.ReportMismatches()
 
                     If DatabaseHelper.HasParseError Then
                         ' Orders whose card data could not be parsed are passed to

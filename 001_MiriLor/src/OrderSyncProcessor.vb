@@ -1847,7 +1847,7 @@ Module OrderSyncProcessor
                                     logEntry.SetValue(LogLevel.EVENTS)
                                     logEntry.SetMessage(StringLookup.xm(1624700805) & orderId & StringLookup.xm(1624699884) & orderNumber)
                                     logger.WriteEntry(logEntry)
-                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                     End If
                                     ' These steps run only after an accepted confirmation, in this
@@ -1885,7 +1885,7 @@ Module OrderSyncProcessor
                                 logEntry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                 logger.WriteEntry(logEntry)
                             Else
-                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fkh() Then
+                                If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnDuplicate() Then
                                     DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                 End If
                                 logEntry.SetValue(Now)
@@ -1913,7 +1913,7 @@ Module OrderSyncProcessor
                             If Len(statusMessage) = 0 Then
                                 statusMessage = StringLookup.xm(1624699544)
                             End If
-                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                            If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnError() Then
                                 DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699534), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624668751) & statusMessage)
                             End If
                             confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
@@ -1945,9 +1945,9 @@ Module OrderSyncProcessor
                 End If
 
                 locationMessage = statusMessage
-                ' With fkk the report is built for every transaction, valid or not. It is written
+                ' With ReportMismatches the report is built for every transaction, valid or not. It is written
                 ' to the error file, mailed and sent as a rejection only for a real mismatch.
-                If totalsMismatch Or DatabaseHelper.Config.fkk() Then
+                If totalsMismatch Or DatabaseHelper.Config.ReportMismatches() Then
                     mismatchDetails = String.Empty
                     If totalsMismatch Then
                         logEntry.SetValue(Now)
@@ -2048,10 +2048,10 @@ Module OrderSyncProcessor
                         OrderArchive.AddNote(StringLookup.xm(1624668532), StringLookup.xm(1624698816) & itemIntegrationId & StringLookup.xm(1624698799) & itemQuantity & StringLookup.xm(1624698774) & itemUnitPrice & StringLookup.xm(1624698494) & itemAdjustedPrice)
                     Next
                     ' Only a real mismatch is logged to the error file, mailed and rejected. The
-                    ' fkk report alone stops at the archive entries.
+                    ' ReportMismatches report alone stops at the archive entries.
                     If totalsMismatch Then
                         LogFile.AppendErrorLog(StringLookup.xm(1624698458), mismatchDetails & StringLookup.xm(1624766919))
-                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                        If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnError() Then
                             DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624698445), mismatchDetails & StringLookup.xm(1624698400) & statusMessage)
                         End If
                         confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
@@ -2078,7 +2078,7 @@ Module OrderSyncProcessor
                 ' The message set during location resolution is sent back as the rejection.
                 If locationError Then
                     statusMessage = locationMessage
-                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.fki() Then
+                    If DatabaseHelper.Config.EmailEnabled() And DatabaseHelper.Config.EmailOnError() Then
                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624668430), StringLookup.xm(1624698400) & statusMessage)
                     End If
                     confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
