@@ -597,9 +597,6 @@ Public Class AppConfig
     Public Function bac() As String
         Return CStr(Setting("bac", String.Empty))
     End Function
-    Public Function bar() As String
-        Return CStr(Setting("bar", String.Empty))
-    End Function
     Public Function BatchSize() As Integer
         Return CInt(Setting("BatchSize", 0))
     End Function
@@ -608,9 +605,6 @@ Public Class AppConfig
     End Function
     Public Function bbh() As String
         Return CStr(Setting("bbh", String.Empty))
-    End Function
-    Public Function bbl() As String
-        Return CStr(Setting("bbl", String.Empty))
     End Function
     Public Function bbp() As String
         Return CStr(Setting("bbp", String.Empty))
@@ -684,9 +678,6 @@ Public Class AppConfig
     Public Function fko() As Boolean
         Return CBool(Setting("fko", False))
     End Function
-    Public Function fkq() As Boolean
-        Return CBool(Setting("fkq", False))
-    End Function
     Public Function fkv() As Boolean
         Return CBool(Setting("fkv", False))
     End Function
@@ -722,9 +713,6 @@ Public Class AppConfig
     End Function
     Public Function flv() As Boolean
         Return CBool(Setting("flv", False))
-    End Function
-    Public Function flx() As Boolean
-        Return CBool(Setting("flx", False))
     End Function
     Public Function FolderPath() As String
         Return CStr(Setting("FolderPath", String.Empty))

@@ -151,7 +151,7 @@ Partial Module OrderDataAccess2
             command.Parameters.Add(StringLookup.xm(1624756249), SqlDbType.VarChar).Value = cableId
         End If
         command.Parameters.Add(StringLookup.xm(1624641330), SqlDbType.VarChar).Value = scIdentifier
-        If DatabaseHelper.Config.flx() Then
+        If DatabaseHelper.Config.UseDrawerQuery() Then
             command.Parameters.AddWithValue(StringLookup.xm(1624641312), excludeFromUpdate)
         Else
             command.Parameters.AddWithValue(StringLookup.xm(1624641312), DBNull.Value)

@@ -96,7 +96,7 @@ Module OrderImporter
         segment3 = String.Empty
         gridFlag = StringLookup.xm(1624753834)
         gridType = StringLookup.xm(1624753834)
-        companyName = DatabaseHelper.Config.bar()
+        companyName = DatabaseHelper.Config.GetStoreCode()
         Dim connection As New SqlClient.SqlConnection(DatabaseHelper.BuildConnectionString())
         archiveStarted = False
         variantText = String.Empty
@@ -122,8 +122,8 @@ Module OrderImporter
         totals = New OrderTotals
         reference = String.Empty
         accountCode = String.Empty
-        ' Chosen once per run from bbl and passed to every order line.
-        If DatabaseHelper.Config.bbl() = String.Empty Then
+        ' Chosen once per run from GetPriceLevel and passed to every order line.
+        If DatabaseHelper.Config.GetPriceLevel() = String.Empty Then
             lineFlag = StringLookup.xm(1624753834)
         Else
             lineFlag = StringLookup.xm(1624757429)
@@ -583,7 +583,7 @@ Module OrderImporter
                             taxFlag3 = StringLookup.xm(1624700425)
                         End If
 
-                        If DatabaseHelper.Config.flx() Then
+                        If DatabaseHelper.Config.UseDrawerQuery() Then
                             trackingRecord = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.GetCompanyId())
                         Else
                             trackingRecord = Nothing
@@ -894,7 +894,7 @@ Module OrderImporter
                                                      String.Empty, itemUnit, System.Math.Abs(CDec(unitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,
                                                      itemCategory, StringLookup.xm(1624757429), String.Empty, gridType, String.Empty, shippedQuantity, zeroText, lookupText, String.Empty, String.Empty,
                                                      StringLookup.xm(1624700657), StringLookup.xm(1624700657), lineTrackingId.ToString(), String.Empty, segment1, segment2, segment3, OrderDataAccess2.GetScaledValue(itemCode, locationId, 1).ToString(), String.Empty, StringLookup.xm(1624750895),
-                                                     StringLookup.xm(1624753834), String.Empty, adjustedPrice, linePrice.ToString(), String.Empty, StringLookup.xm(1624753834), lineFlag, DatabaseHelper.Config.bbl(), noValue, OrderDataAccess2.GetScaledValue(itemCode, locationId, 1).ToString(),
+                                                     StringLookup.xm(1624753834), String.Empty, adjustedPrice, linePrice.ToString(), String.Empty, StringLookup.xm(1624753834), lineFlag, DatabaseHelper.Config.GetPriceLevel(), noValue, OrderDataAccess2.GetScaledValue(itemCode, locationId, 1).ToString(),
                                                      StringLookup.xm(1624750895), String.Empty, StringLookup.xm(1624700657), StringLookup.xm(1624699749), StringLookup.xm(1624753834), adjustedPrice, lookupStringLogged, adjustedPrice, lineQuantity, StringLookup.xm(1624750895),
                                                      StringLookup.xm(1624750895), StringLookup.xm(1624750895), StringLookup.xm(1624750895), StringLookup.xm(1624750895), lineQuantity, String.Empty, itemTaxAmount, itemTaxAmount)
 
@@ -986,7 +986,7 @@ Module OrderImporter
                                 totals.SetCharge4(0D)
                                 totals.SetCharge5(0D)
 
-                                If DatabaseHelper.Config.fkq() Then
+                                If DatabaseHelper.Config.UseOrderTotals() Then
                                     totals.LoadFromOrder(response, orderIndex)
                                     shippingChargeCode = DatabaseHelper.Config.GetShippingChargeCode()
                                     Select Case shippingChargeCode
@@ -1027,7 +1027,7 @@ Module OrderImporter
 
                                 ' Any exception from the charges or totals sets HadError, which
                                 ' sends the order to removal below.
-                                OrderDataAccess2.LoadOrderInto(DatabaseHelper.Config.bar(), totals)
+                                OrderDataAccess2.LoadOrderInto(DatabaseHelper.Config.GetStoreCode(), totals)
 
                             Catch ex As Exception
                                 DatabaseHelper.HadError = True

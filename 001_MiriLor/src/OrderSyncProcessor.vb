@@ -157,7 +157,7 @@ Module OrderSyncProcessor
         dimension3 = String.Empty
         gridFlag = StringLookup.xm(1624753834)
         itemTypeCode = StringLookup.xm(1624753834)
-        connectionName = DatabaseHelper.Config.bar()
+        connectionName = DatabaseHelper.Config.GetStoreCode()
         confirmResult = Nothing
         archiveCreated = False
         lineType = String.Empty
@@ -182,9 +182,9 @@ Module OrderSyncProcessor
         shipViaCode = Nothing
         orderInfo = Nothing
         locationCode = Nothing
-        ' Decided once per call from whether Config.bbl() is blank and passed unchanged into every
+        ' Decided once per call from whether Config.GetPriceLevel() is blank and passed unchanged into every
         ' line insert. A later ApplyConfigRow does not recompute it.
-        If Len(Trim(DatabaseHelper.Config.bbl())) = 0 Then
+        If Len(Trim(DatabaseHelper.Config.GetPriceLevel())) = 0 Then
             gridFlagDefault = StringLookup.xm(1624753834)
         Else
             gridFlagDefault = StringLookup.xm(1624757429)
@@ -966,9 +966,9 @@ Module OrderSyncProcessor
                             giftCardSaleTotal = 0
                             giftCardSaleCount = 0
                         End If
-                        ' With flx the header and every line share the batch reference from
+                        ' With UseDrawerQuery the header and every line share the batch reference from
                         ' ExecuteQueryWithRetry; otherwise it is Nothing.
-                        If DatabaseHelper.Config.flx() Then
+                        If DatabaseHelper.Config.UseDrawerQuery() Then
                             batchReference = DatabaseHelper.ExecuteQueryWithRetry(DatabaseHelper.Config.GetCompanyId())
                         Else
                             batchReference = Nothing
@@ -1368,7 +1368,7 @@ Module OrderSyncProcessor
                                                 String.Empty, itemClass, Math.Abs(CDec(itemUnitPrice)).ToString(), StringLookup.xm(1624750895), StringLookup.xm(1624750887), String.Empty, gridFlag.ToString(), String.Empty, String.Empty, itemCategory,
                                                 itemCategory, StringLookup.xm(1624757429), String.Empty, itemTypeCode, String.Empty, lineQuantity2, lineQuantity5, itemText, String.Empty, String.Empty,
                                                 StringLookup.xm(1624700657), StringLookup.xm(1624700657), lineTrackingId.ToString(), String.Empty, dimension1, dimension2, dimension3, OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1).ToString(), String.Empty, StringLookup.xm(1624750895),
-                                                StringLookup.xm(1624753834), String.Empty, itemAdjustedPrice, itemExtendedAmount.ToString(), String.Empty, StringLookup.xm(1624753834), gridFlagDefault, DatabaseHelper.Config.bbl(), emptyReference, OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1).ToString(),
+                                                StringLookup.xm(1624753834), String.Empty, itemAdjustedPrice, itemExtendedAmount.ToString(), String.Empty, StringLookup.xm(1624753834), gridFlagDefault, DatabaseHelper.Config.GetPriceLevel(), emptyReference, OrderDataAccess2.GetScaledValue(itemCode, itemLocation, 1).ToString(),
                                                 StringLookup.xm(1624750895), String.Empty, StringLookup.xm(1624700657), StringLookup.xm(1624699749), StringLookup.xm(1624753834), itemAdjustedPrice, itemValue, itemAdjustedPrice, lineQuantity3, StringLookup.xm(1624750895),
                                                 StringLookup.xm(1624750895), StringLookup.xm(1624750895), StringLookup.xm(1624750895), lineQuantity4, StringLookup.xm(1624750895), String.Empty, itemTaxAmount, itemTaxAmount)
                                         Catch ex As Exception
@@ -1713,10 +1713,10 @@ Module OrderSyncProcessor
                                 miscFeeValue = 0
                                 shippingPercent = 0
                                 miscFeePercent = 0
-                                ' With fkq, the shipping amount goes into the one of five slots
+                                ' With UseOrderTotals, the shipping amount goes into the one of five slots
                                 ' named by Config.GetShippingChargeCode(), and the others are zero. A value outside
-                                ' the five leaves the slots unset. Without fkq all five are zero.
-                                If DatabaseHelper.Config.fkq() Then
+                                ' the five leaves the slots unset. Without UseOrderTotals all five are zero.
+                                If DatabaseHelper.Config.UseOrderTotals() Then
                                     shippingBucket = DatabaseHelper.Config.GetShippingChargeCode()
                                     Select Case shippingBucket
                                         Case StringLookup.xm(1624736810)
@@ -1782,7 +1782,7 @@ Module OrderSyncProcessor
                                     totals.SetTaxableAmount(Math.Abs(totals.GetTaxableAmount()) * -1)
                                     totals.SetTotal(Math.Abs(totals.GetTotal()) * -1)
                                 End If
-                                OrderDataAccess2.LoadOrderInto(DatabaseHelper.Config.bar(), totals)
+                                OrderDataAccess2.LoadOrderInto(DatabaseHelper.Config.GetStoreCode(), totals)
                                 ' Loyalty rows are posted only with flk and never for gift-card
                                 ' transactions. CInt rounds half to even: 5 at 0.02 per point
                                 ' gives 250 points, and 2.5 points would become 2.
