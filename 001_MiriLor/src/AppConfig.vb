@@ -672,9 +672,6 @@ Public Class AppConfig
     Public Function FilterCustomerStore() As String
         Return CStr(Setting("FilterCustomerStore", String.Empty))
     End Function
-    Public Function fkd() As Boolean
-        Return CBool(Setting("fkd", False))
-    End Function
     Public Function fko() As Boolean
         Return CBool(Setting("fko", False))
     End Function
@@ -684,35 +681,17 @@ Public Class AppConfig
     Public Function fkw() As Boolean
         Return CBool(Setting("fkw", False))
     End Function
-    Public Function flc() As Boolean
-        Return CBool(Setting("flc", False))
-    End Function
     Public Function fld() As Boolean
         Return CBool(Setting("fld", False))
     End Function
     Public Function fle() As Boolean
         Return CBool(Setting("fle", False))
     End Function
-    Public Function flh() As Boolean
-        Return CBool(Setting("flh", False))
-    End Function
-    Public Function fli() As Boolean
-        Return CBool(Setting("fli", False))
-    End Function
-    Public Function flj() As Boolean
-        Return CBool(Setting("flj", False))
-    End Function
     Public Function flk() As Boolean
         Return CBool(Setting("flk", False))
     End Function
     Public Function flp() As Boolean
         Return CBool(Setting("flp", False))
-    End Function
-    Public Function flu() As Boolean
-        Return CBool(Setting("flu", False))
-    End Function
-    Public Function flv() As Boolean
-        Return CBool(Setting("flv", False))
     End Function
     Public Function FolderPath() As String
         Return CStr(Setting("FolderPath", String.Empty))

@@ -334,7 +334,7 @@ Module OrderImporter
                 End If
 
                 ' Check if shipping method requires mapping
-                If DatabaseHelper.Config.fkd() Then
+                If DatabaseHelper.Config.UseShipMethodMapping() Then
                     shipMethodCode = DatabaseHelper.LookupCodeByApiString(shipMethod)
                 End If
 
@@ -376,8 +376,8 @@ Module OrderImporter
 
                     End If
 
-                    ' With flc, the order id replaces any reference number taken from info.
-                    If DatabaseHelper.Config.flc() Then
+                    ' With UsePoNumberAsReference, the order id replaces any reference number taken from info.
+                    If DatabaseHelper.Config.UsePoNumberAsReference() Then
                         referenceNumber = orderId
                         entry.SetValue(Now)
                         entry.SetValue(LogLevel.DEBUGGING)
@@ -450,7 +450,7 @@ Module OrderImporter
                     shipPhone = DatabaseHelper.RemoveSeparators(shipPhone)
                     shipCompany = DatabaseHelper.RemoveSeparators(shipCompany)
 
-                    If DatabaseHelper.Config.flh() Then
+                    If DatabaseHelper.Config.NormalizeStates() Then
                         billState = AddressNormalizer.NormalizeState(billState)
                         shipState = AddressNormalizer.NormalizeState(shipState)
                     End If
@@ -474,9 +474,9 @@ Module OrderImporter
                         If shopperId = String.Empty Or email = StringLookup.xm(1624691012) Then
                             If DatabaseHelper.ValueExists(email) Then
                                 shopperId = DatabaseHelper.FetchStringByKey(email)
-                            ElseIf DatabaseHelper.Config.flv() And DatabaseHelper.IsKeyRegistered(billPhone) Then
+                            ElseIf DatabaseHelper.Config.LookupByPhone() And DatabaseHelper.IsKeyRegistered(billPhone) Then
                                 shopperId = DatabaseHelper.LookupStringValue(billPhone)
-                            ElseIf DatabaseHelper.Config.flj() Then
+                            ElseIf DatabaseHelper.Config.AutoNumberCustomers() Then
                                 shopperId = OrderDataAccess2.NewCustomerNumber()
                             Else
                                 shopperId = StringLookup.xm(1624700821) & orderId
@@ -536,7 +536,7 @@ Module OrderImporter
                             OrderDataAccess2.InsertProductRecord(customerId, billName, billName.ToUpper(), billFirstName, billFirstName.ToUpper(), billLastName, billLastName.ToUpper(), DatabaseHelper.Config.GetCustomerCategory(), billAddress1, billAddress2, billCity, billState, billZip, billCountry, billPhone, email, accountCode, DatabaseHelper.Config.GetCompanyId())
                         End If
 
-                        If DatabaseHelper.Config.flu() Then
+                        If DatabaseHelper.Config.RefreshCustomerDefaults() Then
                             customerAccount = DatabaseHelper.LookupRecordValue(customerId)
                             ' Comparing a string with Nothing also treats an empty string as
                             ' Nothing, so only a non-empty account that has rows replaces

@@ -484,9 +484,9 @@ Module OrderSyncProcessor
                     totalsMismatch = True
                 End If
 
-                ' With fkd the ship-via code comes from the ship method. Otherwise it stays empty
+                ' With UseShipMethodMapping the ship-via code comes from the ship method. Otherwise it stays empty
                 ' unless the customer record supplies one later.
-                If DatabaseHelper.Config.fkd() Then
+                If DatabaseHelper.Config.UseShipMethodMapping() Then
                     shipViaCode = DatabaseHelper.LookupCodeByApiString(shipMethod)
                 Else
                     shipViaCode = String.Empty
@@ -590,8 +590,8 @@ Module OrderSyncProcessor
                         logEntry.SetMessage(orderInfo)
                         logger.WriteEntry(logEntry)
                     End If
-                    ' With flc the web order id replaces any external reference taken from info1.
-                    If DatabaseHelper.Config.flc() Then
+                    ' With UsePoNumberAsReference the web order id replaces any external reference taken from info1.
+                    If DatabaseHelper.Config.UsePoNumberAsReference() Then
                         externalOrderRef = orderId
                         logEntry.SetValue(Now)
                         logEntry.SetValue(LogLevel.DEBUGGING)
@@ -658,7 +658,7 @@ Module OrderSyncProcessor
                     shipCountry = DatabaseHelper.RemoveSeparators(shipCountry)
                     shipPhone = DatabaseHelper.RemoveSeparators(shipPhone)
                     shipCompany = DatabaseHelper.RemoveSeparators(shipCompany)
-                    If DatabaseHelper.Config.flh() Then
+                    If DatabaseHelper.Config.NormalizeStates() Then
                         billState = AddressNormalizer.NormalizeState(billState)
                         shipState = AddressNormalizer.NormalizeState(shipState)
                     End If
@@ -709,7 +709,7 @@ Module OrderSyncProcessor
                         externalReference = externalOrderRef
                         ' Customer resolution: a shopper id is kept only if that customer exists.
                         ' Failing that, the e-mail lookup is tried, then the phone lookup with
-                        ' flv, then a new id.
+                        ' LookupByPhone, then a new id.
                         If (Len(shopperIntegrationId) > 0 Or shopperIntegrationId IsNot Nothing) AndAlso Not OrderDataAccess2.CustomerExists(shopperIntegrationId) Then
                             shopperIntegrationId = Nothing
                         End If
@@ -717,11 +717,11 @@ Module OrderSyncProcessor
                             shopperIntegrationId = Nothing
                             If DatabaseHelper.ValueExists(customerEmail) Then
                                 shopperIntegrationId = DatabaseHelper.FetchStringByKey(customerEmail)
-                            ElseIf DatabaseHelper.Config.flv() Then
+                            ElseIf DatabaseHelper.Config.LookupByPhone() Then
                                 shopperIntegrationId = DatabaseHelper.LookupStringValue(billPhone)
                             End If
                             If shopperIntegrationId Is Nothing Then
-                                If DatabaseHelper.Config.flj() Then
+                                If DatabaseHelper.Config.AutoNumberCustomers() Then
                                     shopperIntegrationId = OrderDataAccess2.NewCustomerNumber()
                                 Else
                                     ' A new id is built from a prefix and the order id. Each clash
@@ -818,15 +818,15 @@ Module OrderSyncProcessor
                                     DatabaseHelper.HadError = True
                                 End If
                             End If
-                            ' With flu, the customer's own location replaces locationCode when
-                            ' that location has rows. When fkd is off, the customer's ship-via
+                            ' With RefreshCustomerDefaults, the customer's own location replaces locationCode when
+                            ' that location has rows. When UseShipMethodMapping is off, the customer's ship-via
                             ' also replaces the empty code.
-                            If DatabaseHelper.Config.flu() Then
+                            If DatabaseHelper.Config.RefreshCustomerDefaults() Then
                                 customerLocation = DatabaseHelper.LookupRecordValue(customerNumber)
                                 If customerLocation <> Nothing And DatabaseHelper.HasRowsForKey(customerLocation) Then
                                     locationCode = customerLocation
                                 End If
-                                If Not DatabaseHelper.Config.fkd() Then
+                                If Not DatabaseHelper.Config.UseShipMethodMapping() Then
                                     customerShipVia = DatabaseHelper.LookupAlternateValue(customerNumber)
                                     If customerShipVia <> Nothing And Len(customerShipVia) > 0 Then
                                         shipViaCode = customerShipVia
@@ -1170,7 +1170,7 @@ Module OrderSyncProcessor
                                             statusMessage = StringLookup.xm(1624669322)
                                         End If
                                         ' Items resolve one of three ways. An id found as it
-                                        ' stands is a plain item in the base unit. With fli, a
+                                        ' stands is a plain item in the base unit. With UseUnitSuffixes, a
                                         ' dotted id is the item code before the dot and the unit
                                         ' name after it. Otherwise the part before the delimiter
                                         ' is the item, gridded by three dimensions when that base
@@ -1187,7 +1187,7 @@ Module OrderSyncProcessor
                                             dimension2 = String.Empty
                                             dimension3 = String.Empty
                                             gridCode = String.Empty
-                                        ElseIf DatabaseHelper.Config.fli() And PathHelpers.HasDotSuffix(itemIntegrationId) Then
+                                        ElseIf DatabaseHelper.Config.UseUnitSuffixes() And PathHelpers.HasDotSuffix(itemIntegrationId) Then
                                             itemCode = PathHelpers.GetNameBeforeDot(itemIntegrationId)
                                             unitName = PathHelpers.GetTextAfterDot(itemIntegrationId)
                                             itemRecord = DatabaseHelper.LoadRecordsByKey(itemCode)
