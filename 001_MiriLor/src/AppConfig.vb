@@ -675,20 +675,8 @@ Public Class AppConfig
     Public Function fko() As Boolean
         Return CBool(Setting("fko", False))
     End Function
-    Public Function fkv() As Boolean
-        Return CBool(Setting("fkv", False))
-    End Function
-    Public Function fkw() As Boolean
-        Return CBool(Setting("fkw", False))
-    End Function
     Public Function fld() As Boolean
         Return CBool(Setting("fld", False))
-    End Function
-    Public Function fle() As Boolean
-        Return CBool(Setting("fle", False))
-    End Function
-    Public Function flk() As Boolean
-        Return CBool(Setting("flk", False))
     End Function
     Public Function flp() As Boolean
         Return CBool(Setting("flp", False))

@@ -1043,9 +1043,9 @@ Module OrderImporter
 
                             statusMessage = salesOrderNumber
 
-                            ' Without fle, the order stays in the database unconfirmed, and only
+                            ' Without ConfirmOrdersOnline, the order stays in the database unconfirmed, and only
                             ' the notice e-mail and log entry are produced.
-                            If DatabaseHelper.Config.fle() Then
+                            If DatabaseHelper.Config.ConfirmOrdersOnline() Then
 
                                 confirmResult = OrderDataAccess2.ConfirmOrders(transactionId, statusMessage, transactionId)
 
@@ -1069,15 +1069,15 @@ Module OrderImporter
                                     entry.SetMessage(StringLookup.xm(1624699512) & transactionId & StringLookup.xm(1624699486) & statusMessage & StringLookup.xm(1624699469) & transactionId & StringLookup.xm(1624699447) & confirmResult)
                                     logger.WriteEntry(entry)
 
-                                    ' Order of steps: fkv procedure, then save, then fkw
+                                    ' Order of steps: RunPostProcedure procedure, then save, then RunAltProcedure
                                     ' procedure.
-                                    If DatabaseHelper.Config.fkv() Then
+                                    If DatabaseHelper.Config.RunPostProcedure() Then
                                         OrderDataAccess2.ExecuteProcedureWithLog(CLng(orderRecordId))
                                     End If
 
                                     OrderDataAccess2.SaveWithRetry(CLng(orderRecordId), StringLookup.xm(1624753834), False)
 
-                                    If DatabaseHelper.Config.fkw() Then
+                                    If DatabaseHelper.Config.RunAltProcedure() Then
                                         OrderDataAccess2.ExecuteAltProcedureWithLog(CLng(orderRecordId))
                                     End If
 

@@ -865,9 +865,9 @@ Module OrderSyncProcessor
                             logEntry.SetValue(LogLevel.DEBUGGING)
                             logEntry.SetMessage(StringLookup.xm(1624700449) & postResult.status & StringLookup.xm(1624755181) & postResult.message)
                             logger.WriteEntry(logEntry)
-                            ' The loyalty program name is read only with flk; otherwise it is
+                            ' The loyalty program name is read only with TrackLoyalty; otherwise it is
                             ' empty, and that empty value also goes into the header.
-                            If DatabaseHelper.Config.flk() Then
+                            If DatabaseHelper.Config.TrackLoyalty() Then
                                 loyaltyProgram = loyaltyLookup.GetProgramName(customerNumber)
                             Else
                                 loyaltyProgram = String.Empty
@@ -1060,10 +1060,10 @@ Module OrderSyncProcessor
                             If detailText1 <> Nothing Or detailText2 <> Nothing Or detailText3 <> Nothing Or detailText4 <> Nothing Or detailText5 <> Nothing Or detailAmount1 <> 0 Or detailAmount2 <> 0 Or detailAmount3 <> 0 Or detailAmount4 <> 0 Or detailAmount5 <> 0 Or detailReference1 <> Nothing Or detailReference2 <> Nothing Or detailReference3 <> Nothing Or detailReference4 <> Nothing Or detailReference5 <> Nothing Or detailDate1 <> DateTime.MinValue Or detailDate2 <> DateTime.MinValue Or detailDate3 <> DateTime.MinValue Or detailDate4 <> DateTime.MinValue Or detailDate5 <> DateTime.MinValue Then
                                 OrderDataAccess2.InsertOrderDetail(headerId, detailText1, detailText2, detailText3, detailText4, detailText5, detailAmount1, detailAmount2, detailAmount3, detailAmount4, detailAmount5, detailReference1, detailReference2, detailReference3, detailReference4, detailReference5, detailDate1, detailDate2, detailDate3, detailDate4, detailDate5)
                             End If
-                            ' And binds tighter than Or, so this reads flk Or (flp And
+                            ' And binds tighter than Or, so this reads TrackLoyalty Or (flp And
                             ' loyaltyAmount > 0). With no items the upper bound is -1 and the
                             ' array is empty.
-                            If DatabaseHelper.Config.flk() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
+                            If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
                                 loyaltyBatch.SetTransactions(New LoyaltyRepository.Transaction(itemCount - 1) {})
                             End If
                             allocatedTotal = 0
@@ -1401,9 +1401,9 @@ Module OrderSyncProcessor
                                         End If
                                         OrderDataAccess2.InsertAmount(documentId, orderCostTotal)
                                         orderCostTotal = 0
-                                        ' Same precedence as where the loyalty array is sized: flk
+                                        ' Same precedence as where the loyalty array is sized: TrackLoyalty
                                         ' Or (flp And loyaltyAmount > 0).
-                                        If DatabaseHelper.Config.flk() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
+                                        If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
                                             loyaltyTransaction = New LoyaltyRepository.Transaction()
                                             If DatabaseHelper.HasEntryWithRetry(itemCode) Then
                                                 itemBalance = OrderDataAccess.CreateRecordDetailed(DatabaseHelper.Config.GetCompanyId(), customerNumber, itemCode, 1, unitName, itemLocation, Today, dimension1, dimension2, dimension3, unitNumber)
@@ -1440,10 +1440,10 @@ Module OrderSyncProcessor
                                             loyaltyTransaction.SetYear(itemBalance.GetYear())
                                             loyaltyTransaction.SetStatus(itemBalance.GetStatus())
                                             loyaltyTransaction.SetRank(itemBalance.GetRank())
-                                            ' Only lines earning a positive amount under flk are
+                                            ' Only lines earning a positive amount under TrackLoyalty are
                                             ' stored, packed from index 0, so unused slots at the
                                             ' end stay Nothing.
-                                            If DatabaseHelper.Config.flk() And loyaltyTransaction.GetAmount() > 0 Then
+                                            If DatabaseHelper.Config.TrackLoyalty() And loyaltyTransaction.GetAmount() > 0 Then
                                                 loyaltyBatch.GetTransactions()(loyaltyItemCount) = loyaltyTransaction
                                                 loyaltyItemCount = loyaltyItemCount + 1
                                             End If
@@ -1783,10 +1783,10 @@ Module OrderSyncProcessor
                                     totals.SetTotal(Math.Abs(totals.GetTotal()) * -1)
                                 End If
                                 OrderDataAccess2.LoadOrderInto(DatabaseHelper.Config.GetStoreCode(), totals)
-                                ' Loyalty rows are posted only with flk and never for gift-card
+                                ' Loyalty rows are posted only with TrackLoyalty and never for gift-card
                                 ' transactions. CInt rounds half to even: 5 at 0.02 per point
                                 ' gives 250 points, and 2.5 points would become 2.
-                                If DatabaseHelper.Config.flk() And transactionType <> StringLookup.xm(1624654539) Then
+                                If DatabaseHelper.Config.TrackLoyalty() And transactionType <> StringLookup.xm(1624654539) Then
                                     pointValue = CustomerSync.GetCustomerBalance(loyaltyProgram)
                                     If loyaltyAmount > 0 And pointValue > 0 Then
                                         loyaltyPoints = CInt(loyaltyAmount / pointValue)
@@ -1815,7 +1815,7 @@ Module OrderSyncProcessor
                                         Next
                                     End If
                                 End If
-                                ' With flp, also without flk, the tender carries the loyalty
+                                ' With flp, also without TrackLoyalty, the tender carries the loyalty
                                 ' amount together with the points.
                                 If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() And transactionType <> StringLookup.xm(1624654539) Then
                                     OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
@@ -1834,11 +1834,11 @@ Module OrderSyncProcessor
                             End Try
                         End If
 
-                        ' A successful write is confirmed with the order number only when fle is
-                        ' on. With fle off, the order stays written and is not confirmed.
+                        ' A successful write is confirmed with the order number only when ConfirmOrdersOnline is
+                        ' on. With ConfirmOrdersOnline off, the order stays written and is not confirmed.
                         If Not DatabaseHelper.HadError Then
                             statusMessage = orderNumber
-                            If DatabaseHelper.Config.fle() Then
+                            If DatabaseHelper.Config.ConfirmOrdersOnline() Then
                                 confirmResult = OrderDataAccess2.ConfirmTransactions(transactionId, statusMessage, transactionId)
                                 ' Only a reply equal to the message followed by
                                 ' StringLookup.xm(1624700510) counts as accepted. Any other reply
@@ -1851,18 +1851,18 @@ Module OrderSyncProcessor
                                         DatabaseHelper.SendEmail(DatabaseHelper.Config.GetEmailFrom(), DatabaseHelper.Config.GetEmailTo(), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624699834), StringLookup.xm(1624699859) & orderId & StringLookup.xm(1624669917) & orderNumber)
                                     End If
                                     ' These steps run only after an accepted confirmation, in this
-                                    ' order: the archive entry, the fkv procedure, the RunCustomProcedure
-                                    ' procedure before SaveWithRetry, the fkw and audited RunCustomProcedure
+                                    ' order: the archive entry, the RunPostProcedure procedure, the RunCustomProcedure
+                                    ' procedure before SaveWithRetry, the RunAltProcedure and audited RunCustomProcedure
                                     ' procedures after it, then the customer event log.
                                     OrderArchive.ArchiveOrder(transactionId, transactionType, orderId, customerOrderId, storeId, orderDate, chargeDate, shipMethod, cardType, CDec(taxAmount), CDec(shippingAmount), CDec(productAmount), CDec(couponAmountText), CDec(totalAmount), giftMessage, webStoreId, orderNumber, orderInfo, CDec(response.GetNewTransactionsResult(tranIndex).miscFeeAmount))
-                                    If DatabaseHelper.Config.fkv() Then
+                                    If DatabaseHelper.Config.RunPostProcedure() Then
                                         OrderDataAccess2.ExecuteProcedureWithLog(CLng(documentId))
                                     End If
                                     If DatabaseHelper.Config.RunCustomProcedure() AndAlso DatabaseHelper.RecordExists2(StringLookup.xm(1624669711)) Then
                                         DatabaseHelper.ExecuteProcedure(StringLookup.xm(1624669711), CLng(documentId), StringLookup.xm(1624753834), False)
                                     End If
                                     OrderDataAccess2.SaveWithRetry(CLng(documentId), StringLookup.xm(1624753834), False)
-                                    If DatabaseHelper.Config.fkw() Then
+                                    If DatabaseHelper.Config.RunAltProcedure() Then
                                         OrderDataAccess2.ExecuteAltProcedureWithLog(CLng(documentId))
                                     End If
                                     If DatabaseHelper.Config.RunCustomProcedure() AndAlso DatabaseHelper.CheckRecordPresent(StringLookup.xm(1624669711)) Then
