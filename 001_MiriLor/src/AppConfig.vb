@@ -4,7 +4,7 @@ Imports System.IO
 ''' The service's settings (DatabaseHelper.Config). LoadSettings fills the slots below from row 0 of
 ''' the settings table in the settings file that ReadConfiguration loads; the Save members write
 ''' values back to that row and file. The getters the jobs call read the slots; a getter with no
-''' slot reads the column of its own name in the same row, where the file has one.
+''' slot reads the column it names in the same row, where the file has one.
 ''' </summary>
 Public Class AppConfig
 
@@ -566,7 +566,8 @@ Public Class AppConfig
         Text1 = value
     End Sub
 
-    ' Settings with no slot: each reads the column of its own name in the settings row.
+    ' Settings with no slot: each reads the column it names in the settings row (its own name, or the
+    ' name it was first written under).
     Public Function AccountCode() As String
         Return CStr(Setting("AccountCode", String.Empty))
     End Function
@@ -603,7 +604,7 @@ Public Class AppConfig
     Public Function bbc() As String
         Return CStr(Setting("bbc", String.Empty))
     End Function
-    Public Function bbh() As String
+    Public Function DateMode() As String
         Return CStr(Setting("bbh", String.Empty))
     End Function
     Public Function bbp() As String
@@ -615,7 +616,7 @@ Public Class AppConfig
     Public Function bbt() As String
         Return CStr(Setting("bbt", String.Empty))
     End Function
-    Public Function bbv() As String
+    Public Function LoyaltyPaymentCode() As String
         Return CStr(Setting("bbv", String.Empty))
     End Function
     Public Function BodyMessage() As String
@@ -672,13 +673,13 @@ Public Class AppConfig
     Public Function FilterCustomerStore() As String
         Return CStr(Setting("FilterCustomerStore", String.Empty))
     End Function
-    Public Function fko() As Boolean
+    Public Function CheckDuplicateTickets() As Boolean
         Return CBool(Setting("fko", False))
     End Function
-    Public Function fld() As Boolean
+    Public Function UseLineInfoSerial() As Boolean
         Return CBool(Setting("fld", False))
     End Function
-    Public Function flp() As Boolean
+    Public Function RedeemLoyaltyPoints() As Boolean
         Return CBool(Setting("flp", False))
     End Function
     Public Function FolderPath() As String

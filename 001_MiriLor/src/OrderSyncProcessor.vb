@@ -916,9 +916,9 @@ Module OrderSyncProcessor
                         End If
                         ' DateTime.ToString never returns empty text, so the length test never
                         ' blocks the swap. The charge date replaces the order date for the
-                        ' return-count type, or when Config.bbh() equals
+                        ' return-count type, or when Config.DateMode() equals
                         ' StringLookup.xm(1624669430).
-                        If (itemTransactionType = StringLookup.xm(1624700787) Or DatabaseHelper.Config.bbh() = StringLookup.xm(1624669430)) AndAlso Len(Trim(chargeDate.ToString())) > 0 Then
+                        If (itemTransactionType = StringLookup.xm(1624700787) Or DatabaseHelper.Config.DateMode() = StringLookup.xm(1624669430)) AndAlso Len(Trim(chargeDate.ToString())) > 0 Then
                             orderDate = chargeDate
                         End If
                         ' The coupon is set again for the write: none on returns, negative on
@@ -942,8 +942,8 @@ Module OrderSyncProcessor
                             discountAmount = 0
                             productAmountForTotals = 0
                         End If
-                        ' With fko, an order number that is already registered rejects the order.
-                        If DatabaseHelper.Config.fko() AndAlso DatabaseHelper.IsRegistered(orderNumber) Then
+                        ' With CheckDuplicateTickets, an order number that is already registered rejects the order.
+                        If DatabaseHelper.Config.CheckDuplicateTickets() AndAlso DatabaseHelper.IsRegistered(orderNumber) Then
                             DatabaseHelper.HadError = True
                             statusMessage = StringLookup.xm(1624653891) & orderNumber
                             logEntry.SetValue(Now)
@@ -1060,10 +1060,10 @@ Module OrderSyncProcessor
                             If detailText1 <> Nothing Or detailText2 <> Nothing Or detailText3 <> Nothing Or detailText4 <> Nothing Or detailText5 <> Nothing Or detailAmount1 <> 0 Or detailAmount2 <> 0 Or detailAmount3 <> 0 Or detailAmount4 <> 0 Or detailAmount5 <> 0 Or detailReference1 <> Nothing Or detailReference2 <> Nothing Or detailReference3 <> Nothing Or detailReference4 <> Nothing Or detailReference5 <> Nothing Or detailDate1 <> DateTime.MinValue Or detailDate2 <> DateTime.MinValue Or detailDate3 <> DateTime.MinValue Or detailDate4 <> DateTime.MinValue Or detailDate5 <> DateTime.MinValue Then
                                 OrderDataAccess2.InsertOrderDetail(headerId, detailText1, detailText2, detailText3, detailText4, detailText5, detailAmount1, detailAmount2, detailAmount3, detailAmount4, detailAmount5, detailReference1, detailReference2, detailReference3, detailReference4, detailReference5, detailDate1, detailDate2, detailDate3, detailDate4, detailDate5)
                             End If
-                            ' And binds tighter than Or, so this reads TrackLoyalty Or (flp And
+                            ' And binds tighter than Or, so this reads TrackLoyalty Or (RedeemLoyaltyPoints And
                             ' loyaltyAmount > 0). With no items the upper bound is -1 and the
                             ' array is empty.
-                            If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
+                            If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.RedeemLoyaltyPoints() And loyaltyAmount > 0 Then
                                 loyaltyBatch.SetTransactions(New LoyaltyRepository.Transaction(itemCount - 1) {})
                             End If
                             allocatedTotal = 0
@@ -1402,8 +1402,8 @@ Module OrderSyncProcessor
                                         OrderDataAccess2.InsertAmount(documentId, orderCostTotal)
                                         orderCostTotal = 0
                                         ' Same precedence as where the loyalty array is sized: TrackLoyalty
-                                        ' Or (flp And loyaltyAmount > 0).
-                                        If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.flp() And loyaltyAmount > 0 Then
+                                        ' Or (RedeemLoyaltyPoints And loyaltyAmount > 0).
+                                        If DatabaseHelper.Config.TrackLoyalty() Or DatabaseHelper.Config.RedeemLoyaltyPoints() And loyaltyAmount > 0 Then
                                             loyaltyTransaction = New LoyaltyRepository.Transaction()
                                             If DatabaseHelper.HasEntryWithRetry(itemCode) Then
                                                 itemBalance = OrderDataAccess.CreateRecordDetailed(DatabaseHelper.Config.GetCompanyId(), customerNumber, itemCode, 1, unitName, itemLocation, Today, dimension1, dimension2, dimension3, unitNumber)
@@ -1488,10 +1488,10 @@ Module OrderSyncProcessor
                                         ' non-empty and must not exist yet.
                                         newGiftCardNumber = Trim(productName)
                                         giftCardValue = CDec(itemAdjustedPrice)
-                                        ' With fld the card description comes from the item's
+                                        ' With UseLineInfoSerial the card description comes from the item's
                                         ' info1. Missing info is logged and leaves the description
                                         ' empty without rejecting the order.
-                                        If DatabaseHelper.Config.fld() Then
+                                        If DatabaseHelper.Config.UseLineInfoSerial() Then
                                             If itemInfo IsNot Nothing Then
                                                 giftCardDescription = itemInfo
                                             Else
@@ -1541,7 +1541,7 @@ Module OrderSyncProcessor
                                         giftCardRulesTable.Rows(0)(StringLookup.xm(1624709435)).ToString()
                                         newGiftCardNumber2 = Trim(productName)
                                         giftCardValue2 = CDec(itemAdjustedPrice)
-                                        If DatabaseHelper.Config.fld() Then
+                                        If DatabaseHelper.Config.UseLineInfoSerial() Then
                                             If itemInfo IsNot Nothing Then
                                                 giftCardDescription2 = itemInfo
                                             Else
@@ -1815,11 +1815,11 @@ Module OrderSyncProcessor
                                         Next
                                     End If
                                 End If
-                                ' With flp, also without TrackLoyalty, the tender carries the loyalty
+                                ' With RedeemLoyaltyPoints, also without TrackLoyalty, the tender carries the loyalty
                                 ' amount together with the points.
-                                If loyaltyAmount <> 0 And DatabaseHelper.Config.flp() And transactionType <> StringLookup.xm(1624654539) Then
-                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.bbv()), loyaltyAmount.ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
-                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.bbv(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.bbv()),
+                                If loyaltyAmount <> 0 And DatabaseHelper.Config.RedeemLoyaltyPoints() And transactionType <> StringLookup.xm(1624654539) Then
+                                    OrderDataAccess2.InsertOrderDetailed(documentId, DatabaseHelper.GetNextSequenceNumber(documentId).ToString(), String.Empty, OrderDataAccess2.LookupValueByFilter(DatabaseHelper.Config.LoyaltyPaymentCode()), loyaltyAmount.ToString(), DatabaseHelper.Config.GetCompanyId(), StringLookup.xm(1624753834), DatabaseHelper.Config.GetStationId(), StringLookup.xm(1624753834), orderNumber,
+                                        StringLookup.xm(1624753834), StringLookup.xm(1624641634), DatabaseHelper.Config.LoyaltyPaymentCode(), OrderDataAccess2.ReadDateValue(orderDate).ToShortDateString(), StringLookup.xm(1624753834), loyaltyAmount.ToString(), StringLookup.xm(1624700657), StringLookup.xm(1624753834), String.Empty, OrderDataAccess2.LookupErrorValue(DatabaseHelper.Config.LoyaltyPaymentCode()),
                                         StringLookup.xm(1624700813), DatabaseHelper.Config.GetCurrencyCode(), String.Empty, StringLookup.xm(1624669981), StringLookup.xm(1624669981), loyaltyPoints.ToString(), String.Empty, String.Empty, String.Empty)
                                     OrderDataAccess2.InsertOrder(documentId, DatabaseHelper.GetNextCounterValue(documentId).ToString(), StringLookup.xm(1624701547), loyaltyAmount.ToString(), loyaltyAmount.ToString(), StringLookup.xm(1624750895))
                                 End If
