@@ -607,13 +607,10 @@ Public Class AppConfig
     Public Function DateMode() As String
         Return CStr(Setting("bbh", String.Empty))
     End Function
-    Public Function bbp() As String
+    Public Function SourceServer() As String
         Return CStr(Setting("bbp", String.Empty))
     End Function
-    Public Function bbq() As String
-        Return CStr(Setting("bbq", String.Empty))
-    End Function
-    Public Function bbt() As String
+    Public Function LinkedDatabasePrefix() As String
         Return CStr(Setting("bbt", String.Empty))
     End Function
     Public Function LoyaltyPaymentCode() As String

@@ -523,7 +523,7 @@ Partial Module DatabaseHelper
     ''' check that the table exists before using it.
     ''' </summary>
     Public Function GetDataSet(ByVal key As String) As DataSet
-        Dim sql As String = StringLookup.xm(1624687780) & Config.bbp() & StringLookup.xm(1624687204) & Config.bbq() & StringLookup.xm(1624687186) & Config.bac() & StringLookup.xm(1624687181)
+        Dim sql As String = StringLookup.xm(1624687780) & Config.SourceServer() & StringLookup.xm(1624687204) & Config.SourceDatabase() & StringLookup.xm(1624687186) & Config.bac() & StringLookup.xm(1624687181)
         Dim connection As New SqlConnection(BuildConnectionString())
         Dim adapter As New SqlDataAdapter(sql, connection)
         Dim result As New DataSet

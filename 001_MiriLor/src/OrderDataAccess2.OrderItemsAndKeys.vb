@@ -447,7 +447,7 @@ Partial Module OrderDataAccess2
         Dim Conn As New SqlClient.SqlConnection(DatabaseHelper.BuildConnectionString())
         Dim Command As New SqlClient.SqlCommand
         Command.Connection = Conn
-        Command.CommandText = StringLookup.xm(1624680300) & DatabaseHelper.Config.bbt() & StringLookup.xm(1624650094) & DatabaseHelper.Config.bac() & StringLookup.xm(1624650073)
+        Command.CommandText = StringLookup.xm(1624680300) & DatabaseHelper.Config.LinkedDatabasePrefix() & StringLookup.xm(1624650094) & DatabaseHelper.Config.bac() & StringLookup.xm(1624650073)
         Command.Parameters.AddWithValue(StringLookup.xm(1624741760), PatientTitle)
         Command.Parameters.AddWithValue(StringLookup.xm(1624680842), PatientFirstName)
         Dim FeeCost As Decimal
@@ -478,7 +478,7 @@ Partial Module OrderDataAccess2
         Dim Command As New SqlClient.SqlCommand
         Dim FeeCost As Decimal = 0
         Command.Connection = Conn
-        ' Uses the same final query fragment as GetScaledValue but without its Config.bbt() part.
+        ' Uses the same final query fragment as GetScaledValue but without its Config.LinkedDatabasePrefix() part.
         Command.CommandText = StringLookup.xm(1624649985) & DatabaseHelper.Config.bac() & StringLookup.xm(1624650073)
         Command.Parameters.AddWithValue(StringLookup.xm(1624741760), PatientTitle)
         Command.Parameters.AddWithValue(StringLookup.xm(1624680842), PatientFirstName)
