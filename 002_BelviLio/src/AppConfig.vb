@@ -442,18 +442,6 @@ Public Class AppConfig
         Return ReadText("bwp")
     End Function
 
-    Public Function bwv() As String
-        Return ReadText("bwv")
-    End Function
-
-    Public Function bww() As String
-        Return ReadText("bww")
-    End Function
-
-    Public Function bwx() As String
-        Return ReadText("bwx")
-    End Function
-
     Public Function bxo() As String
         Return ReadText("bxo")
     End Function

@@ -1541,9 +1541,9 @@ Module ProductAttributeSync
         entry.SetValue("Sending Product Update Request")
         ' 
         ' authentication - use current store and CP login
-        auth.StoreLogin = DataAccess2.Config.bwv()    'User Login
-        auth.StorePassword = DataAccess2.Config.bww()   'User Password
-        auth.WebServiceKey = DataAccess2.Config.bwx()  ' API Name 
+        auth.StoreLogin = DataAccess2.Config.StoreLogin()    'User Login
+        auth.StorePassword = DataAccess2.Config.StorePassword()   'User Password
+        auth.WebServiceKey = DataAccess2.Config.WebServiceKey()  ' API Name 
         '
         ' call CP
         Try

@@ -530,9 +530,9 @@ Partial Friend Module DataAccess2
         ' The header values come from Config. If they are wrong, HelloWorld may fail or return a
         ' different string, and both cases give False.
         Dim authheader As New BelviLio.ProductTasks.AuthenticationHeader
-        authheader.StoreLogin = Config.bwv()
-        authheader.StorePassword = Config.bww()
-        authheader.WebServiceKey = Config.bwx()
+        authheader.StoreLogin = Config.StoreLogin()
+        authheader.StorePassword = Config.StorePassword()
+        authheader.WebServiceKey = Config.WebServiceKey()
         Dim retValue As Boolean
         Dim objproduct As New BelviLio.ProductTasks.ProductTasksSoapClient
         Try

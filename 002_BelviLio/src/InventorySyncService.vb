@@ -555,9 +555,9 @@ Module InventorySyncService
         entry.SetValue(Now)
         entry.SetValue("Web Service SOAP Request - Update Inventory by Loc")
 
-        auth.StoreLogin = DataAccess2.Config.bwv()
-        auth.StorePassword = DataAccess2.Config.bww()
-        auth.WebServiceKey = DataAccess2.Config.bwx()
+        auth.StoreLogin = DataAccess2.Config.StoreLogin()
+        auth.StorePassword = DataAccess2.Config.StorePassword()
+        auth.WebServiceKey = DataAccess2.Config.WebServiceKey()
 
         Try
             result.UpdateInventoryByLocResult = client.UpdateInventoryByLoc(auth, invbylocs)
