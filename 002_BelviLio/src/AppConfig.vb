@@ -446,11 +446,11 @@ Public Class AppConfig
         Return ReadText("bxo")
     End Function
 
-    Public Function byj() As String
+    Public Function TimeWindowStart() As String
         Return ReadText("byj")
     End Function
 
-    Public Function byk() As String
+    Public Function TimeWindowEnd() As String
         Return ReadText("byk")
     End Function
 

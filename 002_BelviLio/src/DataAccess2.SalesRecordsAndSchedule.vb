@@ -540,14 +540,14 @@ Partial Module DataAccess2
         Return Right(value, 2)
     End Function
     ''' <summary>
-    ''' Config.byj() and Config.byk() are read as four-digit HHMM, so "0930" gives 9 and 30. A
+    ''' Config.TimeWindowStart() and Config.TimeWindowEnd() are read as four-digit HHMM, so "0930" gives 9 and 30. A
     ''' shorter or non-numeric value makes CInt throw, and this method does not catch it.
     ''' </summary>
     Public Function IsWithinDailyWindow() As Boolean
-        Dim startHour As Integer = CInt(LeftTwo(Config.byj()))
-        Dim startMinute As Integer = CInt(RightTwo(Config.byj()))
-        Dim endHour As Integer = CInt(LeftTwo(Config.byk()))
-        Dim endMinute As Integer = CInt(RightTwo(Config.byk()))
+        Dim startHour As Integer = CInt(LeftTwo(Config.TimeWindowStart()))
+        Dim startMinute As Integer = CInt(RightTwo(Config.TimeWindowStart()))
+        Dim endHour As Integer = CInt(LeftTwo(Config.TimeWindowEnd()))
+        Dim endMinute As Integer = CInt(RightTwo(Config.TimeWindowEnd()))
         Dim startTime As New DateTime(Today.Year, Today.Month, Today.Day, startHour, startMinute, 0)
         Dim endTime As DateTime
         ' Only the hours decide whether the window crosses midnight. For example, start 2200 and
