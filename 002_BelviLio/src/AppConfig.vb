@@ -1002,7 +1002,7 @@ Public Class AppConfig
         Return ReadFlag("kqi")
     End Function
 
-    Public Function kql() As Boolean
+    Public Function ShowSetupMenu() As Boolean
         Return ReadFlag("kql")
     End Function
 
@@ -1014,7 +1014,7 @@ Public Class AppConfig
         Return ReadFlag("krd")
     End Function
 
-    Public Function krj() As Boolean
+    Public Function ShowStatusMessage() As Boolean
         Return ReadFlag("krj")
     End Function
 
@@ -1022,15 +1022,15 @@ Public Class AppConfig
         Return ReadFlag("krk")
     End Function
 
-    Public Function krr() As Boolean
+    Public Function ShowMappingMenu() As Boolean
         Return ReadFlag("krr")
     End Function
 
-    Public Function krw() As Boolean
+    Public Function ShowSubscriberSync() As Boolean
         Return ReadFlag("krw")
     End Function
 
-    Public Function krx() As Boolean
+    Public Function SubscriberSyncOnly() As Boolean
         Return ReadFlag("krx")
     End Function
 

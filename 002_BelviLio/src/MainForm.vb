@@ -83,19 +83,19 @@ Public NotInheritable Class MainForm
 
         _processWorkerThread.Start()
 
-        ' In krx mode nearly every menu item is hidden and only the two account items stay
+        ' In SubscriberSyncOnly mode nearly every menu item is hidden and only the two account items stay
         ' visible. Otherwise each group follows its own config flag.
-        If Not DataAccess2.Config.krx() Then
+        If Not DataAccess2.Config.SubscriberSyncOnly() Then
 
-            If DataAccess2.Config.kql() Then
+            If DataAccess2.Config.ShowSetupMenu() Then
                 SetupMenu.Visible = True
             Else
                 SetupMenu.Visible = False
             End If
 
             ' Because the operator is And, both flags are always read. The items show only when
-            ' krk is True and kql is False.
-            If DataAccess2.Config.krk() And Not DataAccess2.Config.kql() Then
+            ' krk is True and ShowSetupMenu is False.
+            If DataAccess2.Config.krk() And Not DataAccess2.Config.ShowSetupMenu() Then
                 DataMenuItemOne.Visible = True
                 DataMenuItemFive.Visible = True
             Else
@@ -111,20 +111,20 @@ Public NotInheritable Class MainForm
                 DataMenuItemSix.Visible = False
             End If
 
-            If DataAccess2.Config.krj() Then
+            If DataAccess2.Config.ShowStatusMessage() Then
                 StatusMessageLabel.Text = ArchiveService.GetSysConfigToText()
                 StatusMessageLabel.Visible = True
             Else
                 StatusMessageLabel.Visible = False
             End If
 
-            If DataAccess2.Config.krr() Then
+            If DataAccess2.Config.ShowMappingMenu() Then
                 MappingMenuItem.Visible = True
             Else
                 MappingMenuItem.Visible = False
             End If
 
-            If DataAccess2.Config.krw() Then
+            If DataAccess2.Config.ShowSubscriberSync() Then
                 AccountMenuItemOne.Visible = True
                 AccountMenuItemTwo.Visible = True
             Else
@@ -132,7 +132,7 @@ Public NotInheritable Class MainForm
                 AccountMenuItemTwo.Visible = False
             End If
 
-        ElseIf DataAccess2.Config.krx() Then
+        ElseIf DataAccess2.Config.SubscriberSyncOnly() Then
 
             SetupMenu.Visible = False
             DataMenuItemOne.Visible = False
@@ -314,8 +314,8 @@ Public NotInheritable Class MainForm
 
                     Using myCpService As New ServiceController("ZaldeVio Integrator")
 
-                    ' In krx mode the integrator status is blanked even when the service exists.
-                    If Not DataAccess2.Config.krx() Then
+                    ' In SubscriberSyncOnly mode the integrator status is blanked even when the service exists.
+                    If Not DataAccess2.Config.SubscriberSyncOnly() Then
 
                         CPStatus = "ZaldeVio Integrator is " & myCpService.Status.ToString
                     Else
@@ -619,8 +619,8 @@ Public NotInheritable Class MainForm
     Private Sub OptionsMenu_Click(sender As Object, e As EventArgs) Handles OptionsMenu.Click
 
         ' This is re-evaluated every time the menu is clicked, so a change to kqi shows up without
-        ' a restart. In krx mode these items keep the hidden state set at load.
-        If Not DataAccess2.Config.krx() Then
+        ' a restart. In SubscriberSyncOnly mode these items keep the hidden state set at load.
+        If Not DataAccess2.Config.SubscriberSyncOnly() Then
 
             If DataAccess2.Config.kqi() Then
                 OptionsSubItemThree.Visible = True
