@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.HideModuleName(), Global.System.Diagnostics.DebuggerNonUserCode()>
-Friend Module AppSettings2
+Friend Module MySettingsProperty
 
     <Global.System.ComponentModel.Design.HelpKeyword("My.Settings")>
     Friend ReadOnly Property Settings() As Global.MiriLor.My.MySettings
