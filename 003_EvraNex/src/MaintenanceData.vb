@@ -38,7 +38,7 @@ Friend Module MaintenanceData
     End Function
 
     ' The loads that set the worker threads' priorities (secondary/primary: CountMatching/CountLinked
-    ' when chq.UseStoredProcedure is off, ExecuteDeleteProc/ExecuteCountProc when on), named as their
+    ' when ServiceSettings.UseStoredProcedure is off, ExecuteDeleteProc/ExecuteCountProc when on), named as their
     ' BelviLio twins (README), which need BelviLio's connection; equal loads give the secondary
     ' thread Normal.
     Public Function CountMatching(ByVal item As String) As Integer
@@ -54,7 +54,7 @@ Friend Module MaintenanceData
         Return 0
     End Function
 
-    ''' <summary>The heartbeat's step when chq.flo is on; not shown in the first commit.</summary>
+    ''' <summary>The heartbeat's step when ServiceSettings.flo is on; not shown in the first commit.</summary>
     Public Sub cjt()
     End Sub
 

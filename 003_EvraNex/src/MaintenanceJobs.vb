@@ -11,7 +11,7 @@ Friend Module be
     End Sub
 End Module
 
-''' <summary>The 2-hour clean-up of old entries (OnBatchTimerElapsed, gated by chq.CleanOldEntriesEnabled).</summary>
+''' <summary>The 2-hour clean-up of old entries (OnBatchTimerElapsed, gated by ServiceSettings.CleanOldEntriesEnabled).</summary>
 Friend Class br
     Public Sub afb()
     End Sub
@@ -27,7 +27,7 @@ Friend Module ez
     End Sub
 End Module
 
-''' <summary>Runs in place of hb.btt when chq.NotificationsEnabled is off and chq.fmu is on.</summary>
+''' <summary>Runs in place of hb.btt when ServiceSettings.NotificationsEnabled is off and ServiceSettings.fmu is on.</summary>
 Friend Module fp
     Public Sub bje()
     End Sub

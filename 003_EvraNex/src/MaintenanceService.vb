@@ -299,7 +299,7 @@ Public NotInheritable Class MaintenanceService
                 m_Logging.WriteEntry(newEntry)
             End Try
 
-            If chq.flo Then
+            If ServiceSettings.flo Then
                 Try
                     cjt()
                 Catch ex As Exception
@@ -315,8 +315,8 @@ Public NotInheritable Class MaintenanceService
 
             Dim MRCPIAPIV2Wsdl As New MRCPAPIV2.MRCPIAPIV2SoapClient
 
-            chq.bam()
-            chq.bab()
+            ServiceSettings.bam()
+            ServiceSettings.bab()
 
             StartTime = Now
             EndTime = Now
@@ -389,8 +389,8 @@ Public NotInheritable Class MaintenanceService
         If cjf Then
             Dim MRCPIAPIV2Wsdl As New MRCPAPIV2.MRCPIAPIV2SoapClient
 
-            chq.bam()
-            chq.bab()
+            ServiceSettings.bam()
+            ServiceSettings.bab()
 
             Dim StartTime, EndTime As Date
             StartTime = Now
@@ -431,21 +431,21 @@ Public NotInheritable Class MaintenanceService
                         HeartBeatThread.IsBackground = True
                         HeartBeatThread2.IsBackground = True
 
-                        ' chq.UseStoredProcedure selects which load functions measure the work for cht. The
+                        ' ServiceSettings.UseStoredProcedure selects which load functions measure the work for cht. The
                         ' results only decide thread priority.
-                        If chq.UseStoredProcedure = False Then
+                        If ServiceSettings.UseStoredProcedure = False Then
                             secondaryLoad = CountMatching(cht)
 
                         Else
-                            If chq.UseStoredProcedure = True Then
+                            If ServiceSettings.UseStoredProcedure = True Then
                                 secondaryLoad = ExecuteDeleteProc(cht)
                             End If
                         End If
 
-                        If chq.UseStoredProcedure = False Then
+                        If ServiceSettings.UseStoredProcedure = False Then
                             primaryLoad = CountLinked(cht)
                         Else
-                            If chq.UseStoredProcedure = True Then
+                            If ServiceSettings.UseStoredProcedure = True Then
                                 primaryLoad = ExecuteCountProc(cht)
                             End If
                         End If
@@ -530,7 +530,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub RunPrimaryUpdate()
         If cjf Then
 
-            ProductSync.SyncProducts(cht, SyncMode.Full, chq.UseStoredProcedure)
+            ProductSync.SyncProducts(cht, SyncMode.Full, ServiceSettings.UseStoredProcedure)
 
         End If
 
@@ -540,7 +540,7 @@ Public NotInheritable Class MaintenanceService
 
         If cjf Then
 
-            ProductOrderSync.SyncProducts(cht, SyncMode.FullCatalog, chq.UseStoredProcedure)
+            ProductOrderSync.SyncProducts(cht, SyncMode.FullCatalog, ServiceSettings.UseStoredProcedure)
 
         End If
 
@@ -571,9 +571,9 @@ Public NotInheritable Class MaintenanceService
                 If DateDiff(DateInterval.Day, dataltima, Now) > 14 Or SetLastUpdate(identificador, dataltima) Then
 
                     If UsesProductOrderSync(identificador) Then
-                        ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, chq.UseStoredProcedure)
+                        ProductOrderSync.SyncProducts(identificador, SyncMode.SingleItem, ServiceSettings.UseStoredProcedure)
                     Else
-                        ProductSync.SyncProducts(identificador, SyncMode.Changed, chq.UseStoredProcedure)
+                        ProductSync.SyncProducts(identificador, SyncMode.Changed, ServiceSettings.UseStoredProcedure)
                     End If
 
                 End If
@@ -611,7 +611,7 @@ Public NotInheritable Class MaintenanceService
                 dataltima = ItemTable.Tables(ah.xn(1838439421)).Rows(YX).Item(ah.xn(1838439385))
 
                 If UsesProductOrderSync(ItemPath) Then
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, chq.UseStoredProcedure))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductOrderSync.SyncProducts(currentItemPath, SyncMode.SingleItem, ServiceSettings.UseStoredProcedure))
 
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     HeartBeatThread.IsBackground = True
@@ -626,7 +626,7 @@ Public NotInheritable Class MaintenanceService
 
                 Else
 
-                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, chq.UseStoredProcedure))
+                    Dim HeartBeatThread As New Threading.Thread(Sub() ProductSync.SyncProducts(currentItemPath, SyncMode.Changed, ServiceSettings.UseStoredProcedure))
                     HeartBeatThread.Priority = Threading.ThreadPriority.BelowNormal
                     While HeartBeatThread.IsAlive
                         Threading.Thread.Sleep(ComputeDelayMilliseconds)
@@ -649,7 +649,7 @@ Public NotInheritable Class MaintenanceService
 
 
     ''' <summary>
-    ''' Acts only at 00:01 with chq.fmc. When fso() returns True the result is logged and the method
+    ''' Acts only at 00:01 with ServiceSettings.fmc. When fso() returns True the result is logged and the method
     ''' returns early.
     ''' </summary>
     Private Sub OnDailyMaintenanceElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
@@ -664,7 +664,7 @@ Public NotInheritable Class MaintenanceService
 
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And chq.fmc Then
+        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And ServiceSettings.fmc Then
 
             If fso() Then
                 newEntry.SetValue(Now)
@@ -714,7 +714,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck1Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+        If cjf And ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
 
             ez.bdr()
         End If
@@ -724,7 +724,7 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnNotificationCheck2Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If cjf And chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+        If cjf And ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
             If cjf Then
                 fu.bkz()
             End If
@@ -737,11 +737,11 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck3Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+            If ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 hb.btt()
             End If
-            ' Runs instead of hb.btt when chq.NotificationsEnabled is off, and only if chq.fmu is set.
-            If chq.fmu And Not chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+            ' Runs instead of hb.btt when ServiceSettings.NotificationsEnabled is off, and only if ServiceSettings.fmu is set.
+            If ServiceSettings.fmu And Not ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 fp.bje()
             End If
 
@@ -753,7 +753,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck4Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+            If ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 hj.bvr()
             End If
 
@@ -765,7 +765,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub OnNotificationCheck5Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
         If cjf Then
-            If chq.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
+            If ServiceSettings.NotificationsEnabled() And Config.IsOrderUploadEnabled() Then
                 u.ml()
             End If
 
@@ -776,8 +776,8 @@ Public NotInheritable Class MaintenanceService
 
     Private Sub OnUnsentSmsCheckElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        ' Only when cjf, chq.UnsentSmsCheckEnabled and Config.IsOrderUploadEnabled() all hold; w.pw runs before w.px.
-        If cjf And chq.UnsentSmsCheckEnabled And Config.IsOrderUploadEnabled() Then
+        ' Only when cjf, ServiceSettings.UnsentSmsCheckEnabled and Config.IsOrderUploadEnabled() all hold; w.pw runs before w.px.
+        If cjf And ServiceSettings.UnsentSmsCheckEnabled And Config.IsOrderUploadEnabled() Then
             w.pw()
             w.px()
         End If
@@ -953,7 +953,7 @@ Public NotInheritable Class MaintenanceService
             newEntry.SetValue(LogLevel.INFORMATIONAL)
             newEntry.SetValue(ah.xn(1838439244))
 
-            If chq.ImportsEnabled Then
+            If ServiceSettings.ImportsEnabled Then
 
                 If Not File.Exists(PrimaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportPrimaryData()
@@ -1090,7 +1090,7 @@ Public NotInheritable Class MaintenanceService
             newEntry.SetValue(LogLevel.INFORMATIONAL)
             newEntry.SetValue(ah.xn(1838438551))
 
-            If chq.ImportsEnabled Then
+            If ServiceSettings.ImportsEnabled Then
 
                 If Not File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
                     ImportTertiaryData()
@@ -1139,9 +1139,9 @@ Public NotInheritable Class MaintenanceService
         Dim m_Logging As New ActivityLogger
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        ' And binds tighter than Or in VB, so this reads (00:01 and chq.fmc) Or the ExportFilePath file
+        ' And binds tighter than Or in VB, so this reads (00:01 and ServiceSettings.fmc) Or the ExportFilePath file
         ' exists. The ExportFilePath file alone triggers a run at any hour.
-        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And chq.fmc Or File.Exists(ExportFilePath) Then
+        If RunHourOfDay = 0 And RunMinuteOfHour = 1 And ServiceSettings.fmc Or File.Exists(ExportFilePath) Then
 
             RemoveExportFile()
 
@@ -1196,9 +1196,9 @@ Public NotInheritable Class MaintenanceService
         Dim m_Logging As New ActivityLogger
         Dim newEntry As New ActivityLogger.LogEntry()
 
-        ' As in the first handler, And binds before Or: (01:01 and chq.ImportsEnabled) Or the StagingFilePath file
+        ' As in the first handler, And binds before Or: (01:01 and ServiceSettings.ImportsEnabled) Or the StagingFilePath file
         ' exists.
-        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And chq.ImportsEnabled Or File.Exists(StagingFilePath) Then
+        If RunHourOfDay = 1 And RunMinuteOfHour = 1 And ServiceSettings.ImportsEnabled Or File.Exists(StagingFilePath) Then
 
             RemoveStagingFile()
 
@@ -1253,7 +1253,7 @@ Public NotInheritable Class MaintenanceService
     Private Sub CleanStaleImportMarkers()
 
         If cjf Then
-            If chq.ImportsEnabled Then
+            If ServiceSettings.ImportsEnabled Then
                 Dim creationTime As Date
                 If File.Exists(TertiaryImportMarker) And Not ProductRules.IsProviderEnabled(Config.GetGiftCardProvider()) Then
 
@@ -1474,11 +1474,11 @@ Public NotInheritable Class MaintenanceService
 
     End Function
     ''' <summary>
-    ''' Gated by chq.CleanOldEntriesEnabled alone, not by cjf.
+    ''' Gated by ServiceSettings.CleanOldEntriesEnabled alone, not by cjf.
     ''' </summary>
     Public Sub OnBatchTimerElapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
 
-        If chq.CleanOldEntriesEnabled Then
+        If ServiceSettings.CleanOldEntriesEnabled Then
             Dim dtr As New br
             dtr.afb()
             dtr.fij()

@@ -2,7 +2,7 @@
 ''' The service's own settings, which have no counterpart in the other parts. The settings it shares
 ''' with MiriLor it reads from DatabaseHelper.Config (loaded by LoadSettings).
 ''' </summary>
-Friend NotInheritable Class chq
+Friend NotInheritable Class ServiceSettings
     ' The service's own switches have no counterpart: they are kept in the same
     ' settings file (Setup.xml) under the names the service reads them by.
     Private Shared Function Flag(ByVal name As String) As Boolean
