@@ -1,4 +1,4 @@
-' The forms that MainForm's menu items open and that the first commit lacks. Their callers only
+' The forms that MainForm's menu items open and that the program lacks. Their callers only
 ' create them and call ShowDialog, so each stands here in its plainest form: an empty window.
 
 Public Class ScreenForm05

@@ -32,7 +32,7 @@ Friend Module MaintenanceData
     End Function
 
     ''' <summary>True when an item goes through ProductOrderSync rather than ProductSync; the rule is not
-    ''' shown in the first commit, so every item takes ProductSync.</summary>
+    ''' in the program, so every item takes ProductSync.</summary>
     Public Function UsesProductOrderSync(ByVal item As String) As Boolean
         Return False
     End Function
@@ -54,7 +54,7 @@ Friend Module MaintenanceData
         Return 0
     End Function
 
-    ''' <summary>The heartbeat's step when ServiceSettings.flo is on; not shown in the first commit.</summary>
+    ''' <summary>The heartbeat's step when ServiceSettings.flo is on; its work is not in the program.</summary>
     Public Sub cjt()
     End Sub
 

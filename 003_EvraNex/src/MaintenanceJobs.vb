@@ -1,5 +1,5 @@
 ' The jobs that MaintenanceService's timers and RunStartupTasks call and that no part holds. The
-' first commit shows only their calls: no SQL, file, host or comment tells what they read or
+' program holds only their calls: no SQL, file, host or comment tells what they read or
 ' write. Each is written with the shape its callers use and does no work of its own; the service's
 ' timing, gates and marker handling around them run as written.
 

@@ -60,7 +60,7 @@ Friend NotInheritable Class ServiceSettings
     End Property
 
     ' Run after the MRCPAPIV2 client is made on each heartbeat and worker tick; what they do is
-    ' not shown in the first commit.
+    ' not in the program.
     Public Shared Sub bam()
     End Sub
     Public Shared Sub bab()

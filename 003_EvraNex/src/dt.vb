@@ -4,7 +4,7 @@ Imports System.IO
 ''' The secondary and quaternary imports, which the timers run when ProductRules.IsProviderEnabled
 ''' holds for the provider setting. The two Release steps complete them by releasing their marker
 ''' files; aqb is the quaternary import body and aqc the 01:01 info-messages job of the secondary
-''' side, neither shown in the first commit.
+''' side, whose work the program lacks.
 ''' </summary>
 Friend Module dt
     Public Sub ReleaseSecondaryImportMarker()
