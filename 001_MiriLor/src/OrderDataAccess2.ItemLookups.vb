@@ -330,13 +330,13 @@ Partial Module OrderDataAccess2
     Public Sub InsertOrderRecord(ByVal field1 As String, ByVal field2 As String, ByVal field3 As String, ByVal field4 As String, ByVal field5 As String, ByVal field6 As String, ByVal field7 As String, ByVal field8 As String, ByVal field9 As String, ByVal field10 As String, ByVal field11 As String, ByVal field12 As String, ByVal field13 As String, ByVal field14 As String, ByVal field15 As String)
         Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString)
         Dim command As New SqlCommand
-        command.Parameters.Add(StringLookup.GetString(1624754270), SqlDbType.BigInt).Value = CDbl(Val(field1))
+        command.Parameters.Add(StringLookup.GetString(1624754270), SqlDbType.BigInt).Value = Val(field1)
         command.Parameters.Add(StringLookup.GetString(1624754248), SqlDbType.Int).Value = Val(field2)
-        command.Parameters.Add(StringLookup.GetString(1624649711), SqlDbType.VarChar).Value = CStr(field3)
+        command.Parameters.Add(StringLookup.GetString(1624649711), SqlDbType.VarChar).Value = field3
         If Len(field4) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624649683), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624649683), SqlDbType.VarChar).Value = CStr(field4)
+            command.Parameters.Add(StringLookup.GetString(1624649683), SqlDbType.VarChar).Value = field4
         End If
         If Len(field5) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624649670), SqlDbType.VarChar).Value = DBNull.Value
@@ -348,26 +348,26 @@ Partial Module OrderDataAccess2
         Else
             command.Parameters.Add(StringLookup.GetString(1624649643), SqlDbType.VarChar).Value = field6
         End If
-        command.Parameters.Add(StringLookup.GetString(1624649628), SqlDbType.VarChar).Value = CStr(field7)
+        command.Parameters.Add(StringLookup.GetString(1624649628), SqlDbType.VarChar).Value = field7
         command.Parameters.Add(StringLookup.GetString(1624649603), SqlDbType.Int).Value = Val(field8)
-        command.Parameters.Add(StringLookup.GetString(1624649333), SqlDbType.VarChar).Value = CStr(field9)
+        command.Parameters.Add(StringLookup.GetString(1624649333), SqlDbType.VarChar).Value = field9
         command.Parameters.Add(StringLookup.GetString(1624649310), SqlDbType.Int).Value = Val(field10)
         command.Parameters.Add(StringLookup.GetString(1624649292), SqlDbType.Decimal).Value = Val(field11)
         command.Parameters.Add(StringLookup.GetString(1624649276), SqlDbType.Decimal).Value = Val(field12)
         If Len(field13) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = CStr(field13)
+            command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = field13
         End If
         If Len(field14) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = CStr(field14)
+            command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = field14
         End If
         If Len(field15) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = CStr(field15)
+            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = field15
         End If
 
         command.Connection = connection
@@ -392,22 +392,22 @@ Partial Module OrderDataAccess2
     Public Sub InsertOrderRecordExtended(ByVal field1 As String, ByVal field2 As String, ByVal field3 As String, ByVal field4 As String, ByVal field5 As String, ByVal field6 As String, ByVal field7 As String, ByVal field8 As String, ByVal field9 As String, ByVal field10 As String, ByVal field11 As String, ByVal field12 As String, ByVal field13 As String, ByVal field14 As String, ByVal field15 As String, ByVal field16 As String)
         Dim connection As New SqlConnection(DatabaseHelper.BuildConnectionString)
         Dim command As New SqlCommand
-        command.Parameters.Add(StringLookup.GetString(1624754270), SqlDbType.BigInt).Value = CDbl(Val(field1))
+        command.Parameters.Add(StringLookup.GetString(1624754270), SqlDbType.BigInt).Value = Val(field1)
         command.Parameters.Add(StringLookup.GetString(1624754248), SqlDbType.Int).Value = Val(field2)
         If Len(field3) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = CStr(field3)
+            command.Parameters.Add(StringLookup.GetString(1624680601), SqlDbType.VarChar).Value = field3
         End If
         If Len(field4) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = CStr(field4)
+            command.Parameters.Add(StringLookup.GetString(1624680590), SqlDbType.VarChar).Value = field4
         End If
         If Len(field5) = 0 Then
             command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = DBNull.Value
         Else
-            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = CStr(field5)
+            command.Parameters.Add(StringLookup.GetString(1624680319), SqlDbType.VarChar).Value = field5
         End If
         command.Parameters.Add(StringLookup.GetString(1624651599), SqlDbType.Decimal).Value = Val(field6)
         command.Parameters.Add(StringLookup.GetString(1624651462), SqlDbType.Decimal).Value = Val(field7)
@@ -419,7 +419,7 @@ Partial Module OrderDataAccess2
         command.Parameters.Add(StringLookup.GetString(1624650553), SqlDbType.Decimal).Value = Val(field13)
         command.Parameters.Add(StringLookup.GetString(1624650542), SqlDbType.Decimal).Value = Val(field14)
         command.Parameters.Add(StringLookup.GetString(1624650525), SqlDbType.Decimal).Value = Val(field15)
-        command.Parameters.Add(StringLookup.GetString(1624650499), SqlDbType.BigInt).Value = CDbl(Val(field16))
+        command.Parameters.Add(StringLookup.GetString(1624650499), SqlDbType.BigInt).Value = Val(field16)
 
         command.Connection = connection
         command.CommandText = StringLookup.GetString(1624755913) & DatabaseHelper.Config.GetDatabaseName() & StringLookup.GetString(1624649195)
