@@ -488,7 +488,7 @@ Module OrderSyncService
 
         Catch ex As WebException
 
-            Dim exception = CType(ex, WebException)
+            Dim exception = ex
 
             ' A protocol error means the server answered with a status code. Its body is parsed as
             ' an ApiResponse, so API errors come back as a normal result. If that body cannot be
