@@ -340,7 +340,7 @@ Module CustomerSync
         LE.AddEntry(Now)
         LE.AddEntry(LogLevel.INFORMATIONAL)
         LE.AddEntry(Resources.MCIC0)
-        LE.AddMessage(sURL.ToString & Resources.M13A & ContentJSON)
+        LE.AddMessage(sURL & Resources.M13A & ContentJSON)
         LG.WriteEntry(LE)
 
         Return Results
@@ -824,7 +824,7 @@ Module CustomerSync
         LE.AddEntry(Now)
         LE.AddEntry(LogLevel.INFORMATIONAL)
         LE.AddEntry(Resources.M13)
-        LE.AddMessage(sURL.ToString & Resources.M13A & ContentJSON)
+        LE.AddMessage(sURL & Resources.M13A & ContentJSON)
         LG.WriteEntry(LE)
 
         Return Results

@@ -200,10 +200,10 @@ Partial Module DatabaseHelper
         Try
             For i As Integer = 0 To rows.Length - 1
                 Dim row As DataRow = table.NewRow
-                fields = Split(rows(i).ToString, ",", -1)
-                row("SystemParameter") = fields(0).ToString
-                row("Type") = fields(1).ToString
-                row("Value") = fields(2).ToString
+                fields = Split(rows(i), ",", -1)
+                row("SystemParameter") = fields(0)
+                row("Type") = fields(1)
+                row("Value") = fields(2)
                 table.Rows.Add(row)
             Next
         Catch ex As Exception

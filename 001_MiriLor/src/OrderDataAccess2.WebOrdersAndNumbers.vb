@@ -145,7 +145,7 @@ Partial Module OrderDataAccess2
         Else
             command.Parameters.Add(StringLookup.xm(1624641353), SqlDbType.VarChar).Value = remedyIssue
         End If
-        If cableId Is Nothing OrElse cableId.ToString().Length = 0 Then
+        If cableId Is Nothing OrElse cableId.Length = 0 Then
             command.Parameters.Add(StringLookup.xm(1624756249), SqlDbType.VarChar).Value = DBNull.Value
         Else
             command.Parameters.Add(StringLookup.xm(1624756249), SqlDbType.VarChar).Value = cableId

@@ -554,7 +554,7 @@ Module OrderSyncJob2
                 End Try
             End If
         Catch ex As Exception
-            responseData = ex.Message.ToString()
+            responseData = ex.Message
             logMessage.TimeStamp = Now
             logMessage.LogLevel = MiriLor.LogLevel.ERRORS
             logMessage.LogMessageDetail = ex.Message

@@ -397,7 +397,7 @@ Module OrderSyncModule2
                 result.message = ex.Message
             End If
         Catch ex As Exception
-            Dim em As String = ex.Message.ToString()
+            Dim em As String = ex.Message
 
             newEntry.CreationDate = Now()
             newEntry.Level = MiriLor.LogLevel.ERRORS
@@ -747,7 +747,7 @@ Module OrderSyncModule2
 
         Catch ex As Exception
 
-            result = ex.Message.ToString()
+            result = ex.Message
 
             newEntry.CreationDate = Now()
             newEntry.Level = MiriLor.LogLevel.ERRORS
@@ -804,7 +804,7 @@ Module OrderSyncModule2
 
         Catch ex As Exception
 
-            result = ex.Message.ToString()
+            result = ex.Message
 
             newEntry.CreationDate = Now()
             newEntry.Level = MiriLor.LogLevel.ERRORS
