@@ -18,20 +18,20 @@ Public Class AppConfig
     Public Property CompanyKey As String ' cpdatabase
     Public Property LoginName As String ' cpdbuser
     Public Property EncryptedPassword As String ' cpdbpassword
-    Public Property Text1 As String ' cpstoreid
-    Public Property Text2 As String ' modretuser
-    Public Property Text3 As String ' modretpassword
+    Public Property StoreId As String ' cpstoreid
+    Public Property StoreLogin As String ' modretuser
+    Public Property StorePassword As String ' modretpassword
     Public Property Text4 As String ' modretwebservicekey
-    Public Property Number1 As Integer ' timer
+    Public Property DataLoadInterval As Integer ' timer
     Public Property MaximumLogEntries As Integer ' fullsyntimer
-    Public Property Flag1 As Boolean ' ordersenabled
-    Public Property Text5 As String ' cpstationid
-    Public Property Text6 As String ' cpdrawerid
-    Public Property Text7 As String ' cppayment
-    Public Property Text8 As String ' cpslsrep
-    Public Property Text9 As String ' cpcurncycod
-    Public Property Text10 As String ' cptaxcod
-    Public Property Text11 As String ' cpinvloc
+    Public Property OrdersEnabled As Boolean ' ordersenabled
+    Public Property StationId As String ' cpstationid
+    Public Property DrawerId As String ' cpdrawerid
+    Public Property DefaultPaymentCode As String ' cppayment
+    Public Property SalesRep As String ' cpslsrep
+    Public Property CurrencyCode As String ' cpcurncycod
+    Public Property TaxCode As String ' cptaxcod
+    Public Property DefaultLocation As String ' cpinvloc
     Public Property Text12 As String ' cpprice
     Public Property Text13 As String ' cpslsprice
     Public Property Flag2 As Boolean ' cpplanpromo
@@ -144,8 +144,8 @@ Public Class AppConfig
     Public Sub SaveGroup1(ByVal text12 As String, ByVal text13 As String, ByVal flag2 As Boolean, ByVal text14 As String)
         Store(1624737722, text12, 1624737702, text13, 1624737687, flag2, 1624737669, text14)
     End Sub
-    Public Sub SaveGroup2(ByVal flag1 As Boolean, ByVal text5 As String, ByVal text6 As String, ByVal text7 As String, ByVal text8 As String, ByVal text9 As String, ByVal text10 As String, ByVal text11 As String, ByVal text15 As String, ByVal flag3 As Boolean, ByVal flag4 As Boolean, ByVal text16 As String, ByVal text17 As String)
-        Store(1624737514, flag1, 1624737502, text5, 1624737484, text6, 1624737469, text7, 1624737453, text8, 1624737436, text9, 1624737410, text10, 1624737149, text11, 1624737132, text15, 1624737097, flag3, 1624737000, flag4, 1624736599, text16, 1624736697, text17)
+    Public Sub SaveGroup2(ByVal ordersEnabled As Boolean, ByVal stationId As String, ByVal drawerId As String, ByVal defaultPaymentCode As String, ByVal salesRep As String, ByVal currencyCode As String, ByVal taxCode As String, ByVal defaultLocation As String, ByVal text15 As String, ByVal flag3 As Boolean, ByVal flag4 As Boolean, ByVal text16 As String, ByVal text17 As String)
+        Store(1624737514, ordersEnabled, 1624737502, stationId, 1624737484, drawerId, 1624737469, defaultPaymentCode, 1624737453, salesRep, 1624737436, currencyCode, 1624737410, taxCode, 1624737149, defaultLocation, 1624737132, text15, 1624737097, flag3, 1624737000, flag4, 1624736599, text16, 1624736697, text17)
     End Sub
     Public Sub SaveCredentials(ByVal instanceName As String, ByVal companyKey As String, ByVal loginName As String, ByVal encryptedPassword As String)
         Store(1624737558, instanceName, 1624737543, companyKey, 1624737780, loginName, 1624737767, encryptedPassword)
@@ -378,7 +378,7 @@ Public Class AppConfig
         Return Flag30
     End Function
     Public Function CustomerHierarchy() As String
-        Return Text1
+        Return StoreId
     End Function
     Public Function EmailEnabled() As Boolean
         Return Flag7
@@ -387,7 +387,7 @@ Public Class AppConfig
         Return Flag9
     End Function
     Public Function GetCurrencyCode() As String
-        Return Text9
+        Return CurrencyCode
     End Function
     Public Function GetCustomerCategory() As String
         Return Text44
@@ -399,13 +399,13 @@ Public Class AppConfig
         Return DatabaseName
     End Function
     Public Function GetDataLoadInterval() As Integer
-        Return Number1
+        Return DataLoadInterval
     End Function
     Public Function GetDefaultLocation() As String
-        Return Text11
+        Return DefaultLocation
     End Function
     Public Function GetDefaultPaymentCode() As String
-        Return Text7
+        Return DefaultPaymentCode
     End Function
     Public Function GetEmailFrom() As String
         Return Text23
@@ -432,28 +432,28 @@ Public Class AppConfig
         Return Text12
     End Function
     Public Function GetRegisterId() As String
-        Return Text6
+        Return DrawerId
     End Function
     Public Function GetSpecialCardType() As String
         Return Text18
     End Function
     Public Function GetStationId() As String
-        Return Text5
+        Return StationId
     End Function
     Public Function GetStoreCode() As String
-        Return Text1
+        Return StoreId
     End Function
     Public Function GetStoreCreditPaymentCode() As String
         Return Text16
     End Function
     Public Function GetStoreID() As String
-        Return Text1
+        Return StoreId
     End Function
     Public Function GetStoreLogin() As String
-        Return Text2
+        Return StoreLogin
     End Function
     Public Function GetStorePassword() As String
-        Return Text3
+        Return StorePassword
     End Function
     Public Function GetWebServiceKey() As String
         Return Text4
@@ -462,7 +462,7 @@ Public Class AppConfig
         Return Text15
     End Function
     Public Function IsOrderUploadEnabled() As Boolean
-        Return Flag1
+        Return OrdersEnabled
     End Function
     Public Function IsScheduleCheckEnabled() As Boolean
         Return Flag44
@@ -486,7 +486,7 @@ Public Class AppConfig
         Return Flag50
     End Function
     Public Function ReturnStoreID() As String
-        Return Text1
+        Return StoreId
     End Function
     Public Function RunCustomProcedure() As Boolean
         Return Flag21
@@ -530,28 +530,28 @@ Public Class AppConfig
 
     ' Setters over the slots; they change the running settings only.
     Public Sub SetCurrencyCode(ByVal value As String)
-        Text9 = value
+        CurrencyCode = value
     End Sub
     Public Sub SetDefaultGiftCardCode(ByVal value As String)
         Text36 = value
     End Sub
     Public Sub SetDefaultInvLocId(ByVal value As String)
-        Text11 = value
+        DefaultLocation = value
     End Sub
     Public Sub SetDefaultPayment(ByVal value As String)
-        Text7 = value
+        DefaultPaymentCode = value
     End Sub
     Public Sub SetDefaultSalesRep(ByVal value As String)
-        Text8 = value
+        SalesRep = value
     End Sub
     Public Sub SetDefaultTaxCode(ByVal value As String)
-        Text10 = value
+        TaxCode = value
     End Sub
     Public Sub SetDefProContCode(ByVal value As String)
         Text33 = value
     End Sub
     Public Sub SetDrawerId(ByVal value As String)
-        Text6 = value
+        DrawerId = value
     End Sub
     Public Sub SetGiftCertPayment(ByVal value As String)
         Text17 = value
@@ -560,10 +560,10 @@ Public Class AppConfig
         Text16 = value
     End Sub
     Public Sub SetStationId(ByVal value As String)
-        Text5 = value
+        StationId = value
     End Sub
     Public Sub SetStoreId(ByVal value As String)
-        Text1 = value
+        StoreId = value
     End Sub
 
     ' Settings with no slot: each reads the column it names in the settings row (its own name, or the
@@ -767,7 +767,7 @@ Public Class AppConfig
         Return CStr(Setting("GetSourceSchema", String.Empty))
     End Function
     Public Function GetStoreLoginId() As String
-        Return Text2
+        Return StoreLogin
     End Function
     Public Function GetTablePrefix() As String
         Return CStr(Setting("GetTablePrefix", String.Empty))

@@ -56,25 +56,25 @@ Partial Friend Module DatabaseHelper
         Config.CompanyKey = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737543)))
         Config.LoginName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737780)))
         Config.EncryptedPassword = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737767)))
-        Config.Text1 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737738)))
-        Config.Text2 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737383)))
-        Config.Text3 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737364)))
+        Config.StoreId = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737738)))
+        Config.StoreLogin = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737383)))
+        Config.StorePassword = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737364)))
         Config.Text4 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737337)))
         ' The web key sent to MRCPIAPIV2 (BelviLio's DataAccess2.SettingsFilePath).
         cgr = Config.GetWebServiceKey()
-        Config.Number1 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737319)))
+        Config.DataLoadInterval = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737319)))
         Config.MaximumLogEntries = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737288)))
         ' Values below 700 become 1500, for example 500 becomes 1500 while 700 is kept. The
         ' corrected value is only held in memory and is not saved back.
         If Config.MaximumLogEntries < 700 Then Config.MaximumLogEntries = 1500
-        Config.Flag1 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737514)))
-        Config.Text5 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737502)))
-        Config.Text6 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737484)))
-        Config.Text7 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737469)))
-        Config.Text8 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737453)))
-        Config.Text9 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737436)))
-        Config.Text10 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737410)))
-        Config.Text11 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737149)))
+        Config.OrdersEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737514)))
+        Config.StationId = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737502)))
+        Config.DrawerId = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737484)))
+        Config.DefaultPaymentCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737469)))
+        Config.SalesRep = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737453)))
+        Config.CurrencyCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737436)))
+        Config.TaxCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737410)))
+        Config.DefaultLocation = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737149)))
         Config.Text12 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737722)))
         ' These three columns form one group. If any of them fails, all three are reset to
         ' defaults and saved together, which overwrites values that were read without error.
@@ -109,7 +109,7 @@ Partial Friend Module DatabaseHelper
             Config.Text16 = String.Empty
             ' Text17 is read only further down, so this call passes whatever Config.Text17 holds
             ' at this point.
-            Config.SaveGroup2(Config.Flag1, Config.Text5, Config.Text6, Config.Text7, Config.Text8, Config.Text9, Config.Text10, Config.Text11, Config.Text15, Config.Flag3, Config.Flag4, Config.Text16, Config.Text17)
+            Config.SaveGroup2(Config.OrdersEnabled, Config.StationId, Config.DrawerId, Config.DefaultPaymentCode, Config.SalesRep, Config.CurrencyCode, Config.TaxCode, Config.DefaultLocation, Config.Text15, Config.Flag3, Config.Flag4, Config.Text16, Config.Text17)
         End Try
         ' The stored password is expected in encrypted form. If decryption throws, the stored
         ' value is treated as plain text.
@@ -706,31 +706,31 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624686532) & Config.EncryptedPassword
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686502) & Config.Text1
+            settingEntry.Message = StringLookup.GetString(1624686502) & Config.StoreId
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686477) & Config.Text2
+            settingEntry.Message = StringLookup.GetString(1624686477) & Config.StoreLogin
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624686185) & Config.Text4
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686146) & Config.Number1.ToString()
+            settingEntry.Message = StringLookup.GetString(1624686146) & Config.DataLoadInterval.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624686133) & Config.MaximumLogEntries.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686103) & Config.Flag1.ToString()
+            settingEntry.Message = StringLookup.GetString(1624686103) & Config.OrdersEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686326) & Config.Text5
+            settingEntry.Message = StringLookup.GetString(1624686326) & Config.StationId
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686291) & Config.Text6
+            settingEntry.Message = StringLookup.GetString(1624686291) & Config.DrawerId
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686271) & Config.Text7
+            settingEntry.Message = StringLookup.GetString(1624686271) & Config.DefaultPaymentCode
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686234) & Config.Text8
+            settingEntry.Message = StringLookup.GetString(1624686234) & Config.SalesRep
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686208) & Config.Text9
+            settingEntry.Message = StringLookup.GetString(1624686208) & Config.CurrencyCode
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685933) & Config.Text10
+            settingEntry.Message = StringLookup.GetString(1624685933) & Config.TaxCode
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685899) & Config.Text11
+            settingEntry.Message = StringLookup.GetString(1624685899) & Config.DefaultLocation
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685873) & Config.Text12
             settingLog.WriteEntry(settingEntry)
