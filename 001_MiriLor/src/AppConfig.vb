@@ -32,12 +32,12 @@ Public Class AppConfig
     Public Property CurrencyCode As String ' cpcurncycod
     Public Property TaxCode As String ' cptaxcod
     Public Property DefaultLocation As String ' cpinvloc
-    Public Property Text12 As String ' cpprice
-    Public Property Text13 As String ' cpslsprice
-    Public Property Flag2 As Boolean ' cpplanpromo
-    Public Property Text14 As String ' cpbarcodtype
-    Public Property Text15 As String ' cpimptype
-    Public Property Flag3 As Boolean ' weborderno
+    Public Property PriceField As String ' cpprice
+    Public Property SalePriceField As String ' cpslsprice
+    Public Property PlannedPromotionsEnabled As Boolean ' cpplanpromo
+    Public Property BarcodeType As String ' cpbarcodtype
+    Public Property ImportType As String ' cpimptype
+    Public Property UseWebTicketNumbers As Boolean ' weborderno
     Public Property Text18 As String ' webcardtype
     Public Property Text19 As String ' webcardcpfield
     Public Property Flag5 As Boolean ' shipenabled
@@ -54,14 +54,14 @@ Public Class AppConfig
     Public Property Flag11 As Boolean ' invbylocenabled
     Public Property DetailedLogging As Boolean ' debugenabled
     Public Property Flag13 As Boolean ' autoupdate
-    Public Property Flag4 As Boolean ' autoimport
+    Public Property AutoImport As Boolean ' autoimport
     Public Property Flag14 As Boolean ' singledrawer
     Public Property Text25 As String ' itemdescfield
     Public Property Flag15 As Boolean ' orderpayments
     Public Property Text26 As String ' catalogname
     Public Property Flag16 As Boolean ' gfcenabled
-    Public Property Text16 As String ' cpliabilitypayment
-    Public Property Text17 As String ' CpgcPayment
+    Public Property LiabilityPaymentCode As String ' cpliabilitypayment
+    Public Property GiftCardPaymentCode As String ' CpgcPayment
     Public Property Flag17 As Boolean ' customselectmode
     Public Property Text27 As String ' customitemselect
     Public Property Text28 As String ' customgriddedselect
@@ -141,11 +141,11 @@ Public Class AppConfig
     Public Property Text54 As String ' MiscFeeLineItem
 
     ' Write-backs: each stores its values in the columns LoadSettings reads them from.
-    Public Sub SaveGroup1(ByVal text12 As String, ByVal text13 As String, ByVal flag2 As Boolean, ByVal text14 As String)
-        Store(1624737722, text12, 1624737702, text13, 1624737687, flag2, 1624737669, text14)
+    Public Sub SaveGroup1(ByVal priceField As String, ByVal salePriceField As String, ByVal plannedPromotionsEnabled As Boolean, ByVal barcodeType As String)
+        Store(1624737722, priceField, 1624737702, salePriceField, 1624737687, plannedPromotionsEnabled, 1624737669, barcodeType)
     End Sub
-    Public Sub SaveGroup2(ByVal ordersEnabled As Boolean, ByVal stationId As String, ByVal drawerId As String, ByVal defaultPaymentCode As String, ByVal salesRep As String, ByVal currencyCode As String, ByVal taxCode As String, ByVal defaultLocation As String, ByVal text15 As String, ByVal flag3 As Boolean, ByVal flag4 As Boolean, ByVal text16 As String, ByVal text17 As String)
-        Store(1624737514, ordersEnabled, 1624737502, stationId, 1624737484, drawerId, 1624737469, defaultPaymentCode, 1624737453, salesRep, 1624737436, currencyCode, 1624737410, taxCode, 1624737149, defaultLocation, 1624737132, text15, 1624737097, flag3, 1624737000, flag4, 1624736599, text16, 1624736697, text17)
+    Public Sub SaveGroup2(ByVal ordersEnabled As Boolean, ByVal stationId As String, ByVal drawerId As String, ByVal defaultPaymentCode As String, ByVal salesRep As String, ByVal currencyCode As String, ByVal taxCode As String, ByVal defaultLocation As String, ByVal importType As String, ByVal useWebTicketNumbers As Boolean, ByVal autoImport As Boolean, ByVal liabilityPaymentCode As String, ByVal giftCardPaymentCode As String)
+        Store(1624737514, ordersEnabled, 1624737502, stationId, 1624737484, drawerId, 1624737469, defaultPaymentCode, 1624737453, salesRep, 1624737436, currencyCode, 1624737410, taxCode, 1624737149, defaultLocation, 1624737132, importType, 1624737097, useWebTicketNumbers, 1624737000, autoImport, 1624736599, liabilityPaymentCode, 1624736697, giftCardPaymentCode)
     End Sub
     Public Sub SaveCredentials(ByVal instanceName As String, ByVal companyKey As String, ByVal loginName As String, ByVal encryptedPassword As String)
         Store(1624737558, instanceName, 1624737543, companyKey, 1624737780, loginName, 1624737767, encryptedPassword)
@@ -180,8 +180,8 @@ Public Class AppConfig
     Public Sub SaveFlag13(ByVal flag13 As Boolean)
         Store(1624737019, flag13)
     End Sub
-    Public Sub SaveFlag4(ByVal flag4 As Boolean)
-        Store(1624737000, flag4)
+    Public Sub SaveAutoImport(ByVal autoImport As Boolean)
+        Store(1624737000, autoImport)
     End Sub
     Public Sub SaveFlag14(ByVal flag14 As Boolean)
         Store(1624736985, flag14)
@@ -198,11 +198,11 @@ Public Class AppConfig
     Public Sub SaveFlag16(ByVal flag16 As Boolean)
         Store(1624736626, flag16)
     End Sub
-    Public Sub SaveText16(ByVal text16 As String)
-        Store(1624736599, text16)
+    Public Sub SaveLiabilityPaymentCode(ByVal liabilityPaymentCode As String)
+        Store(1624736599, liabilityPaymentCode)
     End Sub
-    Public Sub SaveText17(ByVal text17 As String)
-        Store(1624736697, text17)
+    Public Sub SaveGiftCardPaymentCode(ByVal giftCardPaymentCode As String)
+        Store(1624736697, giftCardPaymentCode)
     End Sub
     Public Sub SaveGroup4(ByVal flag17 As Boolean, ByVal text27 As String, ByVal text28 As String)
         Store(1624736572, flag17, 1624736551, text27, 1624736759, text28)
@@ -414,7 +414,7 @@ Public Class AppConfig
         Return Text22
     End Function
     Public Function GetGiftCardPaymentCode() As String
-        Return Text17
+        Return GiftCardPaymentCode
     End Function
     Public Function GetLogLevel() As MiriLor.LogLevel
         Return LogLevel
@@ -429,7 +429,7 @@ Public Class AppConfig
         Return Text50
     End Function
     Public Function GetPriceLevel() As String
-        Return Text12
+        Return PriceField
     End Function
     Public Function GetRegisterId() As String
         Return DrawerId
@@ -444,7 +444,7 @@ Public Class AppConfig
         Return StoreId
     End Function
     Public Function GetStoreCreditPaymentCode() As String
-        Return Text16
+        Return LiabilityPaymentCode
     End Function
     Public Function GetStoreID() As String
         Return StoreId
@@ -459,7 +459,7 @@ Public Class AppConfig
         Return Text4
     End Function
     Public Function IntegrationType() As String
-        Return Text15
+        Return ImportType
     End Function
     Public Function IsOrderUploadEnabled() As Boolean
         Return OrdersEnabled
@@ -554,10 +554,10 @@ Public Class AppConfig
         DrawerId = value
     End Sub
     Public Sub SetGiftCertPayment(ByVal value As String)
-        Text17 = value
+        GiftCardPaymentCode = value
     End Sub
     Public Sub SetLiabilityPayment(ByVal value As String)
-        Text16 = value
+        LiabilityPaymentCode = value
     End Sub
     Public Sub SetStationId(ByVal value As String)
         StationId = value

@@ -46,7 +46,7 @@ Partial Friend Module DatabaseHelper
                 If CachedTables Is Nothing Then Throw
             End If
         End Try
-        ' The columns from here through Text12 are read without a Try. A missing row, a missing
+        ' The columns from here through PriceField are read without a Try. A missing row, a missing
         ' column or a value that cannot be converted throws out of LoadSettings, and none of the
         ' defaults below are applied.
         Config.ConfigurationDate = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737647)))
@@ -75,41 +75,41 @@ Partial Friend Module DatabaseHelper
         Config.CurrencyCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737436)))
         Config.TaxCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737410)))
         Config.DefaultLocation = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737149)))
-        Config.Text12 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737722)))
+        Config.PriceField = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737722)))
         ' These three columns form one group. If any of them fails, all three are reset to
         ' defaults and saved together, which overwrites values that were read without error.
         Try
-            Config.Text13 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737702)))
-            Config.Flag2 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737687)))
-            Config.Text14 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737669)))
+            Config.SalePriceField = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737702)))
+            Config.PlannedPromotionsEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737687)))
+            Config.BarcodeType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737669)))
         Catch
-            Config.Text13 = String.Empty
-            Config.Flag2 = True
-            Config.Text14 = StringLookup.GetString(1624737384)
-            ' Text12 comes from the required block above, so the saved group keeps the stored
-            ' Text12 alongside the new defaults.
-            Config.SaveGroup1(Config.Text12, Config.Text13, Config.Flag2, Config.Text14)
+            Config.SalePriceField = String.Empty
+            Config.PlannedPromotionsEnabled = True
+            Config.BarcodeType = StringLookup.GetString(1624737384)
+            ' PriceField comes from the required block above, so the saved group keeps the stored
+            ' PriceField alongside the new defaults.
+            Config.SaveGroup1(Config.PriceField, Config.SalePriceField, Config.PlannedPromotionsEnabled, Config.BarcodeType)
         End Try
         Try
-            Config.Text15 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737132)))
+            Config.ImportType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737132)))
         Catch
             ' This default is not saved on its own. It reaches storage only through SaveGroup2
-            ' when the Flag3 column is also missing.
-            Config.Text15 = StringLookup.GetString(1624737116)
+            ' when the UseWebTicketNumbers column is also missing.
+            Config.ImportType = StringLookup.GetString(1624737116)
         End Try
-        ' A missing Flag3 also resets Flag4 and Text16 and saves a large group that includes
-        ' Text15 and values from the required block.
+        ' A missing UseWebTicketNumbers also resets AutoImport and LiabilityPaymentCode and saves a large group that includes
+        ' ImportType and values from the required block.
         Try
-            Config.Flag3 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737097)))
+            Config.UseWebTicketNumbers = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737097)))
         Catch
-            Config.Flag3 = False
-            ' Flag4 and Text16 are read again further down, which replaces these values whenever
+            Config.UseWebTicketNumbers = False
+            ' AutoImport and LiabilityPaymentCode are read again further down, which replaces these values whenever
             ' those columns exist.
-            Config.Flag4 = True
-            Config.Text16 = String.Empty
-            ' Text17 is read only further down, so this call passes whatever Config.Text17 holds
+            Config.AutoImport = True
+            Config.LiabilityPaymentCode = String.Empty
+            ' GiftCardPaymentCode is read only further down, so this call passes whatever Config.GiftCardPaymentCode holds
             ' at this point.
-            Config.SaveGroup2(Config.OrdersEnabled, Config.StationId, Config.DrawerId, Config.DefaultPaymentCode, Config.SalesRep, Config.CurrencyCode, Config.TaxCode, Config.DefaultLocation, Config.Text15, Config.Flag3, Config.Flag4, Config.Text16, Config.Text17)
+            Config.SaveGroup2(Config.OrdersEnabled, Config.StationId, Config.DrawerId, Config.DefaultPaymentCode, Config.SalesRep, Config.CurrencyCode, Config.TaxCode, Config.DefaultLocation, Config.ImportType, Config.UseWebTicketNumbers, Config.AutoImport, Config.LiabilityPaymentCode, Config.GiftCardPaymentCode)
         End Try
         ' The stored password is expected in encrypted form. If decryption throws, the stored
         ' value is treated as plain text.
@@ -197,10 +197,10 @@ Partial Friend Module DatabaseHelper
             Config.SaveFlag13(Config.Flag13)
         End Try
         Try
-            Config.Flag4 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737000)))
+            Config.AutoImport = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737000)))
         Catch
-            Config.Flag4 = True
-            Config.SaveFlag4(Config.Flag4)
+            Config.AutoImport = True
+            Config.SaveAutoImport(Config.AutoImport)
         End Try
         Try
             Config.Flag14 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736985)))
@@ -236,16 +236,16 @@ Partial Friend Module DatabaseHelper
             CheckSchemaVersion()
         End Try
         Try
-            Config.Text16 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736599)))
+            Config.LiabilityPaymentCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736599)))
         Catch
-            Config.Text16 = String.Empty
-            Config.SaveText16(Config.Text16)
+            Config.LiabilityPaymentCode = String.Empty
+            Config.SaveLiabilityPaymentCode(Config.LiabilityPaymentCode)
         End Try
         Try
-            Config.Text17 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736697)))
+            Config.GiftCardPaymentCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736697)))
         Catch
-            Config.Text17 = String.Empty
-            Config.SaveText17(Config.Text17)
+            Config.GiftCardPaymentCode = String.Empty
+            Config.SaveGiftCardPaymentCode(Config.GiftCardPaymentCode)
         End Try
         Try
             Config.Flag17 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736572)))
@@ -673,8 +673,8 @@ Partial Friend Module DatabaseHelper
         CurrentUserName = session.GetCurrentUser().GetName()
         VersionPrefix = GetVersionPrefix()
         ' Both operands are Boolean, so And gives the same result as AndAlso here. An ERRORS entry
-        ' is written when both Flag34 and Flag2 are True.
-        If Config.Flag34 And Config.Flag2 Then
+        ' is written when both Flag34 and PlannedPromotionsEnabled are True.
+        If Config.Flag34 And Config.PlannedPromotionsEnabled Then
             Dim errorLog As New ActivityLogger
             Dim errorEntry As New ActivityLogger.LogEntry
             errorEntry.EntryDate = Now
@@ -732,17 +732,17 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685899) & Config.DefaultLocation
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685873) & Config.Text12
+            settingEntry.Message = StringLookup.GetString(1624685873) & Config.PriceField
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685854) & Config.Text13
+            settingEntry.Message = StringLookup.GetString(1624685854) & Config.SalePriceField
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686074) & Config.Flag2.ToString()
+            settingEntry.Message = StringLookup.GetString(1624686074) & Config.PlannedPromotionsEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686055) & Config.Text14
+            settingEntry.Message = StringLookup.GetString(1624686055) & Config.BarcodeType
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624686017) & Config.Text15
+            settingEntry.Message = StringLookup.GetString(1624686017) & Config.ImportType
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685996) & Config.Flag3.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685996) & Config.UseWebTicketNumbers.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685960) & Config.Text18
             settingLog.WriteEntry(settingEntry)
@@ -774,7 +774,7 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685557) & Config.Flag13.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685526) & Config.Flag4.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685526) & Config.AutoImport.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685491) & Config.Flag14.ToString()
             settingLog.WriteEntry(settingEntry)
@@ -788,9 +788,9 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685081) & Config.Flag10.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685305) & Config.Text16.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685305) & Config.LiabilityPaymentCode.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685266) & Config.Text17.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685266) & Config.GiftCardPaymentCode.ToString()
             settingLog.WriteEntry(settingEntry)
             ' CompanyCode comes from QueryRawValue above, so this line runs after the database
             ' query.
