@@ -38,20 +38,20 @@ Public Class AppConfig
     Public Property BarcodeType As String ' cpbarcodtype
     Public Property ImportType As String ' cpimptype
     Public Property UseWebTicketNumbers As Boolean ' weborderno
-    Public Property Text18 As String ' webcardtype
-    Public Property Text19 As String ' webcardcpfield
-    Public Property Flag5 As Boolean ' shipenabled
-    Public Property Flag6 As Boolean ' cphtmldesc
-    Public Property Text20 As String ' smtphost
-    Public Property Text21 As String ' smtpport
-    Public Property Text22 As String ' smtpto
-    Public Property Text23 As String ' smtpfrom
-    Public Property Flag7 As Boolean ' smtpenable
-    Public Property Flag8 As Boolean ' smtpordersuccess
-    Public Property Flag9 As Boolean ' smtporderfailed
-    Public Property Text24 As String ' cpmisccharge
-    Public Property Flag10 As Boolean ' miscchargetax
-    Public Property Flag11 As Boolean ' invbylocenabled
+    Public Property SpecialCardType As String ' webcardtype
+    Public Property SpecialCardField As String ' webcardcpfield
+    Public Property ShippingEnabled As Boolean ' shipenabled
+    Public Property HtmlDescriptions As Boolean ' cphtmldesc
+    Public Property SmtpHost As String ' smtphost
+    Public Property SmtpPort As String ' smtpport
+    Public Property EmailTo As String ' smtpto
+    Public Property EmailFrom As String ' smtpfrom
+    Public Property SmtpEnabled As Boolean ' smtpenable
+    Public Property EmailOnSuccess As Boolean ' smtpordersuccess
+    Public Property EmailOnFailure As Boolean ' smtporderfailed
+    Public Property MiscChargeCode As String ' cpmisccharge
+    Public Property MiscChargeTaxable As Boolean ' miscchargetax
+    Public Property InventoryByLocationEnabled As Boolean ' invbylocenabled
     Public Property DetailedLogging As Boolean ' debugenabled
     Public Property Flag13 As Boolean ' autoupdate
     Public Property AutoImport As Boolean ' autoimport
@@ -150,29 +150,29 @@ Public Class AppConfig
     Public Sub SaveCredentials(ByVal instanceName As String, ByVal companyKey As String, ByVal loginName As String, ByVal encryptedPassword As String)
         Store(1624737558, instanceName, 1624737543, companyKey, 1624737780, loginName, 1624737767, encryptedPassword)
     End Sub
-    Public Sub SaveText18(ByVal text18 As String)
-        Store(1624737086, text18)
+    Public Sub SaveSpecialCardType(ByVal specialCardType As String)
+        Store(1624737086, specialCardType)
     End Sub
-    Public Sub SaveText19(ByVal text19 As String)
-        Store(1624737051, text19)
+    Public Sub SaveSpecialCardField(ByVal specialCardField As String)
+        Store(1624737051, specialCardField)
     End Sub
-    Public Sub SaveFlag5(ByVal flag5 As Boolean)
-        Store(1624737267, flag5)
+    Public Sub SaveShippingEnabled(ByVal shippingEnabled As Boolean)
+        Store(1624737267, shippingEnabled)
     End Sub
-    Public Sub SaveFlag6(ByVal flag6 As Boolean)
-        Store(1624737249, flag6)
+    Public Sub SaveHtmlDescriptions(ByVal htmlDescriptions As Boolean)
+        Store(1624737249, htmlDescriptions)
     End Sub
-    Public Sub SaveGroup3(ByVal text20 As String, ByVal text21 As String, ByVal text22 As String, ByVal text23 As String, ByVal flag7 As Boolean, ByVal flag8 As Boolean, ByVal flag9 As Boolean)
-        Store(1624737238, text20, 1624737201, text21, 1624737177, text22, 1624737162, text23, 1624737157, flag7, 1624736874, flag8, 1624736861, flag9)
+    Public Sub SaveGroup3(ByVal smtpHost As String, ByVal smtpPort As String, ByVal emailTo As String, ByVal emailFrom As String, ByVal smtpEnabled As Boolean, ByVal emailOnSuccess As Boolean, ByVal emailOnFailure As Boolean)
+        Store(1624737238, smtpHost, 1624737201, smtpPort, 1624737177, emailTo, 1624737162, emailFrom, 1624737157, smtpEnabled, 1624736874, emailOnSuccess, 1624736861, emailOnFailure)
     End Sub
-    Public Sub SaveText24(ByVal text24 As String)
-        Store(1624736839, text24)
+    Public Sub SaveMiscChargeCode(ByVal miscChargeCode As String)
+        Store(1624736839, miscChargeCode)
     End Sub
-    Public Sub SaveFlag10(ByVal flag10 As Boolean)
-        Store(1624736611, flag10)
+    Public Sub SaveMiscChargeTaxable(ByVal miscChargeTaxable As Boolean)
+        Store(1624736611, miscChargeTaxable)
     End Sub
-    Public Sub SaveFlag11(ByVal flag11 As Boolean)
-        Store(1624736802, flag11)
+    Public Sub SaveInventoryByLocationEnabled(ByVal inventoryByLocationEnabled As Boolean)
+        Store(1624736802, inventoryByLocationEnabled)
     End Sub
     Public Sub SaveDetailedLogging(ByVal detailedLogging As Boolean)
         Store(1624736788, detailedLogging)
@@ -381,10 +381,10 @@ Public Class AppConfig
         Return StoreId
     End Function
     Public Function EmailEnabled() As Boolean
-        Return Flag7
+        Return SmtpEnabled
     End Function
     Public Function EmailOnError() As Boolean
-        Return Flag9
+        Return EmailOnFailure
     End Function
     Public Function GetCurrencyCode() As String
         Return CurrencyCode
@@ -408,10 +408,10 @@ Public Class AppConfig
         Return DefaultPaymentCode
     End Function
     Public Function GetEmailFrom() As String
-        Return Text23
+        Return EmailFrom
     End Function
     Public Function GetEmailTo() As String
-        Return Text22
+        Return EmailTo
     End Function
     Public Function GetGiftCardPaymentCode() As String
         Return GiftCardPaymentCode
@@ -423,7 +423,7 @@ Public Class AppConfig
         Return Text42
     End Function
     Public Function GetMiscChargeCode() As String
-        Return Text24
+        Return MiscChargeCode
     End Function
     Public Function GetPickupShipMethod() As String
         Return Text50
@@ -435,7 +435,7 @@ Public Class AppConfig
         Return DrawerId
     End Function
     Public Function GetSpecialCardType() As String
-        Return Text18
+        Return SpecialCardType
     End Function
     Public Function GetStationId() As String
         Return StationId
@@ -471,10 +471,10 @@ Public Class AppConfig
         Return Flag47
     End Function
     Public Function MailHost() As String
-        Return Text20
+        Return SmtpHost
     End Function
     Public Function MailPort() As String
-        Return Text21
+        Return SmtpPort
     End Function
     Public Function NormalizeStates() As Boolean
         Return Flag33
@@ -495,10 +495,10 @@ Public Class AppConfig
         Return Flag22
     End Function
     Public Function SmtpServer() As String
-        Return Text20
+        Return SmtpHost
     End Function
     Public Function SmtpServerPort() As String
-        Return Text21
+        Return SmtpPort
     End Function
     Public Function TimeWindowEnd() As String
         Return Text46
@@ -507,10 +507,10 @@ Public Class AppConfig
         Return Text45
     End Function
     Public Function UpdateInventory() As Boolean
-        Return Flag11
+        Return InventoryByLocationEnabled
     End Function
     Public Function UpdateStockEnabled() As Boolean
-        Return Flag11
+        Return InventoryByLocationEnabled
     End Function
     Public Function UseCustomerRepository() As Boolean
         Return Flag48
@@ -522,7 +522,7 @@ Public Class AppConfig
         Return Flag27
     End Function
     Public Function UseShipMethodMapping() As Boolean
-        Return Flag5
+        Return ShippingEnabled
     End Function
     Public Function UseShopperLocation() As Boolean
         Return Flag51

@@ -125,64 +125,64 @@ Partial Friend Module DatabaseHelper
             Password = DecryptValue(Config.EncryptedPassword)
         End Try
         Try
-            Config.Text18 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737086)))
+            Config.SpecialCardType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737086)))
         Catch
-            Config.Text18 = StringLookup.GetString(1624737068)
-            Config.SaveText18(Config.Text18)
+            Config.SpecialCardType = StringLookup.GetString(1624737068)
+            Config.SaveSpecialCardType(Config.SpecialCardType)
         End Try
         Try
-            Config.Text19 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737051)))
+            Config.SpecialCardField = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737051)))
         Catch
-            Config.Text19 = StringLookup.GetString(1624737036)
-            Config.SaveText19(Config.Text19)
+            Config.SpecialCardField = StringLookup.GetString(1624737036)
+            Config.SaveSpecialCardField(Config.SpecialCardField)
         End Try
         Try
-            Config.Flag5 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737267)))
+            Config.ShippingEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737267)))
         Catch
-            Config.Flag5 = False
-            Config.SaveFlag5(Config.Flag5)
+            Config.ShippingEnabled = False
+            Config.SaveShippingEnabled(Config.ShippingEnabled)
         End Try
         Try
-            Config.Flag6 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737249)))
+            Config.HtmlDescriptions = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737249)))
         Catch
-            Config.Flag6 = False
-            Config.SaveFlag6(Config.Flag6)
+            Config.HtmlDescriptions = False
+            Config.SaveHtmlDescriptions(Config.HtmlDescriptions)
         End Try
         Try
-            Config.Text20 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737238)))
-            Config.Text21 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737201)))
-            Config.Text22 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737177)))
-            Config.Text23 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737162)))
-            Config.Flag7 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737157)))
-            Config.Flag8 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736874)))
-            Config.Flag9 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736861)))
+            Config.SmtpHost = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737238)))
+            Config.SmtpPort = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737201)))
+            Config.EmailTo = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737177)))
+            Config.EmailFrom = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737162)))
+            Config.SmtpEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737157)))
+            Config.EmailOnSuccess = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736874)))
+            Config.EmailOnFailure = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736861)))
         Catch
-            Config.Text20 = StringLookup.GetString(1624737217)
-            Config.Text21 = StringLookup.GetString(1624737184)
-            Config.Text22 = String.Empty
-            Config.Text23 = String.Empty
-            Config.Flag7 = False
-            Config.Flag8 = False
-            Config.Flag9 = False
-            Config.SaveGroup3(Config.Text20, Config.Text21, Config.Text22, Config.Text23, Config.Flag7, Config.Flag8, Config.Flag9)
+            Config.SmtpHost = StringLookup.GetString(1624737217)
+            Config.SmtpPort = StringLookup.GetString(1624737184)
+            Config.EmailTo = String.Empty
+            Config.EmailFrom = String.Empty
+            Config.SmtpEnabled = False
+            Config.EmailOnSuccess = False
+            Config.EmailOnFailure = False
+            Config.SaveGroup3(Config.SmtpHost, Config.SmtpPort, Config.EmailTo, Config.EmailFrom, Config.SmtpEnabled, Config.EmailOnSuccess, Config.EmailOnFailure)
         End Try
         Try
-            Config.Text24 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736839)))
+            Config.MiscChargeCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736839)))
         Catch
-            Config.Text24 = StringLookup.GetString(1624736810)
-            Config.SaveText24(Config.Text24)
+            Config.MiscChargeCode = StringLookup.GetString(1624736810)
+            Config.SaveMiscChargeCode(Config.MiscChargeCode)
         End Try
         Try
-            Config.Flag10 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736611)))
+            Config.MiscChargeTaxable = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736611)))
         Catch
-            Config.Flag10 = False
-            Config.SaveFlag10(Config.Flag10)
+            Config.MiscChargeTaxable = False
+            Config.SaveMiscChargeTaxable(Config.MiscChargeTaxable)
         End Try
         Try
-            Config.Flag11 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736802)))
+            Config.InventoryByLocationEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736802)))
         Catch
-            Config.Flag11 = False
-            Config.SaveFlag11(Config.Flag11)
+            Config.InventoryByLocationEnabled = False
+            Config.SaveInventoryByLocationEnabled(Config.InventoryByLocationEnabled)
         End Try
         Try
             Config.DetailedLogging = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736788)))
@@ -286,7 +286,7 @@ Partial Friend Module DatabaseHelper
         Try
             Config.Text30 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736367)))
         Catch
-            ' This uses the same string id as the Text24 default, so both settings start with the
+            ' This uses the same string id as the MiscChargeCode default, so both settings start with the
             ' same value.
             Config.Text30 = StringLookup.GetString(1624736810)
             Config.SaveText30(Config.Text30)
@@ -744,31 +744,31 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685996) & Config.UseWebTicketNumbers.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685960) & Config.Text18
+            settingEntry.Message = StringLookup.GetString(1624685960) & Config.SpecialCardType
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685685) & Config.Text19
+            settingEntry.Message = StringLookup.GetString(1624685685) & Config.SpecialCardField
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685653) & Config.Flag5.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685653) & Config.ShippingEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685622) & Config.Flag6.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685622) & Config.HtmlDescriptions.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685586) & Config.Text20.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685586) & Config.SmtpHost.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685816) & Config.Text21.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685816) & Config.SmtpPort.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685798) & Config.Text22.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685798) & Config.EmailTo.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685774) & Config.Text23.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685774) & Config.EmailFrom.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685748) & Config.Flag7.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685748) & Config.SmtpEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685713) & Config.Flag8.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685713) & Config.EmailOnSuccess.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685431) & Config.Flag9.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685431) & Config.EmailOnFailure.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685397) & Config.Text24.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685397) & Config.MiscChargeCode.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685364) & Config.Flag11.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685364) & Config.InventoryByLocationEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685322) & Config.DetailedLogging.ToString()
             settingLog.WriteEntry(settingEntry)
@@ -786,7 +786,7 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685116) & Config.Flag16.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685081) & Config.Flag10.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685081) & Config.MiscChargeTaxable.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685305) & Config.LiabilityPaymentCode.ToString()
             settingLog.WriteEntry(settingEntry)
