@@ -55,22 +55,22 @@ Public Class AppConfig
     Public Property DetailedLogging As Boolean ' debugenabled
     Public Property Flag13 As Boolean ' autoupdate
     Public Property AutoImport As Boolean ' autoimport
-    Public Property Flag14 As Boolean ' singledrawer
-    Public Property Text25 As String ' itemdescfield
-    Public Property Flag15 As Boolean ' orderpayments
-    Public Property Text26 As String ' catalogname
-    Public Property Flag16 As Boolean ' gfcenabled
+    Public Property SingleDrawer As Boolean ' singledrawer
+    Public Property ItemDescriptionField As String ' itemdescfield
+    Public Property OrderPaymentsEnabled As Boolean ' orderpayments
+    Public Property CatalogName As String ' catalogname
+    Public Property GiftCardsEnabled As Boolean ' gfcenabled
     Public Property LiabilityPaymentCode As String ' cpliabilitypayment
     Public Property GiftCardPaymentCode As String ' CpgcPayment
-    Public Property Flag17 As Boolean ' customselectmode
-    Public Property Text27 As String ' customitemselect
-    Public Property Text28 As String ' customgriddedselect
-    Public Property Flag18 As Boolean ' b2benabled
-    Public Property Flag19 As Boolean ' paycodenabled
-    Public Property Text29 As String ' orderdat
-    Public Property Text30 As String ' cpmiscchargefee
+    Public Property CustomSelectEnabled As Boolean ' customselectmode
+    Public Property CustomItemSelect As String ' customitemselect
+    Public Property CustomGriddedSelect As String ' customgriddedselect
+    Public Property B2BEnabled As Boolean ' b2benabled
+    Public Property PaymentCodesEnabled As Boolean ' paycodenabled
+    Public Property OrderDate As String ' orderdat
+    Public Property MiscChargeFeeCode As String ' cpmiscchargefee
     Public Property LogLevel As MiriLor.LogLevel = MiriLor.LogLevel.EVENTS ' loglevel
-    Public Property Flag20 As Boolean ' serviceenabled
+    Public Property ServiceEnabled As Boolean ' serviceenabled
     Public Property Flag21 As Boolean ' precommitenabled
     Public Property Text31 As String ' precommitsp
     Public Property Flag22 As Boolean ' postcommitenabled
@@ -183,20 +183,20 @@ Public Class AppConfig
     Public Sub SaveAutoImport(ByVal autoImport As Boolean)
         Store(1624737000, autoImport)
     End Sub
-    Public Sub SaveFlag14(ByVal flag14 As Boolean)
-        Store(1624736985, flag14)
+    Public Sub SaveSingleDrawer(ByVal singleDrawer As Boolean)
+        Store(1624736985, singleDrawer)
     End Sub
-    Public Sub SaveText25(ByVal text25 As String)
-        Store(1624736972, text25)
+    Public Sub SaveItemDescriptionField(ByVal itemDescriptionField As String)
+        Store(1624736972, itemDescriptionField)
     End Sub
-    Public Sub SaveFlag15(ByVal flag15 As Boolean)
-        Store(1624736940, flag15)
+    Public Sub SaveOrderPaymentsEnabled(ByVal orderPaymentsEnabled As Boolean)
+        Store(1624736940, orderPaymentsEnabled)
     End Sub
-    Public Sub SaveText26(ByVal text26 As String)
-        Store(1624736912, text26)
+    Public Sub SaveCatalogName(ByVal catalogName As String)
+        Store(1624736912, catalogName)
     End Sub
-    Public Sub SaveFlag16(ByVal flag16 As Boolean)
-        Store(1624736626, flag16)
+    Public Sub SaveGiftCardsEnabled(ByVal giftCardsEnabled As Boolean)
+        Store(1624736626, giftCardsEnabled)
     End Sub
     Public Sub SaveLiabilityPaymentCode(ByVal liabilityPaymentCode As String)
         Store(1624736599, liabilityPaymentCode)
@@ -204,26 +204,26 @@ Public Class AppConfig
     Public Sub SaveGiftCardPaymentCode(ByVal giftCardPaymentCode As String)
         Store(1624736697, giftCardPaymentCode)
     End Sub
-    Public Sub SaveGroup4(ByVal flag17 As Boolean, ByVal text27 As String, ByVal text28 As String)
-        Store(1624736572, flag17, 1624736551, text27, 1624736759, text28)
+    Public Sub SaveGroup4(ByVal customSelectEnabled As Boolean, ByVal customItemSelect As String, ByVal customGriddedSelect As String)
+        Store(1624736572, customSelectEnabled, 1624736551, customItemSelect, 1624736759, customGriddedSelect)
     End Sub
-    Public Sub SaveFlag18(ByVal flag18 As Boolean)
-        Store(1624736687, flag18)
+    Public Sub SaveB2BEnabled(ByVal b2bEnabled As Boolean)
+        Store(1624736687, b2bEnabled)
     End Sub
-    Public Sub SaveFlag19(ByVal flag19 As Boolean)
-        Store(1624736668, flag19)
+    Public Sub SavePaymentCodesEnabled(ByVal paymentCodesEnabled As Boolean)
+        Store(1624736668, paymentCodesEnabled)
     End Sub
-    Public Sub SaveText29(ByVal text29 As String)
-        Store(1624736640, text29)
+    Public Sub SaveOrderDate(ByVal orderDate As String)
+        Store(1624736640, orderDate)
     End Sub
-    Public Sub SaveText30(ByVal text30 As String)
-        Store(1624736367, text30)
+    Public Sub SaveMiscChargeFeeCode(ByVal miscChargeFeeCode As String)
+        Store(1624736367, miscChargeFeeCode)
     End Sub
     Public Sub SaveLogLevel(ByVal logLevel As MiriLor.LogLevel)
         Store(1624736337, logLevel)
     End Sub
-    Public Sub SaveFlag20(ByVal flag20 As Boolean)
-        Store(1624736312, flag20)
+    Public Sub SaveServiceEnabled(ByVal serviceEnabled As Boolean)
+        Store(1624736312, serviceEnabled)
     End Sub
     Public Sub SaveGroup5(ByVal flag21 As Boolean, ByVal text31 As String)
         Store(1624736301, flag21, 1624736276, text31)

@@ -203,35 +203,35 @@ Partial Friend Module DatabaseHelper
             Config.SaveAutoImport(Config.AutoImport)
         End Try
         Try
-            Config.Flag14 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736985)))
+            Config.SingleDrawer = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736985)))
         Catch
-            Config.Flag14 = True
-            Config.SaveFlag14(Config.Flag14)
+            Config.SingleDrawer = True
+            Config.SaveSingleDrawer(Config.SingleDrawer)
         End Try
         Try
-            Config.Text25 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736972)))
+            Config.ItemDescriptionField = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736972)))
         Catch
-            Config.Text25 = StringLookup.GetString(1624736944)
-            Config.SaveText25(Config.Text25)
+            Config.ItemDescriptionField = StringLookup.GetString(1624736944)
+            Config.SaveItemDescriptionField(Config.ItemDescriptionField)
         End Try
         Try
-            Config.Flag15 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736940)))
+            Config.OrderPaymentsEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736940)))
         Catch
-            Config.Flag15 = True
-            Config.SaveFlag15(Config.Flag15)
+            Config.OrderPaymentsEnabled = True
+            Config.SaveOrderPaymentsEnabled(Config.OrderPaymentsEnabled)
         End Try
         Try
-            Config.Text26 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736912)))
+            Config.CatalogName = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736912)))
         Catch
-            Config.Text26 = StringLookup.GetString(1624736902)
-            Config.SaveText26(Config.Text26)
+            Config.CatalogName = StringLookup.GetString(1624736902)
+            Config.SaveCatalogName(Config.CatalogName)
         End Try
         Try
-            Config.Flag16 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736626)))
+            Config.GiftCardsEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736626)))
         Catch
-            Config.Flag16 = False
-            Config.SaveFlag16(Config.Flag16)
-            ' CheckSchemaVersion runs only on a start where the Flag16 column cannot be read,
+            Config.GiftCardsEnabled = False
+            Config.SaveGiftCardsEnabled(Config.GiftCardsEnabled)
+            ' CheckSchemaVersion runs only on a start where the GiftCardsEnabled column cannot be read,
             ' normally once, because the saved default makes later reads succeed.
             CheckSchemaVersion()
         End Try
@@ -248,21 +248,21 @@ Partial Friend Module DatabaseHelper
             Config.SaveGiftCardPaymentCode(Config.GiftCardPaymentCode)
         End Try
         Try
-            Config.Flag17 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736572)))
-            Config.Text27 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736551)))
-            Config.Text28 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736759)))
+            Config.CustomSelectEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736572)))
+            Config.CustomItemSelect = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736551)))
+            Config.CustomGriddedSelect = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736759)))
         Catch
-            Config.Flag17 = False
-            Config.Text27 = StringLookup.GetString(1624736526)
-            Config.Text28 = StringLookup.GetString(1624736733)
-            Config.SaveGroup4(Config.Flag17, Config.Text27, Config.Text28)
+            Config.CustomSelectEnabled = False
+            Config.CustomItemSelect = StringLookup.GetString(1624736526)
+            Config.CustomGriddedSelect = StringLookup.GetString(1624736733)
+            Config.SaveGroup4(Config.CustomSelectEnabled, Config.CustomItemSelect, Config.CustomGriddedSelect)
         End Try
         Try
-            Config.Flag18 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736687)))
+            Config.B2BEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736687)))
         Catch
-            Config.Flag18 = False
-            Config.SaveFlag18(Config.Flag18)
-            ' These database access checks run only when the Flag18 column cannot be read. Once
+            Config.B2BEnabled = False
+            Config.SaveB2BEnabled(Config.B2BEnabled)
+            ' These database access checks run only when the B2BEnabled column cannot be read. Once
             ' the default is saved, later starts skip them.
             OrderSyncService.CheckDatabaseAccess()
             OrderSyncJob.CanConnectToDatabase()
@@ -272,24 +272,24 @@ Partial Friend Module DatabaseHelper
             PaymentProcessor.TestDatabaseConnection()
         End Try
         Try
-            Config.Flag19 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736668)))
+            Config.PaymentCodesEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736668)))
         Catch
-            Config.Flag19 = False
-            Config.SaveFlag19(Config.Flag19)
+            Config.PaymentCodesEnabled = False
+            Config.SavePaymentCodesEnabled(Config.PaymentCodesEnabled)
         End Try
         Try
-            Config.Text29 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736640)))
+            Config.OrderDate = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736640)))
         Catch
-            Config.Text29 = StringLookup.GetString(1624736371)
-            Config.SaveText29(Config.Text29)
+            Config.OrderDate = StringLookup.GetString(1624736371)
+            Config.SaveOrderDate(Config.OrderDate)
         End Try
         Try
-            Config.Text30 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736367)))
+            Config.MiscChargeFeeCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736367)))
         Catch
             ' This uses the same string id as the MiscChargeCode default, so both settings start with the
             ' same value.
-            Config.Text30 = StringLookup.GetString(1624736810)
-            Config.SaveText30(Config.Text30)
+            Config.MiscChargeFeeCode = StringLookup.GetString(1624736810)
+            Config.SaveMiscChargeFeeCode(Config.MiscChargeFeeCode)
         End Try
         Try
             ' The stored value is cast to the LogLevel enum. A missing or unconvertible value
@@ -303,10 +303,10 @@ Partial Friend Module DatabaseHelper
             eventLog.VerifyDatabase()
         End Try
         Try
-            Config.Flag20 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736312)))
+            Config.ServiceEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736312)))
         Catch
-            Config.Flag20 = True
-            Config.SaveFlag20(Config.Flag20)
+            Config.ServiceEnabled = True
+            Config.SaveServiceEnabled(Config.ServiceEnabled)
         End Try
         Try
             Config.Flag21 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736301)))
@@ -776,15 +776,15 @@ Partial Friend Module DatabaseHelper
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685526) & Config.AutoImport.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685491) & Config.Flag14.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685491) & Config.SingleDrawer.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685458) & Config.Text25
+            settingEntry.Message = StringLookup.GetString(1624685458) & Config.ItemDescriptionField
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685170) & Config.Flag15.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685170) & Config.OrderPaymentsEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685138) & Config.Text26.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685138) & Config.CatalogName.ToString()
             settingLog.WriteEntry(settingEntry)
-            settingEntry.Message = StringLookup.GetString(1624685116) & Config.Flag16.ToString()
+            settingEntry.Message = StringLookup.GetString(1624685116) & Config.GiftCardsEnabled.ToString()
             settingLog.WriteEntry(settingEntry)
             settingEntry.Message = StringLookup.GetString(1624685081) & Config.MiscChargeTaxable.ToString()
             settingLog.WriteEntry(settingEntry)

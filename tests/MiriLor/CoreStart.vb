@@ -39,7 +39,7 @@ Public Class CoreStart
         row(StringLookup.GetString(1624736312)) = "False"
         row.Table.DataSet.WriteXml(Path.Combine(folder, "Setup.xml"))
         DatabaseHelper.LoadSettings()
-        Assert.False(DatabaseHelper.Config.Flag20)
+        Assert.False(DatabaseHelper.Config.ServiceEnabled)
         Assert.Equal("change-me", DatabaseHelper.Password)
     End Sub
 
