@@ -71,25 +71,25 @@ Public Class AppConfig
     Public Property MiscChargeFeeCode As String ' cpmiscchargefee
     Public Property LogLevel As MiriLor.LogLevel = MiriLor.LogLevel.EVENTS ' loglevel
     Public Property ServiceEnabled As Boolean ' serviceenabled
-    Public Property Flag21 As Boolean ' precommitenabled
-    Public Property Text31 As String ' precommitsp
-    Public Property Flag22 As Boolean ' postcommitenabled
-    Public Property Text32 As String ' postcommitsp
-    Public Property Text33 As String ' prc_ovrd_code
-    Public Property Flag23 As Boolean ' business_nam_enable
-    Public Property Flag24 As Boolean ' noninv_enabled
-    Public Property Text34 As String ' noninvqty_field
-    Public Property Flag25 As Boolean ' PriceCheck_enabled
-    Public Property Text35 As String ' PriceCheckCustID
-    Public Property Flag26 As Boolean ' newItemPriority
-    Public Property Flag27 As Boolean ' orderIdAsPO
-    Public Property Text36 As String ' cpgiftcardcod
-    Public Property Flag28 As Boolean ' item_prof_enabled
-    Public Property Flag29 As Boolean ' gc_pin_enabled
-    Public Property Flag30 As Boolean ' Order_Confirm
-    Public Property Flag31 As Boolean ' Call_Back
-    Public Property Flag32 As Boolean ' Multi_Inv
-    Public Property Flag33 As Boolean ' StateAbbrEnable
+    Public Property PreCommitEnabled As Boolean ' precommitenabled
+    Public Property PreCommitProcedure As String ' precommitsp
+    Public Property PostCommitEnabled As Boolean ' postcommitenabled
+    Public Property PostCommitProcedure As String ' postcommitsp
+    Public Property PriceOverrideCode As String ' prc_ovrd_code
+    Public Property BusinessNameEnabled As Boolean ' business_nam_enable
+    Public Property NonInventoryEnabled As Boolean ' noninv_enabled
+    Public Property NonInventoryQuantityField As String ' noninvqty_field
+    Public Property PriceCheckEnabled As Boolean ' PriceCheck_enabled
+    Public Property PriceCheckCustomerId As String ' PriceCheckCustID
+    Public Property NewItemPriority As Boolean ' newItemPriority
+    Public Property UseOrderIdAsReference As Boolean ' orderIdAsPO
+    Public Property GiftCardCode As String ' cpgiftcardcod
+    Public Property ItemProfileEnabled As Boolean ' item_prof_enabled
+    Public Property GiftCardPinEnabled As Boolean ' gc_pin_enabled
+    Public Property ConfirmOrders As Boolean ' Order_Confirm
+    Public Property CallBackEnabled As Boolean ' Call_Back
+    Public Property MultiInventoryEnabled As Boolean ' Multi_Inv
+    Public Property AbbreviateStates As Boolean ' StateAbbrEnable
     Public Property Text37 As String ' descfield3
     Public Property Text38 As String ' descfield4
     Public Property Number2 As Integer ' b2bhistmonths
@@ -225,50 +225,50 @@ Public Class AppConfig
     Public Sub SaveServiceEnabled(ByVal serviceEnabled As Boolean)
         Store(1624736312, serviceEnabled)
     End Sub
-    Public Sub SaveGroup5(ByVal flag21 As Boolean, ByVal text31 As String)
-        Store(1624736301, flag21, 1624736276, text31)
+    Public Sub SaveGroup5(ByVal preCommitEnabled As Boolean, ByVal preCommitProcedure As String)
+        Store(1624736301, preCommitEnabled, 1624736276, preCommitProcedure)
     End Sub
-    Public Sub SaveGroup6(ByVal flag22 As Boolean, ByVal text32 As String)
-        Store(1624736481, flag22, 1624736457, text32)
+    Public Sub SaveGroup6(ByVal postCommitEnabled As Boolean, ByVal postCommitProcedure As String)
+        Store(1624736481, postCommitEnabled, 1624736457, postCommitProcedure)
     End Sub
-    Public Sub SaveText33(ByVal text33 As String)
-        Store(1624736408, text33)
+    Public Sub SavePriceOverrideCode(ByVal priceOverrideCode As String)
+        Store(1624736408, priceOverrideCode)
     End Sub
-    Public Sub SaveFlag23(ByVal flag23 As Boolean)
-        Store(1624736396, flag23)
+    Public Sub SaveBusinessNameEnabled(ByVal businessNameEnabled As Boolean)
+        Store(1624736396, businessNameEnabled)
     End Sub
-    Public Sub SaveGroup7(ByVal flag24 As Boolean, ByVal text34 As String)
-        Store(1624736106, flag24, 1624736095, text34)
+    Public Sub SaveGroup7(ByVal nonInventoryEnabled As Boolean, ByVal nonInventoryQuantityField As String)
+        Store(1624736106, nonInventoryEnabled, 1624736095, nonInventoryQuantityField)
     End Sub
-    Public Sub SaveGroup8(ByVal flag25 As Boolean, ByVal text35 As String)
-        Store(1624736049, flag25, 1624736030, text35)
+    Public Sub SaveGroup8(ByVal priceCheckEnabled As Boolean, ByVal priceCheckCustomerId As String)
+        Store(1624736049, priceCheckEnabled, 1624736030, priceCheckCustomerId)
     End Sub
-    Public Sub SaveFlag26(ByVal flag26 As Boolean)
-        Store(1624736001, flag26)
+    Public Sub SaveNewItemPriority(ByVal newItemPriority As Boolean)
+        Store(1624736001, newItemPriority)
     End Sub
-    Public Sub SaveFlag27(ByVal flag27 As Boolean)
-        Store(1624736235, flag27)
+    Public Sub SaveUseOrderIdAsReference(ByVal useOrderIdAsReference As Boolean)
+        Store(1624736235, useOrderIdAsReference)
     End Sub
-    Public Sub SaveText36(ByVal text36 As String)
-        Store(1624736217, text36)
+    Public Sub SaveGiftCardCode(ByVal giftCardCode As String)
+        Store(1624736217, giftCardCode)
     End Sub
-    Public Sub SaveFlag28(ByVal flag28 As Boolean)
-        Store(1624736205, flag28)
+    Public Sub SaveItemProfileEnabled(ByVal itemProfileEnabled As Boolean)
+        Store(1624736205, itemProfileEnabled)
     End Sub
-    Public Sub SaveFlag29(ByVal flag29 As Boolean)
-        Store(1624736181, flag29)
+    Public Sub SaveGiftCardPinEnabled(ByVal giftCardPinEnabled As Boolean)
+        Store(1624736181, giftCardPinEnabled)
     End Sub
-    Public Sub SaveFlag30(ByVal flag30 As Boolean)
-        Store(1624736158, flag30)
+    Public Sub SaveConfirmOrders(ByVal confirmOrders As Boolean)
+        Store(1624736158, confirmOrders)
     End Sub
-    Public Sub SaveFlag31(ByVal flag31 As Boolean)
-        Store(1624736130, flag31)
+    Public Sub SaveCallBackEnabled(ByVal callBackEnabled As Boolean)
+        Store(1624736130, callBackEnabled)
     End Sub
-    Public Sub SaveFlag32(ByVal flag32 As Boolean)
-        Store(1624735858, flag32)
+    Public Sub SaveMultiInventoryEnabled(ByVal multiInventoryEnabled As Boolean)
+        Store(1624735858, multiInventoryEnabled)
     End Sub
-    Public Sub SaveFlag33(ByVal flag33 As Boolean)
-        Store(1624735842, flag33)
+    Public Sub SaveAbbreviateStates(ByVal abbreviateStates As Boolean)
+        Store(1624735842, abbreviateStates)
     End Sub
     Public Sub SaveGroup9(ByVal text37 As String, ByVal text38 As String)
         Store(1624735828, text37, 1624735784, text38)
@@ -375,7 +375,7 @@ Public Class AppConfig
         Return Flag35
     End Function
     Public Function ConfirmOrdersOnline() As Boolean
-        Return Flag30
+        Return ConfirmOrders
     End Function
     Public Function CustomerHierarchy() As String
         Return StoreId
@@ -477,7 +477,7 @@ Public Class AppConfig
         Return SmtpPort
     End Function
     Public Function NormalizeStates() As Boolean
-        Return Flag33
+        Return AbbreviateStates
     End Function
     Public Function NotifyChanges() As Boolean
         Return Flag50
@@ -489,10 +489,10 @@ Public Class AppConfig
         Return StoreId
     End Function
     Public Function RunCustomProcedure() As Boolean
-        Return Flag21
+        Return PreCommitEnabled
     End Function
     Public Function RunPostProcedure() As Boolean
-        Return Flag22
+        Return PostCommitEnabled
     End Function
     Public Function SmtpServer() As String
         Return SmtpHost
@@ -519,7 +519,7 @@ Public Class AppConfig
         Return Flag36
     End Function
     Public Function UsePoNumberAsReference() As Boolean
-        Return Flag27
+        Return UseOrderIdAsReference
     End Function
     Public Function UseShipMethodMapping() As Boolean
         Return ShippingEnabled
@@ -533,7 +533,7 @@ Public Class AppConfig
         CurrencyCode = value
     End Sub
     Public Sub SetDefaultGiftCardCode(ByVal value As String)
-        Text36 = value
+        GiftCardCode = value
     End Sub
     Public Sub SetDefaultInvLocId(ByVal value As String)
         DefaultLocation = value
@@ -548,7 +548,7 @@ Public Class AppConfig
         TaxCode = value
     End Sub
     Public Sub SetDefProContCode(ByVal value As String)
-        Text33 = value
+        PriceOverrideCode = value
     End Sub
     Public Sub SetDrawerId(ByVal value As String)
         DrawerId = value

@@ -309,102 +309,102 @@ Partial Friend Module DatabaseHelper
             Config.SaveServiceEnabled(Config.ServiceEnabled)
         End Try
         Try
-            Config.Flag21 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736301)))
-            Config.Text31 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736276)))
+            Config.PreCommitEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736301)))
+            Config.PreCommitProcedure = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736276)))
         Catch
-            Config.Flag21 = False
-            Config.Text31 = StringLookup.GetString(1624736506)
-            Config.SaveGroup5(Config.Flag21, Config.Text31)
+            Config.PreCommitEnabled = False
+            Config.PreCommitProcedure = StringLookup.GetString(1624736506)
+            Config.SaveGroup5(Config.PreCommitEnabled, Config.PreCommitProcedure)
         End Try
         Try
-            Config.Flag22 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736481)))
-            Config.Text32 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736457)))
+            Config.PostCommitEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736481)))
+            Config.PostCommitProcedure = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736457)))
         Catch
-            Config.Flag22 = False
-            Config.Text32 = StringLookup.GetString(1624736444)
-            Config.SaveGroup6(Config.Flag22, Config.Text32)
+            Config.PostCommitEnabled = False
+            Config.PostCommitProcedure = StringLookup.GetString(1624736444)
+            Config.SaveGroup6(Config.PostCommitEnabled, Config.PostCommitProcedure)
         End Try
         Try
-            Config.Text33 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736408)))
+            Config.PriceOverrideCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736408)))
         Catch
-            Config.Text33 = String.Empty
-            Config.SaveText33(Config.Text33)
+            Config.PriceOverrideCode = String.Empty
+            Config.SavePriceOverrideCode(Config.PriceOverrideCode)
         End Try
         Try
-            Config.Flag23 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736396)))
+            Config.BusinessNameEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736396)))
         Catch
-            Config.Flag23 = False
-            Config.SaveFlag23(Config.Flag23)
+            Config.BusinessNameEnabled = False
+            Config.SaveBusinessNameEnabled(Config.BusinessNameEnabled)
         End Try
         Try
-            Config.Flag24 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736106)))
-            Config.Text34 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736095)))
+            Config.NonInventoryEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736106)))
+            Config.NonInventoryQuantityField = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736095)))
         Catch
-            Config.Flag24 = False
-            Config.Text34 = StringLookup.GetString(1624736065)
-            Config.SaveGroup7(Config.Flag24, Config.Text34)
+            Config.NonInventoryEnabled = False
+            Config.NonInventoryQuantityField = StringLookup.GetString(1624736065)
+            Config.SaveGroup7(Config.NonInventoryEnabled, Config.NonInventoryQuantityField)
         End Try
         Try
-            Config.Flag25 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736049)))
-            Config.Text35 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736030)))
+            Config.PriceCheckEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736049)))
+            Config.PriceCheckCustomerId = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736030)))
         Catch
-            Config.Flag25 = False
-            Config.Text35 = String.Empty
-            Config.SaveGroup8(Config.Flag25, Config.Text35)
+            Config.PriceCheckEnabled = False
+            Config.PriceCheckCustomerId = String.Empty
+            Config.SaveGroup8(Config.PriceCheckEnabled, Config.PriceCheckCustomerId)
         End Try
         Try
-            Config.Flag26 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736001)))
+            Config.NewItemPriority = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736001)))
         Catch
-            Config.Flag26 = True
-            Config.SaveFlag26(Config.Flag26)
+            Config.NewItemPriority = True
+            Config.SaveNewItemPriority(Config.NewItemPriority)
         End Try
         Try
-            Config.Flag27 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736235)))
+            Config.UseOrderIdAsReference = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736235)))
         Catch
-            Config.Flag27 = False
-            Config.SaveFlag27(Config.Flag27)
+            Config.UseOrderIdAsReference = False
+            Config.SaveUseOrderIdAsReference(Config.UseOrderIdAsReference)
         End Try
         Try
-            Config.Text36 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736217)))
+            Config.GiftCardCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736217)))
         Catch
-            Config.Text36 = String.Empty
-            Config.SaveText36(Config.Text36)
+            Config.GiftCardCode = String.Empty
+            Config.SaveGiftCardCode(Config.GiftCardCode)
         End Try
         Try
-            Config.Flag28 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736205)))
+            Config.ItemProfileEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736205)))
         Catch
-            Config.Flag28 = False
-            Config.SaveFlag28(Config.Flag28)
+            Config.ItemProfileEnabled = False
+            Config.SaveItemProfileEnabled(Config.ItemProfileEnabled)
         End Try
         Try
-            Config.Flag29 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736181)))
+            Config.GiftCardPinEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736181)))
         Catch
-            Config.Flag29 = False
-            Config.SaveFlag29(Config.Flag29)
+            Config.GiftCardPinEnabled = False
+            Config.SaveGiftCardPinEnabled(Config.GiftCardPinEnabled)
         End Try
         Try
-            Config.Flag30 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736158)))
+            Config.ConfirmOrders = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736158)))
         Catch
-            Config.Flag30 = True
-            Config.SaveFlag30(Config.Flag30)
+            Config.ConfirmOrders = True
+            Config.SaveConfirmOrders(Config.ConfirmOrders)
         End Try
         Try
-            Config.Flag31 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736130)))
+            Config.CallBackEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736130)))
         Catch
-            Config.Flag31 = True
-            Config.SaveFlag31(Config.Flag31)
+            Config.CallBackEnabled = True
+            Config.SaveCallBackEnabled(Config.CallBackEnabled)
         End Try
         Try
-            Config.Flag32 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735858)))
+            Config.MultiInventoryEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735858)))
         Catch
-            Config.Flag32 = True
-            Config.SaveFlag32(Config.Flag32)
+            Config.MultiInventoryEnabled = True
+            Config.SaveMultiInventoryEnabled(Config.MultiInventoryEnabled)
         End Try
         Try
-            Config.Flag33 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735842)))
+            Config.AbbreviateStates = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735842)))
         Catch
-            Config.Flag33 = False
-            Config.SaveFlag33(Config.Flag33)
+            Config.AbbreviateStates = False
+            Config.SaveAbbreviateStates(Config.AbbreviateStates)
         End Try
         Try
             Config.Text37 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735828)))
