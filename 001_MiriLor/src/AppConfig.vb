@@ -90,25 +90,25 @@ Public Class AppConfig
     Public Property CallBackEnabled As Boolean ' Call_Back
     Public Property MultiInventoryEnabled As Boolean ' Multi_Inv
     Public Property AbbreviateStates As Boolean ' StateAbbrEnable
-    Public Property Text37 As String ' descfield3
-    Public Property Text38 As String ' descfield4
-    Public Property Number2 As Integer ' b2bhistmonths
-    Public Property Flag34 As Boolean ' AltStockUnit
-    Public Property Text39 As String ' AltStockLabel
-    Public Property Text40 As String ' CPCustType
-    Public Property Flag35 As Boolean ' NextCustNumEnabled
-    Public Property Text41 As String ' CPItemCost
-    Public Property Flag36 As Boolean ' CPLoyaltyEnabled
-    Public Property Flag37 As Boolean ' CPNewCustLoyaltyEnabled
-    Public Property Text42 As String ' CPCustLoyaltyProgram
-    Public Property Flag38 As Boolean ' UIDV2Enabled
-    Public Property Flag39 As Boolean ' CheckUpdateHist
-    Public Property Flag40 As Boolean ' UserBeforeAfterEnabled
-    Public Property Flag41 As Boolean ' LoyaltyRedeemEnabled
-    Public Property Text43 As String ' cpLoyaltyPaycode
-    Public Property Flag42 As Boolean ' MultiStoreEnabled
-    Public Property Flag43 As Boolean ' CustByCatEnabled
-    Public Property Text44 As String ' CustCatValue
+    Public Property DescriptionField3 As String ' descfield3
+    Public Property DescriptionField4 As String ' descfield4
+    Public Property B2BHistoryMonths As Integer ' b2bhistmonths
+    Public Property AlternateStockUnitEnabled As Boolean ' AltStockUnit
+    Public Property AlternateStockLabel As String ' AltStockLabel
+    Public Property CustomerType As String ' CPCustType
+    Public Property NextCustomerNumberEnabled As Boolean ' NextCustNumEnabled
+    Public Property ItemCost As String ' CPItemCost
+    Public Property LoyaltyEnabled As Boolean ' CPLoyaltyEnabled
+    Public Property NewCustomerLoyaltyEnabled As Boolean ' CPNewCustLoyaltyEnabled
+    Public Property LoyaltyProgramCode As String ' CPCustLoyaltyProgram
+    Public Property UidV2Enabled As Boolean ' UIDV2Enabled
+    Public Property CheckUpdateHistory As Boolean ' CheckUpdateHist
+    Public Property UserBeforeAfterEnabled As Boolean ' UserBeforeAfterEnabled
+    Public Property LoyaltyRedeemEnabled As Boolean ' LoyaltyRedeemEnabled
+    Public Property LoyaltyPayCode As String ' cpLoyaltyPaycode
+    Public Property MultiStoreEnabled As Boolean ' MultiStoreEnabled
+    Public Property CustomerByCategoryEnabled As Boolean ' CustByCatEnabled
+    Public Property CustomerCategory As String ' CustCatValue
     Public Property Flag44 As Boolean ' ImpOrdersByTime
     Public Property Text45 As String ' ImpOrdersByTimeStart
     Public Property Text46 As String ' ImpOrdersByTimeEnd
@@ -270,47 +270,47 @@ Public Class AppConfig
     Public Sub SaveAbbreviateStates(ByVal abbreviateStates As Boolean)
         Store(1624735842, abbreviateStates)
     End Sub
-    Public Sub SaveGroup9(ByVal text37 As String, ByVal text38 As String)
-        Store(1624735828, text37, 1624735784, text38)
+    Public Sub SaveGroup9(ByVal descriptionField3 As String, ByVal descriptionField4 As String)
+        Store(1624735828, descriptionField3, 1624735784, descriptionField4)
     End Sub
-    Public Sub SaveNumber2(ByVal number2 As Integer)
-        Store(1624735756, number2)
+    Public Sub SaveB2BHistoryMonths(ByVal b2bHistoryMonths As Integer)
+        Store(1624735756, b2bHistoryMonths)
     End Sub
-    Public Sub SaveGroup10(ByVal flag34 As Boolean, ByVal text39 As String)
-        Store(1624735984, flag34, 1624735975, text39)
+    Public Sub SaveGroup10(ByVal alternateStockUnitEnabled As Boolean, ByVal alternateStockLabel As String)
+        Store(1624735984, alternateStockUnitEnabled, 1624735975, alternateStockLabel)
     End Sub
-    Public Sub SaveText40(ByVal text40 As String)
-        Store(1624735940, text40)
+    Public Sub SaveCustomerType(ByVal customerType As String)
+        Store(1624735940, customerType)
     End Sub
-    Public Sub SaveFlag35(ByVal flag35 As Boolean)
-        Store(1624735917, flag35)
+    Public Sub SaveNextCustomerNumberEnabled(ByVal nextCustomerNumberEnabled As Boolean)
+        Store(1624735917, nextCustomerNumberEnabled)
     End Sub
-    Public Sub SaveText41(ByVal text41 As String)
-        Store(1624735882, text41)
+    Public Sub SaveItemCost(ByVal itemCost As String)
+        Store(1624735882, itemCost)
     End Sub
-    Public Sub SaveGroup11(ByVal flag36 As Boolean, ByVal flag37 As Boolean, ByVal text42 As String)
-        Store(1624751982, flag36, 1624751953, flag37, 1624751923, text42)
+    Public Sub SaveGroup11(ByVal loyaltyEnabled As Boolean, ByVal newCustomerLoyaltyEnabled As Boolean, ByVal loyaltyProgramCode As String)
+        Store(1624751982, loyaltyEnabled, 1624751953, newCustomerLoyaltyEnabled, 1624751923, loyaltyProgramCode)
     End Sub
-    Public Sub SaveFlag38(ByVal flag38 As Boolean)
-        Store(1624751893, flag38)
+    Public Sub SaveUidV2Enabled(ByVal uidV2Enabled As Boolean)
+        Store(1624751893, uidV2Enabled)
     End Sub
-    Public Sub SaveFlag39(ByVal flag39 As Boolean)
-        Store(1624752120, flag39)
+    Public Sub SaveCheckUpdateHistory(ByVal checkUpdateHistory As Boolean)
+        Store(1624752120, checkUpdateHistory)
     End Sub
-    Public Sub SaveFlag40(ByVal flag40 As Boolean)
-        Store(1624752098, flag40)
+    Public Sub SaveUserBeforeAfterEnabled(ByVal userBeforeAfterEnabled As Boolean)
+        Store(1624752098, userBeforeAfterEnabled)
     End Sub
-    Public Sub SaveFlag41(ByVal flag41 As Boolean)
-        Store(1624752079, flag41)
+    Public Sub SaveLoyaltyRedeemEnabled(ByVal loyaltyRedeemEnabled As Boolean)
+        Store(1624752079, loyaltyRedeemEnabled)
     End Sub
-    Public Sub SaveText43(ByVal text43 As String)
-        Store(1624752042, text43)
+    Public Sub SaveLoyaltyPayCode(ByVal loyaltyPayCode As String)
+        Store(1624752042, loyaltyPayCode)
     End Sub
-    Public Sub SaveFlag42(ByVal flag42 As Boolean)
-        Store(1624752029, flag42)
+    Public Sub SaveMultiStoreEnabled(ByVal multiStoreEnabled As Boolean)
+        Store(1624752029, multiStoreEnabled)
     End Sub
-    Public Sub SaveGroup12(ByVal flag43 As Boolean, ByVal text44 As String)
-        Store(1624752005, flag43, 1624751724, text44)
+    Public Sub SaveGroup12(ByVal customerByCategoryEnabled As Boolean, ByVal customerCategory As String)
+        Store(1624752005, customerByCategoryEnabled, 1624751724, customerCategory)
     End Sub
     Public Sub SaveGroup13(ByVal flag44 As Boolean, ByVal text45 As String, ByVal text46 As String)
         Store(1624751699, flag44, 1624751685, text45, 1624751644, text46)
@@ -372,7 +372,7 @@ Public Class AppConfig
         Return Flag45
     End Function
     Public Function AutoNumberCustomers() As Boolean
-        Return Flag35
+        Return NextCustomerNumberEnabled
     End Function
     Public Function ConfirmOrdersOnline() As Boolean
         Return ConfirmOrders
@@ -390,7 +390,7 @@ Public Class AppConfig
         Return CurrencyCode
     End Function
     Public Function GetCustomerCategory() As String
-        Return Text44
+        Return CustomerCategory
     End Function
     Public Function GetCustomerTemplate() As String
         Return Text48
@@ -420,7 +420,7 @@ Public Class AppConfig
         Return LogLevel
     End Function
     Public Function GetLoyaltyProgramCode() As String
-        Return Text42
+        Return LoyaltyProgramCode
     End Function
     Public Function GetMiscChargeCode() As String
         Return MiscChargeCode
@@ -516,7 +516,7 @@ Public Class AppConfig
         Return Flag48
     End Function
     Public Function UseLoyaltyProgram() As Boolean
-        Return Flag36
+        Return LoyaltyEnabled
     End Function
     Public Function UsePoNumberAsReference() As Boolean
         Return UseOrderIdAsReference

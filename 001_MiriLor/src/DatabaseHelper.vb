@@ -407,100 +407,100 @@ Partial Friend Module DatabaseHelper
             Config.SaveAbbreviateStates(Config.AbbreviateStates)
         End Try
         Try
-            Config.Text37 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735828)))
-            Config.Text38 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735784)))
+            Config.DescriptionField3 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735828)))
+            Config.DescriptionField4 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735784)))
         Catch
-            Config.Text37 = StringLookup.GetString(1624735813)
-            Config.Text38 = StringLookup.GetString(1624735769)
-            Config.SaveGroup9(Config.Text37, Config.Text38)
+            Config.DescriptionField3 = StringLookup.GetString(1624735813)
+            Config.DescriptionField4 = StringLookup.GetString(1624735769)
+            Config.SaveGroup9(Config.DescriptionField3, Config.DescriptionField4)
         End Try
         Try
-            Config.Number2 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735756)))
+            Config.B2BHistoryMonths = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735756)))
         Catch
-            Config.Number2 = 6
-            ' The default is saved as a Short, while Config.Number2 holds it as an Integer.
-            Config.SaveNumber2(CShort(Config.Number2))
+            Config.B2BHistoryMonths = 6
+            ' The default is saved as a Short, while Config.B2BHistoryMonths holds it as an Integer.
+            Config.SaveB2BHistoryMonths(CShort(Config.B2BHistoryMonths))
         End Try
         Try
-            Config.Flag34 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735984)))
-            Config.Text39 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735975)))
+            Config.AlternateStockUnitEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735984)))
+            Config.AlternateStockLabel = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735975)))
         Catch
-            Config.Flag34 = False
-            Config.Text39 = StringLookup.GetString(1624735947)
-            Config.SaveGroup10(Config.Flag34, Config.Text39)
+            Config.AlternateStockUnitEnabled = False
+            Config.AlternateStockLabel = StringLookup.GetString(1624735947)
+            Config.SaveGroup10(Config.AlternateStockUnitEnabled, Config.AlternateStockLabel)
         End Try
         Try
-            Config.Text40 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735940)))
+            Config.CustomerType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735940)))
         Catch
-            Config.Text40 = StringLookup.GetString(1624735925)
-            Config.SaveText40(Config.Text40)
+            Config.CustomerType = StringLookup.GetString(1624735925)
+            Config.SaveCustomerType(Config.CustomerType)
         End Try
         Try
-            Config.Flag35 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735917)))
+            Config.NextCustomerNumberEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735917)))
         Catch
-            Config.Flag35 = False
-            Config.SaveFlag35(Config.Flag35)
+            Config.NextCustomerNumberEnabled = False
+            Config.SaveNextCustomerNumberEnabled(Config.NextCustomerNumberEnabled)
         End Try
         Try
-            Config.Text41 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735882)))
+            Config.ItemCost = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735882)))
         Catch
-            Config.Text41 = StringLookup.GetString(1624751995)
-            Config.SaveText41(Config.Text41)
+            Config.ItemCost = StringLookup.GetString(1624751995)
+            Config.SaveItemCost(Config.ItemCost)
         End Try
         Try
-            Config.Flag36 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751982)))
-            Config.Flag37 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751953)))
-            Config.Text42 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751923)))
+            Config.LoyaltyEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751982)))
+            Config.NewCustomerLoyaltyEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751953)))
+            Config.LoyaltyProgramCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751923)))
         Catch
-            Config.Flag36 = False
-            Config.Flag37 = False
-            Config.Text42 = StringLookup.GetString(1624751902)
-            Config.SaveGroup11(Config.Flag36, Config.Flag37, Config.Text42)
+            Config.LoyaltyEnabled = False
+            Config.NewCustomerLoyaltyEnabled = False
+            Config.LoyaltyProgramCode = StringLookup.GetString(1624751902)
+            Config.SaveGroup11(Config.LoyaltyEnabled, Config.NewCustomerLoyaltyEnabled, Config.LoyaltyProgramCode)
         End Try
         Try
-            Config.Flag38 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751893)))
+            Config.UidV2Enabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751893)))
         Catch
-            Config.Flag38 = False
-            Config.SaveFlag38(Config.Flag38)
+            Config.UidV2Enabled = False
+            Config.SaveUidV2Enabled(Config.UidV2Enabled)
         End Try
         Try
-            Config.Flag39 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752120)))
+            Config.CheckUpdateHistory = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752120)))
         Catch
-            Config.Flag39 = False
-            Config.SaveFlag39(Config.Flag39)
+            Config.CheckUpdateHistory = False
+            Config.SaveCheckUpdateHistory(Config.CheckUpdateHistory)
         End Try
         Try
-            Config.Flag40 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752098)))
+            Config.UserBeforeAfterEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752098)))
         Catch
-            Config.Flag40 = False
-            Config.SaveFlag40(Config.Flag40)
+            Config.UserBeforeAfterEnabled = False
+            Config.SaveUserBeforeAfterEnabled(Config.UserBeforeAfterEnabled)
         End Try
         Try
-            Config.Flag41 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752079)))
+            Config.LoyaltyRedeemEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752079)))
         Catch
-            Config.Flag41 = False
-            Config.SaveFlag41(Config.Flag41)
+            Config.LoyaltyRedeemEnabled = False
+            Config.SaveLoyaltyRedeemEnabled(Config.LoyaltyRedeemEnabled)
         End Try
         Try
-            Config.Text43 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752042)))
+            Config.LoyaltyPayCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752042)))
         Catch
-            Config.Text43 = String.Empty
-            Config.SaveText43(Config.Text43)
+            Config.LoyaltyPayCode = String.Empty
+            Config.SaveLoyaltyPayCode(Config.LoyaltyPayCode)
         End Try
         Try
-            Config.Flag42 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752029)))
+            Config.MultiStoreEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752029)))
         Catch
-            Config.Flag42 = False
-            Config.SaveFlag42(Config.Flag42)
+            Config.MultiStoreEnabled = False
+            Config.SaveMultiStoreEnabled(Config.MultiStoreEnabled)
         End Try
         Try
-            Config.Flag43 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752005)))
-            Config.Text44 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751724)))
+            Config.CustomerByCategoryEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624752005)))
+            Config.CustomerCategory = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751724)))
         Catch
-            Config.Flag43 = False
-            Config.Text44 = String.Empty
-            Config.SaveGroup12(Config.Flag43, Config.Text44)
-            ' These two checks run only when the Flag43 group is missing. The same checks also run
+            Config.CustomerByCategoryEnabled = False
+            Config.CustomerCategory = String.Empty
+            Config.SaveGroup12(Config.CustomerByCategoryEnabled, Config.CustomerCategory)
+            ' These two checks run only when the CustomerByCategoryEnabled group is missing. The same checks also run
             ' just below whenever the matching flag is not set, so on such a start they can run
             ' twice.
             CustomerSyncJob.IsDatabaseReachable()
@@ -673,8 +673,8 @@ Partial Friend Module DatabaseHelper
         CurrentUserName = session.GetCurrentUser().GetName()
         VersionPrefix = GetVersionPrefix()
         ' Both operands are Boolean, so And gives the same result as AndAlso here. An ERRORS entry
-        ' is written when both Flag34 and PlannedPromotionsEnabled are True.
-        If Config.Flag34 And Config.PlannedPromotionsEnabled Then
+        ' is written when both AlternateStockUnitEnabled and PlannedPromotionsEnabled are True.
+        If Config.AlternateStockUnitEnabled And Config.PlannedPromotionsEnabled Then
             Dim errorLog As New ActivityLogger
             Dim errorEntry As New ActivityLogger.LogEntry
             errorEntry.EntryDate = Now
@@ -797,9 +797,9 @@ Partial Friend Module DatabaseHelper
             settingEntry.Message = StringLookup.GetString(1624685244) & CompanyCode.ToString()
             settingLog.WriteEntry(settingEntry)
         End If
-        ' With Flag41 set, CachedItems is loaded from the repository when the configuration file
+        ' With LoyaltyRedeemEnabled set, CachedItems is loaded from the repository when the configuration file
         ' exists and is cleared otherwise.
-        If Config.Flag41 Then
+        If Config.LoyaltyRedeemEnabled Then
             Dim loyaltyRepository As New LoyaltyRepository
             If ConfigFileExists() Then
                 CachedItems = CType(loyaltyRepository.LoadDataSet(), CacheItem)
@@ -807,8 +807,8 @@ Partial Friend Module DatabaseHelper
                 CachedItems.Clear()
             End If
         End If
-        ' The refresh runs only when Flag42 is set, either from storage or from its False default.
-        If Config.Flag42 Then
+        ' The refresh runs only when MultiStoreEnabled is set, either from storage or from its False default.
+        If Config.MultiStoreEnabled Then
             Call New CustomerLookup().Refresh()
         End If
         ' The exit handler is registered only after all settings loaded without an exception
