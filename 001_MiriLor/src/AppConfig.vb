@@ -109,36 +109,36 @@ Public Class AppConfig
     Public Property MultiStoreEnabled As Boolean ' MultiStoreEnabled
     Public Property CustomerByCategoryEnabled As Boolean ' CustByCatEnabled
     Public Property CustomerCategory As String ' CustCatValue
-    Public Property Flag44 As Boolean ' ImpOrdersByTime
-    Public Property Text45 As String ' ImpOrdersByTimeStart
-    Public Property Text46 As String ' ImpOrdersByTimeEnd
-    Public Property Flag45 As Boolean ' NewItemCreate
-    Public Property Text47 As String ' NewItemTemplate
-    Public Property Flag46 As Boolean ' SLS_REPEnabled
-    Public Property Flag47 As Boolean ' CustPhoneEnable
-    Public Property Number3 As Integer ' batch_update_size
-    Public Property Date1 As Date ' gfc_date_filter
-    Public Property Flag48 As Boolean ' Cust_Template_Enabled
-    Public Property Text48 As String ' Cust_Template_Num
-    Public Property Flag49 As Boolean ' ProfitCenterEnabled
-    Public Property Text49 As String ' rest_api
-    Public Property Date2 As Date ' cust_lst_sal_dat_filter
-    Public Property Flag50 As Boolean ' CustomItemAttrEnabled
-    Public Property Flag51 As Boolean ' ship_meth_cust_str_enable
-    Public Property Text50 As String ' ship_meth_cust_str_value
-    Public Property Flag52 As Boolean ' short_stk_bin_enable
-    Public Property Text51 As String ' short_stk_bin_value
-    Public Property Flag53 As Boolean ' ord_nopay_meth_enable
-    Public Property Text52 As String ' ord_nopay_meth_value
-    Public Property Flag54 As Boolean ' AllowIncompleteOrders
-    Public Property Flag55 As Boolean ' email_marketing_enable
-    Public Property Flag56 As Boolean ' email_marketing_only
-    Public Property Flag57 As Boolean ' email_marketing_cust_add
-    Public Property Flag58 As Boolean ' sendCompletedOrders
-    Public Property Flag59 As Boolean ' ShipLineEnabled
-    Public Property Text53 As String ' ShipLineItem
-    Public Property Flag60 As Boolean ' MiscFeeLineEnabled
-    Public Property Text54 As String ' MiscFeeLineItem
+    Public Property ImportOrdersByTime As Boolean ' ImpOrdersByTime
+    Public Property ImportTimeStart As String ' ImpOrdersByTimeStart
+    Public Property ImportTimeEnd As String ' ImpOrdersByTimeEnd
+    Public Property AutoCreateItems As Boolean ' NewItemCreate
+    Public Property NewItemTemplate As String ' NewItemTemplate
+    Public Property UseSalesRep As Boolean ' SLS_REPEnabled
+    Public Property LookupCustomerByPhone As Boolean ' CustPhoneEnable
+    Public Property BatchUpdateSize As Integer ' batch_update_size
+    Public Property GiftCardDateFilter As Date ' gfc_date_filter
+    Public Property UseCustomerTemplate As Boolean ' Cust_Template_Enabled
+    Public Property CustomerTemplateId As String ' Cust_Template_Num
+    Public Property ProfitCenterEnabled As Boolean ' ProfitCenterEnabled
+    Public Property RestApi As String ' rest_api
+    Public Property CustomerLastSaleDateFilter As Date ' cust_lst_sal_dat_filter
+    Public Property CustomItemAttributesEnabled As Boolean ' CustomItemAttrEnabled
+    Public Property PickupShipMethodEnabled As Boolean ' ship_meth_cust_str_enable
+    Public Property PickupShipMethod As String ' ship_meth_cust_str_value
+    Public Property ShortStockBinEnabled As Boolean ' short_stk_bin_enable
+    Public Property ShortStockBin As String ' short_stk_bin_value
+    Public Property NoPaymentMethodEnabled As Boolean ' ord_nopay_meth_enable
+    Public Property NoPaymentMethod As String ' ord_nopay_meth_value
+    Public Property AllowIncompleteOrders As Boolean ' AllowIncompleteOrders
+    Public Property EmailMarketingEnabled As Boolean ' email_marketing_enable
+    Public Property EmailMarketingOnly As Boolean ' email_marketing_only
+    Public Property EmailMarketingAddCustomers As Boolean ' email_marketing_cust_add
+    Public Property SendCompletedOrders As Boolean ' sendCompletedOrders
+    Public Property ShipLineEnabled As Boolean ' ShipLineEnabled
+    Public Property ShipLineItem As String ' ShipLineItem
+    Public Property MiscFeeLineEnabled As Boolean ' MiscFeeLineEnabled
+    Public Property MiscFeeLineItem As String ' MiscFeeLineItem
 
     ' Write-backs: each stores its values in the columns LoadSettings reads them from.
     Public Sub SaveGroup1(ByVal priceField As String, ByVal salePriceField As String, ByVal plannedPromotionsEnabled As Boolean, ByVal barcodeType As String)
@@ -312,64 +312,64 @@ Public Class AppConfig
     Public Sub SaveGroup12(ByVal customerByCategoryEnabled As Boolean, ByVal customerCategory As String)
         Store(1624752005, customerByCategoryEnabled, 1624751724, customerCategory)
     End Sub
-    Public Sub SaveGroup13(ByVal flag44 As Boolean, ByVal text45 As String, ByVal text46 As String)
-        Store(1624751699, flag44, 1624751685, text45, 1624751644, text46)
+    Public Sub SaveGroup13(ByVal importOrdersByTime As Boolean, ByVal importTimeStart As String, ByVal importTimeEnd As String)
+        Store(1624751699, importOrdersByTime, 1624751685, importTimeStart, 1624751644, importTimeEnd)
     End Sub
-    Public Sub SaveGroup14(ByVal flag45 As Boolean, ByVal text47 As String)
-        Store(1624751621, flag45, 1624751849, text47)
+    Public Sub SaveGroup14(ByVal autoCreateItems As Boolean, ByVal newItemTemplate As String)
+        Store(1624751621, autoCreateItems, 1624751849, newItemTemplate)
     End Sub
-    Public Sub SaveFlag46(ByVal flag46 As Boolean)
-        Store(1624751827, flag46)
+    Public Sub SaveUseSalesRep(ByVal useSalesRep As Boolean)
+        Store(1624751827, useSalesRep)
     End Sub
-    Public Sub SaveFlag47(ByVal flag47 As Boolean)
-        Store(1624751812, flag47)
+    Public Sub SaveLookupCustomerByPhone(ByVal lookupCustomerByPhone As Boolean)
+        Store(1624751812, lookupCustomerByPhone)
     End Sub
-    Public Sub SaveNumber3(ByVal number3 As Integer)
-        Store(1624751790, number3)
+    Public Sub SaveBatchUpdateSize(ByVal batchUpdateSize As Integer)
+        Store(1624751790, batchUpdateSize)
     End Sub
-    Public Sub SaveDate1(ByVal date1 As Date)
-        Store(1624751766, date1)
+    Public Sub SaveGiftCardDateFilter(ByVal giftCardDateFilter As Date)
+        Store(1624751766, giftCardDateFilter)
     End Sub
-    Public Sub SaveGroup15(ByVal flag48 As Boolean, ByVal text48 As String)
-        Store(1624751465, flag48, 1624751445, text48)
+    Public Sub SaveGroup15(ByVal useCustomerTemplate As Boolean, ByVal customerTemplateId As String)
+        Store(1624751465, useCustomerTemplate, 1624751445, customerTemplateId)
     End Sub
-    Public Sub SaveFlag49(ByVal flag49 As Boolean)
-        Store(1624751421, flag49)
+    Public Sub SaveProfitCenterEnabled(ByVal profitCenterEnabled As Boolean)
+        Store(1624751421, profitCenterEnabled)
     End Sub
-    Public Sub SaveText49(ByVal text49 As String)
-        Store(1624751387, text49)
+    Public Sub SaveRestApi(ByVal restApi As String)
+        Store(1624751387, restApi)
     End Sub
-    Public Sub SaveDate2(ByVal date2 As Date)
-        Store(1624751601, date2)
+    Public Sub SaveCustomerLastSaleDateFilter(ByVal customerLastSaleDateFilter As Date)
+        Store(1624751601, customerLastSaleDateFilter)
     End Sub
-    Public Sub SaveFlag50(ByVal flag50 As Boolean)
-        Store(1624751571, flag50)
+    Public Sub SaveCustomItemAttributesEnabled(ByVal customItemAttributesEnabled As Boolean)
+        Store(1624751571, customItemAttributesEnabled)
     End Sub
-    Public Sub SaveGroup16(ByVal flag51 As Boolean, ByVal text50 As String)
-        Store(1624751551, flag51, 1624751519, text50)
+    Public Sub SaveGroup16(ByVal pickupShipMethodEnabled As Boolean, ByVal pickupShipMethod As String)
+        Store(1624751551, pickupShipMethodEnabled, 1624751519, pickupShipMethod)
     End Sub
-    Public Sub SaveGroup17(ByVal flag52 As Boolean, ByVal text51 As String)
-        Store(1624751230, flag52, 1624751205, text51)
+    Public Sub SaveGroup17(ByVal shortStockBinEnabled As Boolean, ByVal shortStockBin As String)
+        Store(1624751230, shortStockBinEnabled, 1624751205, shortStockBin)
     End Sub
-    Public Sub SaveGroup18(ByVal flag53 As Boolean, ByVal text52 As String)
-        Store(1624751171, flag53, 1624751151, text52)
+    Public Sub SaveGroup18(ByVal noPaymentMethodEnabled As Boolean, ByVal noPaymentMethod As String)
+        Store(1624751171, noPaymentMethodEnabled, 1624751151, noPaymentMethod)
     End Sub
-    Public Sub SaveFlag54(ByVal flag54 As Boolean)
-        Store(1624751114, flag54)
+    Public Sub SaveAllowIncompleteOrders(ByVal allowIncompleteOrders As Boolean)
+        Store(1624751114, allowIncompleteOrders)
     End Sub
-    Public Sub SaveGroup19(ByVal flag55 As Boolean, ByVal flag56 As Boolean, ByVal flag57 As Boolean)
-        Store(1624751350, flag55, 1624751315, flag56, 1624751294, flag57)
+    Public Sub SaveGroup19(ByVal emailMarketingEnabled As Boolean, ByVal emailMarketingOnly As Boolean, ByVal emailMarketingAddCustomers As Boolean)
+        Store(1624751350, emailMarketingEnabled, 1624751315, emailMarketingOnly, 1624751294, emailMarketingAddCustomers)
     End Sub
-    Public Sub SaveFlag58(ByVal flag58 As Boolean)
-        Store(1624751257, flag58)
+    Public Sub SaveSendCompletedOrders(ByVal sendCompletedOrders As Boolean)
+        Store(1624751257, sendCompletedOrders)
     End Sub
-    Public Sub SaveGroup20(ByVal text53 As String, ByVal flag59 As Boolean, ByVal text54 As String, ByVal flag60 As Boolean)
-        Store(1624750953, text53, 1624751239, flag59, 1624750917, text54, 1624750940, flag60)
+    Public Sub SaveGroup20(ByVal shipLineItem As String, ByVal shipLineEnabled As Boolean, ByVal miscFeeLineItem As String, ByVal miscFeeLineEnabled As Boolean)
+        Store(1624750953, shipLineItem, 1624751239, shipLineEnabled, 1624750917, miscFeeLineItem, 1624750940, miscFeeLineEnabled)
     End Sub
 
     ' Getters over the slots.
     Public Function AutoAddProducts() As Boolean
-        Return Flag45
+        Return AutoCreateItems
     End Function
     Public Function AutoNumberCustomers() As Boolean
         Return NextCustomerNumberEnabled
@@ -393,7 +393,7 @@ Public Class AppConfig
         Return CustomerCategory
     End Function
     Public Function GetCustomerTemplate() As String
-        Return Text48
+        Return CustomerTemplateId
     End Function
     Public Function GetDatabaseName() As String
         Return DatabaseName
@@ -426,7 +426,7 @@ Public Class AppConfig
         Return MiscChargeCode
     End Function
     Public Function GetPickupShipMethod() As String
-        Return Text50
+        Return PickupShipMethod
     End Function
     Public Function GetPriceLevel() As String
         Return PriceField
@@ -465,10 +465,10 @@ Public Class AppConfig
         Return OrdersEnabled
     End Function
     Public Function IsScheduleCheckEnabled() As Boolean
-        Return Flag44
+        Return ImportOrdersByTime
     End Function
     Public Function LookupByPhone() As Boolean
-        Return Flag47
+        Return LookupCustomerByPhone
     End Function
     Public Function MailHost() As String
         Return SmtpHost
@@ -480,10 +480,10 @@ Public Class AppConfig
         Return AbbreviateStates
     End Function
     Public Function NotifyChanges() As Boolean
-        Return Flag50
+        Return CustomItemAttributesEnabled
     End Function
     Public Function NotifyChangesEnabled() As Boolean
-        Return Flag50
+        Return CustomItemAttributesEnabled
     End Function
     Public Function ReturnStoreID() As String
         Return StoreId
@@ -501,10 +501,10 @@ Public Class AppConfig
         Return SmtpPort
     End Function
     Public Function TimeWindowEnd() As String
-        Return Text46
+        Return ImportTimeEnd
     End Function
     Public Function TimeWindowStart() As String
-        Return Text45
+        Return ImportTimeStart
     End Function
     Public Function UpdateInventory() As Boolean
         Return InventoryByLocationEnabled
@@ -513,7 +513,7 @@ Public Class AppConfig
         Return InventoryByLocationEnabled
     End Function
     Public Function UseCustomerRepository() As Boolean
-        Return Flag48
+        Return UseCustomerTemplate
     End Function
     Public Function UseLoyaltyProgram() As Boolean
         Return LoyaltyEnabled
@@ -525,7 +525,7 @@ Public Class AppConfig
         Return ShippingEnabled
     End Function
     Public Function UseShopperLocation() As Boolean
-        Return Flag51
+        Return PickupShipMethodEnabled
     End Function
 
     ' Setters over the slots; they change the running settings only.

@@ -515,144 +515,144 @@ Partial Friend Module DatabaseHelper
             OrderSyncModule.CanConnectToDatabase()
         End If
         Try
-            Config.Flag44 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751699)))
-            Config.Text45 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751685)))
-            Config.Text46 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751644)))
+            Config.ImportOrdersByTime = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751699)))
+            Config.ImportTimeStart = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751685)))
+            Config.ImportTimeEnd = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751644)))
         Catch
-            Config.Flag44 = False
-            ' Text45 and Text46 get the same default string id.
-            Config.Text45 = StringLookup.GetString(1624751648)
-            Config.Text46 = StringLookup.GetString(1624751648)
-            Config.SaveGroup13(Config.Flag44, Config.Text45, Config.Text46)
+            Config.ImportOrdersByTime = False
+            ' ImportTimeStart and ImportTimeEnd get the same default string id.
+            Config.ImportTimeStart = StringLookup.GetString(1624751648)
+            Config.ImportTimeEnd = StringLookup.GetString(1624751648)
+            Config.SaveGroup13(Config.ImportOrdersByTime, Config.ImportTimeStart, Config.ImportTimeEnd)
         End Try
         Try
-            Config.Flag45 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751621)))
-            Config.Text47 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751849)))
+            Config.AutoCreateItems = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751621)))
+            Config.NewItemTemplate = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751849)))
         Catch
-            Config.Flag45 = False
-            Config.Text47 = String.Empty
-            Config.SaveGroup14(Config.Flag45, Config.Text47)
+            Config.AutoCreateItems = False
+            Config.NewItemTemplate = String.Empty
+            Config.SaveGroup14(Config.AutoCreateItems, Config.NewItemTemplate)
         End Try
         Try
-            Config.Flag46 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751827)))
+            Config.UseSalesRep = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751827)))
         Catch
-            Config.Flag46 = False
-            Config.SaveFlag46(Config.Flag46)
+            Config.UseSalesRep = False
+            Config.SaveUseSalesRep(Config.UseSalesRep)
         End Try
         Try
-            Config.Flag47 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751812)))
+            Config.LookupCustomerByPhone = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751812)))
         Catch
-            Config.Flag47 = False
-            Config.SaveFlag47(Config.Flag47)
+            Config.LookupCustomerByPhone = False
+            Config.SaveLookupCustomerByPhone(Config.LookupCustomerByPhone)
         End Try
         Try
-            Config.Number3 = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751790)))
+            Config.BatchUpdateSize = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751790)))
         Catch
-            Config.Number3 = 20
-            Config.SaveNumber3(Config.Number3)
+            Config.BatchUpdateSize = 20
+            Config.SaveBatchUpdateSize(Config.BatchUpdateSize)
         End Try
         Try
-            Config.Date1 = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751766)))
+            Config.GiftCardDateFilter = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751766)))
         Catch
             ' The default date is parsed from a string with CDate, which uses the current culture,
             ' so how the string is read depends on the machine's regional settings.
-            Config.Date1 = CDate(StringLookup.GetString(1624751480))
-            Config.SaveDate1(Config.Date1)
+            Config.GiftCardDateFilter = CDate(StringLookup.GetString(1624751480))
+            Config.SaveGiftCardDateFilter(Config.GiftCardDateFilter)
         End Try
         Try
-            Config.Flag48 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751465)))
-            Config.Text48 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751445)))
+            Config.UseCustomerTemplate = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751465)))
+            Config.CustomerTemplateId = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751445)))
         Catch
-            Config.Flag48 = False
-            Config.Text48 = String.Empty
-            Config.SaveGroup15(Config.Flag48, Config.Text48)
+            Config.UseCustomerTemplate = False
+            Config.CustomerTemplateId = String.Empty
+            Config.SaveGroup15(Config.UseCustomerTemplate, Config.CustomerTemplateId)
         End Try
         Try
-            Config.Flag49 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751421)))
+            Config.ProfitCenterEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751421)))
         Catch
-            Config.Flag49 = False
-            Config.SaveFlag49(Config.Flag49)
+            Config.ProfitCenterEnabled = False
+            Config.SaveProfitCenterEnabled(Config.ProfitCenterEnabled)
         End Try
         Try
-            Config.Text49 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751387)))
+            Config.RestApi = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751387)))
         Catch
-            Config.Text49 = StringLookup.GetString(1624751370)
-            Config.SaveText49(Config.Text49)
+            Config.RestApi = StringLookup.GetString(1624751370)
+            Config.SaveRestApi(Config.RestApi)
         End Try
         Try
-            Config.Date2 = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751601)))
+            Config.CustomerLastSaleDateFilter = CDate(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751601)))
         Catch
-            ' This uses the same string id and culture-dependent CDate parse as the Date1 default.
-            Config.Date2 = CDate(StringLookup.GetString(1624751480))
-            Config.SaveDate2(Config.Date2)
+            ' This uses the same string id and culture-dependent CDate parse as the GiftCardDateFilter default.
+            Config.CustomerLastSaleDateFilter = CDate(StringLookup.GetString(1624751480))
+            Config.SaveCustomerLastSaleDateFilter(Config.CustomerLastSaleDateFilter)
         End Try
         Try
-            Config.Flag50 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751571)))
+            Config.CustomItemAttributesEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751571)))
         Catch
-            Config.Flag50 = False
-            Config.SaveFlag50(Config.Flag50)
+            Config.CustomItemAttributesEnabled = False
+            Config.SaveCustomItemAttributesEnabled(Config.CustomItemAttributesEnabled)
         End Try
         Try
-            Config.Flag51 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751551)))
-            Config.Text50 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751519)))
+            Config.PickupShipMethodEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751551)))
+            Config.PickupShipMethod = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751519)))
         Catch
-            Config.Flag51 = False
-            Config.Text50 = String.Empty
-            Config.SaveGroup16(Config.Flag51, Config.Text50)
+            Config.PickupShipMethodEnabled = False
+            Config.PickupShipMethod = String.Empty
+            Config.SaveGroup16(Config.PickupShipMethodEnabled, Config.PickupShipMethod)
         End Try
         Try
-            Config.Flag52 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751230)))
-            Config.Text51 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751205)))
+            Config.ShortStockBinEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751230)))
+            Config.ShortStockBin = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751205)))
         Catch
-            Config.Flag52 = False
-            Config.Text51 = String.Empty
-            Config.SaveGroup17(Config.Flag52, Config.Text51)
+            Config.ShortStockBinEnabled = False
+            Config.ShortStockBin = String.Empty
+            Config.SaveGroup17(Config.ShortStockBinEnabled, Config.ShortStockBin)
         End Try
         Try
-            Config.Flag53 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751171)))
-            Config.Text52 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751151)))
+            Config.NoPaymentMethodEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751171)))
+            Config.NoPaymentMethod = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751151)))
         Catch
-            Config.Flag53 = False
-            Config.Text52 = String.Empty
-            Config.SaveGroup18(Config.Flag53, Config.Text52)
+            Config.NoPaymentMethodEnabled = False
+            Config.NoPaymentMethod = String.Empty
+            Config.SaveGroup18(Config.NoPaymentMethodEnabled, Config.NoPaymentMethod)
         End Try
         Try
-            Config.Flag54 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751114)))
+            Config.AllowIncompleteOrders = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751114)))
         Catch
-            Config.Flag54 = False
-            Config.SaveFlag54(Config.Flag54)
+            Config.AllowIncompleteOrders = False
+            Config.SaveAllowIncompleteOrders(Config.AllowIncompleteOrders)
         End Try
         Try
-            Config.Flag55 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751350)))
-            Config.Flag56 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751315)))
-            Config.Flag57 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751294)))
+            Config.EmailMarketingEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751350)))
+            Config.EmailMarketingOnly = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751315)))
+            Config.EmailMarketingAddCustomers = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751294)))
         Catch
-            Config.Flag55 = False
-            Config.Flag56 = False
-            Config.Flag57 = False
-            Config.SaveGroup19(Config.Flag55, Config.Flag56, Config.Flag57)
-            If Config.Flag55 Then
+            Config.EmailMarketingEnabled = False
+            Config.EmailMarketingOnly = False
+            Config.EmailMarketingAddCustomers = False
+            Config.SaveGroup19(Config.EmailMarketingEnabled, Config.EmailMarketingOnly, Config.EmailMarketingAddCustomers)
+            If Config.EmailMarketingEnabled Then
                 Call New SubscriberSyncService().TestConnection()
             End If
         End Try
         Try
-            Config.Flag58 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751257)))
+            Config.SendCompletedOrders = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751257)))
         Catch
-            Config.Flag58 = False
-            Config.SaveFlag58(Config.Flag58)
+            Config.SendCompletedOrders = False
+            Config.SaveSendCompletedOrders(Config.SendCompletedOrders)
             OrderSyncJob2.TestConnection()
         End Try
         Try
-            Config.Flag59 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751239)))
-            Config.Text53 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750953)))
-            Config.Flag60 = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750940)))
-            Config.Text54 = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750917)))
+            Config.ShipLineEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751239)))
+            Config.ShipLineItem = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750953)))
+            Config.MiscFeeLineEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750940)))
+            Config.MiscFeeLineItem = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624750917)))
         Catch
-            Config.Flag59 = False
-            Config.Text53 = String.Empty
-            Config.Flag60 = False
-            Config.Text54 = String.Empty
-            Config.SaveGroup20(Config.Text53, Config.Flag59, Config.Text54, Config.Flag60)
+            Config.ShipLineEnabled = False
+            Config.ShipLineItem = String.Empty
+            Config.MiscFeeLineEnabled = False
+            Config.MiscFeeLineItem = String.Empty
+            Config.SaveGroup20(Config.ShipLineItem, Config.ShipLineEnabled, Config.MiscFeeLineItem, Config.MiscFeeLineEnabled)
         End Try
         Try
             ' Takes the code of the first PayCodeTable row. An empty table or any failure leaves

@@ -54,8 +54,8 @@ Public Class CoreStart
 
     <Fact>
     Public Sub ScheduleWindowOverMidnightHoldsTheHoursAfterMidnight()
-        DatabaseHelper.Config.Text45 = "2300"
-        DatabaseHelper.Config.Text46 = (Now.Hour + 1).ToString("00") & "00"
+        DatabaseHelper.Config.ImportTimeStart = "2300"
+        DatabaseHelper.Config.ImportTimeEnd = (Now.Hour + 1).ToString("00") & "00"
         If Now.Hour < 22 Then Assert.True(DatabaseHelper.IsWithinScheduleWindow())
     End Sub
 
