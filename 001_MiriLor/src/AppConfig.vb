@@ -614,7 +614,7 @@ Public Class AppConfig
         Return CStr(Setting("bbt", String.Empty))
     End Function
     Public Function LoyaltyPaymentCode() As String
-        Return CStr(Setting("bbv", String.Empty))
+        Return LoyaltyPayCode
     End Function
     Public Function BodyMessage() As String
         Return CStr(Setting("BodyMessage", String.Empty))
@@ -677,7 +677,7 @@ Public Class AppConfig
         Return CBool(Setting("fld", False))
     End Function
     Public Function RedeemLoyaltyPoints() As Boolean
-        Return CBool(Setting("flp", False))
+        Return LoyaltyRedeemEnabled
     End Function
     Public Function FolderPath() As String
         Return CStr(Setting("FolderPath", String.Empty))
