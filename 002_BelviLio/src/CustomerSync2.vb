@@ -418,7 +418,7 @@ Module CustomerSync2
         log.SetField(Now)
         log.SetField(LogLevel.INFORMATIONAL)
         log.SetField(StringTable.GetString(-1302874593))
-        log.SetMessage(baseAddr.ToString + StringTable.GetString(-1302925885) + sjson)
+        log.SetMessage(baseAddr + StringTable.GetString(-1302925885) + sjson)
 
         logs.Log(log)
 
@@ -490,7 +490,7 @@ Module CustomerSync2
             End If
 
         Catch ex As Exception
-            Dim reponse As String = ex.Message.ToString()
+            Dim reponse As String = ex.Message
 
 
             log.SetField(Now)
@@ -561,7 +561,7 @@ Module CustomerSync2
             End If
 
         Catch ex As Exception
-            Dim reponse As String = ex.Message.ToString()
+            Dim reponse As String = ex.Message
 
             log.SetField(Now)
             log.SetField(LogLevel.ERRORS)
@@ -890,7 +890,7 @@ Module CustomerSync2
         log.SetField(Now)
         log.SetField(LogLevel.INFORMATIONAL)
         log.SetField(StringTable.GetString(-1302885637))
-        log.SetMessage(baseAddr.ToString + StringTable.GetString(-1302925885) + Json)
+        log.SetMessage(baseAddr + StringTable.GetString(-1302925885) + Json)
 
         logs.Log(log)
 
