@@ -330,7 +330,7 @@ Module OrderSyncJob
 
         Catch ex As Exception
 
-            Dim s As String = ex.Message.ToString()
+            Dim s As String = ex.Message
 
             'Log order creation event: Success or Failure
             logmsg.ts = DateAndTime.Now
@@ -800,7 +800,7 @@ Module OrderSyncJob
         Catch ex As Exception
             ' On a request failure, content holds the exception text, so the parse below decides
             ' the result. A parse failure returns Nothing.
-            content = ex.Message.ToString()
+            content = ex.Message
             logmsg.ts = DateAndTime.Now
             logmsg.loglevel = LogLevel.ERRORS
             logmsg.ori = "Request: "
@@ -865,7 +865,7 @@ Module OrderSyncJob
         Catch ex As Exception
             ' On failure, both the exception text and the URI are logged, and the parse below then
             ' decides whether Nothing is returned.
-            content = ex.Message.ToString()
+            content = ex.Message
             logmsg.ts = DateAndTime.Now
             logmsg.loglevel = LogLevel.ERRORS
             logmsg.ori = "Request: "

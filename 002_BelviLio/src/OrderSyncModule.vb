@@ -639,7 +639,7 @@ Module OrderSyncModule
             End If
 
         Catch ex As Exception
-            body = ex.Message.ToString
+            body = ex.Message
 
             rvdata.SetDetail(Now)
             rvdata.SetDetail(LogLevel.ERRORS)
