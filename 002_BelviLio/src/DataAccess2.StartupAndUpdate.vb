@@ -310,10 +310,10 @@ Partial Module DataAccess2
         Try
             For index = 0 To entries.Length - 1
                 row = dimensions.NewRow
-                values = Split(entries(index).ToString(), ";")
-                row("Depth") = values(0).ToString()
-                row("Height") = values(1).ToString()
-                row("Width") = values(2).ToString()
+                values = Split(entries(index), ";")
+                row("Depth") = values(0)
+                row("Height") = values(1)
+                row("Width") = values(2)
                 dimensions.Rows.Add(row)
             Next
         Catch vnException As Exception

@@ -132,7 +132,7 @@ Partial Friend Module DataAccess2
         ' A missing attribute yields String.Empty rather than Nothing; only the first match is
         ' read.
         If attributes.Length > 0 Then
-            AssemblyTitle = CType(attributes(0), AssemblyTitleAttribute).Title.ToString()
+            AssemblyTitle = CType(attributes(0), AssemblyTitleAttribute).Title
         Else
             AssemblyTitle = String.Empty
         End If
@@ -140,7 +140,7 @@ Partial Friend Module DataAccess2
         'AssemblyCompany ------------------------------------------------------------------------
         attributes = ea.GetCustomAttributes(GetType(AssemblyCompanyAttribute), False)
         If attributes.Length > 0 Then
-            CompanyName = CType(attributes(0), AssemblyCompanyAttribute).Company.ToString()
+            CompanyName = CType(attributes(0), AssemblyCompanyAttribute).Company
         Else
             CompanyName = String.Empty
         End If
@@ -148,7 +148,7 @@ Partial Friend Module DataAccess2
         'AssemblyCopyright -------------------------------------------------------------------
         attributes = ea.GetCustomAttributes(GetType(AssemblyCopyrightAttribute), False)
         If attributes.Length > 0 Then
-            Copyright = CType(attributes(0), AssemblyCopyrightAttribute).Copyright.ToString()
+            Copyright = CType(attributes(0), AssemblyCopyrightAttribute).Copyright
         Else
             Copyright = String.Empty
         End If
@@ -156,7 +156,7 @@ Partial Friend Module DataAccess2
         'AssemblyDescription ------------------------------------------------------------------
         attributes = ea.GetCustomAttributes(GetType(AssemblyDescriptionAttribute), False)
         If attributes.Length > 0 Then
-            Description = CType(attributes(0), AssemblyDescriptionAttribute).Description.ToString()
+            Description = CType(attributes(0), AssemblyDescriptionAttribute).Description
         Else
             Description = String.Empty
         End If
