@@ -925,7 +925,7 @@ Module OrderImportModule2
                                                               linePrice.ToString(), SqlDataAccess.QueryNameWithRetry(itemCode), referenceNumber, locationId,
                                                               String.Empty, itemCategory, Math.Abs(CDec(unitPrice)).ToString(),
                                                               StringTable.GetString(-1302975834), StringTable.GetString(-1302975842), String.Empty,
-                                                              variantFlag.ToString(), String.Empty, String.Empty, itemDescription, itemDescription,
+                                                              variantFlag, String.Empty, String.Empty, itemDescription, itemDescription,
                                                               StringTable.GetString(-1302986592), String.Empty, variantFlag2, String.Empty,
                                                               quantityText2, zeroText, itemStatusCode, String.Empty, String.Empty,
                                                               StringTable.GetString(-1303096099), StringTable.GetString(-1303096099),

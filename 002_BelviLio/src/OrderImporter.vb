@@ -1456,7 +1456,7 @@ Module OrderImporter
                                             strQtyOrdered, decUnitNumerator.ToString(), decUnitDenominator.ToString(), strUnit, strUnitLevel,
                                             String.Empty, decLineAmount.ToString(), SqlDataAccess.QueryNameWithRetry(strItemLookup), strSalesRep, strLocation,
                                             String.Empty, strItemCategory, Math.Abs(CDec(strProdUnitPrice)).ToString(), StringTable.GetString(-1302975834), StringTable.GetString(-1302975842),
-                                            String.Empty, strGridFlag.ToString(), String.Empty, String.Empty, strItemDescription,
+                                            String.Empty, strGridFlag, String.Empty, String.Empty, strItemDescription,
                                             strItemDescription, StringTable.GetString(-1302986592), String.Empty, strItemType, String.Empty,
                                             strQtyToShip, strQtyBackordered, strItemCode, String.Empty, String.Empty,
                                             StringTable.GetString(-1303096099), StringTable.GetString(-1303096099), lineSessionId.ToString(), String.Empty, strGridDim1,
