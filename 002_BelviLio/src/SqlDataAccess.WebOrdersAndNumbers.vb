@@ -162,7 +162,7 @@ Partial Module SqlDataAccess
             cmd.Parameters.Add(StringTable.GetString(-1303114404), SqlDbType.VarChar).Value = reference
         End If
 
-        If extra Is Nothing OrElse extra.ToString().Length = 0 Then
+        If extra Is Nothing OrElse extra.Length = 0 Then
             cmd.Parameters.Add(StringTable.GetString(-1302985708), SqlDbType.VarChar).Value = DBNull.Value
         Else
             cmd.Parameters.Add(StringTable.GetString(-1302985708), SqlDbType.VarChar).Value = extra
