@@ -213,7 +213,7 @@ Module ContactDataExport
                 ' The limit is in decimal megabytes. 7,999,999 bytes gives 7.999999 and is sent,
                 ' while 8,000,000 bytes gives 8 and returns "File too large." It also keeps the
                 ' length well inside the Integer range used by CInt below.
-                If Convert.ToDouble(zipInfo.Length / 1000000) < 8 Then
+                If zipInfo.Length / 1000000 < 8 Then
                     Dim zStream As New FileStream(DataAccess2.CounterFilePath, FileMode.Open, FileAccess.Read)
                     Dim zReader As New BinaryReader(zStream)
                     Dim zBytes() As Byte = zReader.ReadBytes(CInt(fileSize))
