@@ -76,7 +76,6 @@ Module ApiClient
                 Throw ex
             End Try
         Catch ex As Exception
-            ex.Message.ToString()
             entry.SetDetail(DateAndTime.Now)
             entry.SetDetail(MiriLor.LogLevel.ERRORS)
             entry.SetMessage(ex.Message)
@@ -184,7 +183,6 @@ Module ApiClient
                 Throw ex
             End Try
         Catch ex As Exception
-            ex.Message.ToString()
             entry.SetDetail(DateAndTime.Now)
             entry.SetDetail(MiriLor.LogLevel.ERRORS)
             entry.SetMessage(ex.Message)

@@ -163,7 +163,6 @@ Module AuxiliaryServicesTasks
                         Throw webError
                     End If
                 Catch innerEx As Exception
-                    innerEx.Message.ToString()
                     log.log_datetime = Now
                     log.log_level = LogLevel.ERRORS
                     log.log_text = innerEx.Message
@@ -173,7 +172,6 @@ Module AuxiliaryServicesTasks
                 result = Nothing
             End If
         Catch ex As Exception
-            ex.Message.ToString()
             log.log_datetime = Now
             log.log_level = LogLevel.ERRORS
             log.log_text = ex.Message

@@ -405,7 +405,6 @@ Module CustomerSync
                 Throw
             End If
         Catch ex
-            ex.Message.ToString()
             LE.AddEntry(Now)
             LE.AddEntry(LogLevel.ERRORS)
             LE.AddMessage(ex.Message)
@@ -464,7 +463,6 @@ Module CustomerSync
                 End Try
             End If
         Catch ex
-            ex.Message.ToString()
             LE.AddEntry(Now)
             LE.AddEntry(LogLevel.ERRORS)
             LE.AddMessage(ex.Message)

@@ -82,7 +82,6 @@ Module JsonRequestHelper
             End If
         Catch ex As Exception
             'ghi log co loi
-            ex.Message.ToString()
             record_last_error.AddItem(Now)
             record_last_error.AddItem(MiriLor.LogLevel.ERRORS)
             record_last_error.AddMessage(ex.Message)

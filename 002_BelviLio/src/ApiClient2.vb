@@ -83,7 +83,6 @@ Module ApiClient2
                 End Try
             End If
         Catch ex As Exception
-            ex.Message.ToString()
 
             'Log any errors
             lp.addLogPart(Now())
@@ -181,7 +180,6 @@ Module ApiClient2
                 End Try
             End If
         Catch ex As Exception
-            ex.Message.ToString()
 
             'Log any errors
             lp.addLogPart(Now())

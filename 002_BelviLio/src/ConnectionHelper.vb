@@ -234,7 +234,6 @@ Module ConnectionHelper
             End Try
 
         Catch ex As Exception
-            ex.Message.ToString()
             If giftCardStatus Is Nothing Then giftCardStatus = New ServiceResponse()
             giftCardStatus.status = "ERROR"
             giftCardStatus.message = ex.Message
