@@ -601,7 +601,7 @@ Public Class AppConfig
     Public Function BatchSize() As Integer
         Return CInt(Setting("BatchSize", 0))
     End Function
-    Public Function bbc() As String
+    Public Function CustomerStage() As String
         Return CStr(Setting("bbc", String.Empty))
     End Function
     Public Function DateMode() As String

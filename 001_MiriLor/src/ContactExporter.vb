@@ -20,7 +20,7 @@ Module ContactExporter
         Dim command As New SqlClient.SqlCommand
         command.Connection = conn
         command.CommandText =
-            "select customer_no, cd.STAGE, postcode, surname, store_code, rv_datetime, intended_open_date from customer_detail cd" & DatabaseHelper.Config.bac & " And cd.STAGE = " & DatabaseHelper.Config.bbc & " And intended_open_date = CAST(DATEADD(d, 14, GETDATE()) As date)"
+            "select customer_no, cd.STAGE, postcode, surname, store_code, rv_datetime, intended_open_date from customer_detail cd" & DatabaseHelper.Config.bac & " And cd.STAGE = " & DatabaseHelper.Config.CustomerStage & " And intended_open_date = CAST(DATEADD(d, 14, GETDATE()) As date)"
         Try
             conn.Open()
             lira = command.ExecuteReader()
