@@ -141,10 +141,10 @@ Public Class AppConfig
     Public Property MiscFeeLineItem As String ' MiscFeeLineItem
 
     ' Write-backs: each stores its values in the columns LoadSettings reads them from.
-    Public Sub SaveGroup1(ByVal priceField As String, ByVal salePriceField As String, ByVal plannedPromotionsEnabled As Boolean, ByVal barcodeType As String)
+    Public Sub SavePriceSettings(ByVal priceField As String, ByVal salePriceField As String, ByVal plannedPromotionsEnabled As Boolean, ByVal barcodeType As String)
         Store(1624737722, priceField, 1624737702, salePriceField, 1624737687, plannedPromotionsEnabled, 1624737669, barcodeType)
     End Sub
-    Public Sub SaveGroup2(ByVal ordersEnabled As Boolean, ByVal stationId As String, ByVal drawerId As String, ByVal defaultPaymentCode As String, ByVal salesRep As String, ByVal currencyCode As String, ByVal taxCode As String, ByVal defaultLocation As String, ByVal importType As String, ByVal useWebTicketNumbers As Boolean, ByVal autoImport As Boolean, ByVal liabilityPaymentCode As String, ByVal giftCardPaymentCode As String)
+    Public Sub SaveOrderDefaults(ByVal ordersEnabled As Boolean, ByVal stationId As String, ByVal drawerId As String, ByVal defaultPaymentCode As String, ByVal salesRep As String, ByVal currencyCode As String, ByVal taxCode As String, ByVal defaultLocation As String, ByVal importType As String, ByVal useWebTicketNumbers As Boolean, ByVal autoImport As Boolean, ByVal liabilityPaymentCode As String, ByVal giftCardPaymentCode As String)
         Store(1624737514, ordersEnabled, 1624737502, stationId, 1624737484, drawerId, 1624737469, defaultPaymentCode, 1624737453, salesRep, 1624737436, currencyCode, 1624737410, taxCode, 1624737149, defaultLocation, 1624737132, importType, 1624737097, useWebTicketNumbers, 1624737000, autoImport, 1624736599, liabilityPaymentCode, 1624736697, giftCardPaymentCode)
     End Sub
     Public Sub SaveCredentials(ByVal instanceName As String, ByVal companyKey As String, ByVal loginName As String, ByVal encryptedPassword As String)
@@ -162,7 +162,7 @@ Public Class AppConfig
     Public Sub SaveHtmlDescriptions(ByVal htmlDescriptions As Boolean)
         Store(1624737249, htmlDescriptions)
     End Sub
-    Public Sub SaveGroup3(ByVal smtpHost As String, ByVal smtpPort As String, ByVal emailTo As String, ByVal emailFrom As String, ByVal smtpEnabled As Boolean, ByVal emailOnSuccess As Boolean, ByVal emailOnFailure As Boolean)
+    Public Sub SaveEmailSettings(ByVal smtpHost As String, ByVal smtpPort As String, ByVal emailTo As String, ByVal emailFrom As String, ByVal smtpEnabled As Boolean, ByVal emailOnSuccess As Boolean, ByVal emailOnFailure As Boolean)
         Store(1624737238, smtpHost, 1624737201, smtpPort, 1624737177, emailTo, 1624737162, emailFrom, 1624737157, smtpEnabled, 1624736874, emailOnSuccess, 1624736861, emailOnFailure)
     End Sub
     Public Sub SaveMiscChargeCode(ByVal miscChargeCode As String)
@@ -204,7 +204,7 @@ Public Class AppConfig
     Public Sub SaveGiftCardPaymentCode(ByVal giftCardPaymentCode As String)
         Store(1624736697, giftCardPaymentCode)
     End Sub
-    Public Sub SaveGroup4(ByVal customSelectEnabled As Boolean, ByVal customItemSelect As String, ByVal customGriddedSelect As String)
+    Public Sub SaveCustomSelects(ByVal customSelectEnabled As Boolean, ByVal customItemSelect As String, ByVal customGriddedSelect As String)
         Store(1624736572, customSelectEnabled, 1624736551, customItemSelect, 1624736759, customGriddedSelect)
     End Sub
     Public Sub SaveB2BEnabled(ByVal b2bEnabled As Boolean)
@@ -225,10 +225,10 @@ Public Class AppConfig
     Public Sub SaveServiceEnabled(ByVal serviceEnabled As Boolean)
         Store(1624736312, serviceEnabled)
     End Sub
-    Public Sub SaveGroup5(ByVal preCommitEnabled As Boolean, ByVal preCommitProcedure As String)
+    Public Sub SavePreCommitProcedure(ByVal preCommitEnabled As Boolean, ByVal preCommitProcedure As String)
         Store(1624736301, preCommitEnabled, 1624736276, preCommitProcedure)
     End Sub
-    Public Sub SaveGroup6(ByVal postCommitEnabled As Boolean, ByVal postCommitProcedure As String)
+    Public Sub SavePostCommitProcedure(ByVal postCommitEnabled As Boolean, ByVal postCommitProcedure As String)
         Store(1624736481, postCommitEnabled, 1624736457, postCommitProcedure)
     End Sub
     Public Sub SavePriceOverrideCode(ByVal priceOverrideCode As String)
@@ -237,10 +237,10 @@ Public Class AppConfig
     Public Sub SaveBusinessNameEnabled(ByVal businessNameEnabled As Boolean)
         Store(1624736396, businessNameEnabled)
     End Sub
-    Public Sub SaveGroup7(ByVal nonInventoryEnabled As Boolean, ByVal nonInventoryQuantityField As String)
+    Public Sub SaveNonInventorySettings(ByVal nonInventoryEnabled As Boolean, ByVal nonInventoryQuantityField As String)
         Store(1624736106, nonInventoryEnabled, 1624736095, nonInventoryQuantityField)
     End Sub
-    Public Sub SaveGroup8(ByVal priceCheckEnabled As Boolean, ByVal priceCheckCustomerId As String)
+    Public Sub SavePriceCheckSettings(ByVal priceCheckEnabled As Boolean, ByVal priceCheckCustomerId As String)
         Store(1624736049, priceCheckEnabled, 1624736030, priceCheckCustomerId)
     End Sub
     Public Sub SaveNewItemPriority(ByVal newItemPriority As Boolean)
@@ -270,13 +270,13 @@ Public Class AppConfig
     Public Sub SaveAbbreviateStates(ByVal abbreviateStates As Boolean)
         Store(1624735842, abbreviateStates)
     End Sub
-    Public Sub SaveGroup9(ByVal descriptionField3 As String, ByVal descriptionField4 As String)
+    Public Sub SaveDescriptionFields(ByVal descriptionField3 As String, ByVal descriptionField4 As String)
         Store(1624735828, descriptionField3, 1624735784, descriptionField4)
     End Sub
     Public Sub SaveB2BHistoryMonths(ByVal b2bHistoryMonths As Integer)
         Store(1624735756, b2bHistoryMonths)
     End Sub
-    Public Sub SaveGroup10(ByVal alternateStockUnitEnabled As Boolean, ByVal alternateStockLabel As String)
+    Public Sub SaveAlternateStockUnit(ByVal alternateStockUnitEnabled As Boolean, ByVal alternateStockLabel As String)
         Store(1624735984, alternateStockUnitEnabled, 1624735975, alternateStockLabel)
     End Sub
     Public Sub SaveCustomerType(ByVal customerType As String)
@@ -288,7 +288,7 @@ Public Class AppConfig
     Public Sub SaveItemCost(ByVal itemCost As String)
         Store(1624735882, itemCost)
     End Sub
-    Public Sub SaveGroup11(ByVal loyaltyEnabled As Boolean, ByVal newCustomerLoyaltyEnabled As Boolean, ByVal loyaltyProgramCode As String)
+    Public Sub SaveLoyaltySettings(ByVal loyaltyEnabled As Boolean, ByVal newCustomerLoyaltyEnabled As Boolean, ByVal loyaltyProgramCode As String)
         Store(1624751982, loyaltyEnabled, 1624751953, newCustomerLoyaltyEnabled, 1624751923, loyaltyProgramCode)
     End Sub
     Public Sub SaveUidV2Enabled(ByVal uidV2Enabled As Boolean)
@@ -309,13 +309,13 @@ Public Class AppConfig
     Public Sub SaveMultiStoreEnabled(ByVal multiStoreEnabled As Boolean)
         Store(1624752029, multiStoreEnabled)
     End Sub
-    Public Sub SaveGroup12(ByVal customerByCategoryEnabled As Boolean, ByVal customerCategory As String)
+    Public Sub SaveCustomerCategory(ByVal customerByCategoryEnabled As Boolean, ByVal customerCategory As String)
         Store(1624752005, customerByCategoryEnabled, 1624751724, customerCategory)
     End Sub
-    Public Sub SaveGroup13(ByVal importOrdersByTime As Boolean, ByVal importTimeStart As String, ByVal importTimeEnd As String)
+    Public Sub SaveImportTimeWindow(ByVal importOrdersByTime As Boolean, ByVal importTimeStart As String, ByVal importTimeEnd As String)
         Store(1624751699, importOrdersByTime, 1624751685, importTimeStart, 1624751644, importTimeEnd)
     End Sub
-    Public Sub SaveGroup14(ByVal autoCreateItems As Boolean, ByVal newItemTemplate As String)
+    Public Sub SaveNewItemSettings(ByVal autoCreateItems As Boolean, ByVal newItemTemplate As String)
         Store(1624751621, autoCreateItems, 1624751849, newItemTemplate)
     End Sub
     Public Sub SaveUseSalesRep(ByVal useSalesRep As Boolean)
@@ -330,7 +330,7 @@ Public Class AppConfig
     Public Sub SaveGiftCardDateFilter(ByVal giftCardDateFilter As Date)
         Store(1624751766, giftCardDateFilter)
     End Sub
-    Public Sub SaveGroup15(ByVal useCustomerTemplate As Boolean, ByVal customerTemplateId As String)
+    Public Sub SaveCustomerTemplate(ByVal useCustomerTemplate As Boolean, ByVal customerTemplateId As String)
         Store(1624751465, useCustomerTemplate, 1624751445, customerTemplateId)
     End Sub
     Public Sub SaveProfitCenterEnabled(ByVal profitCenterEnabled As Boolean)
@@ -345,25 +345,25 @@ Public Class AppConfig
     Public Sub SaveCustomItemAttributesEnabled(ByVal customItemAttributesEnabled As Boolean)
         Store(1624751571, customItemAttributesEnabled)
     End Sub
-    Public Sub SaveGroup16(ByVal pickupShipMethodEnabled As Boolean, ByVal pickupShipMethod As String)
+    Public Sub SavePickupShipMethod(ByVal pickupShipMethodEnabled As Boolean, ByVal pickupShipMethod As String)
         Store(1624751551, pickupShipMethodEnabled, 1624751519, pickupShipMethod)
     End Sub
-    Public Sub SaveGroup17(ByVal shortStockBinEnabled As Boolean, ByVal shortStockBin As String)
+    Public Sub SaveShortStockBin(ByVal shortStockBinEnabled As Boolean, ByVal shortStockBin As String)
         Store(1624751230, shortStockBinEnabled, 1624751205, shortStockBin)
     End Sub
-    Public Sub SaveGroup18(ByVal noPaymentMethodEnabled As Boolean, ByVal noPaymentMethod As String)
+    Public Sub SaveNoPaymentMethod(ByVal noPaymentMethodEnabled As Boolean, ByVal noPaymentMethod As String)
         Store(1624751171, noPaymentMethodEnabled, 1624751151, noPaymentMethod)
     End Sub
     Public Sub SaveAllowIncompleteOrders(ByVal allowIncompleteOrders As Boolean)
         Store(1624751114, allowIncompleteOrders)
     End Sub
-    Public Sub SaveGroup19(ByVal emailMarketingEnabled As Boolean, ByVal emailMarketingOnly As Boolean, ByVal emailMarketingAddCustomers As Boolean)
+    Public Sub SaveEmailMarketingSettings(ByVal emailMarketingEnabled As Boolean, ByVal emailMarketingOnly As Boolean, ByVal emailMarketingAddCustomers As Boolean)
         Store(1624751350, emailMarketingEnabled, 1624751315, emailMarketingOnly, 1624751294, emailMarketingAddCustomers)
     End Sub
     Public Sub SaveSendCompletedOrders(ByVal sendCompletedOrders As Boolean)
         Store(1624751257, sendCompletedOrders)
     End Sub
-    Public Sub SaveGroup20(ByVal shipLineItem As String, ByVal shipLineEnabled As Boolean, ByVal miscFeeLineItem As String, ByVal miscFeeLineEnabled As Boolean)
+    Public Sub SaveShipAndFeeLines(ByVal shipLineItem As String, ByVal shipLineEnabled As Boolean, ByVal miscFeeLineItem As String, ByVal miscFeeLineEnabled As Boolean)
         Store(1624750953, shipLineItem, 1624751239, shipLineEnabled, 1624750917, miscFeeLineItem, 1624750940, miscFeeLineEnabled)
     End Sub
 

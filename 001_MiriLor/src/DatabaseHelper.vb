@@ -88,12 +88,12 @@ Partial Friend Module DatabaseHelper
             Config.BarcodeType = StringLookup.GetString(1624737384)
             ' PriceField comes from the required block above, so the saved group keeps the stored
             ' PriceField alongside the new defaults.
-            Config.SaveGroup1(Config.PriceField, Config.SalePriceField, Config.PlannedPromotionsEnabled, Config.BarcodeType)
+            Config.SavePriceSettings(Config.PriceField, Config.SalePriceField, Config.PlannedPromotionsEnabled, Config.BarcodeType)
         End Try
         Try
             Config.ImportType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624737132)))
         Catch
-            ' This default is not saved on its own. It reaches storage only through SaveGroup2
+            ' This default is not saved on its own. It reaches storage only through SaveOrderDefaults
             ' when the UseWebTicketNumbers column is also missing.
             Config.ImportType = StringLookup.GetString(1624737116)
         End Try
@@ -109,7 +109,7 @@ Partial Friend Module DatabaseHelper
             Config.LiabilityPaymentCode = String.Empty
             ' GiftCardPaymentCode is read only further down, so this call passes whatever Config.GiftCardPaymentCode holds
             ' at this point.
-            Config.SaveGroup2(Config.OrdersEnabled, Config.StationId, Config.DrawerId, Config.DefaultPaymentCode, Config.SalesRep, Config.CurrencyCode, Config.TaxCode, Config.DefaultLocation, Config.ImportType, Config.UseWebTicketNumbers, Config.AutoImport, Config.LiabilityPaymentCode, Config.GiftCardPaymentCode)
+            Config.SaveOrderDefaults(Config.OrdersEnabled, Config.StationId, Config.DrawerId, Config.DefaultPaymentCode, Config.SalesRep, Config.CurrencyCode, Config.TaxCode, Config.DefaultLocation, Config.ImportType, Config.UseWebTicketNumbers, Config.AutoImport, Config.LiabilityPaymentCode, Config.GiftCardPaymentCode)
         End Try
         ' The stored password is expected in encrypted form. If decryption throws, the stored
         ' value is treated as plain text.
@@ -164,7 +164,7 @@ Partial Friend Module DatabaseHelper
             Config.SmtpEnabled = False
             Config.EmailOnSuccess = False
             Config.EmailOnFailure = False
-            Config.SaveGroup3(Config.SmtpHost, Config.SmtpPort, Config.EmailTo, Config.EmailFrom, Config.SmtpEnabled, Config.EmailOnSuccess, Config.EmailOnFailure)
+            Config.SaveEmailSettings(Config.SmtpHost, Config.SmtpPort, Config.EmailTo, Config.EmailFrom, Config.SmtpEnabled, Config.EmailOnSuccess, Config.EmailOnFailure)
         End Try
         Try
             Config.MiscChargeCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736839)))
@@ -255,7 +255,7 @@ Partial Friend Module DatabaseHelper
             Config.CustomSelectEnabled = False
             Config.CustomItemSelect = StringLookup.GetString(1624736526)
             Config.CustomGriddedSelect = StringLookup.GetString(1624736733)
-            Config.SaveGroup4(Config.CustomSelectEnabled, Config.CustomItemSelect, Config.CustomGriddedSelect)
+            Config.SaveCustomSelects(Config.CustomSelectEnabled, Config.CustomItemSelect, Config.CustomGriddedSelect)
         End Try
         Try
             Config.B2BEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736687)))
@@ -314,7 +314,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.PreCommitEnabled = False
             Config.PreCommitProcedure = StringLookup.GetString(1624736506)
-            Config.SaveGroup5(Config.PreCommitEnabled, Config.PreCommitProcedure)
+            Config.SavePreCommitProcedure(Config.PreCommitEnabled, Config.PreCommitProcedure)
         End Try
         Try
             Config.PostCommitEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736481)))
@@ -322,7 +322,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.PostCommitEnabled = False
             Config.PostCommitProcedure = StringLookup.GetString(1624736444)
-            Config.SaveGroup6(Config.PostCommitEnabled, Config.PostCommitProcedure)
+            Config.SavePostCommitProcedure(Config.PostCommitEnabled, Config.PostCommitProcedure)
         End Try
         Try
             Config.PriceOverrideCode = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736408)))
@@ -342,7 +342,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.NonInventoryEnabled = False
             Config.NonInventoryQuantityField = StringLookup.GetString(1624736065)
-            Config.SaveGroup7(Config.NonInventoryEnabled, Config.NonInventoryQuantityField)
+            Config.SaveNonInventorySettings(Config.NonInventoryEnabled, Config.NonInventoryQuantityField)
         End Try
         Try
             Config.PriceCheckEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736049)))
@@ -350,7 +350,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.PriceCheckEnabled = False
             Config.PriceCheckCustomerId = String.Empty
-            Config.SaveGroup8(Config.PriceCheckEnabled, Config.PriceCheckCustomerId)
+            Config.SavePriceCheckSettings(Config.PriceCheckEnabled, Config.PriceCheckCustomerId)
         End Try
         Try
             Config.NewItemPriority = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624736001)))
@@ -412,7 +412,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.DescriptionField3 = StringLookup.GetString(1624735813)
             Config.DescriptionField4 = StringLookup.GetString(1624735769)
-            Config.SaveGroup9(Config.DescriptionField3, Config.DescriptionField4)
+            Config.SaveDescriptionFields(Config.DescriptionField3, Config.DescriptionField4)
         End Try
         Try
             Config.B2BHistoryMonths = CInt(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735756)))
@@ -427,7 +427,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.AlternateStockUnitEnabled = False
             Config.AlternateStockLabel = StringLookup.GetString(1624735947)
-            Config.SaveGroup10(Config.AlternateStockUnitEnabled, Config.AlternateStockLabel)
+            Config.SaveAlternateStockUnit(Config.AlternateStockUnitEnabled, Config.AlternateStockLabel)
         End Try
         Try
             Config.CustomerType = CStr(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624735940)))
@@ -455,7 +455,7 @@ Partial Friend Module DatabaseHelper
             Config.LoyaltyEnabled = False
             Config.NewCustomerLoyaltyEnabled = False
             Config.LoyaltyProgramCode = StringLookup.GetString(1624751902)
-            Config.SaveGroup11(Config.LoyaltyEnabled, Config.NewCustomerLoyaltyEnabled, Config.LoyaltyProgramCode)
+            Config.SaveLoyaltySettings(Config.LoyaltyEnabled, Config.NewCustomerLoyaltyEnabled, Config.LoyaltyProgramCode)
         End Try
         Try
             Config.UidV2Enabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751893)))
@@ -499,7 +499,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.CustomerByCategoryEnabled = False
             Config.CustomerCategory = String.Empty
-            Config.SaveGroup12(Config.CustomerByCategoryEnabled, Config.CustomerCategory)
+            Config.SaveCustomerCategory(Config.CustomerByCategoryEnabled, Config.CustomerCategory)
             ' These two checks run only when the CustomerByCategoryEnabled group is missing. The same checks also run
             ' just below whenever the matching flag is not set, so on such a start they can run
             ' twice.
@@ -523,7 +523,7 @@ Partial Friend Module DatabaseHelper
             ' ImportTimeStart and ImportTimeEnd get the same default string id.
             Config.ImportTimeStart = StringLookup.GetString(1624751648)
             Config.ImportTimeEnd = StringLookup.GetString(1624751648)
-            Config.SaveGroup13(Config.ImportOrdersByTime, Config.ImportTimeStart, Config.ImportTimeEnd)
+            Config.SaveImportTimeWindow(Config.ImportOrdersByTime, Config.ImportTimeStart, Config.ImportTimeEnd)
         End Try
         Try
             Config.AutoCreateItems = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751621)))
@@ -531,7 +531,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.AutoCreateItems = False
             Config.NewItemTemplate = String.Empty
-            Config.SaveGroup14(Config.AutoCreateItems, Config.NewItemTemplate)
+            Config.SaveNewItemSettings(Config.AutoCreateItems, Config.NewItemTemplate)
         End Try
         Try
             Config.UseSalesRep = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751827)))
@@ -565,7 +565,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.UseCustomerTemplate = False
             Config.CustomerTemplateId = String.Empty
-            Config.SaveGroup15(Config.UseCustomerTemplate, Config.CustomerTemplateId)
+            Config.SaveCustomerTemplate(Config.UseCustomerTemplate, Config.CustomerTemplateId)
         End Try
         Try
             Config.ProfitCenterEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751421)))
@@ -598,7 +598,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.PickupShipMethodEnabled = False
             Config.PickupShipMethod = String.Empty
-            Config.SaveGroup16(Config.PickupShipMethodEnabled, Config.PickupShipMethod)
+            Config.SavePickupShipMethod(Config.PickupShipMethodEnabled, Config.PickupShipMethod)
         End Try
         Try
             Config.ShortStockBinEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751230)))
@@ -606,7 +606,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.ShortStockBinEnabled = False
             Config.ShortStockBin = String.Empty
-            Config.SaveGroup17(Config.ShortStockBinEnabled, Config.ShortStockBin)
+            Config.SaveShortStockBin(Config.ShortStockBinEnabled, Config.ShortStockBin)
         End Try
         Try
             Config.NoPaymentMethodEnabled = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751171)))
@@ -614,7 +614,7 @@ Partial Friend Module DatabaseHelper
         Catch
             Config.NoPaymentMethodEnabled = False
             Config.NoPaymentMethod = String.Empty
-            Config.SaveGroup18(Config.NoPaymentMethodEnabled, Config.NoPaymentMethod)
+            Config.SaveNoPaymentMethod(Config.NoPaymentMethodEnabled, Config.NoPaymentMethod)
         End Try
         Try
             Config.AllowIncompleteOrders = CBool(CachedTables.TableCollection(StringLookup.GetString(1624737651)).Rows(0)(StringLookup.GetString(1624751114)))
@@ -630,7 +630,7 @@ Partial Friend Module DatabaseHelper
             Config.EmailMarketingEnabled = False
             Config.EmailMarketingOnly = False
             Config.EmailMarketingAddCustomers = False
-            Config.SaveGroup19(Config.EmailMarketingEnabled, Config.EmailMarketingOnly, Config.EmailMarketingAddCustomers)
+            Config.SaveEmailMarketingSettings(Config.EmailMarketingEnabled, Config.EmailMarketingOnly, Config.EmailMarketingAddCustomers)
             If Config.EmailMarketingEnabled Then
                 Call New SubscriberSyncService().TestConnection()
             End If
@@ -652,7 +652,7 @@ Partial Friend Module DatabaseHelper
             Config.ShipLineItem = String.Empty
             Config.MiscFeeLineEnabled = False
             Config.MiscFeeLineItem = String.Empty
-            Config.SaveGroup20(Config.ShipLineItem, Config.ShipLineEnabled, Config.MiscFeeLineItem, Config.MiscFeeLineEnabled)
+            Config.SaveShipAndFeeLines(Config.ShipLineItem, Config.ShipLineEnabled, Config.MiscFeeLineItem, Config.MiscFeeLineEnabled)
         End Try
         Try
             ' Takes the code of the first PayCodeTable row. An empty table or any failure leaves
