@@ -432,20 +432,33 @@ Partial Module OrderDataAccess2
         Dim objCmd As SqlCommand = New SqlCommand
 
         objCmd.Connection = objSql
+        objCmd.Parameters.AddWithValue("@text1", text1)
+        objCmd.Parameters.AddWithValue("@text2", text2)
+        objCmd.Parameters.AddWithValue("@text3", text3)
+        objCmd.Parameters.AddWithValue("@number1", number1)
+        objCmd.Parameters.AddWithValue("@date1", date1)
+        objCmd.Parameters.AddWithValue("@text4", text4)
+        objCmd.Parameters.AddWithValue("@text5", text5)
+        objCmd.Parameters.AddWithValue("@text6", text6)
+        objCmd.Parameters.AddWithValue("@text7", text7)
+        objCmd.Parameters.AddWithValue("@flag1", flag1)
+        objCmd.Parameters.AddWithValue("@amount1", amount1)
+        objCmd.Parameters.AddWithValue("@amount2", amount2)
+        objCmd.Parameters.AddWithValue("@flag2", flag2)
         objCmd.CommandText = "UPDATE " + DatabaseHelper.Config.var_mrcpicustomer + "" _
-                 + text1 + ", " _
-                 + text2 + ", " _
-                 + text3 + ", " _
-                 + number1.ToString() + ", " _
-                 + date1.ToString() + ", " _
-                 + text4 + ", " _
-                 + text5 + ", " _
-                 + text6 + ", " _
-                 + text7 + ", " _
-                 + flag1.ToString() + ", " _
-                 + amount1.ToString() + ", " _
-                 + amount2.ToString() + ", " _
-                 + flag2.ToString() + " WHERE [CUST_NO] = CUST_NO; SELECT @@ROWCOUNT"
+                 + "@text1, " _
+                 + "@text2, " _
+                 + "@text3, " _
+                 + "@number1, " _
+                 + "@date1, " _
+                 + "@text4, " _
+                 + "@text5, " _
+                 + "@text6, " _
+                 + "@text7, " _
+                 + "@flag1, " _
+                 + "@amount1, " _
+                 + "@amount2, " _
+                 + "@flag2 WHERE [CUST_NO] = CUST_NO; SELECT @@ROWCOUNT"
 
         Try
             objSql.Open()
