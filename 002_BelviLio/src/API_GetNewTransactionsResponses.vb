@@ -31,11 +31,10 @@ Public Class GetNewTransactionsResponseOrderCustomer
     Private billStateField As String
 
     ''' <summary>
-    ''' A UShort accepts only whole numbers from 0 to 65535. A postal code containing letters, a
-    ''' space or a hyphen fails deserialization. Leading zeros are not kept: "00501" is read back as
-    ''' 501.
+    ''' The postal code is text, as the service sends it, so leading zeros, letters, spaces and
+    ''' hyphens are kept: "00501" is read back as "00501".
     ''' </summary>
-    Private billZipField As UShort
+    Private billZipField As String
 
     Private billCountryField As String
 
@@ -54,9 +53,9 @@ Public Class GetNewTransactionsResponseOrderCustomer
     Private shipStateField As String
 
     ''' <summary>
-    ''' This follows the same range and leading-zero rules as billZip.
+    ''' This is text, like billZip.
     ''' </summary>
-    Private shipZipField As UShort
+    Private shipZipField As String
 
     Private shipCountryField As String
 
@@ -136,11 +135,11 @@ Public Class GetNewTransactionsResponseOrderCustomer
         End Set
     End Property
 
-    Public Property billZip() As UShort
+    Public Property billZip() As String
         Get
             Return Me.billZipField
         End Get
-        Set(ByVal value As UShort)
+        Set(ByVal value As String)
             Me.billZipField = value
         End Set
     End Property
@@ -217,11 +216,11 @@ Public Class GetNewTransactionsResponseOrderCustomer
         End Set
     End Property
 
-    Public Property shipZip() As UShort
+    Public Property shipZip() As String
         Get
             Return Me.shipZipField
         End Get
-        Set(ByVal value As UShort)
+        Set(ByVal value As String)
             Me.shipZipField = value
         End Set
     End Property
