@@ -48,7 +48,7 @@ Module InvoiceSync
         ' "INV001234-7" gives 1234. The cut point inside @invoicestart comes from the position of
         ' '-' in @invoiceprefix, not in @invoicestart. Every invoice_no the join can reach must
         ' contain '-' and digits there, or the whole query fails.
-        sql = "select o.order_id, o.invoice_no from cscart_orders as o inner join ocorder as b on o.invoice_no = b.invoice_no where cast(right(left( o.invoice_no, charindex('-', o.invoice_no)-1),6) as int)  >= cast(right(left( @invoicestart,charindex('-',@invoiceprefix)-1),6) as int) and invoice_date >= @navdate and cp_order_status_id = 0"
+        sql = "select o.order_id, o.invoice_no, account, document_date, totaldebit, settled, location_code, ship_to_code from cscart_orders as o inner join ocorder as b on o.invoice_no = b.invoice_no where cast(right(left( o.invoice_no, charindex('-', o.invoice_no)-1),6) as int)  >= cast(right(left( @invoicestart,charindex('-',@invoiceprefix)-1),6) as int) and invoice_date >= @navdate and cp_order_status_id = 0"
 
         command1.Connection = cn1
         command1.CommandText = sql
