@@ -549,11 +549,20 @@ Module OrderImporter
                         ' Confirm the customer to the web service
                         confirmCustomers(0).email = email
                         confirmCustomers(0).IntegrationID = customerId
-                        ' The one-element array is reused for every order. A reply other than the
-                        ' e-mail plus the expected suffix is logged but does not fail the order.
-                        confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
+                        ' The one-element array is reused for every order. A failed call or a reply
+                        ' other than the e-mail plus the expected suffix is logged but does not fail
+                        ' the order.
+                        confirmResponse.ConfirmCustomersResult = Nothing
+                        Try
+                            confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
+                        Catch ex As Exception
+                            entry.SetValue(Now)
+                            entry.SetValue(LogLevel.DEBUGGING)
+                            entry.SetMessage(StringLookup.xm(1624654271) & customerId)
+                            logger.WriteEntry(entry)
+                        End Try
 
-                        If confirmResponse.ConfirmCustomersResult(0) <> email & StringLookup.xm(1624700510) Then
+                        If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> email & StringLookup.xm(1624700510) Then
                             entry.SetValue(Now)
                             entry.SetValue(LogLevel.INFORMATIONAL)
                             entry.SetMessage(StringLookup.xm(1624700488) & customerId & StringLookup.xm(1624755181) & confirmResponse.ConfirmCustomersResult(0))
@@ -730,6 +739,8 @@ Module OrderImporter
                             adjustedPrice = response.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).adjustedPrice
 
                             unitPrice = (Val(adjustedPrice) / Val(quantity)).ToString()
+                            ' A quantity that is not a number cannot be written, so the order fails.
+                            If Not IsNumeric(quantity) Then DatabaseHelper.HadError = True
 
                             itemTaxAmount = response.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).taxAmount
                             locationId = response.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).LocationID
@@ -751,9 +762,9 @@ Module OrderImporter
                             DatabaseHelper.RemoveSeparators(optionText)
 
                             ' With AutoAddProducts, line ids of 1 to 20 characters that are classified NORMAL
-                            ' and have no record are submitted to OrderRepository. A failed submit
-                            ' is only logged.
-                            If DatabaseHelper.Config.AutoAddProducts() Then
+                            ' and have no record are submitted to OrderRepository, when the quantity
+                            ' is a number. A failed submit is only logged.
+                            If DatabaseHelper.Config.AutoAddProducts() And IsNumeric(quantity) Then
                                 If DatabaseHelper.Config.AutoAddProducts() And Len(integrationId) > 0 And Len(integrationId) < 21 And OrderDataAccess2.ClassifyOrderType(integrationId) = OrderDataAccess2.OrderType.NORMAL Then
                                     If Not DatabaseHelper.HasRecordWithRetry(integrationId) And DatabaseHelper.Config.AutoAddProducts() AndAlso Not OrderRepository.SubmitOrder(integrationId, productName, Decimal.Parse(unitPrice)) Then
                                         entry.SetValue(Now)

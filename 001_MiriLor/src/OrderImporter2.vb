@@ -1145,6 +1145,8 @@ Module OrderImporter2
                                 ' Double converted to text. Decimal.Parse and CDec later read it
                                 ' back using the current culture.
                                 unitPrice = (CDec(adjustedPrice) / Val(quantity)).ToString()
+                                ' A quantity that is not a number cannot be written, so the order fails.
+                                If Not IsNumeric(quantity) Then DatabaseHelper.HadError = True
                                 itemTaxAmount = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).taxAmount
                                 itemLocation = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).LocationID
                                 ' An empty item location uses defaultLocation, which may have been
@@ -1173,9 +1175,9 @@ Module OrderImporter2
                                     entry.SetMessage(StringLookup.GetText(1624700275) + itemLocation)
                                     logger.WriteEntry(entry)
                                 End If
-                                If DatabaseHelper.Config.AutoAddProducts() Then
+                                If DatabaseHelper.Config.AutoAddProducts() And IsNumeric(quantity) Then
                                     ' Products are auto-added only for ids of 1 to 20 characters
-                                    ' classed NORMAL. And and AndAlso share one precedence level,
+                                    ' classed NORMAL, with a numeric quantity. And and AndAlso share one precedence level,
                                     ' so SubmitOrder runs only when the item is missing.
                                     If DatabaseHelper.Config.AutoAddProducts() And Len(productId) > 0 And Len(productId) < 21 And OrderDataAccess2.ClassifyOrderType(productId) = OrderDataAccess2.OrderType.NORMAL Then
                                         If Not DatabaseHelper.HasRecordWithRetry(productId) And DatabaseHelper.Config.AutoAddProducts() AndAlso Not OrderRepository.SubmitOrder(productId, productName, Decimal.Parse(unitPrice)) Then

@@ -574,10 +574,19 @@ Module OrderImportModule2
 
                         confirmCustomers(0).email = email
                         confirmCustomers(0).IntegrationID = customerId
-                        confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
+                        confirmResponse.ConfirmCustomersResult = Nothing
+                        Try
+                            confirmResponse.ConfirmCustomersResult = confirmClient.ConfirmCustomers(authHeader, confirmCustomers)
+                        Catch ex As Exception
+                            entry.Add(Now)
+                            entry.Add(LogLevel.DEBUGGING)
+                            entry.SetMessage(StringTable.GetString(-1303062382) & customerId)
+                            orderLog.Log(entry)
+                        End Try
                         ' The reply counts as success only when it equals the e-mail followed by
-                        ' the suffix entry. Any other reply is logged and the import continues.
-                        If confirmResponse.ConfirmCustomersResult(0) <> email & StringTable.GetString(-1302915901) Then
+                        ' the suffix entry. A failed call or any other reply is logged and the
+                        ' import continues.
+                        If confirmResponse.ConfirmCustomersResult IsNot Nothing AndAlso confirmResponse.ConfirmCustomersResult(0) <> email & StringTable.GetString(-1302915901) Then
                             entry.Add(Now)
                             entry.Add(LogLevel.INFORMATIONAL)
                             entry.SetMessage(StringTable.GetString(-1303096270) & customerId & StringTable.GetString(-1302978600) & confirmResponse.ConfirmCustomersResult(0))
@@ -760,6 +769,8 @@ Module OrderImportModule2
                             adjustedPrice = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).adjustedPrice
                             unitPriceValue = Val(adjustedPrice) / Val(quantity)
                             unitPrice = unitPriceValue.ToString()
+                            ' A quantity that is not a number cannot be written, so the order fails.
+                            If Not IsNumeric(quantity) Then DataAccess2.ErrorOccurred = True
                             itemTaxAmount = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).taxAmount
                             itemLocation = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).LocationID
 
@@ -780,7 +791,7 @@ Module OrderImportModule2
                             optionText = newOrders.GetNewOrdersResult(orderIndex).OrderItems(itemIndex).optionText
                             DataAccess2.Sanitize(optionText)
 
-                            If DataAccess2.Config.CheckInventory() Then
+                            If DataAccess2.Config.CheckInventory() And IsNumeric(quantity) Then
                                 If DataAccess2.Config.CheckInventory() And Len(integrationId) > 0 And Len(integrationId) < 21 And
                                     SqlDataAccess.ClassifyInput(integrationId) = SqlDataAccess.InputKind.NORMAL Then
                                     If Not DataAccess2.ExecuteWithDeadlockRetry(integrationId) And DataAccess2.Config.CheckInventory() AndAlso
