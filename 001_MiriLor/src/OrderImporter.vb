@@ -497,6 +497,8 @@ Module OrderImporter
                             ' The counter is advanced here, before the order is known to succeed,
                             ' so an order removed later still uses up its number.
                             salesOrderNumber = GetNextTransactionId(DatabaseHelper.Config.GetCompanyId())
+                            ' An empty number means the counter could not be read, so the order fails.
+                            If Len(salesOrderNumber) = 0 Then DatabaseHelper.HadError = True
                             System.Threading.Thread.Sleep(1000)
                         Else
                             salesOrderNumber = transactionId

@@ -519,6 +519,8 @@ Module OrderImportModule2
                         ' upper-cased at 441.
                         If Not DataAccess2.Config.UseTransactionIdAsOrderNumber() Then
                             salesOrderNumber = NextSequenceNumber(DataAccess2.Config.GetCompanyId())
+                            ' An empty number means the sequence could not be read, so the order fails.
+                            If Len(salesOrderNumber) = 0 Then DataAccess2.ErrorOccurred = True
                             Thread.Sleep(1000)
                         Else
                             salesOrderNumber = transactionId
