@@ -271,6 +271,7 @@ Public NotInheritable Class CustomerDataAccess
     command.Parameters.AddWithValue(StringTable.GetString(-1302980007), customer.PROF_DAT_1)
     command.Parameters.AddWithValue(StringTable.GetString(-1302980021), customer.PROF_DAT_2)
     command.Parameters.AddWithValue(StringTable.GetString(-1302980035), customer.PROF_DAT_3)
+    command.Parameters.AddWithValue(StringTable.GetString(-1302933638), customer.PROF_DAT_4)
     command.Parameters.AddWithValue(StringTable.GetString(-1302980049), customer.PROF_DAT_5)
     command.Parameters.AddWithValue(StringTable.GetString(-1302980079), customer.PROF_NO_1)
     command.Parameters.AddWithValue(StringTable.GetString(-1302980096), customer.PROF_NO_2)
