@@ -254,6 +254,7 @@ Public NotInheritable Class CustomerDataAccess
     command.Parameters.AddWithValue(StringTable.GetString(-1302985537), customer.CUST_NAM_TYP)
     command.Parameters.AddWithValue(StringTable.GetString(-1302985565), customer.EMAIL_STATEMENT)
     command.Parameters.AddWithValue(StringTable.GetString(-1302985592), customer.INCLUDE_IN_MARKETING_MAILOUTS)
+    command.Parameters.AddWithValue(StringTable.GetString(-1302935413), customer.CATEG_COD)
     command.Parameters.AddWithValue(StringTable.GetString(-1302979729), customer.SHIP_VIA_COD)
     command.Parameters.AddWithValue(StringTable.GetString(-1302979757), customer.SHIP_ZONE_COD)
     command.Parameters.AddWithValue(StringTable.GetString(-1302979770), customer.TERMS_COD)
