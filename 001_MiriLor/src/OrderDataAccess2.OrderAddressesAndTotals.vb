@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Partial Module OrderDataAccess2
     ''' <summary>
-    ''' Inserts one measurement record. typeCode is not bound to the command, and productName,
+    ''' Inserts one measurement record. productName,
     ''' comments, address, loadNumber, invoiceNumber, consignee and the four weights go through at
     ''' full length.
     ''' </summary>
@@ -24,6 +24,7 @@ Partial Module OrderDataAccess2
         ' AddWithValue takes its type from the String argument. Each parameter name must match a
         ' placeholder in the command text built below.
         objcommand.Parameters.AddWithValue(StringLookup.GetString(1624754270), total)
+        objcommand.Parameters.AddWithValue(StringLookup.GetString(1624756532), typeCode)
         objcommand.Parameters.AddWithValue(StringLookup.GetString(1624721125), units)
         objcommand.Parameters.AddWithValue(StringLookup.GetString(1624756519), weighingNumber)
         objcommand.Parameters.AddWithValue(StringLookup.GetString(1624756493), scaleId)

@@ -62,6 +62,7 @@ Partial Module SqlDataAccess
         If Len(TransactionReference) > 50 Then TransactionReference = Mid(TransactionReference, 1, 50)
 
         sqlCmd.Parameters.AddWithValue(StringTable.GetString(-1302979497), trHeader)
+        sqlCmd.Parameters.AddWithValue(StringTable.GetString(-1302985439), ChangeType)
         sqlCmd.Parameters.AddWithValue(StringTable.GetString(-1302918038), CollectorNo)
         sqlCmd.Parameters.AddWithValue(StringTable.GetString(-1302985442), DocumentNumber)
         sqlCmd.Parameters.AddWithValue(StringTable.GetString(-1302985224), EnteredTerminalNo)
