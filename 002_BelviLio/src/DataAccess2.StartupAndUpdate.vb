@@ -564,6 +564,7 @@ Partial Module DataAccess2
         command.Connection = connection
 
         command.Parameters.AddWithValue("@InternalOrderStatus", Config.InternalOrderStatus)
+        command.Parameters.AddWithValue("@TimeZone", Config.TimeZoneMode)
         command.Parameters.AddWithValue("@APISite", Config.ApiSite)
         command.Parameters.AddWithValue("@JobExecutionInterval", Config.JobExecutionInterval)
         command.Parameters.AddWithValue("@OrderStatus", Config.OrderStatus)
