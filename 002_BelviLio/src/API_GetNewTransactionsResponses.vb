@@ -284,10 +284,9 @@ Public Class GetNewTransactionsResponseOrderOrderItem
     Private productNameField As Object
 
     ''' <summary>
-    ''' A Byte limits quantity to 0 to 255. A line with 256 units fails to deserialize rather than
-    ''' wrapping around.
+    ''' The quantity is text, as the service sends it, so a line of 256 units or more is read too.
     ''' </summary>
-    Private quantityField As Byte
+    Private quantityField As String
 
     Private customIDField As Object
 
@@ -368,11 +367,11 @@ Public Class GetNewTransactionsResponseOrderOrderItem
         End Set
     End Property
 
-    Public Property quantity() As Byte
+    Public Property quantity() As String
         Get
             Return Me.quantityField
         End Get
-        Set(ByVal value As Byte)
+        Set(ByVal value As String)
             Me.quantityField = value
         End Set
     End Property
