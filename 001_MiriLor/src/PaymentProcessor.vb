@@ -246,7 +246,8 @@ Module PaymentProcessor
                     result = JsonConvert.DeserializeObject(Of PaymentModels.PaymentResponse)(errorReader.ReadToEnd())
                 End Using
             Catch
-                Throw ex
+                result.status = StringLookup.GetString(1624766874)
+                result.message = ex.Message
             End Try
         Catch ex As Exception
 

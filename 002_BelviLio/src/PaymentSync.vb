@@ -287,9 +287,10 @@ Module PaymentSync
 
             Catch
 
-                ' This rethrows out of SendRequest. The sibling Catch below does not handle
-                ' it.
-                Throw webex
+                ' A body that is not JSON gives the status "error" too, so the caller goes on
+                ' with the next receipt.
+                myCashReportResponse.status = "error"
+                myCashReportResponse.message = webex.Message
 
             End Try
 

@@ -1,0 +1,19 @@
+Imports BelviLio
+
+Namespace Tests
+
+    ''' <summary>The REST posts of the desktop app's API jobs, against the listener of JobsApiPosting.</summary>
+    Public Class ApiPosting
+
+        ' An error page that is not JSON comes back as status "error", so the loop over the receipts
+        ' goes on with the next one.
+        <Fact>
+        Public Sub PaymentPostAnsweredWithAnErrorPageGivesAFailedReply()
+            DataAccess2.Config = New AppConfig(CoreSettings.TempFile())
+            Dim reply As PaymentModels.PaymentResponse = PaymentSync.SendRequest(JobsApiPosting.AnswerOnce(500, "<html>Internal Server Error</html>"), System.Text.Encoding.UTF8.GetBytes("{}"), "application/json", "POST")
+            Assert.Equal("error", reply.status)
+        End Sub
+
+    End Class
+
+End Namespace
