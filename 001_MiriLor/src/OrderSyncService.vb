@@ -9,8 +9,8 @@ Module OrderSyncService
 
     ''' <summary>
     ''' This reads orders dated on or after the offset date. It posts each one for which
-    ''' CountOrderLines returns 0 and stamps its sync time afterwards; orders with a non-zero count
-    ''' are only logged.
+    ''' CountOrderLines returns 0 and stamps its sync time once the API accepts it; orders with a
+    ''' non-zero count are only logged.
     ''' </summary>
     Public Sub ImportOrders()
 
@@ -332,9 +332,11 @@ Module OrderSyncService
 
                         logger.WriteEntry(logRecord)
 
-                        ' This runs once PostInvoice returns, whatever apires.status holds. Only
-                        ' an exception earlier in the Try keeps the order from being stamped.
-                        UpdateSyncTimestamp(CLng(account), Now)
+                        ' Only the status that PaymentProcessor also takes for an accepted post
+                        ' stamps the order; any other leaves it for the next run.
+                        If apires.status = StringLookup.GetString(1624752828) Then
+                            UpdateSyncTimestamp(CLng(account), Now)
+                        End If
 
                     End If
 
