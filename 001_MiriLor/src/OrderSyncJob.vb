@@ -174,8 +174,9 @@ Module OrderSyncJob
                             entry.SetMessage(StringLookup.GetString(1624667471) & orderId & StringLookup.GetString(1624667440) & invoiceNumber & StringLookup.GetString(1624752464) & apiResult.status & StringLookup.GetString(1624755181) & apiResult.message)
                             logger.WriteEntry(entry)
 
-                            ' The invoice is posted and the order is marked synced whatever status
-                            ' the order post returned.
+                            ' The invoice is posted whatever status the order post returned; the
+                            ' order is marked synced only when both posts were accepted.
+                            Dim orderAccepted As Boolean = apiResult.status = StringLookup.GetString(1624752828)
                             Dim invoice As New InvoicePayload
                             Dim invSubtotal As New InvoiceSubtotal
                             Dim invTax As New InvoiceTax
@@ -293,9 +294,12 @@ Module OrderSyncJob
                             entry.SetMessage(StringLookup.GetString(1624667424) & orderId & StringLookup.GetString(1624667440) & invoiceNumber & StringLookup.GetString(1624752464) & apiResult.status & StringLookup.GetString(1624755181) & apiResult.message)
                             logger.WriteEntry(entry)
 
-                            ' The order is marked only after both posts return. An exception
-                            ' before this point leaves the order unmarked.
-                            MarkOrderSynced(CLng(orderId), Now)
+                            ' The order is marked only when both posts answer the status that
+                            ' PaymentProcessor also takes for an accepted post. Any other status
+                            ' or an exception before this point leaves it for a later run.
+                            If orderAccepted And apiResult.status = StringLookup.GetString(1624752828) Then
+                                MarkOrderSynced(CLng(orderId), Now)
+                            End If
                         End If
                     End If
                     Catch orderEx As Exception
