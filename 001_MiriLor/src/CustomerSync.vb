@@ -14,7 +14,7 @@ Module CustomerSync
 
     ''' <summary>
     ''' Reads the changed customer rows from the sales database and posts each row that is new or
-    ''' whose timestamp changed. It then records the outcome in the tracking tables. A failure on
+    ''' whose timestamp changed. It then records an accepted post in the tracking tables. A failure on
     ''' one row is logged, and the loop goes on with the next row.
     ''' </summary>
     Sub SyncCustomers()
@@ -166,13 +166,15 @@ Module CustomerSync
                                 MC.account = False
                             End If
 
-                            ' The tracking tables below are updated whatever status the portal
-                            ' returns. Only an exception raised in this row skips the update.
+                            ' The tracking tables below are updated only when the portal answers
+                            ' "success", as in CustomerSyncJob. Any other status or an exception
+                            ' raised in this row skips the update.
                             Dim CICResults As ApiResult = PostCustomer(MC)
                             LE.AddEntry(Now)
                             LE.AddEntry(LogLevel.EVENTS)
                             LE.AddMessage(Resources.M8 & MC.id & Resources.M9 & CMDLEven & Resources.M10 & MC.first_name & Resources.M12 & MC.last_name & Resources.M13 & MC.email & Resources.MCIC10 & CICResults.status & Resources.MCIC11 & CICResults.message)
                             LG.WriteEntry(LE)
+                            If CICResults.status <> "success" Then Continue While
 
                             'Logic check to determine if the record is actually an insert versus an update
                             If LastChangeTracking = 0 Then

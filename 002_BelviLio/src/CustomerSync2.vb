@@ -257,9 +257,10 @@ Module CustomerSync2
                         log.SetMessage(String.Concat(StringTable.GetString(-1302874132), customer.Id, StringTable.GetString(-1302874147), modern_call, StringTable.GetString(-1302874168), customer.first_name, StringTable.GetString(-1302874182), customer.last_name, StringTable.GetString(-1302874195), customer.email, StringTable.GetString(-1302863933), sync_address_result.status, StringTable.GetString(-1302978600), sync_address_result.message))
                         logs.Log(log)
 
-                        ' The sync record is written after every post, whatever status the API
-                        ' returned. A new customer gets an insert; otherwise is_enabled decides
-                        ' between a delete and an update.
+                        ' The sync record is written only when the API answers the configured
+                        ' success status, as in CustomerSync. A new customer gets an insert;
+                        ' otherwise is_enabled decides between a delete and an update.
+                        If sync_address_result.status <> DataAccess2.Config.callSuccess Then Continue While
                         If sync_count = 0 Then
                             SaveSyncRecord(cust_id, rev_pda)
                         Else
