@@ -330,7 +330,7 @@ Module OrderSyncModule2
         settings1.Formatting = Newtonsoft.Json.Formatting.None
         settings1.StringEscapeHandling = Newtonsoft.Json.StringEscapeHandling.EscapeNonAscii
         s1 = Newtonsoft.Json.JsonConvert.SerializeObject(order, settings1)
-        Dim uri As Uri = New Uri("http://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/import/orders")
+        Dim uri As Uri = New Uri("https://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/import/orders")
         Dim reqBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(s1)
         Dim r1 As bk.ApiResponse
         r1 = SendJsonRequest(uri, reqBytes, "application/json; charset=utf-8", "POST")
@@ -714,11 +714,11 @@ Module OrderSyncModule2
 
     Public Function FetchOrder(ByVal query As String) As gn.OrderResponse
         Dim d1 As New Dictionary(Of String, Object)()
-        Return SendOrderRequest(New Uri("http://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/order/number/" & query), "application/json; charset=utf-8", StringLookup.GetString(1624658715))
+        Return SendOrderRequest(New Uri("https://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/order/number/" & query), "application/json; charset=utf-8", StringLookup.GetString(1624658715))
     End Function
 
     Public Function FetchApiResult(ByVal query As String, ByVal field As String) As gn.ApiResult
-        Return SendApiRequest(New Uri("http://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/order/" & query & "/field-name/" + field), "application/json; charset=utf-8", "GET")
+        Return SendApiRequest(New Uri("https://" & Trim(DatabaseHelper.Config.ApiHost()) & "/api/order/" & query & "/field-name/" + field), "application/json; charset=utf-8", "GET")
     End Function
 
     Public Function SendOrderRequest(ByVal URI As Uri, ByVal contentType As String, ByVal method As String) As gn.OrderResponse
