@@ -212,10 +212,10 @@ Module OrderSyncJob
                     logmsg.msg = "Order " & order_id & " (" & number & ") creation attempt. Integrator status: " & order_response.status & ", message: " & order_response.message
                     log.Log(logmsg)
 
-                    ' The order is recorded whatever status the API returned, so a failed post is
-                    ' not retried by this query. The value recorded is the current local time, not
-                    ' the order's creation date.
-                    SetOrderSyncDate(order_id, DateAndTime.Now)
+                    ' The order is recorded only when the API answers "success", as in
+                    ' ProcessPendingOrders, so a failed post is retried by this query. The value recorded is
+                    ' the current local time, not the order's creation date.
+                    If order_response.status = "success" Then SetOrderSyncDate(order_id, DateAndTime.Now)
                 End While
             End With
             reader.Close()
@@ -672,6 +672,9 @@ Module OrderSyncJob
                             logmsg.loglevel = LogLevel.EVENTS
                             logmsg.msg = "Order " & order_id & " delivered."
                             log.Log(logmsg)
+                            ' Only a delivered order is marked; a failure or an exception leaves it
+                            ' for the next run.
+                            MarkOrderProcessed(CLng(order_id))
                         Else
                             logmsg.ts = DateAndTime.Now
                             logmsg.loglevel = LogLevel.EVENTS
@@ -684,8 +687,6 @@ Module OrderSyncJob
                         logmsg.msg = ex.Message
                         log.Log(logmsg)
                     End Try
-                    ' The order is marked after success, failure or exception alike.
-                    MarkOrderProcessed(CLng(order_id))
                 End While
             End With
             CONN.Close()
