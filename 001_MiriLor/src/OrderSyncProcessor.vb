@@ -1093,6 +1093,8 @@ Module OrderSyncProcessor
                                     ' zero quantity therefore yields Infinity or NaN text, which
                                     ' the CDec calls further on do not accept.
                                     itemUnitPrice = (CDec(itemAdjustedPrice) / Val(itemQuantity)).ToString()
+                                    ' A quantity that is not a number cannot be written, so the order fails.
+                                    If Not IsNumeric(itemQuantity) Then DatabaseHelper.HadError = True
                                 End If
                                 itemTaxAmount = response.GetNewTransactionsResult(tranIndex).OrderItems(itemIndex).taxAmount
                                 itemLocation = response.GetNewTransactionsResult(tranIndex).OrderItems(itemIndex).LocationID
@@ -1121,11 +1123,12 @@ Module OrderSyncProcessor
                                 ' Gift-card transactions issue cards instead, and any other type
                                 ' writes no lines.
                                 If transactionType = StringLookup.xm(1624700780) Or transactionType = StringLookup.xm(1624700787) Then
-                                    If DatabaseHelper.Config.AutoAddProducts() Then
+                                    If DatabaseHelper.Config.AutoAddProducts() And IsNumeric(itemQuantity) Then
                                         ' With AutoAddProducts, an id of 1 to 20 characters classified NORMAL
                                         ' and not yet found is submitted to OrderRepository with
-                                        ' its unit price. A failed submit is logged only as an
-                                        ' event. Decimal.Parse uses the current culture.
+                                        ' its unit price, when the quantity is a number. A failed
+                                        ' submit is logged only as an event. Decimal.Parse uses the
+                                        ' current culture.
                                         If Len(itemIntegrationId) > 0 And Len(itemIntegrationId) < 21 And OrderDataAccess2.ClassifyOrderType(itemIntegrationId) = OrderDataAccess2.OrderType.NORMAL Then
                                             If Not DatabaseHelper.HasRecordWithRetry(itemIntegrationId) And DatabaseHelper.Config.AutoAddProducts() AndAlso Not OrderRepository.SubmitOrder(itemIntegrationId, productName, Decimal.Parse(itemUnitPrice)) Then
                                                 logEntry.SetValue(Now)
