@@ -1013,6 +1013,8 @@ Module OrderImportModule
                                     unitPrice = response.GetNewTransactionsResult(orderIndex).OrderItems(lineIndex).listPrice
                                 Else
                                     unitPrice = (CDec(adjustedPrice) / Val(quantity)).ToString
+                                    ' A quantity that is not a number cannot be written, so the order fails.
+                                    If Not IsNumeric(quantity) Then DataAccess2.ErrorOccurred = True
                                 End If
                                 lineTaxAmount = response.GetNewTransactionsResult(orderIndex).OrderItems(lineIndex).taxAmount
                                 lineLocation = response.GetNewTransactionsResult(orderIndex).OrderItems(lineIndex).LocationID
@@ -1039,11 +1041,12 @@ Module OrderImportModule
                                 ' Return orders take the return branch, which accepts only return
                                 ' lines.
                                 If orderType = StringTable.GetString(-1303096028) Or orderType = StringTable.GetString(-1303096023) Then
-                                    If DataAccess2.Config.AutoCreateItems Then
+                                    If DataAccess2.Config.AutoCreateItems And IsNumeric(quantity) Then
                                         ' Automatic creation is tried only for ids of 1 to 20
                                         ' characters that ClassifyInput rates NORMAL and that are
-                                        ' not found yet. A failed creation is only logged as an
-                                        ' event; the lookups below decide whether the line fails.
+                                        ' not found yet, with a numeric quantity. A failed creation
+                                        ' is only logged as an event; the lookups below decide
+                                        ' whether the line fails.
                                         If Len(itemIntegrationId) > 0 And Len(itemIntegrationId) < 21 And SqlDataAccess.ClassifyInput(itemIntegrationId) = SqlDataAccess.InputKind.NORMAL Then
                                             If Not DataAccess2.ExecuteWithDeadlockRetry(itemIntegrationId) And DataAccess2.Config.AutoCreateItems AndAlso Not InventoryChecker.EnsureItem(itemIntegrationId, productName, Decimal.Parse(unitPrice)) Then
                                                 entry.Time = Now

@@ -1191,6 +1191,8 @@ Module OrderImporter
                                     strAdjustedProdAmt = StringTable.GetString(-1303060896)
                                 End If
                                 strProdUnitPrice = (CDbl(CDec(strAdjustedProdAmt)) / Val(strProdQty)).ToString()
+                                ' A quantity that is not a number cannot be written, so the order fails.
+                                If Not IsNumeric(strProdQty) Then DataAccess2.ErrorOccurred = True
                                 strOrderItemTaxAmt = vGetNewOrdersResponse.GetNewOrdersResult(iLoop).OrderItems(iItem).taxAmount
                                 strItemLocation = vGetNewOrdersResponse.GetNewOrdersResult(iLoop).OrderItems(iItem).LocationID
                                 ' An item with no location uses strLoc. An unknown location is
@@ -1220,12 +1222,12 @@ Module OrderImporter
                                 strOptionText = vGetNewOrdersResponse.GetNewOrdersResult(iLoop).OrderItems(iItem).optionText
                                 DataAccess2.CleanText(strOptionText)
 
-                                If DataAccess2.Config.AutoCreateItems Then
+                                If DataAccess2.Config.AutoCreateItems And IsNumeric(strProdQty) Then
                                     ' Items are auto-created only for ids of 1 to 20 characters
                                     ' classified as NORMAL, and only when they do not already
-                                    ' exist. For example, a 21-character id is never created. A
-                                    ' failed creation is logged but does not fail the order on its
-                                    ' own.
+                                    ' exist and the quantity is a number. For example, a
+                                    ' 21-character id is never created. A failed creation is
+                                    ' logged but does not fail the order on its own.
                                     If DataAccess2.Config.AutoCreateItems And Len(strIntegrationID) > 0 And Len(strIntegrationID) < 21 And SqlDataAccess.ClassifyInput(strIntegrationID) = SqlDataAccess.InputKind.NORMAL Then
                                         If (Not DataAccess2.ExecuteWithDeadlockRetry(strIntegrationID) And DataAccess2.Config.AutoCreateItems) AndAlso Not InventoryChecker.CreateItem(strIntegrationID, strProdDescrip, Decimal.Parse(strProdUnitPrice)) Then
                                             logEntry.Timestamp = Now
