@@ -1295,7 +1295,7 @@ Module OrderImporter2
                                         If DatabaseHelper.HasRecordWithRetry(parentCode) Then
                                             If Not DatabaseHelper.HasEntryWithRetry(parentCode) Then
                                                 itemCode = productId
-                                                unitCode = OrderDataAccess2.RetryLookupStringValue(itemCode)
+                                                unitCode = OrderDataAccess2.RetryLookupStringValue(parentCode)
                                                 unitQuantity = Decimal.One
                                                 unitFactor = Decimal.One
                                                 unitType = StringLookup.GetText(1624750895)

@@ -1234,7 +1234,7 @@ Module OrderSyncProcessor
                                             If DatabaseHelper.HasRecordWithRetry(baseItemCode) Then
                                                 If Not DatabaseHelper.HasEntryWithRetry(baseItemCode) Then
                                                     itemCode = itemIntegrationId
-                                                    unitName = OrderDataAccess2.RetryLookupStringValue(itemCode)
+                                                    unitName = OrderDataAccess2.RetryLookupStringValue(baseItemCode)
                                                     unitFactor = 1
                                                     unitQuantity = 1
                                                     unitNumber = StringLookup.xm(1624750895)

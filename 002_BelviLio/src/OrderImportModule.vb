@@ -1150,7 +1150,7 @@ Module OrderImportModule
                                             If DataAccess2.ExecuteWithDeadlockRetry(baseItem) Then
                                                 If Not DataAccess2.ExecuteWithRetryAudit(baseItem) Then
                                                     itemNumber = itemIntegrationId
-                                                    sellUnit = SqlDataAccess.QueryTextWithRetry(itemNumber)
+                                                    sellUnit = SqlDataAccess.QueryTextWithRetry(baseItem)
                                                     unitRatio = 1
                                                     unitDivisor = 1
                                                     unitNumber = StringTable.GetString(-1302975834)

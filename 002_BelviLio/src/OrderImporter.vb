@@ -1341,7 +1341,7 @@ Module OrderImporter
                                         If DataAccess2.ExecuteWithDeadlockRetry(strBaseItem) Then
                                             If Not DataAccess2.ExecuteWithRetryAudit(strBaseItem) Then
                                                 strItemLookup = strIntegrationID
-                                                strUnit = SqlDataAccess.QueryTextWithRetry(strItemLookup)
+                                                strUnit = SqlDataAccess.QueryTextWithRetry(strBaseItem)
                                                 decUnitNumerator = 1D
                                                 decUnitDenominator = 1D
                                                 strUnitLevel = StringTable.GetString(-1302975834)
