@@ -273,6 +273,7 @@ Module ProductOrderSync
                             price = .GetDecimal(9)
                         Catch
                             price = 0
+                            DatabaseHelper.Config.RegisterReadError()
                         End Try
                     End Try
                     ' Math.Round uses banker's rounding by default, so 2.345 becomes 2.34 and

@@ -332,6 +332,7 @@ Module ProductSyncModule
                         price = rdr.GetDecimal(9)
                     Catch
                         price = 0
+                        DataAccess2.Config.RecordReadError()
                     End Try
                 End Try
                 ' Math.Round on a Decimal rounds halves to even. For example, 12.345 becomes 12.34
