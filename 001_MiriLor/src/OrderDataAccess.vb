@@ -704,8 +704,8 @@ Module OrderDataAccess
 
     ''' <summary>
     ''' Files one quote request row keyed by FrontGuid and BackGuid. Only the Quantity parse before
-    ''' the Try can throw to the caller; the calendar lookups and the insert itself swallow their
-    ''' own errors.
+    ''' the Try can throw to the caller; the calendar lookups swallow their own errors, and a failed
+    ''' insert is logged and sets HadError.
     ''' </summary>
     Public Sub InsertQuoteRequest(ByVal FrontGuid As Guid, ByVal BackGuid As Guid, ByVal CustomerCode As String, ByVal Prefix As String,
                                   ByVal Quantity As String, ByVal ForDelivery As DateTime, ByVal AAOJournalID As String, ByVal AAOType As String,
@@ -740,7 +740,7 @@ Module OrderDataAccess
         ' Quantity arrives as text made by Decimal.ToString in CreateRecord and is parsed back
         ' here with the current culture. The round trip holds as long as the culture does not
         ' change between the two calls. This line sits outside the Try, so a value that does not
-        ' parse throws FormatException to the caller instead of being swallowed with the insert
+        ' parse throws FormatException to the caller instead of being logged with the insert
         ' errors.
         cmd.Parameters.Add("@MasterItemID", SqlDbType.Decimal).Value = Convert.ToDecimal(Quantity)
         cmd.Parameters.Add(StringLookup.Lookup(1624621290), SqlDbType.VarChar).Value = QueuedStatus
@@ -808,10 +808,17 @@ Module OrderDataAccess
             cn.Open()
             cmd.ExecuteNonQuery()
             cn.Close()
-        Catch
-            ' A failed insert is dropped without a log entry. The calling loop goes on to the next
-            ' row, and the quote is later loaded with whatever rows did go in.
+        Catch ex As Exception
+            ' A failed insert is logged and sets HadError, as a failed load does, so the order
+            ' fails instead of going on with a quote that lacks the row.
             cn.Close()
+            DatabaseHelper.HadError = True
+            Dim Logger As New ActivityLogger
+            Dim Entry As New LogEntry
+            Entry.SetTimestamp(Now)
+            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
+            Entry.SetMessage(ex.Message)
+            Logger.WriteEntry(Entry)
         End Try
     End Sub
 
@@ -853,7 +860,7 @@ Module OrderDataAccess
         End Try
         ' On any failure, including a NULL result that cannot convert to DateTime, this returns
         ' DateTime's default value. SqlDbType.DateTime cannot hold that value, so the insert that
-        ' receives it fails and is swallowed in InsertQuoteRequest.
+        ' receives it fails and is logged in InsertQuoteRequest.
         Return GetFirstDayOutput
     End Function
 
