@@ -71,9 +71,10 @@ Module ApiClient
                 End Using
 
             Catch
-                ' A rethrow from inside a Catch is not caught by the sibling handler below, so
-                ' it leaves this function.
-                Throw ex
+                ' An error body that is not a page gives the same failed status as the general
+                ' handler below, so the caller goes on.
+                result.status = StringLookup.GetString(1624766874)
+                result.message = ex.Message
             End Try
         Catch ex As Exception
             entry.SetDetail(DateAndTime.Now)
@@ -180,7 +181,8 @@ Module ApiClient
                     End Using
                 End Using
             Catch
-                Throw ex
+                result.status = StringLookup.GetString(1624766874)
+                result.message = ex.Message
             End Try
         Catch ex As Exception
             entry.SetDetail(DateAndTime.Now)

@@ -68,8 +68,8 @@ Module ApiClient2
         Catch webEx As WebException When webEx.Status = WebExceptionStatus.ProtocolError
             ' ProtocolError means the server answered with an HTTP error status. Its body is
             ' parsed so the service's own error reply reaches the caller. If that body cannot be
-            ' read or parsed, the original WebException is rethrown. Other WebException statuses
-            ' go to the general handler below.
+            ' read or parsed, the status is "Error", as in the general handler below. Other
+            ' WebException statuses go to the general handler below.
             If webEx.Status = WebExceptionStatus.ProtocolError Then
                 Try
                     Using webResponse As HttpWebResponse = webEx.Response
@@ -79,7 +79,8 @@ Module ApiClient2
                         End Using
                     End Using
                 Catch ex As Exception
-                    Throw webEx
+                    JsonS.status = "Error"
+                    JsonS.message = webEx.Message
                 End Try
             End If
         Catch ex As Exception
@@ -166,8 +167,8 @@ Module ApiClient2
         Catch webEx As WebException When webEx.Status = WebExceptionStatus.ProtocolError
             ' ProtocolError means the server answered with an HTTP error status. Its body is
             ' parsed so the service's error reply reaches the caller. If parsing fails, the
-            ' original WebException is rethrown. Other WebException statuses go to the general
-            ' handler below.
+            ' status is "Error", as in the general handler below. Other WebException statuses go
+            ' to the general handler below.
             If webEx.Status = WebExceptionStatus.ProtocolError Then
                 Try
                     Using errResponse As WebResponse = webEx.Response
@@ -176,7 +177,8 @@ Module ApiClient2
                         End Using
                     End Using
                 Catch ex As Exception
-                    Throw webEx
+                    JsonS.status = "Error"
+                    JsonS.message = webEx.Message
                 End Try
             End If
         Catch ex As Exception

@@ -14,6 +14,15 @@ Namespace Tests
             Assert.Equal("error", reply.status)
         End Sub
 
+        ' The subscriber service's error page likewise gives status "Error" instead of ending the
+        ' subscriber sync.
+        <Fact>
+        Public Sub SubscriberPostAnsweredWithAnErrorPageGivesAFailedPage()
+            DataAccess2.Config = New AppConfig(CoreSettings.TempFile())
+            Dim page As SubscriberSyncService.SubscriberPage = ApiClient2.SendRequestBytes(JobsApiPosting.AnswerOnce(502, "<html>Bad Gateway</html>"), System.Text.Encoding.UTF8.GetBytes("{}"), "application/json", "POST")
+            Assert.Equal("Error", page.status)
+        End Sub
+
     End Class
 
 End Namespace

@@ -22,6 +22,7 @@ Namespace Tests
                                                        Dim context As Net.HttpListenerContext = listener.GetContext()
                                                        Dim reply As Byte() = System.Text.Encoding.UTF8.GetBytes(body)
                                                        context.Response.StatusCode = status
+                                                       context.Response.ContentLength64 = reply.Length
                                                        context.Response.OutputStream.Write(reply, 0, reply.Length)
                                                        context.Response.Close()
                                                    Catch ex As Exception
@@ -39,6 +40,15 @@ Namespace Tests
             JobsSettings.Load(Nothing)
             Dim reply As PaymentModels.PaymentResponse = PaymentProcessor.PostPaymentRequest(AnswerOnce(500, "<html>Internal Server Error</html>"), System.Text.Encoding.UTF8.GetBytes("{}"), "application/json", "POST")
             Assert.Equal(StringLookup.GetString(1624766874), reply.status)
+        End Sub
+
+        ' The subscriber service's error page likewise gives the failed status instead of ending
+        ' the subscriber sync.
+        <Fact>
+        Public Sub SubscriberPostAnsweredWithAnErrorPageGivesAFailedPage()
+            JobsSettings.Load(Nothing)
+            Dim page As SubscriberSyncService.SubscriberPage = ApiClient.SendPayload(AnswerOnce(502, "<html>Bad Gateway</html>"), System.Text.Encoding.UTF8.GetBytes("{}"), "application/json", "POST")
+            Assert.Equal(StringLookup.GetString(1624766874), page.status)
         End Sub
 
     End Class
