@@ -14,7 +14,7 @@ Module OrderDataAccess
         Dim FrontGuid As Guid = Guid.NewGuid
         Dim BackGuid As Guid = Guid.NewGuid
         Dim OInfo As New BalanceInfo
-        ' Insert errors do not come back here, so the load below runs even when no row was filed.
+        ' Insert errors only set HadError, so the load below runs even when no row was filed.
         ProcessRecordRows(FrontGuid, BackGuid, CustomerCode, Prefix, ONumber, Quantity.ToString(), ForService, OLineID, ForDelivery, QueuedStatus)
         OInfo = LoadRecord(FrontGuid, BackGuid, False)
         ' BuildRecord sets the connection type again after this returns, with the order number it
@@ -451,9 +451,17 @@ Module OrderDataAccess
             TempReader = Nothing
             cn.Close()
         Catch ex As Exception
-            ' Failures end the loop without being rethrown; closing the connection also closes the
-            ' reader. CreateRecord is not told and still loads and unlocks the pair.
+            ' Failures end the loop; closing the connection also closes the reader. The failure is
+            ' logged and sets HadError, so the order fails instead of going on with the rows filed
+            ' so far; CreateRecord still loads and unlocks the pair.
             cn.Close()
+            DatabaseHelper.HadError = True
+            Dim Logger As New ActivityLogger
+            Dim Entry As New LogEntry
+            Entry.SetTimestamp(Now)
+            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
+            Entry.SetMessage(ex.Message)
+            Logger.WriteEntry(Entry)
         End Try
     End Sub
 
@@ -699,6 +707,13 @@ Module OrderDataAccess
             cn.Close()
         Catch ex As Exception
             cn.Close()
+            DatabaseHelper.HadError = True
+            Dim Logger As New ActivityLogger
+            Dim Entry As New LogEntry
+            Entry.SetTimestamp(Now)
+            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
+            Entry.SetMessage(ex.Message)
+            Logger.WriteEntry(Entry)
         End Try
     End Sub
 

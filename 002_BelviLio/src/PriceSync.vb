@@ -18,8 +18,8 @@ Module PriceSync
         Dim sessionId As Guid = Guid.NewGuid
         Dim emptyRecord As New SalesLine
         ' LoadPriceRows must finish before LoadPriceRecord runs. The procedure reads the rows it
-        ' staged under the same batch and session pair, and a row that failed to save is simply
-        ' absent from the result.
+        ' staged under the same batch and session pair; a row that failed to save is absent from
+        ' the result, and ErrorOccurred is set.
         LoadPriceRows(batchId, sessionId, accountCode, branchCode, itemCode, price.ToString, unitCode, storeCode, priceDate, operatorCode)
         Dim record As SalesLine = LoadPriceRecord(batchId, sessionId, False)
         record.Description = itemCode
@@ -400,8 +400,15 @@ Module PriceSync
             Loop
             reader = Nothing
             connection.Close()
-        Catch
+        Catch ex As Exception
             connection.Close()
+            DataAccess2.ErrorOccurred = True
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.EntryDate = Now
+            entry.Level = LogLevel.CRITICAL
+            entry.Message = ex.Message
+            logWriter.Log(entry)
         End Try
     End Sub
     ''' <summary>
@@ -630,13 +637,20 @@ Module PriceSync
             Loop
             reader = Nothing
             connection.Close()
-        Catch
+        Catch ex As Exception
             connection.Close()
+            DataAccess2.ErrorOccurred = True
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.EntryDate = Now
+            entry.Level = LogLevel.CRITICAL
+            entry.Message = ex.Message
+            logWriter.Log(entry)
         End Try
     End Sub
     ''' <summary>
-    ''' Saves one staged price row. Errors from the save are swallowed, so a failed row simply goes
-    ''' missing from the later read.
+    ''' Saves one staged price row. A failed save is logged and sets ErrorOccurred, as a failed read
+    ''' of the staged rows does.
     ''' </summary>
     Public Sub SavePriceRow(ByVal batchId As Guid, ByVal sessionId As Guid, ByVal accountCode As String, ByVal branchCode As String, ByVal priceText As String, ByVal priceDate As Date, ByVal rowCode As String, ByVal text1 As String, ByVal text2 As String, ByVal text3 As String, ByVal text4 As String, ByVal text5 As String, ByVal text6 As String, ByVal text7 As String, ByVal text8 As String, ByVal text9 As String, ByVal text10 As String, ByVal amount1 As Decimal, ByVal amount2 As Decimal, ByVal amount3 As Decimal, ByVal amount4 As Decimal, ByVal amount5 As Decimal, ByVal groupText As String, ByVal amount6 As Decimal, ByVal amount7 As Decimal, ByVal amount8 As Decimal, ByVal amount9 As Decimal, ByVal code1 As String, ByVal code2 As String, ByVal code3 As String, ByVal code4 As String, ByVal rate1 As Decimal, ByVal rate2 As Decimal, ByVal rate3 As Decimal, ByVal rate4 As Decimal, ByVal rate5 As Decimal, ByVal rate6 As Decimal, ByVal noteText As String, ByVal extra1 As Decimal, ByVal extra2 As Decimal, ByVal lineKey As String, ByVal operatorCode As String)
         Dim connection As New SqlClient.SqlConnection(DataAccess2.BuildConnectionString)
@@ -728,8 +742,15 @@ Module PriceSync
             connection.Open()
             command.ExecuteNonQuery()
             connection.Close()
-        Catch
+        Catch ex As Exception
             connection.Close()
+            DataAccess2.ErrorOccurred = True
+            Dim logWriter As New Logger
+            Dim entry As New Logger.LogEntry
+            entry.EntryDate = Now
+            entry.Level = LogLevel.CRITICAL
+            entry.Message = ex.Message
+            logWriter.Log(entry)
         End Try
     End Sub
     ''' <summary>
