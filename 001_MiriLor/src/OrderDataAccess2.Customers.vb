@@ -225,31 +225,31 @@ Partial Module OrderDataAccess2
             objCmd.Parameters.AddWithValue("@PROF_COD_5", oc.PROF_COD_5)
         End If
 
-        If oc.PROF_DAT_1 = #1/1/1901# Then
+        If oc.PROF_DAT_1 <= #1/1/1901# Then
             objCmd.Parameters.AddWithValue("@PROF_DAT_1", DBNull.Value)
         Else
             objCmd.Parameters.AddWithValue("@PROF_DAT_1", oc.PROF_DAT_1)
         End If
 
-        If oc.PROF_DAT_2 = #1/1/1901# Then
+        If oc.PROF_DAT_2 <= #1/1/1901# Then
             objCmd.Parameters.AddWithValue("@PROF_DAT_2", DBNull.Value)
         Else
             objCmd.Parameters.AddWithValue("@PROF_DAT_2", oc.PROF_DAT_2)
         End If
 
-        If oc.PROF_DAT_3 = #1/1/1901# Then
+        If oc.PROF_DAT_3 <= #1/1/1901# Then
             objCmd.Parameters.AddWithValue("@PROF_DAT_3", DBNull.Value)
         Else
             objCmd.Parameters.AddWithValue("@PROF_DAT_3", oc.PROF_DAT_3)
         End If
 
-        If oc.PROF_DAT_4 = #1/1/1901# Then
+        If oc.PROF_DAT_4 <= #1/1/1901# Then
             objCmd.Parameters.AddWithValue("@PROF_DAT_4", DBNull.Value)
         Else
             objCmd.Parameters.AddWithValue("@PROF_DAT_4", oc.PROF_DAT_4)
         End If
 
-        If oc.PROF_DAT_5 = #1/1/1901# Then
+        If oc.PROF_DAT_5 <= #1/1/1901# Then
             objCmd.Parameters.AddWithValue("@PROF_DAT_5", DBNull.Value)
         Else
             objCmd.Parameters.AddWithValue("@PROF_DAT_5", oc.PROF_DAT_5)
@@ -284,6 +284,11 @@ Partial Module OrderDataAccess2
         Else
             objCmd.Parameters.AddWithValue("@PROF_NO_5", oc.PROF_NO_5)
         End If
+
+        ' A name the caller left unset is sent as NULL; an unset parameter fails the statement.
+        For Each p As SqlParameter In objCmd.Parameters
+            If p.Value Is Nothing Then p.Value = DBNull.Value
+        Next
 
         objCmd.Connection = objSql
 
@@ -347,6 +352,13 @@ Partial Module OrderDataAccess2
         Try
             objSql.Open()
             retVal = objCmd.ExecuteScalar()
+            ' A number with no row yet, the new customer that the imports and the subscriber sync
+            ' save, is inserted; each parameter carries its column's name.
+            If retVal = 0 Then
+                Dim columns As IEnumerable(Of String) = objCmd.Parameters.Cast(Of SqlParameter)().Select(Function(p) p.ParameterName.Substring(1))
+                objCmd.CommandText = "INSERT INTO " + DatabaseHelper.Config.var_mrcpicustomer + " ([" + String.Join("], [", columns) + "]) VALUES (@" + String.Join(", @", columns) + "); SELECT @@ROWCOUNT"
+                retVal = objCmd.ExecuteScalar()
+            End If
             objSql.Close()
         Catch ex As Exception
             objSql.Close()
@@ -402,6 +414,9 @@ Partial Module OrderDataAccess2
         Catch ex As Exception
             objSql.Close()
             retVal = 0
+            ' A failed check is no answer: the order fails, as a failed save does, rather than
+            ' going on as if the customer were new.
+            DatabaseHelper.HadError = True
             logmsg.log_date = Now
             logmsg.log_level = MiriLor.LogLevel.CRITICAL
             logmsg.log_msg = "CustomerExists"

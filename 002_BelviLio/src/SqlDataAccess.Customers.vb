@@ -333,6 +333,9 @@ Partial Module SqlDataAccess
         Catch ex As Exception
             dbc_verify_Customer.Close()
             int_Rows_Affected = 0
+            ' A failed check is no answer: the order fails rather than going on as if the customer
+            ' were new.
+            DataAccess2.ErrorOccurred = True
 
             lme.SetValue(Now)
             lme.SetValue(LogLevel.CRITICAL)

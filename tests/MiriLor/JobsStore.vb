@@ -134,6 +134,33 @@ Namespace Tests
             Assert.Equal("B", New CustomerRepository().GetCustomer().CUST_TYP)
         End Sub
 
+        ' A new shopper's number has no row yet: the save inserts it from the template's defaults,
+        ' with the template's empty profile dates stored as NULL.
+        <Fact>
+        Public Sub SavedCustomerWithANewNumberIsCreated()
+            JobsSettings.Run("insert into CMTCMF (CUST_NO, CUST_TYP) values ('TEMPLATE', 'A')")
+            Dim customer As CustomerRepository.CustomerRecord = New CustomerRepository().GetCustomer()
+            customer.CUST_NO = "S900"
+
+            Assert.True(OrderDataAccess2.SaveCustomer(customer))
+
+            Using connection As New SqlConnection(DatabaseHelper.BuildConnectionString())
+                connection.Open()
+                Assert.IsType(Of DBNull)(New SqlCommand("select PROF_DAT_1 from CMTCMF where CUST_NO = 'S900'", connection).ExecuteScalar())
+            End Using
+        End Sub
+
+        ' A customer check that fails is no answer: it flags the error, so the import does not go
+        ' on to create a customer that may exist.
+        <Fact>
+        Public Sub CustomerCheckThatFailsFlagsTheError()
+            JobsSettings.Run("drop table CMTCMF")
+            DatabaseHelper.HadError = False
+
+            Assert.False(OrderDataAccess2.CustomerExists("S501"))
+            Assert.True(DatabaseHelper.HadError)
+        End Sub
+
         ' The mailing list sync reads the customers flagged for the list and not yet sent, and ends
         ' at the newsletter service, whose address is hidden: nothing is recorded as subscribed.
         <Fact>
