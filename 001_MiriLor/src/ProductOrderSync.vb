@@ -486,6 +486,9 @@ Module ProductOrderSync
                             entry.SetValue(LogLevel.CRITICAL)
                             entry.SetMessage(StringLookup.GetString(1624572755) & itemNo)
                             logger.WriteEntry(entry)
+                            ' The stopped row counts as read, so a single item is not marked
+                            ' synced without it.
+                            rowCount = rowCount + 1
                             Exit Do
                         End If
                     Else
@@ -622,8 +625,10 @@ Module ProductOrderSync
                                     logger.WriteEntry(entry)
                                 End If
                             Next
-                            batchCount = 0
                         End If
+                        ' A failed send drops the batch; otherwise every later row would send it
+                        ' again.
+                        batchCount = 0
                     End If
 
                 Loop

@@ -373,6 +373,9 @@ Module ProductSync
                         TestLog.Level = LogLevel.CRITICAL
                         TestLog.Message = StringLookup.GetString(1624573735) & ItemIntegrationID
                         iar.WriteEntry(TestLog)
+                        ' The stopped row counts as read, so a Changed-mode item is not marked
+                        ' synced without it.
+                        x = x + 1
                         Exit Do
                     End If
 
@@ -935,12 +938,13 @@ Module ProductSync
                                 End If
                             Next
 
-                            ' After a reset, the next ReDim Preserve shrinks the array to one
-                            ' element and refills from slot 0. Each later add grows it by one, so
-                            ' the array length always equals the pending count when it is sent.
-                            ' index is reset only when a result array came back.
-                            index = 0
                         End If
+                        ' After a reset, the next ReDim Preserve shrinks the array to one
+                        ' element and refills from slot 0. Each later add grows it by one, so
+                        ' the array length always equals the pending count when it is sent. A
+                        ' failed send drops the batch; otherwise every later row would send it
+                        ' again.
+                        index = 0
 
                     End If
                 End If

@@ -414,6 +414,9 @@ Module PriceUpdateJobs
                         msg.setMessageLogLevel(LogLevel.CRITICAL)
                         msg.setMessageText(StringTable.GetText(-1303050301) & strItemIntegrationID)
                         rtLog.Log(msg)
+                        ' The stopped row counts as read, so an Update-mode item is not marked
+                        ' synced without it.
+                        iCount = iCount + 1
                         Exit Do
                     End If
                 Else
@@ -1092,12 +1095,11 @@ Module PriceUpdateJobs
                                 rtLog.Log(msg)
                             End If
                         Next
-                        ' The count is reset only when the send returned a reply. After a failed
-                        ' send the same records stay in the array and go out again with the next
-                        ' batch. The array itself is never cleared, so only iCountProduct decides
-                        ' what is still pending.
-                        iCountProduct = 0
                     End If
+                    ' A failed send drops the batch; otherwise every later row would send it
+                    ' again. The array itself is never cleared, so only iCountProduct decides
+                    ' what is still pending.
+                    iCountProduct = 0
                 End If
             Loop
             drDataReader = Nothing

@@ -535,6 +535,9 @@ Module ProductSyncModule
 
                         logWriter.Log(logEntry)
 
+                        ' The stopped row counts as read, so an onDemand item is not marked
+                        ' synced without it.
+                        rowCount = rowCount + 1
                         Exit While
                     End If
 
@@ -664,7 +667,7 @@ Module ProductSyncModule
                     End Try
 
                     If results Is Nothing Then
-
+                        productCount = 0
                     Else
 
                         resultText = Nothing
