@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Item keys with a unit suffix after a dot ("ITEM.CASE"): the part before and after the dot.
 ''' </summary>
@@ -90,14 +88,15 @@ Public Module ProductRules
 End Module
 
 ''' <summary>
-''' An order's info field holds a table written as XML; this reads it back.
+''' An order's info field holds key=value pairs, read by the desktop app's InfoFieldParser; the
+''' table gets the two column names that the service's imports read.
 ''' </summary>
 Public NotInheritable Class TableParser
     Public Shared Function ParseTable(ByVal text As String) As DataTable
-        Dim data As New DataSet()
-        data.ReadXml(New StringReader(text))
-        If data.Tables.Count = 0 Then Return New DataTable()
-        Return data.Tables(0)
+        Dim table As DataTable = BelviLio.InfoFieldParser.Parse(text)
+        table.Columns(0).ColumnName = StringLookup.xm(1624700747)
+        table.Columns(1).ColumnName = StringLookup.xm(1624700731)
+        Return table
     End Function
 End Class
 

@@ -92,6 +92,25 @@ Namespace Tests
             Assert.Equal(StringLookup.xm(1624699544), Sent("Transactions", "T2002").Attribute("POSorderID").Value)
         End Sub
 
+        ' A transaction that adds up names its location in its info field (key=value pairs): the
+        ' field is read, and the transaction, its location unknown here, goes back with that code.
+        <Fact>
+        Public Sub TransactionLocationIsReadFromItsInfoField()
+            JobsSettings.Load(host, "1624736337", "4", "1624737383", "store", "1624737364", "secret", "1624737337", "stand-in-key", "1624737738", "1", "var_mrcpicustomer", "CMTCMF", "ReportMismatches", "False", "UseTransactionIdAsTicket", "True")
+            Dim data As XDocument = store.Data()
+            Dim transaction As XElement = data.Root.Element("Transactions").Element("Order")
+            For Each amount As String In {"taxAmount", "shippingAmount", "productAmount", "totalAmount"}
+                transaction.Element(amount).Value = "0"
+            Next
+            transaction.Element("LocationID").AddBeforeSelf(New XElement("info1", StringLookup.xm(1624700681) & "=7"))
+            transaction.Add(New XElement(data.Root.Element("Orders").Element("Order").Element("customer")))
+            data.Save(store.DataFile)
+
+            OrderSyncProcessor.ProcessNewTransactions(DatabaseHelper.Config.CustomerHierarchy)
+
+            Assert.Equal(StringLookup.xm(1624700867) & "7", Sent("Transactions", "T2001").Attribute("POSorderID").Value)
+        End Sub
+
         ' The order is fetched, its customer looked up in the customer table, created through the
         ' hidden SQL and confirmed to the store; the default account has no rows here, so the
         ' order goes back with that error instead of an order number.
