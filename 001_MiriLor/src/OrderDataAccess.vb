@@ -192,13 +192,7 @@ Module OrderDataAccess
             cn.Close()
         Catch ex As Exception
             cn.Close()
-            DatabaseHelper.HadError = True
-            Dim Logger As New ActivityLogger
-            Dim Entry As New LogEntry
-            Entry.SetTimestamp(Now)
-            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
-            Entry.SetMessage(ex.Message)
-            Logger.WriteEntry(Entry)
+            FlagQuoteFailure(ex)
         End Try
         'Now whether this call was successful or not, delete the lock
         RemoveRecord(FrontGuid, BackGuid)
@@ -455,13 +449,7 @@ Module OrderDataAccess
             ' logged and sets HadError, so the order fails instead of going on with the rows filed
             ' so far; CreateRecord still loads and unlocks the pair.
             cn.Close()
-            DatabaseHelper.HadError = True
-            Dim Logger As New ActivityLogger
-            Dim Entry As New LogEntry
-            Entry.SetTimestamp(Now)
-            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
-            Entry.SetMessage(ex.Message)
-            Logger.WriteEntry(Entry)
+            FlagQuoteFailure(ex)
         End Try
     End Sub
 
@@ -707,13 +695,7 @@ Module OrderDataAccess
             cn.Close()
         Catch ex As Exception
             cn.Close()
-            DatabaseHelper.HadError = True
-            Dim Logger As New ActivityLogger
-            Dim Entry As New LogEntry
-            Entry.SetTimestamp(Now)
-            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
-            Entry.SetMessage(ex.Message)
-            Logger.WriteEntry(Entry)
+            FlagQuoteFailure(ex)
         End Try
     End Sub
 
@@ -827,13 +809,7 @@ Module OrderDataAccess
             ' A failed insert is logged and sets HadError, as a failed load does, so the order
             ' fails instead of going on with a quote that lacks the row.
             cn.Close()
-            DatabaseHelper.HadError = True
-            Dim Logger As New ActivityLogger
-            Dim Entry As New LogEntry
-            Entry.SetTimestamp(Now)
-            Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
-            Entry.SetMessage(ex.Message)
-            Logger.WriteEntry(Entry)
+            FlagQuoteFailure(ex)
         End Try
     End Sub
 
@@ -2072,5 +2048,18 @@ Module OrderDataAccess
         End Try
         Conn.Dispose()
         GC.Collect()
+    End Sub
+
+    ''' <summary>
+    ''' A quote step that failed: sets HadError, so the order fails, and logs the error.
+    ''' </summary>
+    Private Sub FlagQuoteFailure(ByVal ex As Exception)
+        DatabaseHelper.HadError = True
+        Dim Logger As New ActivityLogger
+        Dim Entry As New LogEntry
+        Entry.SetTimestamp(Now)
+        Entry.SetLevel(MiriLor.LogLevel.CRITICAL)
+        Entry.SetMessage(ex.Message)
+        Logger.WriteEntry(Entry)
     End Sub
 End Module

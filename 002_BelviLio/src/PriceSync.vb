@@ -155,13 +155,7 @@ Module PriceSync
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            DataAccess2.ErrorOccurred = True
-            Dim logWriter As New Logger
-            Dim entry As New Logger.LogEntry
-            entry.EntryDate = Now
-            entry.Level = LogLevel.CRITICAL
-            entry.Message = ex.Message
-            logWriter.Log(entry)
+            FlagPriceFailure(ex)
         End Try
         ' This runs whether or not the read above succeeded. The rows staged for this batch and
         ' session pair are removed either way, so a later call with new GUIDs never sees them.
@@ -402,13 +396,7 @@ Module PriceSync
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            DataAccess2.ErrorOccurred = True
-            Dim logWriter As New Logger
-            Dim entry As New Logger.LogEntry
-            entry.EntryDate = Now
-            entry.Level = LogLevel.CRITICAL
-            entry.Message = ex.Message
-            logWriter.Log(entry)
+            FlagPriceFailure(ex)
         End Try
     End Sub
     ''' <summary>
@@ -639,13 +627,7 @@ Module PriceSync
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            DataAccess2.ErrorOccurred = True
-            Dim logWriter As New Logger
-            Dim entry As New Logger.LogEntry
-            entry.EntryDate = Now
-            entry.Level = LogLevel.CRITICAL
-            entry.Message = ex.Message
-            logWriter.Log(entry)
+            FlagPriceFailure(ex)
         End Try
     End Sub
     ''' <summary>
@@ -744,13 +726,7 @@ Module PriceSync
             connection.Close()
         Catch ex As Exception
             connection.Close()
-            DataAccess2.ErrorOccurred = True
-            Dim logWriter As New Logger
-            Dim entry As New Logger.LogEntry
-            entry.EntryDate = Now
-            entry.Level = LogLevel.CRITICAL
-            entry.Message = ex.Message
-            logWriter.Log(entry)
+            FlagPriceFailure(ex)
         End Try
     End Sub
     ''' <summary>
@@ -1991,4 +1967,17 @@ Module PriceSync
     End Sub
 #End Region
 
+
+    ''' <summary>
+    ''' A price step that failed: sets ErrorOccurred, so the order fails, and logs the error.
+    ''' </summary>
+    Private Sub FlagPriceFailure(ByVal ex As Exception)
+        DataAccess2.ErrorOccurred = True
+        Dim logWriter As New Logger
+        Dim entry As New Logger.LogEntry
+        entry.EntryDate = Now
+        entry.Level = LogLevel.CRITICAL
+        entry.Message = ex.Message
+        logWriter.Log(entry)
+    End Sub
 End Module
